@@ -1,0 +1,4 @@
+Partial Class Frm_ArqueoCaja_X
+    Inherits System.Windows.Forms.Form
+
+End Class

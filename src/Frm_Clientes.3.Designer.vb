@@ -1,0 +1,4 @@
+Partial Class Frm_Clientes
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,398 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class Frm_LotesNotaDebito
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Dim DataGridViewCellStyle13 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Frm_LotesNotaDebito))
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.Lbl_CodArt = New System.Windows.Forms.Label()
+        Me.Txt_Descripcion = New System.Windows.Forms.TextBox()
+        Me.Grd_Lotes = New System.Windows.Forms.DataGridView()
+        Me.lbl_codigo = New System.Windows.Forms.Label()
+        Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
+        Me.Txt_CodLote = New DevComponents.DotNetBar.Controls.TextBoxX()
+        Me.ColorGroupBox1 = New KLK_ComponentesVisuales.Containers.ColorGroupBox()
+        Me.Btn_Buscar = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_Eliminar = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_Agregar = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_Confirmar = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_Cancelar = New KLK_ComponentesVisuales.Buttons.RJButton()
+        CType(Me.Grd_Lotes, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.ColorGroupBox1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.BackColor = System.Drawing.Color.White
+        Me.Label1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label1.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
+        Me.Label1.Location = New System.Drawing.Point(21, 10)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(82, 13)
+        Me.Label1.TabIndex = 1114
+        Me.Label1.Text = "Cod. Artículo"
+        '
+        'Lbl_CodArt
+        '
+        Me.Lbl_CodArt.AutoSize = True
+        Me.Lbl_CodArt.BackColor = System.Drawing.Color.White
+        Me.Lbl_CodArt.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Lbl_CodArt.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
+        Me.Lbl_CodArt.Location = New System.Drawing.Point(109, 10)
+        Me.Lbl_CodArt.Name = "Lbl_CodArt"
+        Me.Lbl_CodArt.Size = New System.Drawing.Size(46, 13)
+        Me.Lbl_CodArt.TabIndex = 1115
+        Me.Lbl_CodArt.Text = "Código"
+        '
+        'Txt_Descripcion
+        '
+        Me.Txt_Descripcion.BackColor = System.Drawing.Color.White
+        Me.Txt_Descripcion.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.Txt_Descripcion.Font = New System.Drawing.Font("Microsoft Sans Serif", 11.0!, System.Drawing.FontStyle.Bold)
+        Me.Txt_Descripcion.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
+        Me.Txt_Descripcion.Location = New System.Drawing.Point(23, 35)
+        Me.Txt_Descripcion.MaxLength = 99999
+        Me.Txt_Descripcion.Name = "Txt_Descripcion"
+        Me.Txt_Descripcion.ReadOnly = True
+        Me.Txt_Descripcion.Size = New System.Drawing.Size(567, 17)
+        Me.Txt_Descripcion.TabIndex = 1116
+        Me.Txt_Descripcion.Text = "Descripción"
+        '
+        'Grd_Lotes
+        '
+        Me.Grd_Lotes.AllowUserToAddRows = False
+        Me.Grd_Lotes.AllowUserToDeleteRows = False
+        Me.Grd_Lotes.AllowUserToOrderColumns = True
+        Me.Grd_Lotes.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Grd_Lotes.BackgroundColor = System.Drawing.Color.White
+        Me.Grd_Lotes.ColumnHeadersBorderStyle = System.Windows.Forms.DataGridViewHeaderBorderStyle.[Single]
+        DataGridViewCellStyle13.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
+        DataGridViewCellStyle13.BackColor = System.Drawing.SystemColors.Control
+        DataGridViewCellStyle13.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        DataGridViewCellStyle13.ForeColor = System.Drawing.SystemColors.WindowText
+        DataGridViewCellStyle13.SelectionBackColor = System.Drawing.SystemColors.Highlight
+        DataGridViewCellStyle13.SelectionForeColor = System.Drawing.SystemColors.HighlightText
+        DataGridViewCellStyle13.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.Grd_Lotes.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle13
+        Me.Grd_Lotes.GridColor = System.Drawing.Color.FromArgb(CType(CType(234, Byte), Integer), CType(CType(241, Byte), Integer), CType(CType(246, Byte), Integer))
+        Me.Grd_Lotes.Location = New System.Drawing.Point(5, 109)
+        Me.Grd_Lotes.MaximumSize = New System.Drawing.Size(875, 193)
+        Me.Grd_Lotes.Name = "Grd_Lotes"
+        Me.Grd_Lotes.ReadOnly = True
+        Me.Grd_Lotes.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
+        Me.Grd_Lotes.Size = New System.Drawing.Size(686, 176)
+        Me.Grd_Lotes.TabIndex = 1114
+        '
+        'lbl_codigo
+        '
+        Me.lbl_codigo.AutoSize = True
+        Me.lbl_codigo.BackColor = System.Drawing.Color.White
+        Me.lbl_codigo.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold)
+        Me.lbl_codigo.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
+        Me.lbl_codigo.Location = New System.Drawing.Point(10, 79)
+        Me.lbl_codigo.Name = "lbl_codigo"
+        Me.lbl_codigo.Size = New System.Drawing.Size(97, 13)
+        Me.lbl_codigo.TabIndex = 1118
+        Me.lbl_codigo.Text = "Número de Lote"
+        '
+        'Timer1
+        '
+        '
+        'Txt_CodLote
+        '
+        Me.Txt_CodLote.BackColor = System.Drawing.Color.White
+        '
+        '
+        '
+        Me.Txt_CodLote.Border.Class = "TextBoxBorder"
+        Me.Txt_CodLote.FocusHighlightColor = System.Drawing.Color.Navy
+        Me.Txt_CodLote.Font = New System.Drawing.Font("Microsoft Sans Serif", 15.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Txt_CodLote.Location = New System.Drawing.Point(112, 71)
+        Me.Txt_CodLote.MaxLength = 100
+        Me.Txt_CodLote.Name = "Txt_CodLote"
+        Me.Txt_CodLote.ReadOnly = True
+        Me.Txt_CodLote.Size = New System.Drawing.Size(282, 31)
+        Me.Txt_CodLote.TabIndex = 1133
+        '
+        'ColorGroupBox1
+        '
+        Me.ColorGroupBox1.BackColor = System.Drawing.Color.White
+        Me.ColorGroupBox1.BorderColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
+        Me.ColorGroupBox1.BorderRadius = 15
+        Me.ColorGroupBox1.Controls.Add(Me.Txt_CodLote)
+        Me.ColorGroupBox1.Controls.Add(Me.lbl_codigo)
+        Me.ColorGroupBox1.Controls.Add(Me.Btn_Buscar)
+        Me.ColorGroupBox1.Controls.Add(Me.Btn_Eliminar)
+        Me.ColorGroupBox1.Controls.Add(Me.Txt_Descripcion)
+        Me.ColorGroupBox1.Controls.Add(Me.Btn_Agregar)
+        Me.ColorGroupBox1.Controls.Add(Me.Label1)
+        Me.ColorGroupBox1.Controls.Add(Me.Btn_Confirmar)
+        Me.ColorGroupBox1.Controls.Add(Me.Lbl_CodArt)
+        Me.ColorGroupBox1.Controls.Add(Me.Btn_Cancelar)
+        Me.ColorGroupBox1.Location = New System.Drawing.Point(1, 1)
+        Me.ColorGroupBox1.Name = "ColorGroupBox1"
+        Me.ColorGroupBox1.Size = New System.Drawing.Size(695, 386)
+        Me.ColorGroupBox1.TabIndex = 1188
+        Me.ColorGroupBox1.TabStop = False
+        '
+        'Btn_Buscar
+        '
+        Me.Btn_Buscar.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.Btn_Buscar.BackColor = System.Drawing.Color.Transparent
+        Me.Btn_Buscar.BackgroundColor = System.Drawing.Color.White
+        Me.Btn_Buscar.BackgroundColorChecked = System.Drawing.SystemColors.Highlight
+        Me.Btn_Buscar.BackgroundColorDisabled = System.Drawing.Color.LightGray
+        Me.Btn_Buscar.BackgroundColorHover = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(125, Byte), Integer))
+        Me.Btn_Buscar.BackgroundColorPressed = System.Drawing.Color.FromArgb(CType(CType(30, Byte), Integer), CType(CType(150, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.Btn_Buscar.BorderColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
+        Me.Btn_Buscar.BorderRadius = 10
+        Me.Btn_Buscar.BorderSize = 1
+        Me.Btn_Buscar.ButtonImage = Global.EVSAZA.My.Resources.Resources.Lupa2
+        Me.Btn_Buscar.Checked = False
+        Me.Btn_Buscar.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.Btn_Buscar.FlatAppearance.BorderSize = 0
+        Me.Btn_Buscar.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Btn_Buscar.Font = New System.Drawing.Font("Microsoft Sans Serif", 10.0!, System.Drawing.FontStyle.Bold)
+        Me.Btn_Buscar.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
+        Me.Btn_Buscar.ImageAlignCustom = System.Drawing.ContentAlignment.MiddleCenter
+        Me.Btn_Buscar.ImageSizeCustom = New System.Drawing.Size(25, 25)
+        Me.Btn_Buscar.Location = New System.Drawing.Point(400, 69)
+        Me.Btn_Buscar.MaximumSize = New System.Drawing.Size(36, 33)
+        Me.Btn_Buscar.MinimumSize = New System.Drawing.Size(36, 33)
+        Me.Btn_Buscar.Name = "Btn_Buscar"
+        Me.Btn_Buscar.ShortcutBackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(51, Byte), Integer), CType(CType(153, Byte), Integer))
+        Me.Btn_Buscar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Bold)
+        Me.Btn_Buscar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopRight
+        Me.Btn_Buscar.ShortcutText = ""
+        Me.Btn_Buscar.ShortcutTextColor = System.Drawing.Color.White
+        Me.Btn_Buscar.ShowShortcut = False
+        Me.Btn_Buscar.Size = New System.Drawing.Size(36, 33)
+        Me.Btn_Buscar.TabIndex = 1193
+        Me.Btn_Buscar.TextColor = System.Drawing.Color.Empty
+        Me.Btn_Buscar.TextColorChecked = System.Drawing.Color.White
+        Me.Btn_Buscar.TextColorDisabled = System.Drawing.Color.DarkGray
+        Me.Btn_Buscar.TextColorHover = System.Drawing.Color.Empty
+        Me.Btn_Buscar.TextColorPressed = System.Drawing.Color.Empty
+        Me.Btn_Buscar.UseVisualStyleBackColor = False
+        '
+        'Btn_Eliminar
+        '
+        Me.Btn_Eliminar.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.Btn_Eliminar.BackColor = System.Drawing.Color.Transparent
+        Me.Btn_Eliminar.BackgroundColor = System.Drawing.Color.White
+        Me.Btn_Eliminar.BackgroundColorChecked = System.Drawing.SystemColors.Highlight
+        Me.Btn_Eliminar.BackgroundColorDisabled = System.Drawing.Color.LightGray
+        Me.Btn_Eliminar.BackgroundColorHover = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(125, Byte), Integer))
+        Me.Btn_Eliminar.BackgroundColorPressed = System.Drawing.Color.FromArgb(CType(CType(30, Byte), Integer), CType(CType(150, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.Btn_Eliminar.BorderColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
+        Me.Btn_Eliminar.BorderRadius = 20
+        Me.Btn_Eliminar.BorderSize = 1
+        Me.Btn_Eliminar.ButtonImage = Global.EVSAZA.My.Resources.Resources.Eliminar
+        Me.Btn_Eliminar.Checked = False
+        Me.Btn_Eliminar.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.Btn_Eliminar.FlatAppearance.BorderSize = 0
+        Me.Btn_Eliminar.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Btn_Eliminar.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Btn_Eliminar.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
+        Me.Btn_Eliminar.ImageAlignCustom = System.Drawing.ContentAlignment.MiddleLeft
+        Me.Btn_Eliminar.ImageSizeCustom = New System.Drawing.Size(25, 25)
+        Me.Btn_Eliminar.Location = New System.Drawing.Point(589, 64)
+        Me.Btn_Eliminar.MaximumSize = New System.Drawing.Size(100, 40)
+        Me.Btn_Eliminar.MinimumSize = New System.Drawing.Size(100, 40)
+        Me.Btn_Eliminar.Name = "Btn_Eliminar"
+        Me.Btn_Eliminar.ShortcutBackColor = System.Drawing.Color.Empty
+        Me.Btn_Eliminar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
+        Me.Btn_Eliminar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_Eliminar.ShortcutText = ""
+        Me.Btn_Eliminar.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
+        Me.Btn_Eliminar.ShowShortcut = True
+        Me.Btn_Eliminar.Size = New System.Drawing.Size(100, 40)
+        Me.Btn_Eliminar.TabIndex = 1191
+        Me.Btn_Eliminar.Text = "Eliminar"
+        Me.Btn_Eliminar.TextColor = System.Drawing.Color.Empty
+        Me.Btn_Eliminar.TextColorChecked = System.Drawing.Color.White
+        Me.Btn_Eliminar.TextColorDisabled = System.Drawing.Color.DarkGray
+        Me.Btn_Eliminar.TextColorHover = System.Drawing.Color.Empty
+        Me.Btn_Eliminar.TextColorPressed = System.Drawing.Color.Empty
+        Me.Btn_Eliminar.UseVisualStyleBackColor = False
+        '
+        'Btn_Agregar
+        '
+        Me.Btn_Agregar.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.Btn_Agregar.BackColor = System.Drawing.Color.Transparent
+        Me.Btn_Agregar.BackgroundColor = System.Drawing.Color.White
+        Me.Btn_Agregar.BackgroundColorChecked = System.Drawing.SystemColors.Highlight
+        Me.Btn_Agregar.BackgroundColorDisabled = System.Drawing.Color.LightGray
+        Me.Btn_Agregar.BackgroundColorHover = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(125, Byte), Integer))
+        Me.Btn_Agregar.BackgroundColorPressed = System.Drawing.Color.FromArgb(CType(CType(30, Byte), Integer), CType(CType(150, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.Btn_Agregar.BorderColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
+        Me.Btn_Agregar.BorderRadius = 20
+        Me.Btn_Agregar.BorderSize = 1
+        Me.Btn_Agregar.ButtonImage = Global.EVSAZA.My.Resources.Resources.Agregar
+        Me.Btn_Agregar.Checked = False
+        Me.Btn_Agregar.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.Btn_Agregar.FlatAppearance.BorderSize = 0
+        Me.Btn_Agregar.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Btn_Agregar.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Btn_Agregar.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
+        Me.Btn_Agregar.ImageAlignCustom = System.Drawing.ContentAlignment.MiddleLeft
+        Me.Btn_Agregar.ImageSizeCustom = New System.Drawing.Size(25, 25)
+        Me.Btn_Agregar.Location = New System.Drawing.Point(483, 64)
+        Me.Btn_Agregar.MaximumSize = New System.Drawing.Size(100, 40)
+        Me.Btn_Agregar.MinimumSize = New System.Drawing.Size(100, 40)
+        Me.Btn_Agregar.Name = "Btn_Agregar"
+        Me.Btn_Agregar.ShortcutBackColor = System.Drawing.Color.Empty
+        Me.Btn_Agregar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
+        Me.Btn_Agregar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_Agregar.ShortcutText = ""
+        Me.Btn_Agregar.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
+        Me.Btn_Agregar.ShowShortcut = True
+        Me.Btn_Agregar.Size = New System.Drawing.Size(100, 40)
+        Me.Btn_Agregar.TabIndex = 1192
+        Me.Btn_Agregar.Text = "Agregar"
+        Me.Btn_Agregar.TextColor = System.Drawing.Color.Empty
+        Me.Btn_Agregar.TextColorChecked = System.Drawing.Color.White
+        Me.Btn_Agregar.TextColorDisabled = System.Drawing.Color.DarkGray
+        Me.Btn_Agregar.TextColorHover = System.Drawing.Color.Empty
+        Me.Btn_Agregar.TextColorPressed = System.Drawing.Color.Empty
+        Me.Btn_Agregar.UseVisualStyleBackColor = False
+        '
+        'Btn_Confirmar
+        '
+        Me.Btn_Confirmar.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.Btn_Confirmar.BackColor = System.Drawing.Color.Transparent
+        Me.Btn_Confirmar.BackgroundColor = System.Drawing.Color.White
+        Me.Btn_Confirmar.BackgroundColorChecked = System.Drawing.SystemColors.Highlight
+        Me.Btn_Confirmar.BackgroundColorDisabled = System.Drawing.Color.LightGray
+        Me.Btn_Confirmar.BackgroundColorHover = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(125, Byte), Integer))
+        Me.Btn_Confirmar.BackgroundColorPressed = System.Drawing.Color.FromArgb(CType(CType(30, Byte), Integer), CType(CType(150, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.Btn_Confirmar.BorderColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
+        Me.Btn_Confirmar.BorderRadius = 20
+        Me.Btn_Confirmar.BorderSize = 1
+        Me.Btn_Confirmar.ButtonImage = Global.EVSAZA.My.Resources.Resources.Aceptar
+        Me.Btn_Confirmar.Checked = False
+        Me.Btn_Confirmar.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.Btn_Confirmar.FlatAppearance.BorderSize = 0
+        Me.Btn_Confirmar.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Btn_Confirmar.Font = New System.Drawing.Font("Microsoft Sans Serif", 10.0!, System.Drawing.FontStyle.Bold)
+        Me.Btn_Confirmar.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
+        Me.Btn_Confirmar.ImageAlignCustom = System.Drawing.ContentAlignment.TopCenter
+        Me.Btn_Confirmar.ImageSizeCustom = New System.Drawing.Size(30, 30)
+        Me.Btn_Confirmar.Location = New System.Drawing.Point(6, 310)
+        Me.Btn_Confirmar.MaximumSize = New System.Drawing.Size(150, 70)
+        Me.Btn_Confirmar.MinimumSize = New System.Drawing.Size(150, 70)
+        Me.Btn_Confirmar.Name = "Btn_Confirmar"
+        Me.Btn_Confirmar.ShortcutBackColor = System.Drawing.Color.Empty
+        Me.Btn_Confirmar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
+        Me.Btn_Confirmar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopRight
+        Me.Btn_Confirmar.ShortcutText = "F2"
+        Me.Btn_Confirmar.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
+        Me.Btn_Confirmar.ShowShortcut = True
+        Me.Btn_Confirmar.Size = New System.Drawing.Size(150, 70)
+        Me.Btn_Confirmar.TabIndex = 1187
+        Me.Btn_Confirmar.Text = "Confirmar cambio"
+        Me.Btn_Confirmar.TextColor = System.Drawing.Color.Empty
+        Me.Btn_Confirmar.TextColorChecked = System.Drawing.Color.White
+        Me.Btn_Confirmar.TextColorDisabled = System.Drawing.Color.DarkGray
+        Me.Btn_Confirmar.TextColorHover = System.Drawing.Color.Empty
+        Me.Btn_Confirmar.TextColorPressed = System.Drawing.Color.Empty
+        Me.Btn_Confirmar.UseVisualStyleBackColor = False
+        '
+        'Btn_Cancelar
+        '
+        Me.Btn_Cancelar.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.Btn_Cancelar.BackColor = System.Drawing.Color.Transparent
+        Me.Btn_Cancelar.BackgroundColor = System.Drawing.Color.White
+        Me.Btn_Cancelar.BackgroundColorChecked = System.Drawing.SystemColors.Highlight
+        Me.Btn_Cancelar.BackgroundColorDisabled = System.Drawing.Color.LightGray
+        Me.Btn_Cancelar.BackgroundColorHover = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(125, Byte), Integer))
+        Me.Btn_Cancelar.BackgroundColorPressed = System.Drawing.Color.FromArgb(CType(CType(30, Byte), Integer), CType(CType(150, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.Btn_Cancelar.BorderColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
+        Me.Btn_Cancelar.BorderRadius = 20
+        Me.Btn_Cancelar.BorderSize = 1
+        Me.Btn_Cancelar.ButtonImage = Global.EVSAZA.My.Resources.Resources.Cancelar
+        Me.Btn_Cancelar.Checked = False
+        Me.Btn_Cancelar.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.Btn_Cancelar.FlatAppearance.BorderSize = 0
+        Me.Btn_Cancelar.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Btn_Cancelar.Font = New System.Drawing.Font("Microsoft Sans Serif", 10.0!, System.Drawing.FontStyle.Bold)
+        Me.Btn_Cancelar.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
+        Me.Btn_Cancelar.ImageAlignCustom = System.Drawing.ContentAlignment.TopCenter
+        Me.Btn_Cancelar.ImageSizeCustom = New System.Drawing.Size(30, 30)
+        Me.Btn_Cancelar.Location = New System.Drawing.Point(162, 310)
+        Me.Btn_Cancelar.MaximumSize = New System.Drawing.Size(150, 70)
+        Me.Btn_Cancelar.MinimumSize = New System.Drawing.Size(150, 70)
+        Me.Btn_Cancelar.Name = "Btn_Cancelar"
+        Me.Btn_Cancelar.ShortcutBackColor = System.Drawing.Color.Empty
+        Me.Btn_Cancelar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
+        Me.Btn_Cancelar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopRight
+        Me.Btn_Cancelar.ShortcutText = "ESC"
+        Me.Btn_Cancelar.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
+        Me.Btn_Cancelar.ShowShortcut = True
+        Me.Btn_Cancelar.Size = New System.Drawing.Size(150, 70)
+        Me.Btn_Cancelar.TabIndex = 1186
+        Me.Btn_Cancelar.Text = "Cancelar"
+        Me.Btn_Cancelar.TextColor = System.Drawing.Color.Empty
+        Me.Btn_Cancelar.TextColorChecked = System.Drawing.Color.White
+        Me.Btn_Cancelar.TextColorDisabled = System.Drawing.Color.DarkGray
+        Me.Btn_Cancelar.TextColorHover = System.Drawing.Color.Empty
+        Me.Btn_Cancelar.TextColorPressed = System.Drawing.Color.Empty
+        Me.Btn_Cancelar.UseVisualStyleBackColor = False
+        '
+        'Frm_LotesNotaDebito
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(234, Byte), Integer), CType(CType(241, Byte), Integer), CType(CType(246, Byte), Integer))
+        Me.ClientSize = New System.Drawing.Size(699, 388)
+        Me.ControlBox = False
+        Me.Controls.Add(Me.Grd_Lotes)
+        Me.Controls.Add(Me.ColorGroupBox1)
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.MaximumSize = New System.Drawing.Size(715, 427)
+        Me.MinimumSize = New System.Drawing.Size(715, 427)
+        Me.Name = "Frm_LotesNotaDebito"
+        Me.Text = "Lotes"
+        CType(Me.Grd_Lotes, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ColorGroupBox1.ResumeLayout(False)
+        Me.ColorGroupBox1.PerformLayout()
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Grd_Lotes As System.Windows.Forms.DataGridView
+    Friend WithEvents lbl_codigo As System.Windows.Forms.Label
+    Public WithEvents Lbl_CodArt As System.Windows.Forms.Label
+    Public WithEvents Txt_Descripcion As System.Windows.Forms.TextBox
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents Txt_CodLote As DevComponents.DotNetBar.Controls.TextBoxX
+    Friend WithEvents ColorGroupBox1 As KLK_ComponentesVisuales.Containers.ColorGroupBox
+    Friend WithEvents Btn_Buscar As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Eliminar As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Agregar As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Confirmar As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Cancelar As KLK_ComponentesVisuales.Buttons.RJButton
+End Class

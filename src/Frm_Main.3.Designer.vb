@@ -1,0 +1,66 @@
+Partial Class Frm_Main
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripStatusLabel3 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents Txt_correo As DevComponents.DotNetBar.Controls.TextBoxX
+    Friend WithEvents txt_retencion As DevComponents.DotNetBar.LabelX
+    Friend WithEvents txt_iva As DevComponents.DotNetBar.LabelX
+    Friend WithEvents txt_descuento As DevComponents.DotNetBar.LabelX
+    Friend WithEvents txt_subtotal As DevComponents.DotNetBar.LabelX
+    Friend WithEvents Txt_RetencionUSD As DevComponents.DotNetBar.LabelX
+    Friend WithEvents Txt_IVAUSD As DevComponents.DotNetBar.LabelX
+    Friend WithEvents Txt_DescuentoUSD As DevComponents.DotNetBar.LabelX
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents TimerFocoAutomaticoCodBarra As System.Windows.Forms.Timer
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents Chk_TasaAlt As System.Windows.Forms.CheckBox
+    Friend WithEvents cardLateral As KLK_ComponentesVisuales.CustomPanel
+    Friend WithEvents BunifuCards3 As KLK_ComponentesVisuales.CustomPanel
+    Friend WithEvents pnlTotales As KLK_ComponentesVisuales.CustomPanel
+    Friend WithEvents pnlSubTotal As KLK_ComponentesVisuales.CustomPanel
+    Friend WithEvents pnlIva As KLK_ComponentesVisuales.CustomPanel
+    Friend WithEvents pnlDescuento As KLK_ComponentesVisuales.CustomPanel
+    Friend WithEvents pnlRetencion As KLK_ComponentesVisuales.CustomPanel
+    Friend WithEvents pnlTotalAPagar As KLK_ComponentesVisuales.CustomPanel
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents btnEventos As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents btnInformacion As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents RjButton1 As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents RjButton6 As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents RjButton5 As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents RjButton4 As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents RjButton3 As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents RjButton2 As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents RjButton9 As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents RjButton8 As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents RjButton7 As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents RjButton11 As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_RFID As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Calculadora As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents btn_bloquear As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents btn_procesar As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents btn_opciones As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents btn_VentaenEspera As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents btn_recuperar As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents btn_consultar As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents btn_borrar As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents btn_cancelar As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents timerCarrusel As System.Windows.Forms.Timer
+    Friend WithEvents LblStatusLicencia As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents TimerRefreshToken As System.Windows.Forms.Timer
+    Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
+
+    Friend WithEvents MenuTacladoEnPantalla As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TimerVerificarTecladoConectado As System.Windows.Forms.Timer
+    Friend WithEvents TimerGetPedidos As System.Windows.Forms.Timer
+    Friend WithEvents pnlBotonesNormal As KLK_ComponentesVisuales.CustomPanel
+    Friend WithEvents BunifuPanel1 As KLK_ComponentesVisuales.CustomPanel
+    Friend WithEvents pgInformacion As KLK_ComponentesVisuales.CustomTabControl
+    Friend WithEvents pgInfo As TabPage
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents lblhora As Label
+End Class

@@ -1,0 +1,6 @@
+Imports NORVALOR_ComponentesVisuales
+
+Partial Public Class Frm_Main
+    Inherits System.Windows.Forms.Form
+
+End Class

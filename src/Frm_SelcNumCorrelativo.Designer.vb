@@ -1,0 +1,288 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class Frm_SelcNumCorrelativo
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Frm_SelcNumCorrelativo))
+        Me.Lbl_nombre = New System.Windows.Forms.Label()
+        Me.LineShape2 = New Microsoft.VisualBasic.PowerPacks.LineShape()
+        Me.ShapeContainer1 = New Microsoft.VisualBasic.PowerPacks.ShapeContainer()
+        Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
+        Me.Mensaje = New System.Windows.Forms.StatusStrip()
+        Me.Etiqueta = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.txt_filtro = New DevComponents.DotNetBar.Controls.TextBoxX()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.Timer2 = New System.Windows.Forms.Timer(Me.components)
+        Me.DateTime_FactManual = New System.Windows.Forms.DateTimePicker()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.ColorGroupBox1 = New KLK_ComponentesVisuales.Containers.ColorGroupBox()
+        Me.Btn_Aceptar = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_Cancelar = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Mensaje.SuspendLayout()
+        Me.ColorGroupBox1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'Lbl_nombre
+        '
+        Me.Lbl_nombre.AutoSize = True
+        Me.Lbl_nombre.BackColor = System.Drawing.Color.Transparent
+        Me.Lbl_nombre.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Lbl_nombre.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
+        Me.Lbl_nombre.Location = New System.Drawing.Point(16, 73)
+        Me.Lbl_nombre.Name = "Lbl_nombre"
+        Me.Lbl_nombre.Size = New System.Drawing.Size(80, 15)
+        Me.Lbl_nombre.TabIndex = 190
+        Me.Lbl_nombre.Text = "Correlativo:"
+        '
+        'LineShape2
+        '
+        Me.LineShape2.BorderColor = System.Drawing.Color.FromArgb(CType(CType(217, Byte), Integer), CType(CType(229, Byte), Integer), CType(CType(242, Byte), Integer))
+        Me.LineShape2.Name = "LineShape2"
+        Me.LineShape2.X1 = 14
+        Me.LineShape2.X2 = 148
+        Me.LineShape2.Y1 = 98
+        Me.LineShape2.Y2 = 97
+        '
+        'ShapeContainer1
+        '
+        Me.ShapeContainer1.Location = New System.Drawing.Point(0, 0)
+        Me.ShapeContainer1.Margin = New System.Windows.Forms.Padding(0)
+        Me.ShapeContainer1.Name = "ShapeContainer1"
+        Me.ShapeContainer1.Shapes.AddRange(New Microsoft.VisualBasic.PowerPacks.Shape() {Me.LineShape2})
+        Me.ShapeContainer1.Size = New System.Drawing.Size(496, 226)
+        Me.ShapeContainer1.TabIndex = 192
+        Me.ShapeContainer1.TabStop = False
+        '
+        'Timer1
+        '
+        '
+        'Mensaje
+        '
+        Me.Mensaje.AutoSize = False
+        Me.Mensaje.BackColor = System.Drawing.SystemColors.MenuBar
+        Me.Mensaje.ImageScalingSize = New System.Drawing.Size(20, 20)
+        Me.Mensaje.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Etiqueta})
+        Me.Mensaje.Location = New System.Drawing.Point(0, 186)
+        Me.Mensaje.Name = "Mensaje"
+        Me.Mensaje.Size = New System.Drawing.Size(403, 17)
+        Me.Mensaje.TabIndex = 194
+        Me.Mensaje.Text = "StatusStrip2"
+        Me.Mensaje.Visible = False
+        '
+        'Etiqueta
+        '
+        Me.Etiqueta.Font = New System.Drawing.Font("Segoe UI", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Etiqueta.Name = "Etiqueta"
+        Me.Etiqueta.Size = New System.Drawing.Size(119, 12)
+        Me.Etiqueta.Text = "ToolStripStatusLabel8"
+        '
+        'txt_filtro
+        '
+        Me.txt_filtro.BackColor = System.Drawing.Color.White
+        '
+        '
+        '
+        Me.txt_filtro.Border.Class = "TextBoxBorder"
+        Me.txt_filtro.FocusHighlightColor = System.Drawing.Color.Navy
+        Me.txt_filtro.Font = New System.Drawing.Font("Microsoft Sans Serif", 20.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txt_filtro.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
+        Me.txt_filtro.Location = New System.Drawing.Point(102, 58)
+        Me.txt_filtro.Multiline = True
+        Me.txt_filtro.Name = "txt_filtro"
+        Me.txt_filtro.Size = New System.Drawing.Size(382, 41)
+        Me.txt_filtro.TabIndex = 196
+        Me.txt_filtro.Text = " "
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.BackColor = System.Drawing.Color.Transparent
+        Me.Label1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label1.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
+        Me.Label1.Location = New System.Drawing.Point(16, 17)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(46, 13)
+        Me.Label1.TabIndex = 195
+        Me.Label1.Text = "Código"
+        '
+        'Timer2
+        '
+        '
+        'DateTime_FactManual
+        '
+        Me.DateTime_FactManual.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
+        Me.DateTime_FactManual.Location = New System.Drawing.Point(126, 112)
+        Me.DateTime_FactManual.Name = "DateTime_FactManual"
+        Me.DateTime_FactManual.Size = New System.Drawing.Size(132, 20)
+        Me.DateTime_FactManual.TabIndex = 199
+        Me.DateTime_FactManual.Visible = False
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.BackColor = System.Drawing.Color.Transparent
+        Me.Label2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label2.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
+        Me.Label2.Location = New System.Drawing.Point(16, 112)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(104, 15)
+        Me.Label2.TabIndex = 200
+        Me.Label2.Text = "Fecha Entrega:"
+        Me.Label2.Visible = False
+        '
+        'ColorGroupBox1
+        '
+        Me.ColorGroupBox1.BorderColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
+        Me.ColorGroupBox1.BorderRadius = 15
+        Me.ColorGroupBox1.Controls.Add(Me.Btn_Aceptar)
+        Me.ColorGroupBox1.Controls.Add(Me.Btn_Cancelar)
+        Me.ColorGroupBox1.Location = New System.Drawing.Point(3, 4)
+        Me.ColorGroupBox1.Name = "ColorGroupBox1"
+        Me.ColorGroupBox1.Size = New System.Drawing.Size(490, 219)
+        Me.ColorGroupBox1.TabIndex = 1168
+        Me.ColorGroupBox1.TabStop = False
+        '
+        'Btn_Aceptar
+        '
+        Me.Btn_Aceptar.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.Btn_Aceptar.BackColor = System.Drawing.Color.Transparent
+        Me.Btn_Aceptar.BackgroundColor = System.Drawing.Color.White
+        Me.Btn_Aceptar.BackgroundColorChecked = System.Drawing.SystemColors.Highlight
+        Me.Btn_Aceptar.BackgroundColorDisabled = System.Drawing.Color.LightGray
+        Me.Btn_Aceptar.BackgroundColorHover = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(125, Byte), Integer))
+        Me.Btn_Aceptar.BackgroundColorPressed = System.Drawing.Color.FromArgb(CType(CType(30, Byte), Integer), CType(CType(150, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.Btn_Aceptar.BorderColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
+        Me.Btn_Aceptar.BorderRadius = 20
+        Me.Btn_Aceptar.BorderSize = 1
+        Me.Btn_Aceptar.ButtonImage = My.Resources.Resources.Aceptar
+        Me.Btn_Aceptar.Checked = False
+        Me.Btn_Aceptar.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.Btn_Aceptar.FlatAppearance.BorderSize = 0
+        Me.Btn_Aceptar.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Btn_Aceptar.Font = New System.Drawing.Font("Microsoft Sans Serif", 10.0!, System.Drawing.FontStyle.Bold)
+        Me.Btn_Aceptar.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
+        Me.Btn_Aceptar.ImageAlignCustom = System.Drawing.ContentAlignment.TopCenter
+        Me.Btn_Aceptar.ImageSizeCustom = New System.Drawing.Size(25, 25)
+        Me.Btn_Aceptar.Location = New System.Drawing.Point(19, 142)
+        Me.Btn_Aceptar.Name = "Btn_Aceptar"
+        Me.Btn_Aceptar.ShortcutBackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(51, Byte), Integer), CType(CType(153, Byte), Integer))
+        Me.Btn_Aceptar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Bold)
+        Me.Btn_Aceptar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_Aceptar.ShortcutText = ""
+        Me.Btn_Aceptar.ShortcutTextColor = System.Drawing.Color.White
+        Me.Btn_Aceptar.ShowShortcut = False
+        Me.Btn_Aceptar.Size = New System.Drawing.Size(98, 57)
+        Me.Btn_Aceptar.TabIndex = 1168
+        Me.Btn_Aceptar.Text = "Aceptar"
+        Me.Btn_Aceptar.TextColor = Nothing
+        Me.Btn_Aceptar.TextColorChecked = System.Drawing.Color.White
+        Me.Btn_Aceptar.TextColorDisabled = System.Drawing.Color.DarkGray
+        Me.Btn_Aceptar.TextColorHover = Nothing
+        Me.Btn_Aceptar.TextColorPressed = Nothing
+        Me.Btn_Aceptar.UseVisualStyleBackColor = False
+        '
+        'Btn_Cancelar
+        '
+        Me.Btn_Cancelar.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.Btn_Cancelar.BackColor = System.Drawing.Color.Transparent
+        Me.Btn_Cancelar.BackgroundColor = System.Drawing.Color.White
+        Me.Btn_Cancelar.BackgroundColorChecked = System.Drawing.SystemColors.Highlight
+        Me.Btn_Cancelar.BackgroundColorDisabled = System.Drawing.Color.LightGray
+        Me.Btn_Cancelar.BackgroundColorHover = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(125, Byte), Integer))
+        Me.Btn_Cancelar.BackgroundColorPressed = System.Drawing.Color.FromArgb(CType(CType(30, Byte), Integer), CType(CType(150, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.Btn_Cancelar.BorderColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
+        Me.Btn_Cancelar.BorderRadius = 20
+        Me.Btn_Cancelar.BorderSize = 1
+        Me.Btn_Cancelar.ButtonImage = My.Resources.Resources.Cancelar
+        Me.Btn_Cancelar.Checked = False
+        Me.Btn_Cancelar.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.Btn_Cancelar.FlatAppearance.BorderSize = 0
+        Me.Btn_Cancelar.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Btn_Cancelar.Font = New System.Drawing.Font("Microsoft Sans Serif", 10.0!, System.Drawing.FontStyle.Bold)
+        Me.Btn_Cancelar.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
+        Me.Btn_Cancelar.ImageAlignCustom = System.Drawing.ContentAlignment.TopCenter
+        Me.Btn_Cancelar.ImageSizeCustom = New System.Drawing.Size(25, 25)
+        Me.Btn_Cancelar.Location = New System.Drawing.Point(133, 142)
+        Me.Btn_Cancelar.Name = "Btn_Cancelar"
+        Me.Btn_Cancelar.ShortcutBackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(51, Byte), Integer), CType(CType(153, Byte), Integer))
+        Me.Btn_Cancelar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Bold)
+        Me.Btn_Cancelar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_Cancelar.ShortcutText = ""
+        Me.Btn_Cancelar.ShortcutTextColor = System.Drawing.Color.White
+        Me.Btn_Cancelar.ShowShortcut = False
+        Me.Btn_Cancelar.Size = New System.Drawing.Size(98, 57)
+        Me.Btn_Cancelar.TabIndex = 1167
+        Me.Btn_Cancelar.Text = "Cancelar"
+        Me.Btn_Cancelar.TextColor = Nothing
+        Me.Btn_Cancelar.TextColorChecked = System.Drawing.Color.White
+        Me.Btn_Cancelar.TextColorDisabled = System.Drawing.Color.DarkGray
+        Me.Btn_Cancelar.TextColorHover = Nothing
+        Me.Btn_Cancelar.TextColorPressed = Nothing
+        Me.Btn_Cancelar.UseVisualStyleBackColor = False
+        '
+        'Frm_SelcNumCorrelativo
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.BackColor = System.Drawing.Color.White
+        Me.ClientSize = New System.Drawing.Size(496, 226)
+        Me.ControlBox = False
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.DateTime_FactManual)
+        Me.Controls.Add(Me.txt_filtro)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.Lbl_nombre)
+        Me.Controls.Add(Me.Mensaje)
+        Me.Controls.Add(Me.ColorGroupBox1)
+        Me.Controls.Add(Me.ShapeContainer1)
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.KeyPreview = True
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.MinimumSize = New System.Drawing.Size(419, 242)
+        Me.Name = "Frm_SelcNumCorrelativo"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Text = "Correlativo"
+        Me.Mensaje.ResumeLayout(False)
+        Me.Mensaje.PerformLayout()
+        Me.ColorGroupBox1.ResumeLayout(False)
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents Lbl_nombre As System.Windows.Forms.Label
+    Friend WithEvents LineShape2 As Microsoft.VisualBasic.PowerPacks.LineShape
+    Friend WithEvents ShapeContainer1 As Microsoft.VisualBasic.PowerPacks.ShapeContainer
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents Mensaje As System.Windows.Forms.StatusStrip
+    Friend WithEvents Etiqueta As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents txt_filtro As DevComponents.DotNetBar.Controls.TextBoxX
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Timer2 As System.Windows.Forms.Timer
+    Friend WithEvents DateTime_FactManual As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents ColorGroupBox1 As KLK_ComponentesVisuales.Containers.ColorGroupBox
+    Friend WithEvents Btn_Aceptar As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Cancelar As KLK_ComponentesVisuales.Buttons.RJButton
+
+End Class

@@ -1,0 +1,3 @@
+Public Class ImpresionTorbevo
+
+End Class

@@ -1,0 +1,10 @@
+Imports System.Web.Services
+Imports System.Web.Services.Protocols
+Imports System.Xml.Serialization
+
+Namespace ServicioP2K12
+Partial Public Class P2K12WS
+    Inherits System.Web.Services.Protocols.SoapHttpClientProtocol
+    
+End Class
+End Namespace
