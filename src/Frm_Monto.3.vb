@@ -4,7 +4,6 @@ Imports KLK_ComponentesVisuales.UI
 Partial Public Class Frm_Monto
     Inherits System.Windows.Forms.Form
 
-    Public PermiteDecimal As Boolean
 
     ''' <summary>
     ''' Tipo 1 shows a red message for 10 seconds and Tipo 2 a green one for 5 seconds. Any other

@@ -2,7 +2,6 @@ Partial Public Class Frm_NotaDeEntrega
     Inherits System.Windows.Forms.Form
 
     'Los protocolos de comunicación se utilizan para definir los parámetros de la balanza a la que se conecta el sistema
-    Private PuertotCOM_Balanza2 As IO.Ports.SerialPort    'Para las balanzas con estructura de comunicación AExigo (Elite, Cia, Versa, Conty, etc..)
 
     Private Sub Btn_borrar_Click(sender As Object, e As EventArgs) Handles btn_borrar.Click
         Dim TieneAcceso As Boolean = Globales.Ws.HasAccessFRONT(Globales.Usuario, "FRONT_BorrarLinea")

@@ -20,10 +20,6 @@ Partial Public Class Frm_NotaDeEntrega
 
 #Region "Declaraciones de variables"
 
-    ''' <summary>
-    ''' Port used directly for scale models 2, 3 and 7 when no port manager is returned.
-    ''' </summary>
-    Private PuertotCOM_Balanza2 As SerialPort
 
 #End Region
 

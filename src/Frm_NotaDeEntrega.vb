@@ -37,7 +37,6 @@ Partial Public Class Frm_NotaDeEntrega
     ''' here.
     ''' </summary>
     Private _currentSerialPortManager As ISerialPortManager
-    Dim PuertotCOM_Balanza2 As SerialPort
     Dim Resultado As String
     Public MontoPeso As Boolean
     Public Codigo1 As String
