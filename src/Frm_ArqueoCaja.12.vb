@@ -133,11 +133,11 @@ Partial Public Class Frm_ArqueoCaja
                             ' PNP, Factory HKA and BemaTech report success as True. VMAX reports
                             ' success as 0. The port is closed on both the success and the failure
                             ' path.
-                            If AbrirGavetaPNP() Then
-                                CerrarpuertoPNP()
+                            If ImpresionPNP.AbrirGavetaPNP() Then
+                                ImpresionPNP.CerrarpuertoPNP()
                             Else
                                 FrmMensaje_SoloAceptar.Show("No se detecto ninguna gaveta conectada, por favor verifique", "Información del Sistema")
-                                CerrarpuertoPNP()
+                                ImpresionPNP.CerrarpuertoPNP()
                             End If
                         Catch ex As Exception
 
@@ -202,7 +202,7 @@ Partial Public Class Frm_ArqueoCaja
                     Case UCase("AEG")
                         ' AEG has no port close and no inner Try. Its exceptions go to the
                         ' surrounding Catch, which ignores them.
-                        If AbrirGavetaAEG() Then
+                        If ImpresionAEG.AbrirGavetaAEG() Then
 
                         Else
 

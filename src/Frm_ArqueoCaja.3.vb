@@ -29,7 +29,7 @@ Partial Public Class Frm_ArqueoCaja
             If Not Frm_Main.Created Then
 
                 Try
-                    DetenerHelperPNP()
+                    ImpresionPNP.DetenerHelperPNP()
                 Catch ex As Exception
 
                 End Try

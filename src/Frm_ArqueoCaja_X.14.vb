@@ -6,9 +6,9 @@ Partial Public Class Frm_ArqueoCaja_X
         ' case. A model that matches no case prints nothing and shows no message.
         Select Case UCase(ConfigCaja.ModeloImpresora)
             Case UCase("Desarrollos PNP")
-                If AbrirpuertoPNP(ConfigCaja.PuertoImpresora) Then
-                    If ImprimirCierre("X") Then
-                        CerrarpuertoPNP()
+                If ImpresionPNP.AbrirpuertoPNP(ConfigCaja.PuertoImpresora) Then
+                    If ImpresionPNP.ImprimirCierre("X") Then
+                        ImpresionPNP.CerrarpuertoPNP()
                         FrmMensaje_SoloAceptar.Show("Corte X generado satisfactoriamente", "Información del sistema")
 
                     Else
@@ -18,7 +18,7 @@ Partial Public Class Frm_ArqueoCaja_X
                             CerrarSplashRobusto()
                         Catch
                         End Try
-                        CerrarpuertoPNP()
+                        ImpresionPNP.CerrarpuertoPNP()
                         ' Lets the cashier retry after a failed PNP report.
                         Btn_cierreX.Enabled = True
                         Exit Sub
@@ -120,7 +120,7 @@ Partial Public Class Frm_ArqueoCaja_X
                     Exit Sub
                 End If
 
-                If CorteX_AEG() Then
+                If ImpresionAEG.CorteX_AEG() Then
                     FrmMensaje_SoloAceptar.Show("Corte X generado satisfactoriamente", "Información del sistema")
                 End If
 

@@ -28,7 +28,7 @@ Partial Public Class Frm_ArqueoCaja_X
             If Frm_Main.Created = False Then
                 ' Each helper stop has its own Try so a failure in one does not skip the other.
                 Try
-                    DetenerHelperPNP()
+                    ImpresionPNP.DetenerHelperPNP()
                 Catch ex As Exception
 
                 End Try

@@ -109,17 +109,17 @@ Partial Public Class Frm_CashBackFidelizacion
                 ' out. The port is closed before each retry. If the port cannot be opened, the
                 ' loop exits without a message.
                 Do
-                    If AbrirpuertoPNP(ConfigCaja.PuertoImpresora) = False Then Exit Do
+                    If ImpresionPNP.AbrirpuertoPNP(ConfigCaja.PuertoImpresora) = False Then Exit Do
                     If Not ImpresionPNP.TicketCashBack(DatosCashBack) Then
                         If FrmMensaje_AceptarCancelar.Show("¿SE IMPRIMIÒ EL VOUCHER CORRECTAMENTE?", "Información del Sistema", "Aceptar", "Cancelar") = vbOK Then
-                            CerrarpuertoPNP()
+                            ImpresionPNP.CerrarpuertoPNP()
                             Exit Do
                         End If
                     Else
-                        CerrarpuertoPNP()
+                        ImpresionPNP.CerrarpuertoPNP()
                         Exit Do
                     End If
-                    CerrarpuertoPNP()
+                    ImpresionPNP.CerrarpuertoPNP()
                 Loop
             Case UCase("Factory HKA")
                 Try
@@ -135,7 +135,7 @@ Partial Public Class Frm_CashBackFidelizacion
                     Dim ErrorTXT As String = ""
                     ' The printer status is checked before printing. On a bad status, the decoded
                     ' error is shown and the port is closed without printing.
-                    If ValidarStatus(status, estado) Then
+                    If ImpresionHKA_DotNET.ValidarStatus(status, estado) Then
                         If Not ImpresionHKA.TicketCashBack(DatosCashBack) Then
                             FrmMensaje_SoloAceptar.Show("Ha ocurrido un error al intentar imprimir el voucher", "Información del Sistema")
                         End If

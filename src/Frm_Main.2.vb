@@ -127,7 +127,7 @@ Partial Public Class Frm_Main
             'Valida si tiene PNP
 
             Try
-                DetenerHelperPNP()
+                ImpresionPNP.DetenerHelperPNP()
 
             Catch ex As Exception
 
@@ -277,7 +277,7 @@ Partial Public Class Frm_Main
         If e.Control = True And e.Alt = True And e.KeyCode = Keys.X Then
             'Test
             AbrirPuertoBemaTech("")
-            TicketDonacion(100D)
+            ImpresionBemaTech.TicketDonacion(100D)
         End If
     End Sub
 #End Region

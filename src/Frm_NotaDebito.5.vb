@@ -152,7 +152,7 @@ Partial Public Class Frm_NotaDebito
                                 ' Status and ErrorStatus start at 0. When the status check fails,
                                 ' ErrorPrinter builds the message from these two values, the port
                                 ' is closed, and nothing is printed.
-                                If ValidarStatus(Status, ErrorStatus) = False Then
+                                If ImpresionHKA_DotNET.ValidarStatus(Status, ErrorStatus) = False Then
                                     msg = ErrorPrinter(Status, ErrorStatus)
                                     Try
                                         CerrarSplashRobusto()
@@ -166,7 +166,7 @@ Partial Public Class Frm_NotaDebito
                                 Else
                                     DatosNotaDebito.AcceptChanges()
                                     'ahora si, imprimimos la nota de debito
-                                    If ImprimirNotaDebitoFHKA(DatosNotaDebito) = True Then
+                                    If ImpresionHKA.ImprimirNotaDebitoFHKA(DatosNotaDebito) = True Then
                                         '---------------------
                                         CerrarPuertoFHKA()
 
@@ -175,13 +175,13 @@ Partial Public Class Frm_NotaDebito
                                         ' path continues to storing the note.
                                         If ConfigPOS.AutoImprimirCopiaDocFiscal Then
                                             If AbrirPuertoFHKA(ConfigCaja.PuertoImpresora) Then
-                                                If Not ValidarStatus(Status, ErrorStatus) Then
+                                                If Not ImpresionHKA_DotNET.ValidarStatus(Status, ErrorStatus) Then
                                                     msg = ErrorPrinter(Status, ErrorStatus)
                                                     CerrarPuertoFHKA()
                                                 Else
                                                     ' The copy is reprinted using NumTicketFiscal from
                                                     ' the first HDR row.
-                                                    If ReImprimirNotaDebitoFHKA(DatosNotaDebito.Tables("HDR").Rows(0)("NumTicketFiscal")) Then
+                                                    If ImpresionHKA.ReImprimirNotaDebitoFHKA(DatosNotaDebito.Tables("HDR").Rows(0)("NumTicketFiscal")) Then
                                                         CerrarPuertoFHKA()
                                                     Else
                                                         CerrarPuertoFHKA()

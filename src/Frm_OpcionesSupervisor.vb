@@ -314,7 +314,7 @@ Public Class Frm_OpcionesSupervisor
                 If ImpresionAEG.ValidarStatus() <> True Then
                     Return False
                 End If
-                If CorteX_AEG() Then
+                If ImpresionAEG.CorteX_AEG() Then
                     If Globales.ConfigPOS.ImpresoraFiscal.AbrirGavetaImpresionReptX Then EjecutarAbrirGaveta()
                     Return True
                 Else

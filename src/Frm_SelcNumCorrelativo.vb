@@ -270,7 +270,7 @@ Public Class Frm_SelcNumCorrelativo
                                 Dim Mens As String = ""
                                 ' resp and flagTx are handed on unchanged to ErrorPrinter or
                                 ' ExtraerDocumentoZ.
-                                If Not ValidarStatus(resp, flagTx) Then
+                                If Not ImpresionHKA_DotNET.ValidarStatus(resp, flagTx) Then
                                     Mens = ErrorPrinter(resp, flagTx)
                                     Try
                                         CerrarSplashRobusto() 'Cerrar splash
@@ -281,7 +281,7 @@ Public Class Frm_SelcNumCorrelativo
                                     CerrarPuertoFHKA()
                                     Exit Sub
                                 Else
-                                    If ExtraerDocumentoZ(resp, flagTx, txt_filtro.Text.Trim) Then
+                                    If ImpresionHKA.ExtraerDocumentoZ(resp, flagTx, txt_filtro.Text.Trim) Then
                                         Try
                                             CerrarSplashRobusto() 'Cerrar splash
                                         Catch ex As Exception

@@ -6,7 +6,6 @@ Imports System.Text.RegularExpressions
 Imports System.Diagnostics.Eventing.Reader
 Imports System.Windows.Forms.VisualStyles.VisualStyleElement
 Imports System.Security
-Imports System.Windows
 Imports KLK_ComponentesVisuales
 
 ''' <summary>
