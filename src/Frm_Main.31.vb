@@ -324,4 +324,16 @@ Partial Public Class Frm_Main
         })
     End Function
 
+    ''' <summary>
+    ''' Leaves in DatosArticulos the data of the last restored line's article in the current price
+    ''' list, as a scan of that article would, so later steps on the screen find it.
+    ''' </summary>
+    Private Function PrepararMaestrosDetalleProductosAsync() As Task
+        Dim Lineas As DataTable = DatosFactura.Tables("LINE")
+        If Lineas.Rows.Count > 0 Then
+            DatosArticulos = Ws.GetArticuloConsultaPrecioByListaPrecio(Lineas.Rows(Lineas.Rows.Count - 1)("CodArticulo").ToString, GCodListaPrecioActual)
+        End If
+        Return Task.CompletedTask
+    End Function
+
 End Class

@@ -268,6 +268,22 @@ Module Globales
 
     Friend LimiteCredito As Decimal = 0.0
 
+    ' Customer read by DataOne.GetDatosCliente, for restoring a saved invoice.
+    Friend Codigo_Telefono_Cliente As String = ""
+    Friend Correo_Cliente As String = ""
+    Friend Direccion_Cliente As String = ""
+    Friend AgenteIVA As String = "NO"
+    Friend PorcIVACliente As Decimal = 0
+    Friend CodRetIVACliente As String = ""
+    Friend NomRetIVA As String = ""
+    Friend AgenteISLR As Boolean = False
+    Friend CodRetISLRCliente As String = ""
+    Friend AgenteRRMM As Boolean = False
+    Friend CodRetRRMMCliente As String = ""
+    Friend PorcDescFidelizacionCliente As Decimal = 0
+    Friend PorcDescAdicionalFidelizacion As Decimal = 0
+    Friend PuntosGastados As Decimal = 0
+
     Friend PorcentajeDescuentoCabecera As Decimal = 0
 
     Friend UltFPago_Seleccionada As String = ""
@@ -1218,10 +1234,10 @@ Module Globales
         Try
             ' Intentamos crear el directorio.
             ' Si ya existe, esta línea no genera error ni hace nada.
-            IO.Directory.CreateDirectory(rutaDirectorio)
+            Directory.CreateDirectory(rutaDirectorio)
 
             ' Ahora, confirmamos que el directorio realmente existe.
-            If Not IO.Directory.Exists(rutaDirectorio) Then
+            If Not Directory.Exists(rutaDirectorio) Then
                 ' Si, por alguna razón, no existe, retornamos un mensaje de error.
                 Return String.Format("Error: No fue posible verificar la creación del directorio '{0}' después del intento.", rutaDirectorio)
             End If
