@@ -162,7 +162,7 @@ Partial Public Class Frm_Main
                                             ' FirstOrDefault gives Nothing when no warehouse
                                             ' matches. Reading NombreAlmacen then throws, and the
                                             ' empty catch leaves the audit warehouse as "".
-                                            auditAlmacen = (From item In ConfigPOS.ConfigAlmacenes Where item.TipoAlmacen = gsy("AlmPorDef")).FirstOrDefault.NombreAlmacen
+                                            auditAlmacen = (From item In ConfigPOS.ConfigAlmacenes Where item.CodigoAlmacen = gsy("AlmPorDef")).FirstOrDefault.NombreAlmacen
                                         Catch ex As Exception
 
                                         End Try

@@ -2250,7 +2250,7 @@ Partial Class Frm_Main
         'PictBoxUltArticulo
         '
         Me.PictBoxUltArticulo.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.PictBoxUltArticulo.Image = My.Resources.Resources.LOGOS_GENERAL_NORVALOR_06
+        Me.PictBoxUltArticulo.Image = My.Resources.Resources.LOGOS_GENERAL_KLK_06
         Me.PictBoxUltArticulo.Location = New System.Drawing.Point(59, 4)
         Me.PictBoxUltArticulo.Name = "PictBoxUltArticulo"
         Me.PictBoxUltArticulo.Size = New System.Drawing.Size(157, 140)
@@ -2567,7 +2567,7 @@ Partial Class Frm_Main
         '
         Me.PictureBox1.Anchor = System.Windows.Forms.AnchorStyles.None
         Me.PictureBox1.BackColor = System.Drawing.Color.FromArgb(CType(CType(234, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(255, Byte), Integer))
-        Me.PictureBox1.Image = My.Resources.Resources.LOGOS_GENERAL_NORVALOR_06
+        Me.PictureBox1.Image = My.Resources.Resources.LOGOS_GENERAL_KLK_06
         Me.PictureBox1.Location = New System.Drawing.Point(484, 66)
         Me.PictureBox1.Name = "PictureBox1"
         Me.PictureBox1.Size = New System.Drawing.Size(115, 96)

@@ -157,7 +157,7 @@ Partial Public Class Frm_NotaDeEntrega
                                             ' gives Nothing and reading NombreAlmacen throws. The
                                             ' empty catch keeps the name blank so the audit is
                                             ' still written.
-                                            NomAlmacen = Globales.ConfigPOS.ConfigAlmacenes.Where(Function(a) a.CodigoAlmacenERP = Linea("CodigoAlmacen")).FirstOrDefault.NombreAlmacen
+                                            NomAlmacen = Globales.ConfigPOS.ConfigAlmacenes.Where(Function(a) a.CodigoAlmacen = Linea("CodigoAlmacen")).FirstOrDefault.NombreAlmacen
                                         Catch ex As Exception
 
                                         End Try
@@ -179,7 +179,7 @@ Partial Public Class Frm_NotaDeEntrega
                                     Dim NomAlmacen As String = ""
 
                                     Try
-                                        NomAlmacen = Globales.ConfigPOS.ConfigAlmacenes.Where(Function(a) a.CodigoAlmacenERP = Linea("CodigoAlmacen")).FirstOrDefault.NombreAlmacen
+                                        NomAlmacen = Globales.ConfigPOS.ConfigAlmacenes.Where(Function(a) a.CodigoAlmacen = Linea("CodigoAlmacen")).FirstOrDefault.NombreAlmacen
                                     Catch ex As Exception
 
                                     End Try
