@@ -1566,6 +1566,11 @@ Module Globales
     '/* * * * * * * * * * * * * * * Impresoras Fiscales * * * * * * * * * * * * * * *  */
 
 
+    ''' <summary>Durations for Show_Progress; Infinity keeps the splash until CerrarSplashRobusto.</summary>
+    Friend Enum progress_bar
+        Infinity = -1
+    End Enum
+
     Friend Sub Show_Progress(ByVal Message As String, ByVal Duration As Integer)
         Try
 
