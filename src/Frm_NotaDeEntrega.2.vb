@@ -11,13 +11,13 @@ Partial Public Class Frm_NotaDeEntrega
 
 #Region "VARIABLES"
     Dim PuertotCOM_Balanza2 = New SerialPort()
-    Dim DatosArticulos As New DataSet
-    Dim DatosCliente As New DataSet
-    Dim DatosNotaEntrega As New DataSet
+    Public DatosArticulos As New DataSet
+    Public DatosCliente As New DataSet
+    Public DatosNotaEntrega As New DataSet
     Dim CajaAlmacen As New DataSet
-    Dim Peso As Decimal = 0
+    Public Peso As Decimal = 0
     Dim UltimaCedulaValidada As String = ""
-    Dim Ncontrol As String = ""
+    Public Ncontrol As String = ""
     Dim AgenteRetencionIVA As String = "NO"
     Dim AgenteRetencionISLR As Boolean = False
     Dim AgenteRetencionMunicipal As Boolean = False
@@ -29,8 +29,8 @@ Partial Public Class Frm_NotaDeEntrega
     Dim MontoRetencionISLR_Usd As Decimal = 0
     Dim MontoRetencionRRMM_Usd As Decimal = 0
     Dim TotalRetencion_Usd As Decimal = 0
-    Dim PorcDescFidelizacionCliente As Decimal = 0
-    Dim PorcDescAdicionalFidelizacion As Decimal = 0
+    Public PorcDescFidelizacionCliente As Decimal = 0
+    Public PorcDescAdicionalFidelizacion As Decimal = 0
     Dim PuntosGastados As Decimal = 0
     Public SolicitarContraseña As Boolean = False
     Public Almacen As New Almacen

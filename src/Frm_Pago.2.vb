@@ -18,9 +18,9 @@ Partial Public Class Frm_Pago
     ''' Class-level Dim makes these DataSets private to the form. Each is created empty with the
     ''' form, so code can fill them without a null check.
     ''' </summary>
-    Dim DatosFormaPago As New DataSet
-    Dim DatosBancos As New DataSet
-    Dim Cobros As New DataSet
+    Public DatosFormaPago As New DataSet
+    Public DatosBancos As New DataSet
+    Public Cobros As New DataSet
     Dim ReciboCobros As New DataSet
     Dim DatosAnticipo As New DataSet
     ''' <summary>

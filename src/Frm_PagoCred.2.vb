@@ -12,9 +12,9 @@ Partial Public Class Frm_PagoCred
     ''' These DataSets are created when the form is constructed, so they are never Nothing. They
     ''' start with no tables until something loads them.
     ''' </summary>
-    Dim DatosFormaPago As New DataSet
-    Dim DatosBancos As New DataSet
-    Dim Cobros As New DataSet
+    Public DatosFormaPago As New DataSet
+    Public DatosBancos As New DataSet
+    Public Cobros As New DataSet
     Dim ReciboCobros As New DataSet
     Dim DatosAnticipo As New DataSet
     Dim CodigoCajaPago As String
@@ -24,10 +24,10 @@ Partial Public Class Frm_PagoCred
     ''' <summary>
     ''' The table starts empty and non-null, with no columns until a schema is set or loaded.
     ''' </summary>
-    Dim DocumentosACobrar As New DataTable
-    Dim NroCobro As String = ""
+    Public DocumentosACobrar As New DataTable
+    Public NroCobro As String = ""
     Dim NroReciboCobro As String = ""
-    Dim Posicion As Integer = 0
+    Public Posicion As Integer = 0
     ''' <summary>
     ''' Amounts are Decimal so sums of currency add without binary rounding. The 0.0 literal is a
     ''' Double constant converted to Decimal at compile time.
@@ -58,7 +58,7 @@ Partial Public Class Frm_PagoCred
     Dim ComentarioUSD As String = ""
 
     'Variables para pagos por OM
-    Dim IDPagoOM As Integer = 0
+    Public IDPagoOM As Integer = 0
     Dim ValorCambio As Decimal = 0.0
 
     'Variable para escribir el monto de vuelto real, cuano este es mayor a 0 osea, cuando el monto a pagar es mayor al total pagado
@@ -68,8 +68,8 @@ Partial Public Class Frm_PagoCred
     'Variable para el control de Igft
     Dim PosicionIGTF As Integer = 0
 
-    Dim GeneraIgft As Boolean = True
-    Dim PagoTotalIGTFTransf As Boolean = False
+    Public GeneraIgft As Boolean = True
+    Public PagoTotalIGTFTransf As Boolean = False
     Dim NuevoMontoIGTFAPagar As Decimal = 0.0
     Dim DiferenciaPagoIGTF_OM As Decimal = 0.0
 
@@ -78,33 +78,33 @@ Partial Public Class Frm_PagoCred
     Dim TipoTarjetaMerchant As String = ""
 
     'Variables para pago Transferencia
-    Dim RifTrasnferencia As String = ""
-    Dim TelefonoTrasnferencia As String = ""
+    Public RifTrasnferencia As String = ""
+    Public TelefonoTrasnferencia As String = ""
 
     Dim MerchantGeneraIGTF As Boolean = False
 
-    Dim CuotaInicialMerchant As Decimal = 0.0
+    Public CuotaInicialMerchant As Decimal = 0.0
 
 
     'Variables para pago MEGASOFT
     Dim CasheaMerchantConfirmado As Decimal = 0
-    Dim ComisionCasheaInstaPago As Decimal = 0
-    Dim CuotaInicialCasheaConfirmada As Boolean = False
+    Public ComisionCasheaInstaPago As Decimal = 0
+    Public CuotaInicialCasheaConfirmada As Boolean = False
 
     'Variables para NotaCredito
     Dim ListNotaCredFormaPago As New List(Of Tuple(Of String, String, String, String, Decimal))
     Dim NumNotaFormaPago As String = ""
     Dim NumTicketFiscalNCFormaPago As String = ""
-    Dim CajaNC As String = ""
-    Dim AperturaNC As String = ""
-    Dim TotalNC As Decimal = 0.0
+    Public CajaNC As String = ""
+    Public AperturaNC As String = ""
+    Public TotalNC As Decimal = 0.0
     Dim BanderaEliminarIGTFNC As Boolean = False
 
     'Variable que indica si el cobro ya fue finalizado
     Dim CobroFinalizado As Boolean = False
 
     'Puntos Fidelidad
-    Dim PuntosFidelidadFormaPago As Decimal = 0.0
+    Public PuntosFidelidadFormaPago As Decimal = 0.0
 
     ''' <summary>
     ''' InitializeComponent creates the controls declared above and attaches their handlers. Any
