@@ -155,7 +155,7 @@ Partial Public Class Frm_Busqueda
 
             Case "BUSCARPRODUCTO_PORSERIAL"
 
-                Frm_Main.BuscarProducto(Grd_Busqueda.Rows(indice).Cells("CodArticulo").Value, "", False, Serial:=Grd_Busqueda.Rows(indice).Cells("Serial").Value, Imei:=Grd_Busqueda.Rows(indice).Cells("Imei").Value)
+                Frm_Main.BuscarProducto(Grd_Busqueda.Rows(indice).Cells("CodArticulo").Value, "", False, SerialSuministrado:=Grd_Busqueda.Rows(indice).Cells("Serial").Value, IMEISuministrado:=Grd_Busqueda.Rows(indice).Cells("Imei").Value)
 
             Case "LISTA_COMBOS_Y_PROMOCIONES_ACTIVAS_FACTURA"
                 ' The type is upper-cased, so any casing of COMBO is accepted. Any other type

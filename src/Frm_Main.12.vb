@@ -643,7 +643,7 @@ SeguirConElProceso:
 
                         ' The grid index is found by matching grid rows back to LINE with the same
                         ' keys. It is used for the highlighting and for the customer display.
-                        Dim drRowArticulo = From grdrow As DataGridViewRow In grd_articulos.Rows.OfType(Of DataGridViewRow)() Where (DatosFactura.Tables("LINE").Select($"CodArticulo = '{grdrow.Cells("CodArticulo").Value}' And  CodigoAlmacen = '{Almacen.CodigoAlmacen & ""}' and CodCombo = '{GCodigoCombo & ""}' and CodigoListaPrecio = '{grdrow.Cells("CodigoListaPrecio").Value & ""}' and ArtUMVenta = '{UndMed}' ").Count > 0) Select grdrow
+                        Dim drRowArticulo = FilasGridArticulo(UndMed)
 
                         IndiceGrdAgregadoModificado = grd_articulos.Rows.IndexOf(drRowArticulo.ToArray().First())
                         UltimoIndiceGrdAgregadoModificado = IndiceGrdAgregadoModificado
@@ -715,7 +715,7 @@ SeguirConElProceso:
                                 If GTienePromocion <> "" Then
                                     If GTienePromocion <> "05" Then
                                         Dim AgregandoNuevaLineaLocal As Boolean = False
-                                        Dim IndexGridPromo As Integer = (From GrdRow As DataGridViewRow In grd_articulos.Rows.OfType(Of DataGridViewRow)() Where (DatosFactura.Tables("LINE").Select($"CodArticulo = '{GrdRow.Cells("CodArticulo").Value}' And  CodigoAlmacen = '{Almacen.CodigoAlmacen & ""}' and CodCombo = '{GCodigoCombo & ""}' and CodigoListaPrecio = '{GrdRow.Cells("CodigoListaPrecio").Value & ""}' and ArtUMVenta = '{UndMed}' ").Count > 0) Select GrdRow.Index).ToArray().First()
+                                        Dim IndexGridPromo As Integer = FilasGridArticulo(UndMed).First().Index
                                         Dim ObjPromociones = New Promociones
                                         ObjPromociones.RecalcularPromocionXCambioCantidad(GTienePromocion, Peso, DatosFactura, grd_articulos.Rows(IndexGridPromo), 0, Me, AgregandoNuevaLineaLocal)
                                         ObjPromociones.RecalcularDescuentoPromoArtPesable(grd_articulos.Rows(IndexGridPromo))
@@ -868,5 +868,13 @@ Saltar:
         TimerFocoAutomaticoCodBarra.Enabled = True
         TimerFocoAutomaticoCodBarra.Start()
     End Sub
+
+    ''' <summary>
+    ''' Grid rows whose article, warehouse, combo, price list and unit have lines in LINE. Kept out of
+    ''' BuscarProducto, whose GoTo targets may not sit in a scope a query captures.
+    ''' </summary>
+    Private Function FilasGridArticulo(UndMed As String) As IEnumerable(Of DataGridViewRow)
+        Return From grdrow As DataGridViewRow In grd_articulos.Rows.OfType(Of DataGridViewRow)() Where (DatosFactura.Tables("LINE").Select($"CodArticulo = '{grdrow.Cells("CodArticulo").Value}' And  CodigoAlmacen = '{Almacen.CodigoAlmacen & ""}' and CodCombo = '{GCodigoCombo & ""}' and CodigoListaPrecio = '{grdrow.Cells("CodigoListaPrecio").Value & ""}' and ArtUMVenta = '{UndMed}' ").Count > 0) Select grdrow
+    End Function
 
 End Class
