@@ -232,7 +232,7 @@ Partial Public Class Frm_Main
             Next
             ' Non-measurable quantities are forced whole above, so this sum is normally whole
             ' before conversion.
-            txt_cantidad.Text = Convert.ToInt32(CantitadItems)
+            txt_cantidad.Text = System.Convert.ToInt32(CantitadItems)
             txt_subtotal.Text = SubTotal
             txt_descuento.Text = Decuentos
 

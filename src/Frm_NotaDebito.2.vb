@@ -1,5 +1,4 @@
 Imports System.Data.SqlClient
-Imports System.String
 Imports System.IO.Ports
 Imports Newtonsoft.Json
 Imports System.Drawing.Printing

@@ -187,11 +187,11 @@ Partial Public Class Frm_NotaDebito
                                     End If
                                 Else
                                     ' Without prior approval, the warehouse name comes from the
-                                    ' selected cmbAlmacen entry, not from the line's own
+                                    ' selected Cmb_Alm entry, not from the line's own
                                     ' CodigoAlmacen.
                                     Dim AlmacenPantalla As String = ""
                                     Try
-                                        AlmacenPantalla = (From Alm In Globales.ConfigPOS.ConfigAlmacenes Where Alm.NombreAlmacen = cmbAlmacen.Text Select Alm).FirstOrDefault.NombreAlmacen
+                                        AlmacenPantalla = (From Alm In Globales.ConfigPOS.ConfigAlmacenes Where Alm.NombreAlmacen = Cmb_Alm.Text Select Alm).FirstOrDefault.NombreAlmacen
                                     Catch ex As Exception
                                     End Try
 

@@ -223,7 +223,7 @@ Partial Public Class Frm_Pago
                     Dim decimales2 = MontoFinanciado.Substring(MontoFinanciado.Length - 2)
                     Dim MontoFinanciadoTrans As Decimal = entero2 & "," & decimales2
                     'Verificar Montos
-                    Dim MontoMaximouSN As Decimal = Math.Min(MontoFinanciadoTrans, Txt_Restan.Text)
+                    Dim MontoMaximouSN As Decimal = Math.Min(MontoFinanciadoTrans, CDec(Txt_Restan.Text))
                     ' MontoUsd and MontoUs come from the financed amount before the cap. Only the
                     ' text boxes show the capped value. The rate is taken to two decimals first,
                     ' and the financed amount is divided by it.
@@ -387,7 +387,7 @@ Partial Public Class Frm_Pago
 
             ' AndAlso stops at the first failed test. Success needs code 200, status "OK" and a
             ' data key.
-            If resultadoCancelacionCasheaMerchant.ContainsKey("code") AndAlso resultadoCancelacionCasheaMerchant("code") = 200 AndAlso resultadoCancelacionCasheaMerchant("status") = "OK" AndAlso resultadoCancelacionCasheaMerchant.ContainsKey("data") Then
+            If resultadoCancelacionCasheaMerchant.ContainsKey("code") AndAlso CInt(resultadoCancelacionCasheaMerchant("code")) = 200 AndAlso resultadoCancelacionCasheaMerchant("status") = "OK" AndAlso resultadoCancelacionCasheaMerchant.ContainsKey("data") Then
                 FrmMensaje_SoloAceptar.Show($"Orden Cashea cancelada correctamente.", "Información del Sistema")
             Else
                 FrmMensaje_SoloAceptar.Show($"No se ha obtenido una respuesta satisfactoria de la API de Sitef.{vbCrLf}Respuesta: {resultadoCancelacionCasheaMerchant.ToString()}", "Información del Sistema")
@@ -435,7 +435,7 @@ Partial Public Class Frm_Pago
 
             Dim resultadoConfirmarCasheaMerchant = stf.MetodoPagoElectronico("Auth/cashea-v2/procesar-completo", JsonConvert.SerializeObject(parametrosCuotaInicial))
 
-            If resultadoConfirmarCasheaMerchant.ContainsKey("code") AndAlso resultadoConfirmarCasheaMerchant("code") = 200 AndAlso resultadoConfirmarCasheaMerchant("status") = "OK" AndAlso resultadoConfirmarCasheaMerchant.ContainsKey("data") Then
+            If resultadoConfirmarCasheaMerchant.ContainsKey("code") AndAlso CInt(resultadoConfirmarCasheaMerchant("code")) = 200 AndAlso resultadoConfirmarCasheaMerchant("status") = "OK" AndAlso resultadoConfirmarCasheaMerchant.ContainsKey("data") Then
                 ' The flag is set before any ticket is printed. If printing throws, the Catch
                 ' returns False while the flag stays True.
                 CuotaInicialCasheaConfirmada = True

@@ -3141,7 +3141,7 @@ TryPrint2:
 
                 Using Cliente As New SmtpClient()
                     ' Conectar al servidor SMTP
-                    Await Cliente.ConnectAsync(ConfigPOS.Email.SMTP, ConfigPOS.Email.Puerto, SecureSocketOptions.Auto)
+                    Await Cliente.ConnectAsync(ConfigPOS.Email.SMTP, CInt(ConfigPOS.Email.Puerto), SecureSocketOptions.Auto)
 
                     ' Iniciar sesión en el servidor SMTP
                     Await Cliente.AuthenticateAsync(ConfigPOS.Email.EmailNotificacion, ConfigPOS.Email.PasswordEmailNotificacion)
