@@ -135,7 +135,7 @@ Partial Public Class Frm_Main
             ' donation. Errors here are swallowed, so a failed lookup never stops the sale.
             Dim dt As DataSet = Ws.GetCampaniasDonacionesActivasSelectAll()
 
-            If (dt.Tables.Count > 0 AndAlso dt.Tables(0).Rows.Count > 0 AndAlso DatosFactura.Tables("LINE").Where(Function(b) b.Field(Of Boolean)("Donativo")).Count = 0) Then
+            If (dt.Tables.Count > 0 AndAlso dt.Tables(0).Rows.Count > 0 AndAlso DatosFactura.Tables("LINE").AsEnumerable().Where(Function(b) b.Field(Of Boolean)("Donativo")).Count = 0) Then
                 If (FrmMensaje_AceptarCancelar.Show("¿Desea realizar un donativo?", "Información del Sistema", "Aceptar", "Cancelar") = Windows.Forms.DialogResult.OK) Then
                     If Not Frm_Donaciones.Created Then
                         Frm_Donaciones.StartPosition = FormStartPosition.CenterScreen
@@ -310,7 +310,7 @@ Partial Public Class Frm_Main
 
                 ' Only non-service lines whose quantity is strictly above the limit are listed.
                 ' With a limit of 10, a quantity of 10 passes and 10.5 is listed.
-                Dim tabuGrid() = DatosFactura.Tables("LINE").Where(Function(c) c.Field(Of Boolean)("ArtServicio") = False And c.Field(Of Decimal)("TotalCantidadXUndMed") > ConfigPOS.CantLimiteSinAut).ToArray()
+                Dim tabuGrid() = DatosFactura.Tables("LINE").AsEnumerable().Where(Function(c) c.Field(Of Boolean)("ArtServicio") = False And c.Field(Of Decimal)("TotalCantidadXUndMed") > ConfigPOS.CantLimiteSinAut).ToArray()
                 If tabuGrid.Count > 0 Then
                     Dim dtLista As New DataTable
                     dtLista = tabuGrid.CopyToDataTable()
