@@ -548,8 +548,8 @@ ValidaCrecimientoIngresos:
             Globales.DT_ComentariosImpresora.Rows(0).Item("TelefonoCliente") = Me.txt_telefono.Text
             ' Donation totals are the sums of Precio and PrecioUsd over donation lines. They come
             ' to 0 when there are none.
-            Globales.DT_ComentariosImpresora.Rows(0).Item("MontoDonativo") = DatosFactura.Tables("LINE").Where(Function(b) b.Field(Of Boolean)("Donativo")).Sum(Function(b) b.Field(Of Decimal)("Precio"))
-            Globales.DT_ComentariosImpresora.Rows(0).Item("MontoDonativoUsd") = DatosFactura.Tables("LINE").Where(Function(b) b.Field(Of Boolean)("Donativo")).Sum(Function(b) b.Field(Of Decimal)("PrecioUsd"))
+            Globales.DT_ComentariosImpresora.Rows(0).Item("MontoDonativo") = DatosFactura.Tables("LINE").AsEnumerable().Where(Function(b) b.Field(Of Boolean)("Donativo")).Sum(Function(b) b.Field(Of Decimal)("Precio"))
+            Globales.DT_ComentariosImpresora.Rows(0).Item("MontoDonativoUsd") = DatosFactura.Tables("LINE").AsEnumerable().Where(Function(b) b.Field(Of Boolean)("Donativo")).Sum(Function(b) b.Field(Of Decimal)("PrecioUsd"))
 
             Try
                 '(29/05/2023)
