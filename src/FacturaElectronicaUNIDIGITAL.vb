@@ -777,6 +777,14 @@ Public Class FacturaElectronicaUNIDIGITAL
                 Tb.Columns.Add("SUBTOTAL_OM", GetType(Decimal))
                 Tb.Columns.Add("BI_TOTAL_OM", GetType(Decimal))
                 Tb.Columns.Add("IVA_TOTAL_OM", GetType(Decimal))
+            ' Reply of EnviarDocumentoElectNovus; rows built here carry success False and ERROR.
+            Case UCase("Respuesta")
+                Tb.TableName = "Respuesta"
+                Tb.Columns.Add("success", GetType(Boolean))
+                Tb.Columns.Add("ERROR", GetType(String))
+                For Each c In {"numerodocumento", "serie", "fecha", "hora", "url", "codigo"}
+                    Tb.Columns.Add(c, GetType(String))
+                Next
             ' Named Error because callers detect failure by TableName = "Error".
             Case UCase("RespuestaUNIDITAL")
                 Tb.TableName = "Error"
