@@ -36,7 +36,7 @@ Partial Class Frm_ArqueoCaja
     Friend WithEvents Txt_Donaciones As System.Windows.Forms.TextBox
     Friend WithEvents Lbl_Donaciones As System.Windows.Forms.Label
     Friend WithEvents Lnk_Donaciones As LinkLabel
-    Friend WithEvents Btn_Guardar As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents btn_abrirGaveta As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_Salir As NORVALOR_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Guardar As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents btn_abrirGaveta As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Salir As KLK_ComponentesVisuales.Buttons.RJButton
 End Class

@@ -3,7 +3,7 @@ Imports BarcodeStandard
 Imports DevComponents.DotNetBar
 Imports Microsoft.VisualBasic.FileIO.FileSystem
 Imports System.Net.Mail
-Imports NORVALOR_ComponentesVisuales
+Imports KLK_ComponentesVisuales
 Imports System.Data.SqlClient
 
 Partial Public Class Frm_ArqueoCaja

@@ -5,7 +5,7 @@ Imports System.Net.Mail
 Imports MailKit.Net.Smtp
 Imports MimeKit
 Imports CrystalDecisions.CrystalReports.Engine
-Imports NORVALOR_ComponentesVisuales
+Imports KLK_ComponentesVisuales
 Imports System.Management
 Imports GReaderApi
 Imports BarcodeStandard

@@ -1,5 +1,5 @@
 Imports System.Threading
-Imports NORVALOR_ComponentesVisuales
+Imports KLK_ComponentesVisuales
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class Frm_Busqueda
@@ -56,10 +56,10 @@ Partial Public Class Frm_Busqueda
     Friend WithEvents Cbo_GrpArtc As DevComponents.DotNetBar.Controls.ComboBoxEx
     Friend WithEvents Cbo_Departamento As DevComponents.DotNetBar.Controls.ComboBoxEx
     Friend WithEvents TimerSearch As System.Windows.Forms.Timer
-    Friend WithEvents Btn_Aceptar As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_Cancelar As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents ColorGroupBox1 As NORVALOR_ComponentesVisuales.Containers.ColorGroupBox
-    Friend WithEvents btn_salir As NORVALOR_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Aceptar As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Cancelar As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents ColorGroupBox1 As KLK_ComponentesVisuales.Containers.ColorGroupBox
+    Friend WithEvents btn_salir As KLK_ComponentesVisuales.Buttons.RJButton
 
     ''' <summary>
     ''' Starts as an empty DataSet rather than Nothing.

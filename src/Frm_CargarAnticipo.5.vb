@@ -1,12 +1,12 @@
 Imports System.Data.SqlClient
-Imports NORVALOR_ComponentesVisuales
+Imports KLK_ComponentesVisuales
 
 Partial Public Class Frm_CargarAnticipo
     Inherits System.Windows.Forms.Form
 
     Public Sub DeseleccionarBtnsFPago()
         ' Unchecks every payment button in the panel so no method stays selected.
-        For Each item As NORVALOR_ComponentesVisuales.Buttons.RJButton In Panel_FormaPago.Controls.OfType(Of NORVALOR_ComponentesVisuales.Buttons.RJButton)
+        For Each item As KLK_ComponentesVisuales.Buttons.RJButton In Panel_FormaPago.Controls.OfType(Of KLK_ComponentesVisuales.Buttons.RJButton)
             item.Checked = False
         Next
         Txt_NroTransaccion.Enabled = False

@@ -2,7 +2,7 @@ Imports DevComponents.DotNetBar
 Imports CrystalDecisions.CrystalReports.Engine
 Imports CrystalDecisions.Shared
 Imports System.Drawing.Image
-Imports NORVALOR_ComponentesVisuales.Buttons
+Imports KLK_ComponentesVisuales.Buttons
 Imports EVSAZA.Clases
 Imports EVSAZA.Clases.EVSAZA_API
 Imports EVSAZA.Clases.NORVALOR_PROMOCIONES_CS

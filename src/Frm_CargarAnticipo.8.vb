@@ -1,5 +1,5 @@
 Imports DevComponents.DotNetBar.Controls
-Imports NORVALOR_ComponentesVisuales.Buttons
+Imports KLK_ComponentesVisuales.Buttons
 
 Partial Public Class Frm_CargarAnticipo
     Inherits System.Windows.Forms.Form

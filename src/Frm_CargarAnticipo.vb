@@ -31,21 +31,21 @@ Partial Public Class Frm_CargarAnticipo
     'Requerido por el Diseñador de Windows Forms
     Private components As System.ComponentModel.IContainer
 
-    Friend WithEvents Btn_Transferencia As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_Merchant As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_TransferenciaOM As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_PagoMovil As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_BioPago As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_TarjetaOM As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_TarjetaCredito As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_TarjetaDebito As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_MegaSoft As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_Agregar As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_Banco As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_Eliminar As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_CargaAnticipo As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_BuscarCliente As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_EstadoCuenta As NORVALOR_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Transferencia As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Merchant As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_TransferenciaOM As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_PagoMovil As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_BioPago As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_TarjetaOM As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_TarjetaCredito As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_TarjetaDebito As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_MegaSoft As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Agregar As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Banco As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Eliminar As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_CargaAnticipo As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_BuscarCliente As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_EstadoCuenta As KLK_ComponentesVisuales.Buttons.RJButton
 
     Dim Resultado As String = ""
     ''' <summary>

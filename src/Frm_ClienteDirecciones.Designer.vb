@@ -25,14 +25,14 @@ Partial Class Frm_ClienteDirecciones
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Frm_ClienteDirecciones))
         Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
-        Me.ColorGroupBox1 = New NORVALOR_ComponentesVisuales.Containers.ColorGroupBox()
+        Me.ColorGroupBox1 = New KLK_ComponentesVisuales.Containers.ColorGroupBox()
         Me.Label9 = New System.Windows.Forms.Label()
         Me.Cbo_Distrito = New System.Windows.Forms.ComboBox()
         Me.Label8 = New System.Windows.Forms.Label()
         Me.Cbo_Condado = New System.Windows.Forms.ComboBox()
-        Me.Btn_Resetear = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_Resetear = New KLK_ComponentesVisuales.Buttons.RJButton()
         Me.Cbo_Prefijo = New System.Windows.Forms.ComboBox()
-        Me.Btn_Buscar = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_Buscar = New KLK_ComponentesVisuales.Buttons.RJButton()
         Me.Label7 = New System.Windows.Forms.Label()
         Me.Label6 = New System.Windows.Forms.Label()
         Me.Label5 = New System.Windows.Forms.Label()
@@ -59,8 +59,8 @@ Partial Class Frm_ClienteDirecciones
         Me.Txt_Nombre = New System.Windows.Forms.TextBox()
         Me.Txt_Direccion = New System.Windows.Forms.TextBox()
         Me.Label22 = New System.Windows.Forms.Label()
-        Me.Btn_Cancelar = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_Aceptar = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_Cancelar = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_Aceptar = New KLK_ComponentesVisuales.Buttons.RJButton()
         Me.ColorGroupBox1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -186,7 +186,7 @@ Partial Class Frm_ClienteDirecciones
         Me.Btn_Resetear.Name = "Btn_Resetear"
         Me.Btn_Resetear.ShortcutBackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(51, Byte), Integer), CType(CType(153, Byte), Integer))
         Me.Btn_Resetear.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_Resetear.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.BottomRight
+        Me.Btn_Resetear.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.BottomRight
         Me.Btn_Resetear.ShortcutText = ""
         Me.Btn_Resetear.ShortcutTextColor = System.Drawing.Color.White
         Me.Btn_Resetear.ShowShortcut = False
@@ -237,7 +237,7 @@ Partial Class Frm_ClienteDirecciones
         Me.Btn_Buscar.Name = "Btn_Buscar"
         Me.Btn_Buscar.ShortcutBackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(51, Byte), Integer), CType(CType(153, Byte), Integer))
         Me.Btn_Buscar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_Buscar.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.BottomRight
+        Me.Btn_Buscar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.BottomRight
         Me.Btn_Buscar.ShortcutText = ""
         Me.Btn_Buscar.ShortcutTextColor = System.Drawing.Color.White
         Me.Btn_Buscar.ShowShortcut = False
@@ -565,7 +565,7 @@ Partial Class Frm_ClienteDirecciones
         Me.Btn_Cancelar.Name = "Btn_Cancelar"
         Me.Btn_Cancelar.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_Cancelar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_Cancelar.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.BottomLeft
+        Me.Btn_Cancelar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.BottomLeft
         Me.Btn_Cancelar.ShortcutText = "ESC"
         Me.Btn_Cancelar.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Cancelar.ShowShortcut = True
@@ -606,7 +606,7 @@ Partial Class Frm_ClienteDirecciones
         Me.Btn_Aceptar.Name = "Btn_Aceptar"
         Me.Btn_Aceptar.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_Aceptar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_Aceptar.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.BottomLeft
+        Me.Btn_Aceptar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.BottomLeft
         Me.Btn_Aceptar.ShortcutText = "F2"
         Me.Btn_Aceptar.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Aceptar.ShowShortcut = True
@@ -644,9 +644,9 @@ Partial Class Frm_ClienteDirecciones
     End Sub
 
     Friend WithEvents Timer1 As Timer
-    Friend WithEvents ColorGroupBox1 As NORVALOR_ComponentesVisuales.Containers.ColorGroupBox
-    Friend WithEvents Btn_Cancelar As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_Aceptar As NORVALOR_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents ColorGroupBox1 As KLK_ComponentesVisuales.Containers.ColorGroupBox
+    Friend WithEvents Btn_Cancelar As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Aceptar As KLK_ComponentesVisuales.Buttons.RJButton
     Friend WithEvents Label13 As Label
     Friend WithEvents DTP_FechaNacimiento As DateTimePicker
     Friend WithEvents Txt_TelefonoLocal As TextBox
@@ -673,9 +673,9 @@ Partial Class Frm_ClienteDirecciones
     Friend WithEvents Label6 As Label
     Friend WithEvents Label5 As Label
     Friend WithEvents Label4 As Label
-    Friend WithEvents Btn_Buscar As NORVALOR_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Buscar As KLK_ComponentesVisuales.Buttons.RJButton
     Friend WithEvents Cbo_Prefijo As ComboBox
-    Friend WithEvents Btn_Resetear As NORVALOR_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Resetear As KLK_ComponentesVisuales.Buttons.RJButton
     Friend WithEvents Label9 As Label
     Friend WithEvents Cbo_Distrito As ComboBox
     Friend WithEvents Label8 As Label

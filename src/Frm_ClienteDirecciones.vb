@@ -45,7 +45,7 @@ Public Class Frm_ClienteDirecciones
     End Sub
 
     Private Sub Frm_ClienteDirecciones_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        NORVALOR_ComponentesVisuales.UI.UiUtils.ConfigurarAtajosGlobal(Me, Globales.ConfigPOS.Interfaces.AtajosVisibles)
+        KLK_ComponentesVisuales.UI.UiUtils.ConfigurarAtajosGlobal(Me, Globales.ConfigPOS.Interfaces.AtajosVisibles)
 
         ' The country list is bound before loaded is set, so the SelectedIndexChanged raised by
         ' binding does not fetch states.

@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
-Imports NORVALOR_ComponentesVisuales.Forms
-Imports NORVALOR_ComponentesVisuales.InputBoxes
+Imports KLK_ComponentesVisuales.Forms
+Imports KLK_ComponentesVisuales.InputBoxes
 
 Partial Public Class Frm_Clientes
     Inherits System.Windows.Forms.Form
@@ -33,7 +33,7 @@ Partial Public Class Frm_Clientes
     End Sub
 
     Private Sub Frm_Clientes_Load(sender As Object, e As EventArgs) Handles Me.Load
-        NORVALOR_ComponentesVisuales.UI.UiUtils.ConfigurarAtajosGlobal(Me, Globales.ConfigPOS.Interfaces.AtajosVisibles)
+        KLK_ComponentesVisuales.UI.UiUtils.ConfigurarAtajosGlobal(Me, Globales.ConfigPOS.Interfaces.AtajosVisibles)
 
         Dim Fecha_Hoy As Date
         ' The birth date limit comes from the server's date rather than the workstation clock.

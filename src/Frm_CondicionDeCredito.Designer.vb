@@ -31,9 +31,9 @@ Partial Class Frm_CondicionDeCredito
         Me.Mensaje = New System.Windows.Forms.StatusStrip()
         Me.Etiqueta = New System.Windows.Forms.ToolStripStatusLabel()
         Me.Timer2 = New System.Windows.Forms.Timer(Me.components)
-        Me.ColorGroupBox3 = New NORVALOR_ComponentesVisuales.Containers.ColorGroupBox()
-        Me.Btn_Aceptar = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_Cancelar = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
+        Me.ColorGroupBox3 = New KLK_ComponentesVisuales.Containers.ColorGroupBox()
+        Me.Btn_Aceptar = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_Cancelar = New KLK_ComponentesVisuales.Buttons.RJButton()
         Me.Mensaje.SuspendLayout()
         Me.ColorGroupBox3.SuspendLayout()
         Me.SuspendLayout()
@@ -140,7 +140,7 @@ Partial Class Frm_CondicionDeCredito
         Me.Btn_Aceptar.Name = "Btn_Aceptar"
         Me.Btn_Aceptar.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_Aceptar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_Aceptar.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.Upper_Left
+        Me.Btn_Aceptar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.Upper_Left
         Me.Btn_Aceptar.ShortcutText = "F2"
         Me.Btn_Aceptar.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(51, Byte), Integer), CType(CType(153, Byte), Integer))
         Me.Btn_Aceptar.ShowShortcut = True
@@ -179,7 +179,7 @@ Partial Class Frm_CondicionDeCredito
         Me.Btn_Cancelar.Name = "Btn_Cancelar"
         Me.Btn_Cancelar.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_Cancelar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_Cancelar.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.Upper_Left
+        Me.Btn_Cancelar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.Upper_Left
         Me.Btn_Cancelar.ShortcutText = "ESC"
         Me.Btn_Cancelar.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(51, Byte), Integer), CType(CType(153, Byte), Integer))
         Me.Btn_Cancelar.ShowShortcut = True
@@ -225,7 +225,7 @@ Partial Class Frm_CondicionDeCredito
     Friend WithEvents Mensaje As StatusStrip
     Friend WithEvents Etiqueta As ToolStripStatusLabel
     Friend WithEvents Timer2 As Timer
-    Friend WithEvents ColorGroupBox3 As NORVALOR_ComponentesVisuales.Containers.ColorGroupBox
-    Friend WithEvents Btn_Aceptar As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_Cancelar As NORVALOR_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents ColorGroupBox3 As KLK_ComponentesVisuales.Containers.ColorGroupBox
+    Friend WithEvents Btn_Aceptar As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Cancelar As KLK_ComponentesVisuales.Buttons.RJButton
 End Class

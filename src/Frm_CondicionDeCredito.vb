@@ -22,7 +22,7 @@ Public Class Frm_CondicionDeCredito
 
     Private Sub Frm_CondicionDeCredito_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
-        NORVALOR_ComponentesVisuales.UI.UiUtils.ConfigurarAtajosGlobal(Me, Globales.ConfigPOS.Interfaces.AtajosVisibles)
+        KLK_ComponentesVisuales.UI.UiUtils.ConfigurarAtajosGlobal(Me, Globales.ConfigPOS.Interfaces.AtajosVisibles)
 
         Me.Timer2.Enabled = True
         Me.Timer2.Interval = 100

@@ -1,6 +1,6 @@
 Imports DevComponents.DotNetBar
 Imports DevComponents.Editors
-Imports NORVALOR_ComponentesVisuales
+Imports KLK_ComponentesVisuales
 Imports System.Drawing.Drawing2D
 
 Imports System.Windows.Forms

@@ -1,5 +1,5 @@
 Imports DevComponents.DotNetBar
-Imports NORVALOR_ComponentesVisuales
+Imports KLK_ComponentesVisuales
 Imports Newtonsoft.Json
 Imports System.Data.SqlClient
 Imports System.Security.Cryptography

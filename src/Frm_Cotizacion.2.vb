@@ -2,8 +2,8 @@ Imports System.Data.OleDb
 Imports System.Drawing.Printing
 Imports GReaderApi
 Imports System.Drawing
-Imports NORVALOR_ComponentesVisuales.UI
-Imports NORVALOR_ComponentesVisuales.UI.Util
+Imports KLK_ComponentesVisuales.UI
+Imports KLK_ComponentesVisuales.UI.Util
 Imports System.Windows.Forms
 
 Partial Public Class Frm_Cotizacion

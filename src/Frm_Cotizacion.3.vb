@@ -2,7 +2,7 @@ Imports System.Drawing.Printing
 Imports System.Globalization
 Imports System.Math
 Imports DevComponents.AdvTree
-Imports NORVALOR_ComponentesVisuales
+Imports KLK_ComponentesVisuales
 Imports Newtonsoft.Json
 
 Partial Public Class Frm_Cotizacion

@@ -1,6 +1,6 @@
 Imports EVSAZA.Globales
 Imports CrystalDecisions.CrystalReports.Engine
-Imports NORVALOR_ComponentesVisuales.TecladoNumerico
+Imports KLK_ComponentesVisuales.TecladoNumerico
 Imports CrystalDecisions.Shared
 Imports TfhkaNet.IF.VE
 Imports MimeKit

@@ -1,11 +1,11 @@
 Imports System.Data.SqlClient
 Imports System.Threading
-Imports NORVALOR_ComponentesVisuales.Containers
-Imports NORVALOR_ComponentesVisuales.Buttons
+Imports KLK_ComponentesVisuales.Containers
+Imports KLK_ComponentesVisuales.Buttons
 
 Imports System.Drawing.Printing
 Imports System.IO.Ports
-Imports NORVALOR_ComponentesVisuales
+Imports KLK_ComponentesVisuales
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class Frm_Cotizacion
     Inherits System.Windows.Forms.Form
@@ -30,13 +30,13 @@ Partial Public Class Frm_Cotizacion
     'Requerido por el Diseñador de Windows Forms
     Private components As System.ComponentModel.IContainer
 
-    Friend WithEvents btn_borrar As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_Descuento As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_Cancelar As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_CambiarListaPrecios As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_BuscarVendedor As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_BuscarCotizacion As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_Buscarproducto As NORVALOR_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents btn_borrar As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Descuento As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Cancelar As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_CambiarListaPrecios As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_BuscarVendedor As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_BuscarCotizacion As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Buscarproducto As KLK_ComponentesVisuales.Buttons.RJButton
 
     'DECLARACIÓN DE VARIABLES
 #Region "VARIABLES"

@@ -19,7 +19,7 @@ Partial Public Class Frm_EfectivoOM
 
 #Region "Carga"
     Private Sub Frm_Efectivo2_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        NORVALOR_ComponentesVisuales.UI.UiUtils.ConfigurarAtajosGlobal(Me, ConfigPOS.Interfaces.AtajosVisibles)
+        KLK_ComponentesVisuales.UI.UiUtils.ConfigurarAtajosGlobal(Me, ConfigPOS.Interfaces.AtajosVisibles)
         Me.TopMost = False
         Me.Timer1.Start()
         Me.ComboBox1.Items.Clear()

@@ -11,7 +11,7 @@ Imports EVSAZA.Printing
 Imports System.Net.Mail
 Imports EVSAZA.HerramientasFront
 Imports System.Drawing.Printing
-Imports NORVALOR_ComponentesVisuales
+Imports KLK_ComponentesVisuales
 Imports System.Web.HttpUtility
 Imports CrystalDecisions.CrystalReports.Engine
 Imports CrystalDecisions.Shared

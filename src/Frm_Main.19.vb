@@ -7,7 +7,7 @@ Imports System.Data.SqlClient
 Imports EVSAZA.GReaderApi
 Imports DevComponents.DotNetBar2.Controls
 Imports EVSAZA.NORVALOR_Serial
-Imports NORVALOR_ComponentesVisuales.CtrlsBasicos
+Imports KLK_ComponentesVisuales.CtrlsBasicos
 Imports DevComponents.DotNetBar2
 
 

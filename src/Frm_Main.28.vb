@@ -1,4 +1,4 @@
-Imports NORVALOR_ComponentesVisuales
+Imports KLK_ComponentesVisuales
 Imports System.Data.SqlClient
 Imports System.Drawing.Printing
 Imports TfhkaNet.IF.VE

@@ -1,4 +1,4 @@
-Imports NORVALOR_ComponentesVisuales
+Imports KLK_ComponentesVisuales
 Imports System.Drawing.Text
 Partial Public Class Frm_Main
     Inherits System.Windows.Forms.Form

@@ -4,7 +4,7 @@ Option Explicit On
 Imports System.IO.Ports
 Imports System.Management
 Imports System.Net.Mail
-Imports NORVALOR_ComponentesVisuales
+Imports KLK_ComponentesVisuales
 Imports Newtonsoft.Json
 
 Partial Public Class Frm_Main
@@ -16,7 +16,7 @@ Partial Public Class Frm_Main
     ''' </summary>
     Private Async Sub Frm_Main_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        NORVALOR_ComponentesVisuales.UI.UiUtils.ConfigurarAtajosGlobal(Me, ConfigPOS.Interfaces.AtajosVisibles)
+        KLK_ComponentesVisuales.UI.UiUtils.ConfigurarAtajosGlobal(Me, ConfigPOS.Interfaces.AtajosVisibles)
 
         Control.CheckForIllegalCrossThreadCalls = False
         AddHandler LicenseValidator.LicenseStatusChanged, AddressOf OnLicenseStatusChanged

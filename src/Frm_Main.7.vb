@@ -6,7 +6,7 @@ Imports System.Management
 Imports System.Windows.Forms
 Imports BarcodeStandard
 Imports DevComponents.DotNetBar
-Imports NORVALOR_ComponentesVisuales
+Imports KLK_ComponentesVisuales
 Imports Microsoft.SqlServer
 Imports Newtonsoft.Json.Linq
 

@@ -1,6 +1,6 @@
 Imports DevComponents.DotNetBar.Controls
 Imports DevComponents.DotNetBar
-Imports NORVALOR_ComponentesVisuales.Buttons
+Imports KLK_ComponentesVisuales.Buttons
 Imports DevComponents.DotNetBar.Validator
 
 Partial Class Frm_Main
@@ -95,20 +95,20 @@ Partial Class Frm_Main
         Me.MenuTacladoEnPantalla = New System.Windows.Forms.ToolStripMenuItem()
         Me.TimerVerificarTecladoConectado = New System.Windows.Forms.Timer(Me.components)
         Me.TimerGetPedidos = New System.Windows.Forms.Timer(Me.components)
-        Me.pnlBotonesNormal = New NORVALOR_ComponentesVisuales.CustomPanel()
-        Me.btn_VentaenEspera = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.btn_cancelar = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.btn_consultar = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.btn_recuperar = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_RFID = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.btn_procesar = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_Calculadora = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.btn_borrar = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.btn_bloquear = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.btn_opciones = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.cardLateral = New NORVALOR_ComponentesVisuales.CustomPanel()
-        Me.BunifuPanel1 = New NORVALOR_ComponentesVisuales.CustomPanel()
-        Me.pgInformacion = New NORVALOR_ComponentesVisuales.CustomTabControl()
+        Me.pnlBotonesNormal = New KLK_ComponentesVisuales.CustomPanel()
+        Me.btn_VentaenEspera = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.btn_cancelar = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.btn_consultar = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.btn_recuperar = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_RFID = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.btn_procesar = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_Calculadora = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.btn_borrar = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.btn_bloquear = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.btn_opciones = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.cardLateral = New KLK_ComponentesVisuales.CustomPanel()
+        Me.BunifuPanel1 = New KLK_ComponentesVisuales.CustomPanel()
+        Me.pgInformacion = New KLK_ComponentesVisuales.CustomTabControl()
         Me.pgInfo = New System.Windows.Forms.TabPage()
         Me.Label17 = New System.Windows.Forms.Label()
         Me.lblhora = New System.Windows.Forms.Label()
@@ -121,52 +121,52 @@ Partial Class Frm_Main
         Me.Label12 = New System.Windows.Forms.Label()
         Me.Chk_FactManual = New System.Windows.Forms.CheckBox()
         Me.pgElem = New System.Windows.Forms.TabPage()
-        Me.Btn_CambiarListaPrecios = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_CambiarListaPrecios = New KLK_ComponentesVisuales.Buttons.RJButton()
         Me.Label18 = New System.Windows.Forms.Label()
         Me.Label27 = New System.Windows.Forms.Label()
         Me.Lbl_Repartidor = New System.Windows.Forms.Label()
-        Me.Btn_BuscarRepartidor = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_BuscarRepartidor = New KLK_ComponentesVisuales.Buttons.RJButton()
         Me.Cmb_Alm = New System.Windows.Forms.ComboBox()
         Me.Label29 = New System.Windows.Forms.Label()
-        Me.Btn_BuscarVendedor = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_BuscarVendedor = New KLK_ComponentesVisuales.Buttons.RJButton()
         Me.pgElem2 = New System.Windows.Forms.TabPage()
         Me.Lbl_MedioEnvio = New System.Windows.Forms.Label()
-        Me.Btn_MedioEnvio = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_MedioEnvio = New KLK_ComponentesVisuales.Buttons.RJButton()
         Me.Lbl_CanalVenta = New System.Windows.Forms.Label()
-        Me.Btn_CanalVenta = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_CanalVenta = New KLK_ComponentesVisuales.Buttons.RJButton()
         Me.pgCom = New System.Windows.Forms.TabPage()
         Me.Label30 = New System.Windows.Forms.Label()
-        Me.swithBS = New NORVALOR_ComponentesVisuales.CustomSwitch()
-        Me.btn_Informacion = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
+        Me.swithBS = New KLK_ComponentesVisuales.CustomSwitch()
+        Me.btn_Informacion = New KLK_ComponentesVisuales.Buttons.RJButton()
         Me.Label6 = New System.Windows.Forms.Label()
-        Me.btn_eventos = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
+        Me.btn_eventos = New KLK_ComponentesVisuales.Buttons.RJButton()
         Me.LabelMoneda = New System.Windows.Forms.Label()
-        Me.BunifuGradientPanel2 = New NORVALOR_ComponentesVisuales.CustomPanel()
-        Me.Btn_Buscarproducto = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
+        Me.BunifuGradientPanel2 = New KLK_ComponentesVisuales.CustomPanel()
+        Me.Btn_Buscarproducto = New KLK_ComponentesVisuales.Buttons.RJButton()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Lbl_BuscadorArticulos = New System.Windows.Forms.Label()
-        Me.BunifuPanel11 = New NORVALOR_ComponentesVisuales.CustomPanel()
+        Me.BunifuPanel11 = New KLK_ComponentesVisuales.CustomPanel()
         Me.Label28 = New System.Windows.Forms.Label()
         Me.Label23 = New System.Windows.Forms.Label()
         Me.Label21 = New System.Windows.Forms.Label()
         Me.Label10 = New System.Windows.Forms.Label()
-        Me.BunifuPanel10 = New NORVALOR_ComponentesVisuales.CustomPanel()
-        Me.BunifuPanel9 = New NORVALOR_ComponentesVisuales.CustomPanel()
+        Me.BunifuPanel10 = New KLK_ComponentesVisuales.CustomPanel()
+        Me.BunifuPanel9 = New KLK_ComponentesVisuales.CustomPanel()
         Me.PictBoxUltArticulo = New System.Windows.Forms.PictureBox()
-        Me.pnlTotales = New NORVALOR_ComponentesVisuales.CustomPanel()
-        Me.pnlSubTotal = New NORVALOR_ComponentesVisuales.CustomPanel()
+        Me.pnlTotales = New KLK_ComponentesVisuales.CustomPanel()
+        Me.pnlSubTotal = New KLK_ComponentesVisuales.CustomPanel()
         Me.Label7 = New System.Windows.Forms.Label()
-        Me.pnlIva = New NORVALOR_ComponentesVisuales.CustomPanel()
+        Me.pnlIva = New KLK_ComponentesVisuales.CustomPanel()
         Me.Label9 = New System.Windows.Forms.Label()
-        Me.pnlDescuento = New NORVALOR_ComponentesVisuales.CustomPanel()
+        Me.pnlDescuento = New KLK_ComponentesVisuales.CustomPanel()
         Me.Label8 = New System.Windows.Forms.Label()
-        Me.pnlRetencion = New NORVALOR_ComponentesVisuales.CustomPanel()
+        Me.pnlRetencion = New KLK_ComponentesVisuales.CustomPanel()
         Me.Label20 = New System.Windows.Forms.Label()
-        Me.pnlTotalAPagar = New NORVALOR_ComponentesVisuales.CustomPanel()
+        Me.pnlTotalAPagar = New KLK_ComponentesVisuales.CustomPanel()
         Me.Label24 = New System.Windows.Forms.Label()
         Me.Label22 = New System.Windows.Forms.Label()
         Me.Label14 = New System.Windows.Forms.Label()
-        Me.BunifuCards3 = New NORVALOR_ComponentesVisuales.CustomPanel()
+        Me.BunifuCards3 = New KLK_ComponentesVisuales.CustomPanel()
         Me.grd_articulos = New System.Windows.Forms.DataGridView()
         Me.Label25 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
@@ -1021,7 +1021,7 @@ Partial Class Frm_Main
         Me.btn_VentaenEspera.Name = "btn_VentaenEspera"
         Me.btn_VentaenEspera.ShortcutBackColor = System.Drawing.Color.Empty
         Me.btn_VentaenEspera.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.btn_VentaenEspera.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.btn_VentaenEspera.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.btn_VentaenEspera.ShortcutText = "F4"
         Me.btn_VentaenEspera.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.btn_VentaenEspera.ShowShortcut = True
@@ -1063,7 +1063,7 @@ Partial Class Frm_Main
         Me.btn_cancelar.Name = "btn_cancelar"
         Me.btn_cancelar.ShortcutBackColor = System.Drawing.Color.Empty
         Me.btn_cancelar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.btn_cancelar.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.btn_cancelar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.btn_cancelar.ShortcutText = "F3"
         Me.btn_cancelar.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.btn_cancelar.ShowShortcut = True
@@ -1105,7 +1105,7 @@ Partial Class Frm_Main
         Me.btn_consultar.Name = "btn_consultar"
         Me.btn_consultar.ShortcutBackColor = System.Drawing.Color.Empty
         Me.btn_consultar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.btn_consultar.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.btn_consultar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.btn_consultar.ShortcutText = "F1"
         Me.btn_consultar.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.btn_consultar.ShowShortcut = True
@@ -1147,7 +1147,7 @@ Partial Class Frm_Main
         Me.btn_recuperar.Name = "btn_recuperar"
         Me.btn_recuperar.ShortcutBackColor = System.Drawing.Color.Empty
         Me.btn_recuperar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.btn_recuperar.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.btn_recuperar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.btn_recuperar.ShortcutText = "F5"
         Me.btn_recuperar.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.btn_recuperar.ShowShortcut = True
@@ -1189,7 +1189,7 @@ Partial Class Frm_Main
         Me.Btn_RFID.Name = "Btn_RFID"
         Me.Btn_RFID.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_RFID.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_RFID.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_RFID.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_RFID.ShortcutText = "F10"
         Me.Btn_RFID.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_RFID.ShowShortcut = True
@@ -1230,7 +1230,7 @@ Partial Class Frm_Main
         Me.btn_procesar.Name = "btn_procesar"
         Me.btn_procesar.ShortcutBackColor = System.Drawing.Color.Empty
         Me.btn_procesar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.btn_procesar.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.btn_procesar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.btn_procesar.ShortcutText = "F6"
         Me.btn_procesar.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.btn_procesar.ShowShortcut = True
@@ -1271,7 +1271,7 @@ Partial Class Frm_Main
         Me.Btn_Calculadora.Name = "Btn_Calculadora"
         Me.Btn_Calculadora.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_Calculadora.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_Calculadora.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_Calculadora.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_Calculadora.ShortcutText = "F9"
         Me.Btn_Calculadora.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Calculadora.ShowShortcut = True
@@ -1313,7 +1313,7 @@ Partial Class Frm_Main
         Me.btn_borrar.Name = "btn_borrar"
         Me.btn_borrar.ShortcutBackColor = System.Drawing.Color.Empty
         Me.btn_borrar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.btn_borrar.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.btn_borrar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.btn_borrar.ShortcutText = "F2"
         Me.btn_borrar.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.btn_borrar.ShowShortcut = True
@@ -1354,7 +1354,7 @@ Partial Class Frm_Main
         Me.btn_bloquear.Name = "btn_bloquear"
         Me.btn_bloquear.ShortcutBackColor = System.Drawing.Color.Empty
         Me.btn_bloquear.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.btn_bloquear.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.btn_bloquear.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.btn_bloquear.ShortcutText = "F8"
         Me.btn_bloquear.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.btn_bloquear.ShowShortcut = True
@@ -1396,7 +1396,7 @@ Partial Class Frm_Main
         Me.btn_opciones.Name = "btn_opciones"
         Me.btn_opciones.ShortcutBackColor = System.Drawing.Color.Empty
         Me.btn_opciones.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.btn_opciones.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.btn_opciones.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.btn_opciones.ShortcutText = "F7"
         Me.btn_opciones.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.btn_opciones.ShowShortcut = True
@@ -1660,7 +1660,7 @@ Partial Class Frm_Main
         Me.Btn_CambiarListaPrecios.Name = "Btn_CambiarListaPrecios"
         Me.Btn_CambiarListaPrecios.ShortcutBackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(51, Byte), Integer), CType(CType(153, Byte), Integer))
         Me.Btn_CambiarListaPrecios.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_CambiarListaPrecios.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_CambiarListaPrecios.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_CambiarListaPrecios.ShortcutText = ""
         Me.Btn_CambiarListaPrecios.ShortcutTextColor = System.Drawing.Color.White
         Me.Btn_CambiarListaPrecios.ShowShortcut = False
@@ -1736,7 +1736,7 @@ Partial Class Frm_Main
         Me.Btn_BuscarRepartidor.Name = "Btn_BuscarRepartidor"
         Me.Btn_BuscarRepartidor.ShortcutBackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(51, Byte), Integer), CType(CType(153, Byte), Integer))
         Me.Btn_BuscarRepartidor.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_BuscarRepartidor.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_BuscarRepartidor.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_BuscarRepartidor.ShortcutText = ""
         Me.Btn_BuscarRepartidor.ShortcutTextColor = System.Drawing.Color.White
         Me.Btn_BuscarRepartidor.ShowShortcut = False
@@ -1802,7 +1802,7 @@ Partial Class Frm_Main
         Me.Btn_BuscarVendedor.Name = "Btn_BuscarVendedor"
         Me.Btn_BuscarVendedor.ShortcutBackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(51, Byte), Integer), CType(CType(153, Byte), Integer))
         Me.Btn_BuscarVendedor.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_BuscarVendedor.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_BuscarVendedor.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_BuscarVendedor.ShortcutText = ""
         Me.Btn_BuscarVendedor.ShortcutTextColor = System.Drawing.Color.White
         Me.Btn_BuscarVendedor.ShowShortcut = False
@@ -1869,7 +1869,7 @@ Partial Class Frm_Main
         Me.Btn_MedioEnvio.Name = "Btn_MedioEnvio"
         Me.Btn_MedioEnvio.ShortcutBackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(51, Byte), Integer), CType(CType(153, Byte), Integer))
         Me.Btn_MedioEnvio.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_MedioEnvio.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_MedioEnvio.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_MedioEnvio.ShortcutText = ""
         Me.Btn_MedioEnvio.ShortcutTextColor = System.Drawing.Color.White
         Me.Btn_MedioEnvio.ShowShortcut = False
@@ -1920,7 +1920,7 @@ Partial Class Frm_Main
         Me.Btn_CanalVenta.Name = "Btn_CanalVenta"
         Me.Btn_CanalVenta.ShortcutBackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(51, Byte), Integer), CType(CType(153, Byte), Integer))
         Me.Btn_CanalVenta.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_CanalVenta.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_CanalVenta.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_CanalVenta.ShortcutText = ""
         Me.Btn_CanalVenta.ShortcutTextColor = System.Drawing.Color.White
         Me.Btn_CanalVenta.ShowShortcut = False
@@ -1990,7 +1990,7 @@ Partial Class Frm_Main
         Me.btn_Informacion.Name = "btn_Informacion"
         Me.btn_Informacion.ShortcutBackColor = System.Drawing.Color.Empty
         Me.btn_Informacion.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.btn_Informacion.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.btn_Informacion.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.btn_Informacion.ShortcutText = "F11"
         Me.btn_Informacion.ShortcutTextColor = System.Drawing.Color.White
         Me.btn_Informacion.ShowShortcut = True
@@ -2041,7 +2041,7 @@ Partial Class Frm_Main
         Me.btn_eventos.Name = "btn_eventos"
         Me.btn_eventos.ShortcutBackColor = System.Drawing.Color.Empty
         Me.btn_eventos.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.btn_eventos.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.btn_eventos.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.btn_eventos.ShortcutText = "F12"
         Me.btn_eventos.ShortcutTextColor = System.Drawing.Color.White
         Me.btn_eventos.ShowShortcut = True
@@ -2113,7 +2113,7 @@ Partial Class Frm_Main
         Me.Btn_Buscarproducto.Name = "Btn_Buscarproducto"
         Me.Btn_Buscarproducto.ShortcutBackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(51, Byte), Integer), CType(CType(153, Byte), Integer))
         Me.Btn_Buscarproducto.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_Buscarproducto.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_Buscarproducto.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_Buscarproducto.ShortcutText = ""
         Me.Btn_Buscarproducto.ShortcutTextColor = System.Drawing.Color.White
         Me.Btn_Buscarproducto.ShowShortcut = False

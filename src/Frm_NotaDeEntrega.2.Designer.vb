@@ -29,14 +29,14 @@ Partial Class Frm_NotaDeEntrega
     Friend WithEvents Label22 As System.Windows.Forms.Label
     Friend WithEvents Txt_totalCOP As DevComponents.DotNetBar.LabelX
     Friend WithEvents Label24 As System.Windows.Forms.Label
-    Friend WithEvents ColorGroupBox1 As NORVALOR_ComponentesVisuales.Containers.ColorGroupBox
+    Friend WithEvents ColorGroupBox1 As KLK_ComponentesVisuales.Containers.ColorGroupBox
     Friend WithEvents txt_tasa As DevComponents.DotNetBar.LabelX
     Friend WithEvents Label21 As System.Windows.Forms.Label
     Friend WithEvents Txt_tasaCOP As DevComponents.DotNetBar.LabelX
     Friend WithEvents Label23 As System.Windows.Forms.Label
     Friend WithEvents Cbo_MonedaVisualizacion As System.Windows.Forms.ComboBox
     Friend WithEvents Label25 As Label
-    Friend WithEvents GroupBox2 As NORVALOR_ComponentesVisuales.Containers.ColorGroupBox
+    Friend WithEvents GroupBox2 As KLK_ComponentesVisuales.Containers.ColorGroupBox
     Friend WithEvents Lbl_Nombre As Label
     Friend WithEvents Txt_Vendedor As DevComponents.DotNetBar.Controls.TextBoxX
     Friend WithEvents Txt_NombreListaPrecios As DevComponents.DotNetBar.Controls.TextBoxX
@@ -45,7 +45,7 @@ Partial Class Frm_NotaDeEntrega
     Friend WithEvents Label29 As Label
     Friend WithEvents Label27 As Label
     Friend WithEvents Label1 As Label
-    Friend WithEvents GroupBox1 As NORVALOR_ComponentesVisuales.Containers.ColorGroupBox
+    Friend WithEvents GroupBox1 As KLK_ComponentesVisuales.Containers.ColorGroupBox
     Friend WithEvents Txt_correo As DevComponents.DotNetBar.Controls.TextBoxX
     Friend WithEvents Txt_telefono As DevComponents.DotNetBar.Controls.TextBoxX
     Friend WithEvents Label6 As Label
@@ -56,12 +56,12 @@ Partial Class Frm_NotaDeEntrega
     Friend WithEvents Label16 As Label
     Friend WithEvents Txt_Comentario As DevComponents.DotNetBar.Controls.TextBoxX
     Friend WithEvents Label14 As Label
-    Friend WithEvents ColorGroupBox2 As NORVALOR_ComponentesVisuales.Containers.ColorGroupBox
-    Friend WithEvents ColorGroupBox3 As NORVALOR_ComponentesVisuales.Containers.ColorGroupBox
-    Friend WithEvents ColorGroupBox4 As NORVALOR_ComponentesVisuales.Containers.ColorGroupBox
+    Friend WithEvents ColorGroupBox2 As KLK_ComponentesVisuales.Containers.ColorGroupBox
+    Friend WithEvents ColorGroupBox3 As KLK_ComponentesVisuales.Containers.ColorGroupBox
+    Friend WithEvents ColorGroupBox4 As KLK_ComponentesVisuales.Containers.ColorGroupBox
     Friend WithEvents Panel1 As Panel
     Friend WithEvents Lbl_NroEntrega As Label
     Friend WithEvents Label2 As Label
-    Friend WithEvents Btn_Descuento As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_Guardar As NORVALOR_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Descuento As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Guardar As KLK_ComponentesVisuales.Buttons.RJButton
 End Class

@@ -2,7 +2,7 @@ Imports System.Net.Http
 Imports System.Reflection.Emit
 Imports System.Runtime.ConstrainedExecution
 Imports DevComponents.DotNetBar
-Imports NORVALOR_ComponentesVisuales.Buttons
+Imports KLK_ComponentesVisuales.Buttons
 Partial Public Class Frm_NotaDeEntrega
     Inherits System.Windows.Forms.Form
 

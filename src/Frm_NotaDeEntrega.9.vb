@@ -1,5 +1,5 @@
 Imports System.Net.Http
-Imports NORVALOR_ComponentesVisuales
+Imports KLK_ComponentesVisuales
 Imports System.Drawing.Printing
 
 Partial Public Class Frm_NotaDeEntrega

@@ -40,14 +40,14 @@ Partial Class Frm_NotaDeEntrega
         Me.Label22 = New System.Windows.Forms.Label()
         Me.Txt_totalCOP = New DevComponents.DotNetBar.LabelX()
         Me.Label24 = New System.Windows.Forms.Label()
-        Me.ColorGroupBox1 = New NORVALOR_ComponentesVisuales.Containers.ColorGroupBox()
+        Me.ColorGroupBox1 = New KLK_ComponentesVisuales.Containers.ColorGroupBox()
         Me.txt_tasa = New DevComponents.DotNetBar.LabelX()
         Me.Label21 = New System.Windows.Forms.Label()
         Me.Txt_tasaCOP = New DevComponents.DotNetBar.LabelX()
         Me.Label23 = New System.Windows.Forms.Label()
         Me.Cbo_MonedaVisualizacion = New System.Windows.Forms.ComboBox()
         Me.Label25 = New System.Windows.Forms.Label()
-        Me.GroupBox2 = New NORVALOR_ComponentesVisuales.Containers.ColorGroupBox()
+        Me.GroupBox2 = New KLK_ComponentesVisuales.Containers.ColorGroupBox()
         Me.Txt_correo = New DevComponents.DotNetBar.Controls.TextBoxX()
         Me.Txt_telefono = New DevComponents.DotNetBar.Controls.TextBoxX()
         Me.Label6 = New System.Windows.Forms.Label()
@@ -62,24 +62,24 @@ Partial Class Frm_NotaDeEntrega
         Me.Label18 = New System.Windows.Forms.Label()
         Me.Label29 = New System.Windows.Forms.Label()
         Me.Label27 = New System.Windows.Forms.Label()
-        Me.GroupBox1 = New NORVALOR_ComponentesVisuales.Containers.ColorGroupBox()
-        Me.Btn_CambiarListaPrecios = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_BuscarVendedor = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
+        Me.GroupBox1 = New KLK_ComponentesVisuales.Containers.ColorGroupBox()
+        Me.Btn_CambiarListaPrecios = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_BuscarVendedor = New KLK_ComponentesVisuales.Buttons.RJButton()
         Me.Lbl_NroEntrega = New System.Windows.Forms.Label()
         Me.Txt_CantArticulos = New DevComponents.DotNetBar.LabelX()
         Me.Label16 = New System.Windows.Forms.Label()
         Me.Txt_Comentario = New DevComponents.DotNetBar.Controls.TextBoxX()
         Me.Label14 = New System.Windows.Forms.Label()
-        Me.ColorGroupBox2 = New NORVALOR_ComponentesVisuales.Containers.ColorGroupBox()
-        Me.ColorGroupBox3 = New NORVALOR_ComponentesVisuales.Containers.ColorGroupBox()
+        Me.ColorGroupBox2 = New KLK_ComponentesVisuales.Containers.ColorGroupBox()
+        Me.ColorGroupBox3 = New KLK_ComponentesVisuales.Containers.ColorGroupBox()
         Me.Label2 = New System.Windows.Forms.Label()
-        Me.ColorGroupBox4 = New NORVALOR_ComponentesVisuales.Containers.ColorGroupBox()
+        Me.ColorGroupBox4 = New KLK_ComponentesVisuales.Containers.ColorGroupBox()
         Me.Panel1 = New System.Windows.Forms.Panel()
-        Me.Btn_Guardar = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.btn_borrar = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_Cancelar = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_Descuento = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_Buscarproducto = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_Guardar = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.btn_borrar = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_Cancelar = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_Descuento = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_Buscarproducto = New KLK_ComponentesVisuales.Buttons.RJButton()
         CType(Me.grd_articulos, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.ColorGroupBox1.SuspendLayout()
         Me.GroupBox2.SuspendLayout()
@@ -670,7 +670,7 @@ Partial Class Frm_NotaDeEntrega
         Me.Btn_CambiarListaPrecios.Name = "Btn_CambiarListaPrecios"
         Me.Btn_CambiarListaPrecios.ShortcutBackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(51, Byte), Integer), CType(CType(153, Byte), Integer))
         Me.Btn_CambiarListaPrecios.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_CambiarListaPrecios.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopCenter
+        Me.Btn_CambiarListaPrecios.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopCenter
         Me.Btn_CambiarListaPrecios.ShortcutText = ""
         Me.Btn_CambiarListaPrecios.ShortcutTextColor = System.Drawing.Color.White
         Me.Btn_CambiarListaPrecios.ShowShortcut = False
@@ -709,7 +709,7 @@ Partial Class Frm_NotaDeEntrega
         Me.Btn_BuscarVendedor.Name = "Btn_BuscarVendedor"
         Me.Btn_BuscarVendedor.ShortcutBackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(51, Byte), Integer), CType(CType(153, Byte), Integer))
         Me.Btn_BuscarVendedor.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_BuscarVendedor.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopCenter
+        Me.Btn_BuscarVendedor.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopCenter
         Me.Btn_BuscarVendedor.ShortcutText = ""
         Me.Btn_BuscarVendedor.ShortcutTextColor = System.Drawing.Color.White
         Me.Btn_BuscarVendedor.ShowShortcut = False
@@ -872,7 +872,7 @@ Partial Class Frm_NotaDeEntrega
         Me.Btn_Guardar.Name = "Btn_Guardar"
         Me.Btn_Guardar.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_Guardar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_Guardar.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopCenter
+        Me.Btn_Guardar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopCenter
         Me.Btn_Guardar.ShortcutText = "F2"
         Me.Btn_Guardar.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Guardar.ShowShortcut = True
@@ -911,7 +911,7 @@ Partial Class Frm_NotaDeEntrega
         Me.btn_borrar.Name = "btn_borrar"
         Me.btn_borrar.ShortcutBackColor = System.Drawing.Color.Empty
         Me.btn_borrar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.btn_borrar.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopCenter
+        Me.btn_borrar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopCenter
         Me.btn_borrar.ShortcutText = "F4"
         Me.btn_borrar.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.btn_borrar.ShowShortcut = True
@@ -950,7 +950,7 @@ Partial Class Frm_NotaDeEntrega
         Me.Btn_Cancelar.Name = "Btn_Cancelar"
         Me.Btn_Cancelar.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_Cancelar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_Cancelar.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopCenter
+        Me.Btn_Cancelar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopCenter
         Me.Btn_Cancelar.ShortcutText = "ESC"
         Me.Btn_Cancelar.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Cancelar.ShowShortcut = True
@@ -990,7 +990,7 @@ Partial Class Frm_NotaDeEntrega
         Me.Btn_Descuento.Name = "Btn_Descuento"
         Me.Btn_Descuento.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_Descuento.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_Descuento.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopCenter
+        Me.Btn_Descuento.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopCenter
         Me.Btn_Descuento.ShortcutText = "F5"
         Me.Btn_Descuento.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Descuento.ShowShortcut = True
@@ -1028,7 +1028,7 @@ Partial Class Frm_NotaDeEntrega
         Me.Btn_Buscarproducto.Name = "Btn_Buscarproducto"
         Me.Btn_Buscarproducto.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_Buscarproducto.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 6.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_Buscarproducto.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_Buscarproducto.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_Buscarproducto.ShortcutText = "Alt+B"
         Me.Btn_Buscarproducto.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Buscarproducto.ShowShortcut = True

@@ -8,7 +8,7 @@ Imports System.Math
 Imports DevComponents.DotNetBar
 Imports System.Convert
 Imports System.Windows.Forms.DataGridViewCellStyle
-Imports NORVALOR_ComponentesVisuales.VisualC
+Imports KLK_ComponentesVisuales.VisualC
 
 
 Partial Public Class Frm_NotaDebito

@@ -1,7 +1,7 @@
 Imports DevComponents.DotNetBar
 Imports DevComponents.DotNetBar.Controls
 Imports System.Windows.Forms
-Imports NORVALOR_ComponentesVisuales
+Imports KLK_ComponentesVisuales
 Imports System.Text.RegularExpressions
 Imports Newtonsoft.Json
 Imports System.Net.Http

@@ -36,13 +36,13 @@ Partial Public Class Frm_NotaDebito
     Friend WithEvents Label8 As System.Windows.Forms.Label
     Friend WithEvents Cbo_TipoNotaDebito As System.Windows.Forms.ComboBox
     Friend WithEvents Label9 As System.Windows.Forms.Label
-    Friend WithEvents Btn_guardar As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_borrar As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_Cancelar As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_Descuento As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_Buscarproducto As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_CambiarListaPrecios As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_BuscarVendedor As NORVALOR_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_guardar As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_borrar As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Cancelar As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Descuento As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Buscarproducto As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_CambiarListaPrecios As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_BuscarVendedor As KLK_ComponentesVisuales.Buttons.RJButton
     Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents MenuTacladoEnPantalla As System.Windows.Forms.ToolStripMenuItem
 

@@ -12,36 +12,36 @@ Partial Class Frm_Opciones
         Me.btn_ListaVentasCredito = New DevComponents.DotNetBar.ButtonItem()
         Me.bn_ListaMovimientoCaja = New DevComponents.DotNetBar.ButtonItem()
         Me.btn_ListaVentas = New DevComponents.DotNetBar.ButtonItem()
-        Me.btn_abrir = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.btn_descuento = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.btn_ncredito = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.btn_retencion = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_cobro = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.btn_contingencia = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_ConsultaWallet = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_ConsultaGiftCard = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_CargarCotizacion = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_cotizacion = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_CargaAnticipo = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_reimprimir = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_Fidelizacion = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_ReimpresionDespacho = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.btn_merchant = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.btn_paseaboveda = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.btn_cortez = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.btn_ArqueoX = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_CargarNotaEntrega = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_NotaEntrega = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_NotaDebito = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_Egreso = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_FondoCaja = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_ReimprimirReciboCobro = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_Visor = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_ExtraerCorteZ = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_ConsultarExistencias = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_Calculadora = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.btn_cancelar = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.ColorGroupBox1 = New NORVALOR_ComponentesVisuales.Containers.ColorGroupBox()
+        Me.btn_abrir = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.btn_descuento = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.btn_ncredito = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.btn_retencion = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_cobro = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.btn_contingencia = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_ConsultaWallet = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_ConsultaGiftCard = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_CargarCotizacion = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_cotizacion = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_CargaAnticipo = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_reimprimir = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_Fidelizacion = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_ReimpresionDespacho = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.btn_merchant = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.btn_paseaboveda = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.btn_cortez = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.btn_ArqueoX = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_CargarNotaEntrega = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_NotaEntrega = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_NotaDebito = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_Egreso = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_FondoCaja = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_ReimprimirReciboCobro = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_Visor = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_ExtraerCorteZ = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_ConsultarExistencias = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_Calculadora = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.btn_cancelar = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.ColorGroupBox1 = New KLK_ComponentesVisuales.Containers.ColorGroupBox()
         Me.ColorGroupBox1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -97,7 +97,7 @@ Partial Class Frm_Opciones
         Me.btn_abrir.Name = "btn_abrir"
         Me.btn_abrir.ShortcutBackColor = System.Drawing.Color.Empty
         Me.btn_abrir.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.btn_abrir.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.btn_abrir.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.btn_abrir.ShortcutText = "F1"
         Me.btn_abrir.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.btn_abrir.ShowShortcut = True
@@ -137,7 +137,7 @@ Partial Class Frm_Opciones
         Me.btn_descuento.Name = "btn_descuento"
         Me.btn_descuento.ShortcutBackColor = System.Drawing.Color.Empty
         Me.btn_descuento.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.btn_descuento.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.btn_descuento.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.btn_descuento.ShortcutText = "F2"
         Me.btn_descuento.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.btn_descuento.ShowShortcut = True
@@ -177,7 +177,7 @@ Partial Class Frm_Opciones
         Me.btn_ncredito.Name = "btn_ncredito"
         Me.btn_ncredito.ShortcutBackColor = System.Drawing.Color.Empty
         Me.btn_ncredito.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.btn_ncredito.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.btn_ncredito.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.btn_ncredito.ShortcutText = "F3"
         Me.btn_ncredito.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.btn_ncredito.ShowShortcut = True
@@ -217,7 +217,7 @@ Partial Class Frm_Opciones
         Me.btn_retencion.Name = "btn_retencion"
         Me.btn_retencion.ShortcutBackColor = System.Drawing.Color.Empty
         Me.btn_retencion.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.btn_retencion.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.btn_retencion.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.btn_retencion.ShortcutText = "F4"
         Me.btn_retencion.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.btn_retencion.ShowShortcut = True
@@ -257,7 +257,7 @@ Partial Class Frm_Opciones
         Me.Btn_cobro.Name = "Btn_cobro"
         Me.Btn_cobro.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_cobro.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_cobro.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_cobro.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_cobro.ShortcutText = "F5"
         Me.Btn_cobro.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_cobro.ShowShortcut = True
@@ -297,7 +297,7 @@ Partial Class Frm_Opciones
         Me.btn_contingencia.Name = "btn_contingencia"
         Me.btn_contingencia.ShortcutBackColor = System.Drawing.Color.Empty
         Me.btn_contingencia.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.btn_contingencia.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.btn_contingencia.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.btn_contingencia.ShortcutText = "F6"
         Me.btn_contingencia.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.btn_contingencia.ShowShortcut = True
@@ -337,7 +337,7 @@ Partial Class Frm_Opciones
         Me.Btn_ConsultaWallet.Name = "Btn_ConsultaWallet"
         Me.Btn_ConsultaWallet.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_ConsultaWallet.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_ConsultaWallet.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_ConsultaWallet.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_ConsultaWallet.ShortcutText = "Alt+J"
         Me.Btn_ConsultaWallet.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_ConsultaWallet.ShowShortcut = True
@@ -377,7 +377,7 @@ Partial Class Frm_Opciones
         Me.Btn_ConsultaGiftCard.Name = "Btn_ConsultaGiftCard"
         Me.Btn_ConsultaGiftCard.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_ConsultaGiftCard.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_ConsultaGiftCard.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_ConsultaGiftCard.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_ConsultaGiftCard.ShortcutText = "Alt+I"
         Me.Btn_ConsultaGiftCard.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_ConsultaGiftCard.ShowShortcut = True
@@ -417,7 +417,7 @@ Partial Class Frm_Opciones
         Me.Btn_CargarCotizacion.Name = "Btn_CargarCotizacion"
         Me.Btn_CargarCotizacion.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_CargarCotizacion.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_CargarCotizacion.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_CargarCotizacion.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_CargarCotizacion.ShortcutText = "F10"
         Me.Btn_CargarCotizacion.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_CargarCotizacion.ShowShortcut = True
@@ -457,7 +457,7 @@ Partial Class Frm_Opciones
         Me.Btn_cotizacion.Name = "Btn_cotizacion"
         Me.Btn_cotizacion.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_cotizacion.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_cotizacion.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_cotizacion.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_cotizacion.ShortcutText = "F9"
         Me.Btn_cotizacion.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_cotizacion.ShowShortcut = True
@@ -497,7 +497,7 @@ Partial Class Frm_Opciones
         Me.Btn_CargaAnticipo.Name = "Btn_CargaAnticipo"
         Me.Btn_CargaAnticipo.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_CargaAnticipo.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_CargaAnticipo.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_CargaAnticipo.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_CargaAnticipo.ShortcutText = "F8"
         Me.Btn_CargaAnticipo.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_CargaAnticipo.ShowShortcut = True
@@ -537,7 +537,7 @@ Partial Class Frm_Opciones
         Me.Btn_reimprimir.Name = "Btn_reimprimir"
         Me.Btn_reimprimir.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_reimprimir.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_reimprimir.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_reimprimir.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_reimprimir.ShortcutText = "F7"
         Me.Btn_reimprimir.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_reimprimir.ShowShortcut = True
@@ -577,7 +577,7 @@ Partial Class Frm_Opciones
         Me.Btn_Fidelizacion.Name = "Btn_Fidelizacion"
         Me.Btn_Fidelizacion.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_Fidelizacion.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_Fidelizacion.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_Fidelizacion.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_Fidelizacion.ShortcutText = "Alt+D"
         Me.Btn_Fidelizacion.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Fidelizacion.ShowShortcut = True
@@ -617,7 +617,7 @@ Partial Class Frm_Opciones
         Me.Btn_ReimpresionDespacho.Name = "Btn_ReimpresionDespacho"
         Me.Btn_ReimpresionDespacho.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_ReimpresionDespacho.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_ReimpresionDespacho.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_ReimpresionDespacho.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_ReimpresionDespacho.ShortcutText = "Alt+C"
         Me.Btn_ReimpresionDespacho.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_ReimpresionDespacho.ShowShortcut = True
@@ -657,7 +657,7 @@ Partial Class Frm_Opciones
         Me.btn_merchant.Name = "btn_merchant"
         Me.btn_merchant.ShortcutBackColor = System.Drawing.Color.Empty
         Me.btn_merchant.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.btn_merchant.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.btn_merchant.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.btn_merchant.ShortcutText = "Alt+B"
         Me.btn_merchant.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.btn_merchant.ShowShortcut = True
@@ -697,7 +697,7 @@ Partial Class Frm_Opciones
         Me.btn_paseaboveda.Name = "btn_paseaboveda"
         Me.btn_paseaboveda.ShortcutBackColor = System.Drawing.Color.Empty
         Me.btn_paseaboveda.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.btn_paseaboveda.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.btn_paseaboveda.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.btn_paseaboveda.ShortcutText = "Alt+A"
         Me.btn_paseaboveda.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.btn_paseaboveda.ShowShortcut = True
@@ -737,7 +737,7 @@ Partial Class Frm_Opciones
         Me.btn_cortez.Name = "btn_cortez"
         Me.btn_cortez.ShortcutBackColor = System.Drawing.Color.Empty
         Me.btn_cortez.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.btn_cortez.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.btn_cortez.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.btn_cortez.ShortcutText = "F12"
         Me.btn_cortez.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.btn_cortez.ShowShortcut = True
@@ -777,7 +777,7 @@ Partial Class Frm_Opciones
         Me.btn_ArqueoX.Name = "btn_ArqueoX"
         Me.btn_ArqueoX.ShortcutBackColor = System.Drawing.Color.Empty
         Me.btn_ArqueoX.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.btn_ArqueoX.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.btn_ArqueoX.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.btn_ArqueoX.ShortcutText = "F11"
         Me.btn_ArqueoX.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.btn_ArqueoX.ShowShortcut = True
@@ -817,7 +817,7 @@ Partial Class Frm_Opciones
         Me.Btn_CargarNotaEntrega.Name = "Btn_CargarNotaEntrega"
         Me.Btn_CargarNotaEntrega.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_CargarNotaEntrega.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_CargarNotaEntrega.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_CargarNotaEntrega.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_CargarNotaEntrega.ShortcutText = "Alt+L"
         Me.Btn_CargarNotaEntrega.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_CargarNotaEntrega.ShowShortcut = True
@@ -857,7 +857,7 @@ Partial Class Frm_Opciones
         Me.Btn_NotaEntrega.Name = "Btn_NotaEntrega"
         Me.Btn_NotaEntrega.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_NotaEntrega.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_NotaEntrega.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_NotaEntrega.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_NotaEntrega.ShortcutText = "Alt+K"
         Me.Btn_NotaEntrega.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_NotaEntrega.ShowShortcut = True
@@ -897,7 +897,7 @@ Partial Class Frm_Opciones
         Me.Btn_NotaDebito.Name = "Btn_NotaDebito"
         Me.Btn_NotaDebito.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_NotaDebito.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_NotaDebito.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_NotaDebito.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_NotaDebito.ShortcutText = "Alt+H"
         Me.Btn_NotaDebito.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_NotaDebito.ShowShortcut = True
@@ -937,7 +937,7 @@ Partial Class Frm_Opciones
         Me.Btn_Egreso.Name = "Btn_Egreso"
         Me.Btn_Egreso.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_Egreso.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_Egreso.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_Egreso.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_Egreso.ShortcutText = "Alt+G"
         Me.Btn_Egreso.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Egreso.ShowShortcut = True
@@ -977,7 +977,7 @@ Partial Class Frm_Opciones
         Me.Btn_FondoCaja.Name = "Btn_FondoCaja"
         Me.Btn_FondoCaja.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_FondoCaja.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_FondoCaja.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_FondoCaja.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_FondoCaja.ShortcutText = "Alt+F"
         Me.Btn_FondoCaja.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_FondoCaja.ShowShortcut = True
@@ -1017,7 +1017,7 @@ Partial Class Frm_Opciones
         Me.Btn_ReimprimirReciboCobro.Name = "Btn_ReimprimirReciboCobro"
         Me.Btn_ReimprimirReciboCobro.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_ReimprimirReciboCobro.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_ReimprimirReciboCobro.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_ReimprimirReciboCobro.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_ReimprimirReciboCobro.ShortcutText = "Alt+E"
         Me.Btn_ReimprimirReciboCobro.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_ReimprimirReciboCobro.ShowShortcut = True
@@ -1057,7 +1057,7 @@ Partial Class Frm_Opciones
         Me.Btn_Visor.Name = "Btn_Visor"
         Me.Btn_Visor.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_Visor.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_Visor.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_Visor.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_Visor.ShortcutText = "Crt+D"
         Me.Btn_Visor.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Visor.ShowShortcut = True
@@ -1097,7 +1097,7 @@ Partial Class Frm_Opciones
         Me.Btn_ExtraerCorteZ.Name = "Btn_ExtraerCorteZ"
         Me.Btn_ExtraerCorteZ.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_ExtraerCorteZ.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_ExtraerCorteZ.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_ExtraerCorteZ.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_ExtraerCorteZ.ShortcutText = ""
         Me.Btn_ExtraerCorteZ.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_ExtraerCorteZ.ShowShortcut = False
@@ -1137,7 +1137,7 @@ Partial Class Frm_Opciones
         Me.Btn_ConsultarExistencias.Name = "Btn_ConsultarExistencias"
         Me.Btn_ConsultarExistencias.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_ConsultarExistencias.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_ConsultarExistencias.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_ConsultarExistencias.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_ConsultarExistencias.ShortcutText = "Crt+E"
         Me.Btn_ConsultarExistencias.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_ConsultarExistencias.ShowShortcut = True
@@ -1177,7 +1177,7 @@ Partial Class Frm_Opciones
         Me.Btn_Calculadora.Name = "Btn_Calculadora"
         Me.Btn_Calculadora.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_Calculadora.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_Calculadora.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_Calculadora.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_Calculadora.ShortcutText = "Crt+C"
         Me.Btn_Calculadora.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Calculadora.ShowShortcut = True
@@ -1217,7 +1217,7 @@ Partial Class Frm_Opciones
         Me.btn_cancelar.Name = "btn_cancelar"
         Me.btn_cancelar.ShortcutBackColor = System.Drawing.Color.Empty
         Me.btn_cancelar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.btn_cancelar.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.btn_cancelar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.btn_cancelar.ShortcutText = "ESC"
         Me.btn_cancelar.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.btn_cancelar.ShowShortcut = True

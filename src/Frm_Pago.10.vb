@@ -5,7 +5,7 @@ Imports System.Drawing.Printing
 Imports Newtonsoft.Json
 Imports EVSAZA.Frm_Pago_Modulos
 Imports GReaderApi
-Imports NORVALOR_ComponentesVisuales
+Imports KLK_ComponentesVisuales
 Imports BarcodeStandard
 Imports SkiaSharp
 

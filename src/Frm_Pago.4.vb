@@ -1,6 +1,6 @@
 Imports Newtonsoft.Json
 Imports Newtonsoft.Json.Linq
-Imports NORVALOR_ComponentesVisuales.Buttons
+Imports KLK_ComponentesVisuales.Buttons
 
 Partial Public Class Frm_Pago
     Inherits Form

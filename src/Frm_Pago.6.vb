@@ -1,5 +1,5 @@
 Imports System.Data.SqlClient
-Imports NORVALOR_ComponentesVisuales.Buttons
+Imports KLK_ComponentesVisuales.Buttons
 Imports EVSAZA.Funciones
 Imports EVSAZA.Globales
 

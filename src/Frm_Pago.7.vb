@@ -1,4 +1,4 @@
-Imports NORVALOR_ComponentesVisuales.Buttons
+Imports KLK_ComponentesVisuales.Buttons
 
 Partial Public Class Frm_Pago
     Inherits System.Windows.Forms.Form

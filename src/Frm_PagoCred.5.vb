@@ -1,4 +1,4 @@
-Imports NORVALOR_ComponentesVisuales
+Imports KLK_ComponentesVisuales
 Imports MODELO
 Imports MODELO.TO.[Interface]
 
@@ -32,20 +32,20 @@ Partial Public Class Frm_PagoCred
             ' resets them. UltLbfp_Seleccionada is updated even if the register check or the
             ' permission below then refuses the method, so clicking that same refused method again
             ' will not reset the fields.
-            If UltLbfp_Seleccionada <> CType(sender, NORVALOR_ComponentesVisuales.Buttons.RJButton).Text Then
+            If UltLbfp_Seleccionada <> CType(sender, KLK_ComponentesVisuales.Buttons.RJButton).Text Then
                 Txt_Lote.Text = ""
                 Txt_NroTransaccion.Text = ""
                 ' On a change of method the amount fields start again from the full remaining
                 ' balance in BS and USD, not from what was last typed.
                 Txt_Monto.Text = MontoApagarBS
                 Txt_Usd.Text = MontoApagarUSD
-                UltLbfp_Seleccionada = CType(sender, NORVALOR_ComponentesVisuales.Buttons.RJButton).Text
+                UltLbfp_Seleccionada = CType(sender, KLK_ComponentesVisuales.Buttons.RJButton).Text
             End If
             ' Lbl_FormaPago must be set before the register check, because the loop below compares
             ' against this label rather than against the button. Both labels keep the new caption
             ' even when the register check or the authorization then refuses the method.
-            Me.Lbl_FormaPago.Text = CType(sender, NORVALOR_ComponentesVisuales.Buttons.RJButton).Text
-            Me.lblfp.Text = CType(sender, NORVALOR_ComponentesVisuales.Buttons.RJButton).Text
+            Me.Lbl_FormaPago.Text = CType(sender, KLK_ComponentesVisuales.Buttons.RJButton).Text
+            Me.lblfp.Text = CType(sender, KLK_ComponentesVisuales.Buttons.RJButton).Text
             Dim existeEnCaja As Integer = 0
 
             ' A method counts as assigned to the register when at least one row's column 2 equals
@@ -66,8 +66,8 @@ Partial Public Class Frm_PagoCred
 
             ' The payment position and the IGTF position both take the button's Tag, so the two
             ' stay equal after every accepted selection.
-            Posicion = CType(sender, NORVALOR_ComponentesVisuales.Buttons.RJButton).Tag
-            PosicionIGTF = CType(sender, NORVALOR_ComponentesVisuales.Buttons.RJButton).Tag
+            Posicion = CType(sender, KLK_ComponentesVisuales.Buttons.RJButton).Tag
+            PosicionIGTF = CType(sender, KLK_ComponentesVisuales.Buttons.RJButton).Tag
 
             ' Each case sets its own button as checked only after this call, so at most one method
             ' button is checked at a time. Cases that finish through a window clear the selection
@@ -78,7 +78,7 @@ Partial Public Class Frm_PagoCred
             ' in the designer reaches no case, and only the deselect above runs. A caption that
             ' matches no case leaves the entry fields as the previous method left them. Each
             ' caption must also appear exactly in column 2 of the register table checked above.
-            Select Case CType(sender, NORVALOR_ComponentesVisuales.Buttons.RJButton).Text
+            Select Case CType(sender, KLK_ComponentesVisuales.Buttons.RJButton).Text
                 Case "Efectivo"
                     ' Efectivo needs no permission and opens no window. Only the BS amount is open
                     ' for entry.

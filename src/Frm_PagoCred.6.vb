@@ -7,7 +7,7 @@ Partial Public Class Frm_PagoCred
     Sub DeseleccionarBtnsFPago()
         ' Only buttons placed directly in Panel_FormaPago are unchecked; nested ones are not
         ' reached.
-        For Each btn As NORVALOR_ComponentesVisuales.Buttons.RJButton In Panel_FormaPago.Controls.OfType(Of NORVALOR_ComponentesVisuales.Buttons.RJButton)()
+        For Each btn As KLK_ComponentesVisuales.Buttons.RJButton In Panel_FormaPago.Controls.OfType(Of KLK_ComponentesVisuales.Buttons.RJButton)()
             btn.Checked = False
         Next
 

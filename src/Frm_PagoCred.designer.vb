@@ -25,7 +25,7 @@ Partial Class Frm_PagoCred
     Friend WithEvents Btn_Cheque As DevComponents.DotNetBar.ButtonX
     Friend WithEvents Btn_Cashea As DevComponents.DotNetBar.ButtonX
     Friend WithEvents Btn_OtrasRetenciones As DevComponents.DotNetBar.ButtonX
-    Friend WithEvents ColorGroupBox3 As NORVALOR_ComponentesVisuales.Containers.ColorGroupBox
+    Friend WithEvents ColorGroupBox3 As KLK_ComponentesVisuales.Containers.ColorGroupBox
     Friend WithEvents Txt_TasaUsd As DevComponents.DotNetBar.LabelX
     Friend WithEvents Label31 As Label
     Friend WithEvents Label29 As Label
@@ -33,7 +33,7 @@ Partial Class Frm_PagoCred
     Friend WithEvents Label32 As Label
     Friend WithEvents lblfecha As Label
     Friend WithEvents Label5 As Label
-    Friend WithEvents ColorGroupBox2 As NORVALOR_ComponentesVisuales.Containers.ColorGroupBox
+    Friend WithEvents ColorGroupBox2 As KLK_ComponentesVisuales.Containers.ColorGroupBox
     Friend WithEvents Txt_MontoCOP As DevComponents.DotNetBar.Controls.TextBoxX
     Friend WithEvents Label30 As Label
     Friend WithEvents Lbl_Banco As Label
@@ -52,9 +52,9 @@ Partial Class Frm_PagoCred
     Friend WithEvents Txt_Usd As DevComponents.DotNetBar.Controls.TextBoxX
     Friend WithEvents Txt_RestanMasIGTF As DevComponents.DotNetBar.Controls.TextBoxX
     Friend WithEvents Txt_aPagarMasIGTF As DevComponents.DotNetBar.Controls.TextBoxX
-    Friend WithEvents Btn_Contado As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_Agregar As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_Eliminar As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_Banco As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents ColorGroupBox4 As NORVALOR_ComponentesVisuales.Containers.ColorGroupBox
+    Friend WithEvents Btn_Contado As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Agregar As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Eliminar As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Banco As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents ColorGroupBox4 As KLK_ComponentesVisuales.Containers.ColorGroupBox
 End Class

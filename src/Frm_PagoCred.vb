@@ -6,8 +6,8 @@ Imports EVSAZA.PosDigital01_7_0
 Imports Newtonsoft.Json.Linq
 Imports System.Net.Http.Headers
 Imports EVSAZA.Clases.InterconectadosLib
-Imports NORVALOR_ComponentesVisuales.Buttons
-Imports NORVALOR_ComponentesVisuales.Containers
+Imports KLK_ComponentesVisuales.Buttons
+Imports KLK_ComponentesVisuales.Containers
 Imports TfhkaNet.IF
 Imports QRCoder
 
@@ -18,39 +18,39 @@ Partial Public Class Frm_PagoCred
     Private components As System.ComponentModel.IContainer
 
     Friend WithEvents Label4 As System.Windows.Forms.Label
-    Friend WithEvents BunifuGradientPanel2 As NORVALOR_ComponentesVisuales.CustomPanel
-    Friend WithEvents Btn_vuelto As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_Cancelar As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_guardar As NORVALOR_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents BunifuGradientPanel2 As KLK_ComponentesVisuales.CustomPanel
+    Friend WithEvents Btn_vuelto As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Cancelar As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_guardar As KLK_ComponentesVisuales.Buttons.RJButton
     Friend WithEvents Label37 As System.Windows.Forms.Label
     Friend WithEvents Panel_FormaPago As System.Windows.Forms.Panel
     Friend WithEvents Label38 As System.Windows.Forms.Label
     Friend WithEvents Label39 As System.Windows.Forms.Label
     Friend WithEvents Lbl_CodVendedorCobro As System.Windows.Forms.Label
-    Friend WithEvents Btn_Efectivo As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_EfectivoOM As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_PagoRapidoOM As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_OtrasFormasPago As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_Transferencia As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_Cupon As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_Merchant As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_TransferenciaOM As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_PagoMovil As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_BioPago As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_TarjetaOM As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_GiftCard As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_TarjetaCredito As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_AnticipoDifCambiario As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_TarjetaDebito As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_Wallet As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_PagoNotaCredito As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_BeneficioCorp As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_PagosEcommerce As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_MegaSoft As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents BunifuGradientPanel1 As NORVALOR_ComponentesVisuales.CustomPanel
+    Friend WithEvents Btn_Efectivo As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_EfectivoOM As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_PagoRapidoOM As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_OtrasFormasPago As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Transferencia As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Cupon As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Merchant As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_TransferenciaOM As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_PagoMovil As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_BioPago As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_TarjetaOM As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_GiftCard As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_TarjetaCredito As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_AnticipoDifCambiario As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_TarjetaDebito As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Wallet As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_PagoNotaCredito As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_BeneficioCorp As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_PagosEcommerce As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_MegaSoft As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents BunifuGradientPanel1 As KLK_ComponentesVisuales.CustomPanel
     Friend WithEvents Txt_TasaEUR As DevComponents.DotNetBar.LabelX
     Friend WithEvents Label6 As System.Windows.Forms.Label
-    Friend WithEvents Btn_PuntosFidelidad As NORVALOR_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_PuntosFidelidad As KLK_ComponentesVisuales.Buttons.RJButton
     Friend WithEvents ContextMenuStrip1 As ContextMenuStrip
     Friend WithEvents MenuTacladoEnPantalla As ToolStripMenuItem
 

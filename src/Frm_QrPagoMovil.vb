@@ -1,5 +1,5 @@
 Imports System.Windows.Forms
-Imports NORVALOR_ComponentesVisuales.UI
+Imports KLK_ComponentesVisuales.UI
 
 Public Class Frm_QrPagoMovil
     Public UrlImagen As String

@@ -1,4 +1,4 @@
-Imports NORVALOR_ComponentesVisuales.UI
+Imports KLK_ComponentesVisuales.UI
 
 Partial Public Class Frm_ReintegroEfectivoOM
     Inherits System.Windows.Forms.Form

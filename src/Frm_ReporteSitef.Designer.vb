@@ -36,12 +36,12 @@ Partial Class Frm_ReporteSitef
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Cbo_TipoReporte = New System.Windows.Forms.ComboBox()
         Me.Label2 = New System.Windows.Forms.Label()
-        Me.ColorGroupBox1 = New NORVALOR_ComponentesVisuales.Containers.ColorGroupBox()
-        Me.Btn_Cancelar = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_Cerrar = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_Excel = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_Pdf = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_consultar = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
+        Me.ColorGroupBox1 = New KLK_ComponentesVisuales.Containers.ColorGroupBox()
+        Me.Btn_Cancelar = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_Cerrar = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_Excel = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_Pdf = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_consultar = New KLK_ComponentesVisuales.Buttons.RJButton()
         CType(Me.Grd_movimientos, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.ColorGroupBox1.SuspendLayout()
         Me.SuspendLayout()
@@ -236,7 +236,7 @@ Partial Class Frm_ReporteSitef
         Me.Btn_Cancelar.Name = "Btn_Cancelar"
         Me.Btn_Cancelar.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_Cancelar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_Cancelar.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.Left
+        Me.Btn_Cancelar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.Left
         Me.Btn_Cancelar.ShortcutText = "ESC"
         Me.Btn_Cancelar.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Cancelar.ShowShortcut = True
@@ -277,7 +277,7 @@ Partial Class Frm_ReporteSitef
         Me.Btn_Cerrar.Name = "Btn_Cerrar"
         Me.Btn_Cerrar.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_Cerrar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_Cerrar.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.Left
+        Me.Btn_Cerrar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.Left
         Me.Btn_Cerrar.ShortcutText = "F5"
         Me.Btn_Cerrar.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Cerrar.ShowShortcut = True
@@ -318,7 +318,7 @@ Partial Class Frm_ReporteSitef
         Me.Btn_Excel.Name = "Btn_Excel"
         Me.Btn_Excel.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_Excel.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_Excel.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.Left
+        Me.Btn_Excel.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.Left
         Me.Btn_Excel.ShortcutText = "F4"
         Me.Btn_Excel.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Excel.ShowShortcut = True
@@ -359,7 +359,7 @@ Partial Class Frm_ReporteSitef
         Me.Btn_Pdf.Name = "Btn_Pdf"
         Me.Btn_Pdf.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_Pdf.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_Pdf.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.Left
+        Me.Btn_Pdf.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.Left
         Me.Btn_Pdf.ShortcutText = "F3"
         Me.Btn_Pdf.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Pdf.ShowShortcut = True
@@ -400,7 +400,7 @@ Partial Class Frm_ReporteSitef
         Me.Btn_consultar.Name = "Btn_consultar"
         Me.Btn_consultar.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_consultar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_consultar.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.Left
+        Me.Btn_consultar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.Left
         Me.Btn_consultar.ShortcutText = "F2"
         Me.Btn_consultar.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_consultar.ShowShortcut = True
@@ -442,10 +442,10 @@ Partial Class Frm_ReporteSitef
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Cbo_TipoReporte As System.Windows.Forms.ComboBox
     Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents ColorGroupBox1 As NORVALOR_ComponentesVisuales.Containers.ColorGroupBox
-    Friend WithEvents Btn_Cancelar As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_Cerrar As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_Excel As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_Pdf As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_consultar As NORVALOR_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents ColorGroupBox1 As KLK_ComponentesVisuales.Containers.ColorGroupBox
+    Friend WithEvents Btn_Cancelar As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Cerrar As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Excel As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Pdf As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_consultar As KLK_ComponentesVisuales.Buttons.RJButton
 End Class

@@ -3,7 +3,7 @@ Imports DevComponents.DotNetBar.Super
 Imports Newtonsoft.Json
 Imports Newtonsoft.Json.Linq
 Imports EVSAZA.KLKTEMP.clases.sitef
-Imports NORVALOR_ComponentesVisuales.UI
+Imports KLK_ComponentesVisuales.UI
 
 Public Class Frm_ReporteSitef
 

@@ -58,9 +58,9 @@ Partial Class Frm_SelectorProducto
         Me.Label11 = New System.Windows.Forms.Label()
         Me.cmb_ListaPrecio = New System.Windows.Forms.ComboBox()
         Me.Lbl_CodAlmacen = New System.Windows.Forms.Label()
-        Me.Btn_Cancelar = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_Aceptar = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.ColorGroupBox1 = New NORVALOR_ComponentesVisuales.Containers.ColorGroupBox()
+        Me.Btn_Cancelar = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_Aceptar = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.ColorGroupBox1 = New KLK_ComponentesVisuales.Containers.ColorGroupBox()
         Me.Mensaje.SuspendLayout()
         CType(Me.PictureBox_PreviewProductos, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.GroupBox1.SuspendLayout()
@@ -529,7 +529,7 @@ Partial Class Frm_SelectorProducto
         Me.Btn_Cancelar.Name = "Btn_Cancelar"
         Me.Btn_Cancelar.ShortcutBackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(51, Byte), Integer), CType(CType(153, Byte), Integer))
         Me.Btn_Cancelar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_Cancelar.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_Cancelar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_Cancelar.ShortcutText = ""
         Me.Btn_Cancelar.ShortcutTextColor = System.Drawing.Color.White
         Me.Btn_Cancelar.ShowShortcut = False
@@ -570,7 +570,7 @@ Partial Class Frm_SelectorProducto
         Me.Btn_Aceptar.Name = "Btn_Aceptar"
         Me.Btn_Aceptar.ShortcutBackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(51, Byte), Integer), CType(CType(153, Byte), Integer))
         Me.Btn_Aceptar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_Aceptar.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_Aceptar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_Aceptar.ShortcutText = ""
         Me.Btn_Aceptar.ShortcutTextColor = System.Drawing.Color.White
         Me.Btn_Aceptar.ShowShortcut = False
@@ -674,7 +674,7 @@ Partial Class Frm_SelectorProducto
     Friend WithEvents Txt_FormaUso As TextBox
     Friend WithEvents Lbl_CodAlmacen As Label
     Friend WithEvents Grd_Ubicaciones As DataGridView
-    Friend WithEvents Btn_Cancelar As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_Aceptar As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents ColorGroupBox1 As NORVALOR_ComponentesVisuales.Containers.ColorGroupBox
+    Friend WithEvents Btn_Cancelar As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Aceptar As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents ColorGroupBox1 As KLK_ComponentesVisuales.Containers.ColorGroupBox
 End Class

@@ -29,7 +29,7 @@ Public Class Frm_SelectorProducto
         Return IdBoton
     End Function
     Private Sub Frm_CambioPrecio_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        NORVALOR_ComponentesVisuales.UI.UiUtils.ConfigurarAtajosGlobal(Me, ConfigPOS.Interfaces.AtajosVisibles)
+        KLK_ComponentesVisuales.UI.UiUtils.ConfigurarAtajosGlobal(Me, ConfigPOS.Interfaces.AtajosVisibles)
         If ConfigPOS.ManejaUbicaciones Then
             Grd_Ubicaciones.Visible = True
             Lbl_Ubicacion.Visible = False

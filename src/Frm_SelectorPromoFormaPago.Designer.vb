@@ -37,9 +37,9 @@ Partial Class Frm_SelectorPromoFormaPago
         Me.txt_filtro = New DevComponents.DotNetBar.Controls.TextBoxX()
         Me.Lbl_Buscar = New System.Windows.Forms.Label()
         Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
-        Me.ColorGroupBox1 = New NORVALOR_ComponentesVisuales.Containers.ColorGroupBox()
-        Me.Btn_Cancelar = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_Aceptar = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
+        Me.ColorGroupBox1 = New KLK_ComponentesVisuales.Containers.ColorGroupBox()
+        Me.Btn_Cancelar = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_Aceptar = New KLK_ComponentesVisuales.Buttons.RJButton()
         CType(Me.Grd_Busqueda, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.BindingNavigator1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.BindingNavigator1.SuspendLayout()
@@ -202,7 +202,7 @@ Partial Class Frm_SelectorPromoFormaPago
         Me.Btn_Cancelar.Name = "Btn_Cancelar"
         Me.Btn_Cancelar.ShortcutBackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(51, Byte), Integer), CType(CType(153, Byte), Integer))
         Me.Btn_Cancelar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_Cancelar.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopRight
+        Me.Btn_Cancelar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopRight
         Me.Btn_Cancelar.ShortcutText = ""
         Me.Btn_Cancelar.ShortcutTextColor = System.Drawing.Color.White
         Me.Btn_Cancelar.ShowShortcut = False
@@ -243,7 +243,7 @@ Partial Class Frm_SelectorPromoFormaPago
         Me.Btn_Aceptar.Name = "Btn_Aceptar"
         Me.Btn_Aceptar.ShortcutBackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(51, Byte), Integer), CType(CType(153, Byte), Integer))
         Me.Btn_Aceptar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_Aceptar.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopRight
+        Me.Btn_Aceptar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopRight
         Me.Btn_Aceptar.ShortcutText = ""
         Me.Btn_Aceptar.ShortcutTextColor = System.Drawing.Color.White
         Me.Btn_Aceptar.ShowShortcut = False
@@ -297,7 +297,7 @@ Partial Class Frm_SelectorPromoFormaPago
     Friend WithEvents txt_filtro As DevComponents.DotNetBar.Controls.TextBoxX
     Friend WithEvents Lbl_Buscar As Label
     Friend WithEvents Timer1 As Timer
-    Friend WithEvents ColorGroupBox1 As NORVALOR_ComponentesVisuales.Containers.ColorGroupBox
-    Friend WithEvents Btn_Cancelar As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_Aceptar As NORVALOR_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents ColorGroupBox1 As KLK_ComponentesVisuales.Containers.ColorGroupBox
+    Friend WithEvents Btn_Cancelar As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Aceptar As KLK_ComponentesVisuales.Buttons.RJButton
 End Class

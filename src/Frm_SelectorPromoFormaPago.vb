@@ -1,4 +1,4 @@
-Imports NORVALOR_ComponentesVisuales.UI
+Imports KLK_ComponentesVisuales.UI
 
 Public Class Frm_SelectorPromoFormaPago
 

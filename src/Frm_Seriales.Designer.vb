@@ -32,12 +32,12 @@ Partial Class Frm_Seriales
         Me.lbl_codigo = New System.Windows.Forms.Label()
         Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
         Me.Txt_Serial = New DevComponents.DotNetBar.Controls.TextBoxX()
-        Me.Btn_Confirmar = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_Cancelar = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.ColorGroupBox1 = New NORVALOR_ComponentesVisuales.Containers.ColorGroupBox()
-        Me.Btn_Buscar = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_Eliminar = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_Agregar = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_Confirmar = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_Cancelar = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.ColorGroupBox1 = New KLK_ComponentesVisuales.Containers.ColorGroupBox()
+        Me.Btn_Buscar = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_Eliminar = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_Agregar = New KLK_ComponentesVisuales.Buttons.RJButton()
         CType(Me.Grd_Seriales, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.ColorGroupBox1.SuspendLayout()
         Me.SuspendLayout()
@@ -164,7 +164,7 @@ Partial Class Frm_Seriales
         Me.Btn_Confirmar.Name = "Btn_Confirmar"
         Me.Btn_Confirmar.ShortcutBackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(51, Byte), Integer), CType(CType(153, Byte), Integer))
         Me.Btn_Confirmar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_Confirmar.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopRight
+        Me.Btn_Confirmar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopRight
         Me.Btn_Confirmar.ShortcutText = ""
         Me.Btn_Confirmar.ShortcutTextColor = System.Drawing.Color.White
         Me.Btn_Confirmar.ShowShortcut = False
@@ -205,7 +205,7 @@ Partial Class Frm_Seriales
         Me.Btn_Cancelar.Name = "Btn_Cancelar"
         Me.Btn_Cancelar.ShortcutBackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(51, Byte), Integer), CType(CType(153, Byte), Integer))
         Me.Btn_Cancelar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_Cancelar.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopRight
+        Me.Btn_Cancelar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopRight
         Me.Btn_Cancelar.ShortcutText = ""
         Me.Btn_Cancelar.ShortcutTextColor = System.Drawing.Color.White
         Me.Btn_Cancelar.ShowShortcut = False
@@ -262,7 +262,7 @@ Partial Class Frm_Seriales
         Me.Btn_Buscar.Name = "Btn_Buscar"
         Me.Btn_Buscar.ShortcutBackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(51, Byte), Integer), CType(CType(153, Byte), Integer))
         Me.Btn_Buscar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_Buscar.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopRight
+        Me.Btn_Buscar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopRight
         Me.Btn_Buscar.ShortcutText = ""
         Me.Btn_Buscar.ShortcutTextColor = System.Drawing.Color.White
         Me.Btn_Buscar.ShowShortcut = False
@@ -302,7 +302,7 @@ Partial Class Frm_Seriales
         Me.Btn_Eliminar.Name = "Btn_Eliminar"
         Me.Btn_Eliminar.ShortcutBackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(51, Byte), Integer), CType(CType(153, Byte), Integer))
         Me.Btn_Eliminar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_Eliminar.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopRight
+        Me.Btn_Eliminar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopRight
         Me.Btn_Eliminar.ShortcutText = ""
         Me.Btn_Eliminar.ShortcutTextColor = System.Drawing.Color.White
         Me.Btn_Eliminar.ShowShortcut = False
@@ -343,7 +343,7 @@ Partial Class Frm_Seriales
         Me.Btn_Agregar.Name = "Btn_Agregar"
         Me.Btn_Agregar.ShortcutBackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(51, Byte), Integer), CType(CType(153, Byte), Integer))
         Me.Btn_Agregar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_Agregar.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopRight
+        Me.Btn_Agregar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopRight
         Me.Btn_Agregar.ShortcutText = ""
         Me.Btn_Agregar.ShortcutTextColor = System.Drawing.Color.White
         Me.Btn_Agregar.ShowShortcut = False
@@ -390,10 +390,10 @@ Partial Class Frm_Seriales
     Public WithEvents Txt_Descripcion As TextBox
     Friend WithEvents Timer1 As Timer
     Friend WithEvents Txt_Serial As DevComponents.DotNetBar.Controls.TextBoxX
-    Friend WithEvents Btn_Confirmar As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_Cancelar As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents ColorGroupBox1 As NORVALOR_ComponentesVisuales.Containers.ColorGroupBox
-    Friend WithEvents Btn_Buscar As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_Eliminar As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_Agregar As NORVALOR_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Confirmar As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Cancelar As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents ColorGroupBox1 As KLK_ComponentesVisuales.Containers.ColorGroupBox
+    Friend WithEvents Btn_Buscar As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Eliminar As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Agregar As KLK_ComponentesVisuales.Buttons.RJButton
 End Class

@@ -34,7 +34,7 @@ Public Class Frm_Seriales
 
     Private Sub Frm_Seriales_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
-        NORVALOR_ComponentesVisuales.UI.UiUtils.ConfigurarAtajosGlobal(Me, ConfigPOS.Interfaces.AtajosVisibles)
+        KLK_ComponentesVisuales.UI.UiUtils.ConfigurarAtajosGlobal(Me, ConfigPOS.Interfaces.AtajosVisibles)
 
         Timer1.Enabled = True
         Timer1.Interval = 100

@@ -31,9 +31,9 @@ Partial Class Frm_TarjetaInterNacionalSitef
         Me.Lbl_cedula = New System.Windows.Forms.Label()
         Me.Cbo_TipoTarjeta = New System.Windows.Forms.ComboBox()
         Me.Label1 = New System.Windows.Forms.Label()
-        Me.ColorGroupBox3 = New NORVALOR_ComponentesVisuales.Containers.ColorGroupBox()
-        Me.Btn_procesar = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_Cancelar = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
+        Me.ColorGroupBox3 = New KLK_ComponentesVisuales.Containers.ColorGroupBox()
+        Me.Btn_procesar = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_Cancelar = New KLK_ComponentesVisuales.Buttons.RJButton()
         Me.ColorGroupBox3.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -178,7 +178,7 @@ Partial Class Frm_TarjetaInterNacionalSitef
         Me.Btn_procesar.Name = "Btn_procesar"
         Me.Btn_procesar.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_procesar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_procesar.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopRight
+        Me.Btn_procesar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopRight
         Me.Btn_procesar.ShortcutText = "F2"
         Me.Btn_procesar.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(51, Byte), Integer), CType(CType(153, Byte), Integer))
         Me.Btn_procesar.ShowShortcut = True
@@ -217,7 +217,7 @@ Partial Class Frm_TarjetaInterNacionalSitef
         Me.Btn_Cancelar.Name = "Btn_Cancelar"
         Me.Btn_Cancelar.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_Cancelar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_Cancelar.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopRight
+        Me.Btn_Cancelar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopRight
         Me.Btn_Cancelar.ShortcutText = "ESC"
         Me.Btn_Cancelar.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(51, Byte), Integer), CType(CType(153, Byte), Integer))
         Me.Btn_Cancelar.ShowShortcut = True
@@ -264,7 +264,7 @@ Partial Class Frm_TarjetaInterNacionalSitef
     Friend WithEvents Lbl_cedula As Label
     Friend WithEvents Cbo_TipoTarjeta As ComboBox
     Friend WithEvents Label1 As Label
-    Friend WithEvents ColorGroupBox3 As NORVALOR_ComponentesVisuales.Containers.ColorGroupBox
-    Friend WithEvents Btn_procesar As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_Cancelar As NORVALOR_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents ColorGroupBox3 As KLK_ComponentesVisuales.Containers.ColorGroupBox
+    Friend WithEvents Btn_procesar As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Cancelar As KLK_ComponentesVisuales.Buttons.RJButton
 End Class

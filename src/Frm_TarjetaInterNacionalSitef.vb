@@ -1,5 +1,5 @@
 Imports System.Text.RegularExpressions
-Imports NORVALOR_ComponentesVisuales.UI
+Imports KLK_ComponentesVisuales.UI
 Imports Newtonsoft.Json
 Imports Newtonsoft.Json.Linq
 
@@ -19,7 +19,7 @@ Public Class Frm_TarjetaInterNacionalSitef
     Public TipoTarjetaMerchant As String = "D"
 
     Private Sub Frm_TarjetaInterNacionalSitef_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        NORVALOR_ComponentesVisuales.UI.UiUtils.ConfigurarAtajosGlobal(Me, Globales.ConfigPOS.Interfaces.AtajosVisibles)
+        KLK_ComponentesVisuales.UI.UiUtils.ConfigurarAtajosGlobal(Me, Globales.ConfigPOS.Interfaces.AtajosVisibles)
         '1 Identifica si es debito - (credito no requiere tipo cuenta)
         Dim DtTipoTarjeta As DataTable = New DataTable()
         DtTipoTarjeta.TableName = "TipoTajeta"

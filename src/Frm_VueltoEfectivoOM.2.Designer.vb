@@ -17,37 +17,37 @@ Partial Class Frm_VueltoEfectivoOM
     Friend WithEvents Label8 As System.Windows.Forms.Label
     Friend WithEvents txt_aPagar As DevComponents.DotNetBar.Controls.TextBoxX
     Friend WithEvents Timer1 As System.Windows.Forms.Timer
-    Friend WithEvents ColorGroupBox1 As NORVALOR_ComponentesVisuales.Containers.ColorGroupBox
-    Friend WithEvents Btn_Eliminar As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_Agregar As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_d100 As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_PesoM As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_EuroM As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_DolarM As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_d50 As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_d20 As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_d10 As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_d5 As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_d2 As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_d1 As NORVALOR_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents ColorGroupBox1 As KLK_ComponentesVisuales.Containers.ColorGroupBox
+    Friend WithEvents Btn_Eliminar As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Agregar As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_d100 As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_PesoM As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_EuroM As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_DolarM As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_d50 As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_d20 As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_d10 As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_d5 As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_d2 As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_d1 As KLK_ComponentesVisuales.Buttons.RJButton
     Friend WithEvents Label7 As System.Windows.Forms.Label
-    Friend WithEvents Btn_p500 As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_p200 As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_p100 As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_p50 As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_Aceptar As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_Cancelar As NORVALOR_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_p500 As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_p200 As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_p100 As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_p50 As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Aceptar As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Cancelar As KLK_ComponentesVisuales.Buttons.RJButton
     Friend WithEvents DataGridView1 As System.Windows.Forms.DataGridView
     Friend WithEvents Label27 As System.Windows.Forms.Label
-    Friend WithEvents Btn_e500 As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_e200 As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_e100 As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_e50 As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_e20 As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_e10 As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_e5 As NORVALOR_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_e500 As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_e200 As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_e100 As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_e50 As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_e20 As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_e10 As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_e5 As KLK_ComponentesVisuales.Buttons.RJButton
     Friend WithEvents Txt_Montous As DevComponents.DotNetBar.Controls.TextBoxX
-    Friend WithEvents Btn_p100mil As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_p50mil As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_p20mil As NORVALOR_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_p100mil As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_p50mil As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_p20mil As KLK_ComponentesVisuales.Buttons.RJButton
 End Class

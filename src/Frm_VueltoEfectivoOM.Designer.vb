@@ -32,43 +32,43 @@ Partial Class Frm_VueltoEfectivoOM
         Me.Label8 = New System.Windows.Forms.Label()
         Me.txt_aPagar = New DevComponents.DotNetBar.Controls.TextBoxX()
         Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
-        Me.ColorGroupBox1 = New NORVALOR_ComponentesVisuales.Containers.ColorGroupBox()
-        Me.Btn_Eliminar = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_Agregar = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_PesoM = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_EuroM = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_DolarM = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
+        Me.ColorGroupBox1 = New KLK_ComponentesVisuales.Containers.ColorGroupBox()
+        Me.Btn_Eliminar = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_Agregar = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_PesoM = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_EuroM = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_DolarM = New KLK_ComponentesVisuales.Buttons.RJButton()
         Me.Label7 = New System.Windows.Forms.Label()
-        Me.Btn_p500 = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_p200 = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_p100 = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_p50 = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_Aceptar = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_Cancelar = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_p500 = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_p200 = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_p100 = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_p50 = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_Aceptar = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_Cancelar = New KLK_ComponentesVisuales.Buttons.RJButton()
         Me.DataGridView1 = New System.Windows.Forms.DataGridView()
         Me.Label27 = New System.Windows.Forms.Label()
         Me.Txt_Montous = New DevComponents.DotNetBar.Controls.TextBoxX()
-        Me.Btn_p100mil = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_p50mil = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_p20mil = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_p10mil = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_p5000 = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_p2000 = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_p1000 = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_d100 = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_d50 = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_d20 = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_d10 = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_d5 = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_d2 = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_d1 = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_e500 = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_e200 = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_e100 = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_e50 = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_e20 = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_e10 = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_e5 = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_p100mil = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_p50mil = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_p20mil = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_p10mil = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_p5000 = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_p2000 = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_p1000 = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_d100 = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_d50 = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_d20 = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_d10 = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_d5 = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_d2 = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_d1 = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_e500 = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_e200 = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_e100 = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_e50 = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_e20 = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_e10 = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_e5 = New KLK_ComponentesVisuales.Buttons.RJButton()
         CType(Me.Grd_Pagos2, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.ColorGroupBox1.SuspendLayout()
         CType(Me.DataGridView1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -395,7 +395,7 @@ Partial Class Frm_VueltoEfectivoOM
         Me.Btn_Eliminar.Name = "Btn_Eliminar"
         Me.Btn_Eliminar.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_Eliminar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_Eliminar.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopRight
+        Me.Btn_Eliminar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopRight
         Me.Btn_Eliminar.ShortcutText = "F6"
         Me.Btn_Eliminar.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Eliminar.ShowShortcut = True
@@ -436,7 +436,7 @@ Partial Class Frm_VueltoEfectivoOM
         Me.Btn_Agregar.Name = "Btn_Agregar"
         Me.Btn_Agregar.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_Agregar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_Agregar.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopRight
+        Me.Btn_Agregar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopRight
         Me.Btn_Agregar.ShortcutText = "F5"
         Me.Btn_Agregar.ShortcutTextColor = System.Drawing.Color.White
         Me.Btn_Agregar.ShowShortcut = True
@@ -477,7 +477,7 @@ Partial Class Frm_VueltoEfectivoOM
         Me.Btn_PesoM.Name = "Btn_PesoM"
         Me.Btn_PesoM.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_PesoM.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_PesoM.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_PesoM.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_PesoM.ShortcutText = ""
         Me.Btn_PesoM.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_PesoM.ShowShortcut = True
@@ -518,7 +518,7 @@ Partial Class Frm_VueltoEfectivoOM
         Me.Btn_EuroM.Name = "Btn_EuroM"
         Me.Btn_EuroM.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_EuroM.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_EuroM.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_EuroM.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_EuroM.ShortcutText = ""
         Me.Btn_EuroM.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_EuroM.ShowShortcut = True
@@ -559,7 +559,7 @@ Partial Class Frm_VueltoEfectivoOM
         Me.Btn_DolarM.Name = "Btn_DolarM"
         Me.Btn_DolarM.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_DolarM.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_DolarM.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_DolarM.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_DolarM.ShortcutText = ""
         Me.Btn_DolarM.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_DolarM.ShowShortcut = True
@@ -612,7 +612,7 @@ Partial Class Frm_VueltoEfectivoOM
         Me.Btn_p500.Name = "Btn_p500"
         Me.Btn_p500.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_p500.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_p500.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_p500.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_p500.ShortcutText = "Alt+R"
         Me.Btn_p500.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_p500.ShowShortcut = True
@@ -653,7 +653,7 @@ Partial Class Frm_VueltoEfectivoOM
         Me.Btn_p200.Name = "Btn_p200"
         Me.Btn_p200.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_p200.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_p200.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_p200.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_p200.ShortcutText = "Alt+E"
         Me.Btn_p200.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_p200.ShowShortcut = True
@@ -694,7 +694,7 @@ Partial Class Frm_VueltoEfectivoOM
         Me.Btn_p100.Name = "Btn_p100"
         Me.Btn_p100.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_p100.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_p100.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_p100.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_p100.ShortcutText = "Alt+W"
         Me.Btn_p100.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_p100.ShowShortcut = True
@@ -735,7 +735,7 @@ Partial Class Frm_VueltoEfectivoOM
         Me.Btn_p50.Name = "Btn_p50"
         Me.Btn_p50.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_p50.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_p50.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_p50.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_p50.ShortcutText = "Alt+Q"
         Me.Btn_p50.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_p50.ShowShortcut = True
@@ -776,7 +776,7 @@ Partial Class Frm_VueltoEfectivoOM
         Me.Btn_Aceptar.Name = "Btn_Aceptar"
         Me.Btn_Aceptar.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_Aceptar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_Aceptar.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_Aceptar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_Aceptar.ShortcutText = "F2"
         Me.Btn_Aceptar.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Aceptar.ShowShortcut = True
@@ -817,7 +817,7 @@ Partial Class Frm_VueltoEfectivoOM
         Me.Btn_Cancelar.Name = "Btn_Cancelar"
         Me.Btn_Cancelar.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_Cancelar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_Cancelar.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_Cancelar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_Cancelar.ShortcutText = "ESC"
         Me.Btn_Cancelar.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Cancelar.ShowShortcut = True
@@ -935,7 +935,7 @@ Partial Class Frm_VueltoEfectivoOM
         Me.Btn_p100mil.Name = "Btn_p100mil"
         Me.Btn_p100mil.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_p100mil.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_p100mil.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_p100mil.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_p100mil.ShortcutText = ""
         Me.Btn_p100mil.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_p100mil.ShowShortcut = True
@@ -976,7 +976,7 @@ Partial Class Frm_VueltoEfectivoOM
         Me.Btn_p50mil.Name = "Btn_p50mil"
         Me.Btn_p50mil.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_p50mil.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_p50mil.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_p50mil.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_p50mil.ShortcutText = ""
         Me.Btn_p50mil.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_p50mil.ShowShortcut = True
@@ -1017,7 +1017,7 @@ Partial Class Frm_VueltoEfectivoOM
         Me.Btn_p20mil.Name = "Btn_p20mil"
         Me.Btn_p20mil.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_p20mil.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_p20mil.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_p20mil.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_p20mil.ShortcutText = ""
         Me.Btn_p20mil.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_p20mil.ShowShortcut = True
@@ -1058,7 +1058,7 @@ Partial Class Frm_VueltoEfectivoOM
         Me.Btn_p10mil.Name = "Btn_p10mil"
         Me.Btn_p10mil.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_p10mil.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_p10mil.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_p10mil.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_p10mil.ShortcutText = ""
         Me.Btn_p10mil.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_p10mil.ShowShortcut = True
@@ -1099,7 +1099,7 @@ Partial Class Frm_VueltoEfectivoOM
         Me.Btn_p5000.Name = "Btn_p5000"
         Me.Btn_p5000.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_p5000.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_p5000.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_p5000.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_p5000.ShortcutText = ""
         Me.Btn_p5000.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_p5000.ShowShortcut = True
@@ -1140,7 +1140,7 @@ Partial Class Frm_VueltoEfectivoOM
         Me.Btn_p2000.Name = "Btn_p2000"
         Me.Btn_p2000.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_p2000.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_p2000.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_p2000.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_p2000.ShortcutText = ""
         Me.Btn_p2000.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_p2000.ShowShortcut = True
@@ -1181,7 +1181,7 @@ Partial Class Frm_VueltoEfectivoOM
         Me.Btn_p1000.Name = "Btn_p1000"
         Me.Btn_p1000.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_p1000.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_p1000.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_p1000.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_p1000.ShortcutText = ""
         Me.Btn_p1000.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_p1000.ShowShortcut = True
@@ -1222,7 +1222,7 @@ Partial Class Frm_VueltoEfectivoOM
         Me.Btn_d100.Name = "Btn_d100"
         Me.Btn_d100.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_d100.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_d100.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_d100.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_d100.ShortcutText = "Alt+J"
         Me.Btn_d100.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_d100.ShowShortcut = True
@@ -1263,7 +1263,7 @@ Partial Class Frm_VueltoEfectivoOM
         Me.Btn_d50.Name = "Btn_d50"
         Me.Btn_d50.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_d50.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_d50.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_d50.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_d50.ShortcutText = "Alt+H"
         Me.Btn_d50.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_d50.ShowShortcut = True
@@ -1304,7 +1304,7 @@ Partial Class Frm_VueltoEfectivoOM
         Me.Btn_d20.Name = "Btn_d20"
         Me.Btn_d20.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_d20.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_d20.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_d20.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_d20.ShortcutText = "Alt+G"
         Me.Btn_d20.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_d20.ShowShortcut = True
@@ -1345,7 +1345,7 @@ Partial Class Frm_VueltoEfectivoOM
         Me.Btn_d10.Name = "Btn_d10"
         Me.Btn_d10.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_d10.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_d10.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_d10.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_d10.ShortcutText = "Alt+F"
         Me.Btn_d10.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_d10.ShowShortcut = True
@@ -1386,7 +1386,7 @@ Partial Class Frm_VueltoEfectivoOM
         Me.Btn_d5.Name = "Btn_d5"
         Me.Btn_d5.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_d5.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_d5.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_d5.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_d5.ShortcutText = "Alt+D"
         Me.Btn_d5.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_d5.ShowShortcut = True
@@ -1427,7 +1427,7 @@ Partial Class Frm_VueltoEfectivoOM
         Me.Btn_d2.Name = "Btn_d2"
         Me.Btn_d2.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_d2.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_d2.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_d2.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_d2.ShortcutText = "Alt+S"
         Me.Btn_d2.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_d2.ShowShortcut = True
@@ -1468,7 +1468,7 @@ Partial Class Frm_VueltoEfectivoOM
         Me.Btn_d1.Name = "Btn_d1"
         Me.Btn_d1.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_d1.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_d1.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_d1.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_d1.ShortcutText = "Alt+A"
         Me.Btn_d1.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_d1.ShowShortcut = True
@@ -1509,7 +1509,7 @@ Partial Class Frm_VueltoEfectivoOM
         Me.Btn_e500.Name = "Btn_e500"
         Me.Btn_e500.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_e500.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_e500.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_e500.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_e500.ShortcutText = ""
         Me.Btn_e500.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_e500.ShowShortcut = True
@@ -1550,7 +1550,7 @@ Partial Class Frm_VueltoEfectivoOM
         Me.Btn_e200.Name = "Btn_e200"
         Me.Btn_e200.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_e200.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_e200.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_e200.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_e200.ShortcutText = ""
         Me.Btn_e200.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_e200.ShowShortcut = True
@@ -1591,7 +1591,7 @@ Partial Class Frm_VueltoEfectivoOM
         Me.Btn_e100.Name = "Btn_e100"
         Me.Btn_e100.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_e100.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_e100.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_e100.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_e100.ShortcutText = ""
         Me.Btn_e100.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_e100.ShowShortcut = True
@@ -1632,7 +1632,7 @@ Partial Class Frm_VueltoEfectivoOM
         Me.Btn_e50.Name = "Btn_e50"
         Me.Btn_e50.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_e50.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_e50.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_e50.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_e50.ShortcutText = ""
         Me.Btn_e50.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_e50.ShowShortcut = True
@@ -1673,7 +1673,7 @@ Partial Class Frm_VueltoEfectivoOM
         Me.Btn_e20.Name = "Btn_e20"
         Me.Btn_e20.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_e20.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_e20.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_e20.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_e20.ShortcutText = ""
         Me.Btn_e20.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_e20.ShowShortcut = True
@@ -1714,7 +1714,7 @@ Partial Class Frm_VueltoEfectivoOM
         Me.Btn_e10.Name = "Btn_e10"
         Me.Btn_e10.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_e10.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_e10.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_e10.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_e10.ShortcutText = ""
         Me.Btn_e10.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_e10.ShowShortcut = True
@@ -1755,7 +1755,7 @@ Partial Class Frm_VueltoEfectivoOM
         Me.Btn_e5.Name = "Btn_e5"
         Me.Btn_e5.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_e5.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_e5.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_e5.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_e5.ShortcutText = ""
         Me.Btn_e5.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_e5.ShowShortcut = True

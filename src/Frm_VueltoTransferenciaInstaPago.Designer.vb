@@ -34,9 +34,9 @@ Partial Class Frm_VueltoTransferenciaInstaPago
         Me.Cbo_Prefijo = New System.Windows.Forms.ComboBox()
         Me.Cbo_BancoEmisor = New System.Windows.Forms.ComboBox()
         Me.Label1 = New System.Windows.Forms.Label()
-        Me.ColorGroupBox3 = New NORVALOR_ComponentesVisuales.Containers.ColorGroupBox()
-        Me.Btn_procesar = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.Btn_Cancelar = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
+        Me.ColorGroupBox3 = New KLK_ComponentesVisuales.Containers.ColorGroupBox()
+        Me.Btn_procesar = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.Btn_Cancelar = New KLK_ComponentesVisuales.Buttons.RJButton()
         Me.ColorGroupBox3.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -221,7 +221,7 @@ Partial Class Frm_VueltoTransferenciaInstaPago
         Me.Btn_procesar.Name = "Btn_procesar"
         Me.Btn_procesar.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_procesar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_procesar.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_procesar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_procesar.ShortcutText = "F2"
         Me.Btn_procesar.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_procesar.ShowShortcut = True
@@ -260,7 +260,7 @@ Partial Class Frm_VueltoTransferenciaInstaPago
         Me.Btn_Cancelar.Name = "Btn_Cancelar"
         Me.Btn_Cancelar.ShortcutBackColor = System.Drawing.Color.Empty
         Me.Btn_Cancelar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_Cancelar.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_Cancelar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_Cancelar.ShortcutText = "ESC"
         Me.Btn_Cancelar.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Cancelar.ShowShortcut = True
@@ -306,7 +306,7 @@ Partial Class Frm_VueltoTransferenciaInstaPago
     Friend WithEvents Cbo_Prefijo As ComboBox
     Friend WithEvents Cbo_BancoEmisor As ComboBox
     Friend WithEvents Label1 As Label
-    Friend WithEvents ColorGroupBox3 As NORVALOR_ComponentesVisuales.Containers.ColorGroupBox
-    Friend WithEvents Btn_procesar As NORVALOR_ComponentesVisuales.Buttons.RJButton
-    Friend WithEvents Btn_Cancelar As NORVALOR_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents ColorGroupBox3 As KLK_ComponentesVisuales.Containers.ColorGroupBox
+    Friend WithEvents Btn_procesar As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Cancelar As KLK_ComponentesVisuales.Buttons.RJButton
 End Class

@@ -1,5 +1,5 @@
 Imports System.Text.RegularExpressions
-Imports NORVALOR_ComponentesVisuales
+Imports KLK_ComponentesVisuales
 Imports Newtonsoft.Json.Linq
 ''' <summary>
 ''' Dialog that sends a balance owed to the customer as a bank transfer and reports the amount and

@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 Imports InterconectadosLib
 Imports TfhkaNet
-Imports NORVALOR_ComponentesVisuales.NumerosaPalabras.NumAPalabra
+Imports KLK_ComponentesVisuales.NumerosaPalabras.NumAPalabra
 Imports EVSAZA.Datume
 Imports System.Drawing.Printing
 

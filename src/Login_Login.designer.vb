@@ -31,12 +31,12 @@ Partial Class Login_Login
         Me.Label5 = New System.Windows.Forms.Label()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.Label2 = New System.Windows.Forms.Label()
-        Me.Combo_Servers = New NORVALOR_ComponentesVisuales.CustomDropdown()
+        Me.Combo_Servers = New KLK_ComponentesVisuales.CustomDropdown()
         Me.Btn_Cancelar = New System.Windows.Forms.Label()
-        Me.Btn_Aceptar = New NORVALOR_ComponentesVisuales.Buttons.RJButton()
-        Me.PtrFondoIncio = New NORVALOR_ComponentesVisuales.CustomPanel()
+        Me.Btn_Aceptar = New KLK_ComponentesVisuales.Buttons.RJButton()
+        Me.PtrFondoIncio = New KLK_ComponentesVisuales.CustomPanel()
         Me.lbl_Version = New System.Windows.Forms.Label()
-        Me.PtrLogo = New NORVALOR_ComponentesVisuales.CustomPictureBox()
+        Me.PtrLogo = New KLK_ComponentesVisuales.CustomPictureBox()
         Me.PtrFondoIncio.SuspendLayout()
         CType(Me.PtrLogo, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -160,7 +160,7 @@ Partial Class Login_Login
         Me.Btn_Aceptar.Name = "Btn_Aceptar"
         Me.Btn_Aceptar.ShortcutBackColor = System.Drawing.Color.White
         Me.Btn_Aceptar.ShortcutFont = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Bold)
-        Me.Btn_Aceptar.ShortcutLocation = NORVALOR_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
+        Me.Btn_Aceptar.ShortcutLocation = KLK_ComponentesVisuales.Buttons.RJButton.BadgeLocation.TopLeft
         Me.Btn_Aceptar.ShortcutText = "F2"
         Me.Btn_Aceptar.ShortcutTextColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(51, Byte), Integer), CType(CType(153, Byte), Integer))
         Me.Btn_Aceptar.ShowShortcut = False
@@ -254,10 +254,10 @@ Partial Class Login_Login
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents Button1 As System.Windows.Forms.Button
-    Friend WithEvents PtrFondoIncio As NORVALOR_ComponentesVisuales.CustomPanel
-    Friend WithEvents PtrLogo As NORVALOR_ComponentesVisuales.CustomPictureBox
+    Friend WithEvents PtrFondoIncio As KLK_ComponentesVisuales.CustomPanel
+    Friend WithEvents PtrLogo As KLK_ComponentesVisuales.CustomPictureBox
     Friend WithEvents lbl_Version As System.Windows.Forms.Label
-    Friend WithEvents Combo_Servers As NORVALOR_ComponentesVisuales.CustomDropdown
+    Friend WithEvents Combo_Servers As KLK_ComponentesVisuales.CustomDropdown
     Friend WithEvents Btn_Cancelar As System.Windows.Forms.Label
-    Friend WithEvents Btn_Aceptar As NORVALOR_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_Aceptar As KLK_ComponentesVisuales.Buttons.RJButton
 End Class
