@@ -494,7 +494,7 @@ Public Class Frm_Donaciones
             End Try
             Me.Close()
         Else
-            UI.FrmMensaje_SoloAceptar.Show("El monto del donativo debe ser mayor a cero", "Información del Sistema")
+            FrmMensaje_SoloAceptar.Show("El monto del donativo debe ser mayor a cero", "Información del Sistema")
         End If
 
     End Sub
