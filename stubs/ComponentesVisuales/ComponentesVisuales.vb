@@ -41,6 +41,14 @@ Namespace KLK_ComponentesVisuales
             End Using
         End Sub
 
+        ''' <summary>The first solid back colour from the control up through its parents.</summary>
+        Function Fondo(c As Control) As Color
+            While c IsNot Nothing AndAlso c.BackColor.A < 255
+                c = c.Parent
+            End While
+            Return If(c Is Nothing, SystemColors.Control, c.BackColor)
+        End Function
+
         ''' <summary>A rectangle of size s placed in r as alignment a says.</summary>
         Function Alinear(r As Rectangle, s As Size, a As ContentAlignment) As Rectangle
             Dim v = CInt(a), x = r.X, y = r.Y
@@ -105,7 +113,7 @@ Namespace KLK_ComponentesVisuales
 
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
             Dim g = e.Graphics, h = Height - 2, w = Width - 2
-            g.Clear(If(BackColor.A = 0 AndAlso Parent IsNot Nothing, Parent.BackColor, BackColor))
+            g.Clear(Fondo(Me))
             If h < 2 OrElse w < 2 Then Return
             g.SmoothingMode = SmoothingMode.AntiAlias
             Using p = Redonda(New Rectangle(1, 1, w, h), h \ 2), b As New SolidBrush(If(Checked, Color.MediumSlateBlue, Color.Gray))
@@ -349,7 +357,7 @@ Namespace KLK_ComponentesVisuales.Buttons
 
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
             Dim g = e.Graphics, r = ClientRectangle
-            g.Clear(If(Parent IsNot Nothing, Parent.BackColor, SystemColors.Control))
+            g.Clear(Fondo(Parent))
             g.SmoothingMode = SmoothingMode.AntiAlias
             Using p = Redonda(r, Radio), b As New SolidBrush(Estado(BackgroundColor, BackgroundColorChecked, BackgroundColorDisabled, BackgroundColorHover, BackgroundColorPressed))
                 g.FillPath(b, p)
