@@ -247,7 +247,7 @@ Partial Public Class Frm_ArqueoCaja
 
             ' Uses CodApertura and Orden as they stand when the form loads.
             DataMontos = Ws.GetCierre_Z_MovimientosCaja(CodApertura, CodigoVendedorPOS, Orden)
-            DataMontosArqueo = Ws.KLK_CIERRE_Z_ArqueosX(CodApertura, ConfigCaja.CodCaja)
+            DataMontosArqueo = Ws.NORVALOR_CIERRE_Z_ArqueosX(CodApertura, ConfigCaja.CodCaja)
 
             LlenarComboMoneda()
             CargarMontosparaArqueo()

@@ -110,7 +110,7 @@ Partial Public Class Frm_ArqueoCaja
 
 
             Dim VerificaCierres As Boolean
-            VerificaCierres = Ws.KLK_CIERRE_Z_VerificaCantCierresX(CodApertura, ConfigCaja.CodCaja)
+            VerificaCierres = Ws.NORVALOR_CIERRE_Z_VerificaCantCierresX(CodApertura, ConfigCaja.CodCaja)
 
 
             ' The closing is refused until the X cash counts for this opening and till have been

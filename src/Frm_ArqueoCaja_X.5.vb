@@ -10,7 +10,7 @@ Partial Public Class Frm_ArqueoCaja_X
         Try
             ' The service reports success as the string "0"; any other value is shown to the user
             ' as the error text.
-            Dim cls As String = Ws.KLKCierreDeCaja_X(DataArqueo)
+            Dim cls As String = Ws.NORVALORCierreDeCaja_X(DataArqueo)
             If cls = "0" Then
             Else
                 FrmMensaje_SoloAceptar.Show(String.Format("Error arqueando caja, por favor verifique:{0}Error: {1}", vbCrLf, cls), msg_app_error)

@@ -152,7 +152,7 @@ Partial Public Class WSProxySTDA
 
     Public Function GetArticulosNotaDebito() As DataSet
         Return Me.EjecutarConFallback(Of DataSet)(
-            TipoOperacion.Todo,
+            TipoOperacion.LecturaMasiva,
             Function() Globales.Ws.GetArticulosNotaDebito(),
             Function() Globales.WsSTDA.GetArticulosNotaDebito(),
             NameOf(GetArticulosNotaDebito))
@@ -303,18 +303,17 @@ Partial Public Class WSProxySTDA
 
     Public Function GetNotaDeEntregaPorFacturarPeriodosAnterioresReporte() As DataSet
         Return Me.EjecutarConFallback(Of DataSet)(
-            TipoOperacion.Todo,
+            TipoOperacion.LecturaMasiva,
             Function() Globales.Ws.GetNotaDeEntregaPorFacturarPeriodosAnterioresReporte(),
             Function() Globales.WsSTDA.GetNotaDeEntregaPorFacturarPeriodosAnterioresReporte(),
             NameOf(GetNotaDeEntregaPorFacturarPeriodosAnterioresReporte))
     End Function
 
     Public Function UpdateEnviadoNotaDeEntregaPorFacturarPeriodosAnteriores() As String
-        ' This is the only method here tagged TipoOperacion.Proceso. Its first delegate is also
-        ' the only one that does more than forward the call, because it checks the reply and
-        ' starts the echo itself.
+        ' Its first delegate is the only one here that does more than forward the call, because
+        ' it checks the reply and starts the echo itself.
         Return Me.EjecutarConFallback(Of String)(
-            TipoOperacion.Proceso,
+            TipoOperacion.Escritura,
             Function()
                 ' If this call throws, no task is started for WsSTDA, and the exception leaves
                 ' this delegate unchanged.
@@ -365,7 +364,7 @@ Partial Public Class WSProxySTDA
 
     Public Function GetAnticipoClienteRecibo_ALL() As DataSet
         Return Me.EjecutarConFallback(Of DataSet)(
-            TipoOperacion.Todo,
+            TipoOperacion.LecturaMasiva,
             Function() Globales.Ws.GetAnticipoClienteRecibo_ALL(),
             Function() Globales.WsSTDA.GetAnticipoClienteRecibo_ALL(),
             NameOf(GetAnticipoClienteRecibo_ALL))

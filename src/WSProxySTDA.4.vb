@@ -751,10 +751,10 @@ Partial Public Class WSProxySTDA
         Return EjecutarConFallback(Of String)(
            TipoOperacion.Escritura,
             Function() As String
-                Return Globales.Ws.KLKCierreDeCaja_X(Datos)
+                Return Globales.Ws.NORVALORCierreDeCaja_X(Datos)
             End Function,
             Function() As String
-                Return Globales.WsSTDA.KLKCierreDeCaja_X(Datos)
+                Return Globales.WsSTDA.NORVALORCierreDeCaja_X(Datos)
             End Function,
            NameOf(WSProxySTDA.KLKCierreDeCaja_X)
        )
@@ -784,10 +784,10 @@ Partial Public Class WSProxySTDA
         Return EjecutarConFallback(Of String)(
            TipoOperacion.Escritura,
             Function() As String
-                Return Globales.Ws.KLK_ARQUEOCAJA_TURNO_Update_X(CodCaja, CodApertura, NCorteX, NroTurno)
+                Return Globales.Ws.NORVALOR_ARQUEOCAJA_TURNO_Update_X(CodCaja, CodApertura, NCorteX, NroTurno)
             End Function,
             Function() As String
-                Return Globales.WsSTDA.KLK_ARQUEOCAJA_TURNO_Update_X(CodCaja, CodApertura, NCorteX, NroTurno)
+                Return Globales.WsSTDA.NORVALOR_ARQUEOCAJA_TURNO_Update_X(CodCaja, CodApertura, NCorteX, NroTurno)
             End Function,
            NameOf(WSProxySTDA.KLK_ARQUEOCAJA_TURNO_Update_X)
        )
@@ -822,7 +822,7 @@ Partial Public Class WSProxySTDA
             Function() As String
                 Return Globales.WsSTDA.UpdateArqueoCajaRequerido(CodApertura)
             End Function,
-           NameOf(WSProxySTDA.GetClienteEstructura)
+           NameOf(WSProxySTDA.UpdateArqueoCajaRequerido)
        )
     End Function
 
@@ -850,11 +850,11 @@ Partial Public Class WSProxySTDA
         Return EjecutarConFallback(Of DataSet)(
             TipoOperacion.Lectura,
              Function() As DataSet
-                 Return Globales.Ws.KLK_CIERRE_Z_ArqueosX(CodApertura,
+                 Return Globales.Ws.NORVALOR_CIERRE_Z_ArqueosX(CodApertura,
                                                           CodCaja)
              End Function,
              Function() As DataSet
-                 Return Globales.WsSTDA.KLK_CIERRE_Z_ArqueosX(CodApertura,
+                 Return Globales.WsSTDA.NORVALOR_CIERRE_Z_ArqueosX(CodApertura,
                                                               CodCaja)
              End Function,
             NameOf(WSProxySTDA.KLK_CIERRE_Z_ArqueosX)
@@ -869,11 +869,11 @@ Partial Public Class WSProxySTDA
         Return EjecutarConFallback(Of Boolean)(
             TipoOperacion.Lectura,
              Function() As Boolean
-                 Return Globales.Ws.KLK_CIERRE_Z_VerificaCantCierresX(CodApertura,
+                 Return Globales.Ws.NORVALOR_CIERRE_Z_VerificaCantCierresX(CodApertura,
                                                                       CodCaja)
              End Function,
              Function() As Boolean
-                 Return Globales.WsSTDA.KLK_CIERRE_Z_VerificaCantCierresX(CodApertura,
+                 Return Globales.WsSTDA.NORVALOR_CIERRE_Z_VerificaCantCierresX(CodApertura,
                                                                           CodCaja)
              End Function,
             NameOf(WSProxySTDA.KLK_CIERRE_Z_VerificaCantCierresX)

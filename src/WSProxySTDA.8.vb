@@ -8,38 +8,30 @@ Partial Public Class WSProxySTDA
     ' =============================================
 
 #Region "Métodos Migrados a Fallback"
-    ''' <summary>
-    ''' The first delegate calls WsSTDA and the second calls Ws. The operation name matches the Ws
-    ''' method, CreateAuditoriaCalificacionAutopago, not this method's name.
-    ''' </summary>
     Public Function CreateAuditoriaDetallada(ByVal IdUsuario As String, ByVal NombreEquipo As String, ByVal IPCliente As String, ByVal Modulo As String, ByVal Accion As String, ByVal TipoAccion As String, ByVal ValorAnterior As String, ByVal ValorNuevo As String, ByVal AprobadoPor As String, ByVal DetallesExtra As String) As String
         Return EjecutarConFallback(Of String)(
             TipoOperacion.Escritura,
+            Function() Globales.Ws.CreateAuditoriaDetallada(IdUsuario, NombreEquipo, IPCliente, Modulo, Accion, TipoAccion, ValorAnterior, ValorNuevo, AprobadoPor, DetallesExtra),
             Function() Globales.WsSTDA.CreateAuditoriaDetallada(IdUsuario, NombreEquipo, IPCliente, Modulo, Accion, TipoAccion, ValorAnterior, ValorNuevo, AprobadoPor, DetallesExtra),
-            Function() Globales.Ws.CreateAuditoriaCalificacionAutopago(IdUsuario, NombreEquipo, IPCliente, Modulo, Accion, TipoAccion, ValorAnterior, ValorNuevo, AprobadoPor, DetallesExtra),
-            "CreateAuditoriaCalificacionAutopago")
+            "CreateAuditoriaDetallada")
     End Function
 
     Public Function GetBuscarCtaMerchant(ByVal Codigo As String) As System.Data.DataSet
         Return EjecutarConFallback(Of System.Data.DataSet)(
             TipoOperacion.Lectura,
-            Function() Globales.WsSTDA.GetBuscarCtaMerchant(Codigo),
             Function() Globales.Ws.GetBuscarCtaMerchant(Codigo),
+            Function() Globales.WsSTDA.GetBuscarCtaMerchant(Codigo),
             "GetBuscarCtaMerchant")
     End Function
 
     Public Function CreateUpdateRespuestaMerchant(ByVal CodRespuesta As String, ByVal MensajeRespuesta As String, ByVal NumSeq As String, ByVal NumeroTarjeta As String, ByVal Cedula As String, ByVal MontoTransaccion As String, ByVal TipoCuenta As String, ByVal TipoTarjeta As String, ByVal FechaTransaccion As String, ByVal HoraTransaccion As String, ByVal TerminalVirtual As String, ByVal TipoTransaccion As String, ByVal NumeroAutorizacion As String, ByVal CodigoAfiliacion As String, ByVal Tid As String, ByVal NumeroReferencia As String, ByVal NombreAutorizador As String, ByVal CodigoAdquiriente As String, ByVal NumeroLote As String, ByVal TipoProducto As String, ByVal TipoMoneda As String, ByVal DescrMoneda As String, ByVal TipoCriptomoneda As String, ByVal DescrCriptomoneda As String, ByVal MontoCriptomoneda As String) As String
         Return EjecutarConFallback(Of String)(
             TipoOperacion.Escritura,
-            Function() Globales.WsSTDA.CreateUpdateRespuestaMerchant(CodRespuesta, MensajeRespuesta, NumSeq, NumeroTarjeta, Cedula, MontoTransaccion, TipoCuenta, TipoTarjeta, FechaTransaccion, HoraTransaccion, TerminalVirtual, TipoTransaccion, NumeroAutorizacion, CodigoAfiliacion, Tid, NumeroReferencia, NombreAutorizador, CodigoAdquiriente, NumeroLote, TipoProducto, TipoMoneda, DescrMoneda, TipoCriptomoneda, DescrCriptomoneda, MontoCriptomoneda),
             Function() Globales.Ws.CreateUpdateRespuestaMerchant(CodRespuesta, MensajeRespuesta, NumSeq, NumeroTarjeta, Cedula, MontoTransaccion, TipoCuenta, TipoTarjeta, FechaTransaccion, HoraTransaccion, TerminalVirtual, TipoTransaccion, NumeroAutorizacion, CodigoAfiliacion, Tid, NumeroReferencia, NombreAutorizador, CodigoAdquiriente, NumeroLote, TipoProducto, TipoMoneda, DescrMoneda, TipoCriptomoneda, DescrCriptomoneda, MontoCriptomoneda),
+            Function() Globales.WsSTDA.CreateUpdateRespuestaMerchant(CodRespuesta, MensajeRespuesta, NumSeq, NumeroTarjeta, Cedula, MontoTransaccion, TipoCuenta, TipoTarjeta, FechaTransaccion, HoraTransaccion, TerminalVirtual, TipoTransaccion, NumeroAutorizacion, CodigoAfiliacion, Tid, NumeroReferencia, NombreAutorizador, CodigoAdquiriente, NumeroLote, TipoProducto, TipoMoneda, DescrMoneda, TipoCriptomoneda, DescrCriptomoneda, MontoCriptomoneda),
             "CreateUpdateRespuestaMerchant")
     End Function
 
-    ''' <summary>
-    ''' From here on, Ws is passed first and WsSTDA second, the reverse of the three methods above.
-    ''' Keep each method's order when editing it.
-    ''' </summary>
     Public Function GetBancosMerchantSelectAll() As System.Data.DataSet
         Return EjecutarConFallback(Of System.Data.DataSet)(
             TipoOperacion.Lectura,
