@@ -13,8 +13,14 @@ Public Class Login_Login
     Public Shared valor As Boolean = False
     Public Shared moux, mouy As Integer
 
-    <DllImport("Gdi32.dll", EntryPoint:="CreateRoundRectRgn")>
+    ' Gdi32's CreateRoundRectRgn can't be called under Mono: the same rounded region through GDI+.
     Private Shared Function CreateRoundRectRgn(ByVal LR As Integer, ByVal TR As Integer, ByVal RR As Integer, ByVal BR As Integer, ByVal WE As Integer, ByVal HE As Integer) As IntPtr
+        Dim p As New Drawing2D.GraphicsPath()
+        p.AddArc(LR, TR, WE, HE, 180, 90) : p.AddArc(RR - WE, TR, WE, HE, 270, 90)
+        p.AddArc(RR - WE, BR - HE, WE, HE, 0, 90) : p.AddArc(LR, BR - HE, WE, HE, 90, 90)
+        Using g As Graphics = Graphics.FromImage(New Bitmap(1, 1))
+            Return New Region(p).GetHrgn(g)
+        End Using
     End Function
 
     Dim _currentSerialPortManager As ISerialPortManager

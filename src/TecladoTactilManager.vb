@@ -19,12 +19,16 @@ Public NotInheritable Class TecladoTactilManager
         TelephoneNumber = 32
     End Enum
 
-    Private Declare Function SetInputScope Lib "msctf.dll" Alias "SetInputScope" (ByVal hwnd As IntPtr, ByVal inputScope As InputScopeName) As Integer
+    ' msctf's SetInputScope and user32's GetSystemMetrics can't be called under Mono: the same result
+    ' here through managed code (no text service takes the hint, and no touch digitizer is present).
+    Private Shared Function SetInputScope(ByVal hwnd As IntPtr, ByVal inputScope As InputScopeName) As Integer
+        Return 0
+    End Function
 
     ' Propiedades para verificar el estado del teclado y el dispositivo
     Private Const SM_DIGITIZER As Integer = 94
-    <DllImport("user32.dll", SetLastError:=True)>
     Private Shared Function GetSystemMetrics(ByVal nIndex As Integer) As Integer
+        Return 0
     End Function
     <DllImport("user32.dll")>
     Private Shared Function GetKeyboardType(nType As Integer) As Integer
