@@ -1218,10 +1218,10 @@ Module Globales
         Try
             ' Intentamos crear el directorio.
             ' Si ya existe, esta línea no genera error ni hace nada.
-            IO.Directory.CreateDirectory(rutaDirectorio)
+            Directory.CreateDirectory(rutaDirectorio)
 
             ' Ahora, confirmamos que el directorio realmente existe.
-            If Not IO.Directory.Exists(rutaDirectorio) Then
+            If Not Directory.Exists(rutaDirectorio) Then
                 ' Si, por alguna razón, no existe, retornamos un mensaje de error.
                 Return String.Format("Error: No fue posible verificar la creación del directorio '{0}' después del intento.", rutaDirectorio)
             End If
@@ -3120,7 +3120,7 @@ TryPrint2:
 
                 Using Cliente As New SmtpClient()
                     ' Conectar al servidor SMTP
-                    Await Cliente.ConnectAsync(ConfigPOS.Email.SMTP, ConfigPOS.Email.Puerto, SecureSocketOptions.Auto)
+                    Await Cliente.ConnectAsync(ConfigPOS.Email.SMTP, CInt(ConfigPOS.Email.Puerto), SecureSocketOptions.Auto)
 
                     ' Iniciar sesión en el servidor SMTP
                     Await Cliente.AuthenticateAsync(ConfigPOS.Email.EmailNotificacion, ConfigPOS.Email.PasswordEmailNotificacion)

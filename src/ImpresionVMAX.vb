@@ -14,6 +14,10 @@ Module ImpresionVMAX
     Private bRet As Boolean
     Private NumFactura As Integer = 0
     Private objImpresion As New VmaxComVe.VmaxComClass
+    ''' <summary>Result of AbrirpuertoVMAX when the port opened.</summary>
+    Friend Enum statusOpen
+        Success = 0
+    End Enum
 
 
     Friend Function AbrirpuertoVMAX(ByVal Puerto As String) As Integer

@@ -42,14 +42,14 @@ Namespace Global.CrystalDecisions.CrystalReports.Engine
             If ExportOptions.ExportDestinationType <> [Shared].ExportDestinationType.DiskFile OrElse Destino Is Nothing OrElse String.IsNullOrEmpty(Destino.DiskFileName) Then
                 Throw New InvalidOperationException("Export needs a disk file destination.")
             End If
-            File.WriteAllText(Destino.DiskFileName, "Formato: " & ExportOptions.ExportFormatType.ToString() & vbLf & ToString(), Encoding.UTF8)
+            File.WriteAllText(Destino.DiskFileName, "Formato: " & ExportOptions.ExportFormatType.ToString() & vbLf & ToString())
         End Sub
 
         ''' <summary>Appends the report text to the print file, once per copy.</summary>
         Public Sub PrintToPrinter(ByVal nCopies As Integer, ByVal collated As Boolean, ByVal startPageN As Integer, ByVal endPageN As Integer)
             Dim Archivo = If(Environment.GetEnvironmentVariable("EVSAZA_PRINT_FILE"), Path.Combine(Path.GetTempPath(), "evsaza_print.txt"))
             For c = 1 To Math.Max(nCopies, 1)
-                File.AppendAllText(Archivo, String.Format("=== Impresora: {0}  Copia {1}/{2}  Paginas {3}-{4}{5}", PrintOptions.PrinterName, c, nCopies, startPageN, endPageN, vbLf) & ToString() & vbLf, Encoding.UTF8)
+                File.AppendAllText(Archivo, String.Format("=== Impresora: {0}  Copia {1}/{2}  Paginas {3}-{4}{5}", PrintOptions.PrinterName, c, nCopies, startPageN, endPageN, vbLf) & ToString() & vbLf)
             Next
         End Sub
 

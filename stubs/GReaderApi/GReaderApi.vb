@@ -1,12 +1,11 @@
 ' Stand-in for the GReader RFID API (GDotnet.Reader.Api: GClient, the MsgBase*/MsgApp* messages,
 ' ParamEpc*, EncapedLogBaseEpcInfo/Over, the delegates, Util). No reader is driven: OpenSerial /
-' OpenSerial485 open the serial port named, OpenTcp connects to the address, OpenUsbHid opens the
-' device path, each failing when nothing is there. Once connected, an inventory reports the tags
+' OpenSerial485 / OpenUsbHid open the device file of the port named, OpenTcp connects to the
+' address, each failing when nothing is there. Once connected, an inventory reports the tags
 ' listed in the tag file, and writes change the tag whose bank matches the filter.
 ' Settings: EVSAZA_RFID_TAGS = tag file, one tag a line "EPC;TID;User;Reserved" in hex
 '           (default <temp>/evsaza_rfid_tags.txt).
 Imports System.IO
-Imports System.IO.Ports
 Imports System.Net.Sockets
 Imports GDotnet.Reader.Api.Protocol.Gx
 
@@ -26,12 +25,7 @@ Namespace Global.GDotnet.Reader.Api.DAL
         Private Shared ReadOnly Archivo As String = If(Environment.GetEnvironmentVariable("EVSAZA_RFID_TAGS"), Path.Combine(Path.GetTempPath(), "evsaza_rfid_tags.txt"))
 
         Public Function OpenSerial(ByVal readerName As String, ByVal timeout As Integer, ByRef status As eConnectionAttemptEventStatusType) As Boolean
-            Return Abrir(Function()
-                             Dim p = readerName.Split(":"c)
-                             Dim s As New SerialPort(p(0), CInt(p(1))) With {.ReadTimeout = timeout}
-                             s.Open()
-                             Return s
-                         End Function, status)
+            Return Abrir(Function() File.Open(readerName.Split(":"c)(0), FileMode.Open, FileAccess.ReadWrite), status)
         End Function
 
         Public Function OpenSerial485(ByVal readerName As String, ByVal timeout As Integer, ByRef status As eConnectionAttemptEventStatusType) As Boolean

@@ -1,6 +1,6 @@
 ' Stand-in for the TfhkaNet fiscal printer driver (TfhkaNet.IF.TfhkaCommon, TfhkaNet.IF.VE.Tfhka,
-' PrinterStatus and the S1..S8P printer data). No printer is driven: OpenFpCtrl opens the serial
-' port named (and fails when it can't), every command sent is appended to the printer log, and
+' PrinterStatus and the S1..S8P printer data). No printer is driven: OpenFpCtrl opens the device
+' file of the port named (and fails when it can't, e.g. COM1 on Linux), every command sent is appended to the printer log, and
 ' the status and printer data answer from the state those commands built. On open, the log's
 ' earlier Tfhka lines are replayed, so counters survive a restart the way a printer keeps them.
 ' Commands followed, as the program sends them: items "GF+t" / '"' / "#" (invoice), "GC+t" / "dt"
@@ -12,7 +12,6 @@
 ' Settings: EVSAZA_PRINTER_LOG = log file (default <temp>/evsaza_printer.log);
 '           EVSAZA_PRINTER_TASAS = tax rates of codes 0..3 (default "0,16,9,7").
 Imports System.IO
-Imports System.IO.Ports
 Imports System.Globalization
 
 Namespace Global.TfhkaNet.[IF]
@@ -32,7 +31,7 @@ Namespace Global.TfhkaNet.[IF]
             Public FacturasHoy, NotasCreditoHoy, NoFiscalesHoy As Integer, VentasHoy As Decimal
         End Class
         Protected E As New Estado
-        Private Puerto As SerialPort
+        Private Puerto As Stream
         Private UltimoError As Integer
         Protected Shared ReadOnly Log As String = If(Environment.GetEnvironmentVariable("EVSAZA_PRINTER_LOG"), Path.Combine(Path.GetTempPath(), "evsaza_printer.log"))
         Protected Shared ReadOnly Tasas As Decimal() = If(Environment.GetEnvironmentVariable("EVSAZA_PRINTER_TASAS"), "0,16,9,7").Split(","c).Select(Function(t) Decimal.Parse(t, CultureInfo.InvariantCulture)).ToArray()
@@ -40,7 +39,7 @@ Namespace Global.TfhkaNet.[IF]
         Public Function OpenFpCtrl(ByVal lpPortName As String) As Boolean
             CloseFpCtrl()
             Try
-                Puerto = New SerialPort(lpPortName) : Puerto.Open()
+                Puerto = File.Open(lpPortName, FileMode.Open, FileAccess.ReadWrite)
             Catch
                 Puerto = Nothing : Return False
             End Try
@@ -61,7 +60,7 @@ Namespace Global.TfhkaNet.[IF]
         End Function
 
         Public Function CheckFPrinter() As Boolean
-            Return Puerto IsNot Nothing AndAlso Puerto.IsOpen
+            Return Puerto IsNot Nothing
         End Function
 
         Public Function SendCmd(ByVal cmd As String) As Boolean

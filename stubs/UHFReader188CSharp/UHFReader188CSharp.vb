@@ -1,31 +1,27 @@
 ' Stand-in for the UHFReader18 RFID library (UHFReader188CSharp, ReaderB.StaticClassReaderB). No
-' reader is driven: AutoOpenComPort opens the first serial port it can (EVSAZA_RFID_PORT, else the
-' ports the system lists) and fails with &H30 when none opens. With a port open, Inventory_G2
+' reader is driven: AutoOpenComPort opens the device file of the reader's port (EVSAZA_RFID_PORT)
+' and fails with &H30 when it is unset or can't be opened. With a port open, Inventory_G2
 ' reports the tags of the tag file (each as its EPC length byte and EPC bytes) and WriteCard_G2
 ' changes the tag whose EPC matches. Calls return 0 when done, &H30 without an open port, 1 when
 ' no tag matches or the bank can't be written.
-' Settings: EVSAZA_RFID_PORT = serial port of the reader (default: try every listed port);
+' Settings: EVSAZA_RFID_PORT = the reader's port, e.g. /dev/ttyUSB0 (default: none, no reader);
 '           EVSAZA_RFID_TAGS = tag file, one tag a line "EPC;TID;User;Reserved" in hex
 '           (default <temp>/evsaza_rfid_tags.txt).
 Imports System.IO
-Imports System.IO.Ports
 
 Namespace Global.ReaderB
     Public Class StaticClassReaderB
-        Private Shared ReadOnly Puertos As New Dictionary(Of Integer, SerialPort)
+        Private Shared ReadOnly Puertos As New Dictionary(Of Integer, Stream)
         Private Shared ReadOnly Archivo As String = If(Environment.GetEnvironmentVariable("EVSAZA_RFID_TAGS"), Path.Combine(Path.GetTempPath(), "evsaza_rfid_tags.txt"))
 
         Public Shared Function AutoOpenComPort(ByRef Port As Integer, ByRef ComAdr As Byte, ByVal Baud As Byte, ByRef FrmHandle As Integer) As Integer
-            Dim Nombres = If(Environment.GetEnvironmentVariable("EVSAZA_RFID_PORT") Is Nothing, SerialPort.GetPortNames(), {Environment.GetEnvironmentVariable("EVSAZA_RFID_PORT")})
-            For i = 0 To Nombres.Length - 1
-                Try
-                    Dim s As New SerialPort(Nombres(i)) : s.Open()
-                    FrmHandle = Puertos.Keys.DefaultIfEmpty(0).Max() + 1 : Puertos(FrmHandle) = s : Port = i + 1
-                    Return 0
-                Catch
-                End Try
-            Next
-            Return &H30
+            Try
+                Dim s = File.Open(Environment.GetEnvironmentVariable("EVSAZA_RFID_PORT"), FileMode.Open, FileAccess.ReadWrite)
+                FrmHandle = Puertos.Keys.DefaultIfEmpty(0).Max() + 1 : Puertos(FrmHandle) = s : Port = 1
+                Return 0
+            Catch
+                Return &H30
+            End Try
         End Function
 
         Public Shared Function SetPowerDbm(ByRef ComAdr As Byte, ByVal PowerDbm As Byte, ByVal FrmHandle As Integer) As Integer

@@ -1,5 +1,5 @@
 ' Stand-in for the VmaxComVe fiscal printer component (VmaxComVe.VmaxComClass). No printer is
-' driven: AbrirPuerto opens the serial port named (and fails when it can't), every call that
+' driven: AbrirPuerto opens the device file of the port named (and fails when it can't), every call that
 ' prints is appended to the printer log, and the counters, subtotal and state answer from what
 ' those calls built. On open, the log's earlier VMAX lines are replayed, so counters survive a
 ' restart. Every call returns 0 when done and 8 when the port is closed or the call does not fit
@@ -8,7 +8,6 @@
 ' Settings: EVSAZA_PRINTER_LOG = log file (default <temp>/evsaza_printer.log);
 '           EVSAZA_PRINTER_TASAS = tax rates of codes 0..3 (default "0,16,9,7").
 Imports System.IO
-Imports System.IO.Ports
 Imports System.Globalization
 
 Namespace Global.VmaxComVe
@@ -28,7 +27,7 @@ Namespace Global.VmaxComVe
         Private Const Fallo As UInteger = 8
         Private Shared ReadOnly Log As String = If(Environment.GetEnvironmentVariable("EVSAZA_PRINTER_LOG"), Path.Combine(Path.GetTempPath(), "evsaza_printer.log"))
         Private Shared ReadOnly Tasas As Decimal() = If(Environment.GetEnvironmentVariable("EVSAZA_PRINTER_TASAS"), "0,16,9,7").Split(","c).Select(Function(t) Decimal.Parse(t, CultureInfo.InvariantCulture)).ToArray()
-        Private Puerto As SerialPort
+        Private Puerto As Stream
         Private Estado, Facturas, NotasCredito, NoFiscales, ReportesX, CierresZ As Integer
         Private Bases(3), Pagado As Decimal
         Public ReadOnly Property RetornoAbrirFactura As New AbrirFacturaRetorno
@@ -38,7 +37,7 @@ Namespace Global.VmaxComVe
         Public Function AbrirPuerto(ByVal Puerto As String) As UInteger
             CerrarPuerto()
             Try
-                Me.Puerto = New SerialPort(Puerto) : Me.Puerto.Open()
+                Me.Puerto = File.Open(Puerto, FileMode.Open, FileAccess.ReadWrite)
             Catch
                 Me.Puerto = Nothing : Return Fallo
             End Try
