@@ -1,8 +1,9 @@
 ' Stand-in for the TfhkaNet fiscal printer driver (TfhkaNet.IF.TfhkaCommon, TfhkaNet.IF.VE.Tfhka,
 ' PrinterStatus and the S1..S8P printer data). No printer is driven: OpenFpCtrl opens the device
-' file of the port named (and fails when it can't, e.g. COM1 on Linux), every command sent is appended to the printer log, and
-' the status and printer data answer from the state those commands built. On open, the log's
-' earlier Tfhka lines are replayed, so counters survive a restart the way a printer keeps them.
+' file of the port named (and fails when it can't, e.g. COM1 on Linux), every command sent is
+' appended to the printer log, and the status and printer data answer from the state those
+' commands built. On open, the log's earlier Tfhka lines are replayed, so counters survive a
+' restart the way a printer keeps them.
 ' Commands followed, as the program sends them: items "GF+t" / '"' / "#" (invoice), "GC+t" / "dt"
 ' (credit note) open a document; "GM-*" and "q-" discount the last item, or the subtotal after "3";
 ' "1nn" pays the rest and closes the document, "2nn"+amount pays part (closing once paid), a
