@@ -601,7 +601,7 @@ Public Class Sorteos
 
                             ' If the VMAX port does not open, no message is shown and the voucher
                             ' is skipped.
-                            If ImpresionVMAX.AbrirpuertoVMAX(Globales.ConfigCaja.PuertoImpresora) = 0 Then
+                            If ImpresionVMAX.AbrirpuertoVMAX(Globales.ConfigCaja.PuertoImpresora) = ImpresionVMAX.statusOpen.Success Then
                                 Dim EstatusVoucher As Boolean = ImpresionVMAX.TicketSorteo(DatosTicket)
                                 If EstatusVoucher Then
                                     ImpresionVMAX.CerrarpuertoVMAX()
