@@ -54,4 +54,10 @@ Partial Class Frm_CargarAnticipo
     Friend WithEvents Btn_Efectivo As KLK_ComponentesVisuales.Buttons.RJButton
     Friend WithEvents Btn_EfectivoOM As KLK_ComponentesVisuales.Buttons.RJButton
     Friend WithEvents Btn_PagoRapidoOM As KLK_ComponentesVisuales.Buttons.RJButton
+
+    ''' <summary>The designer layout is lost; DisenoFormulario builds the declared controls.</summary>
+    Private Sub InitializeComponent()
+        components = New System.ComponentModel.Container()
+        DisenoFormulario.Construir(Me, components, "Anticipo de clientes")
+    End Sub
 End Class

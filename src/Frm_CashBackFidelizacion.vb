@@ -135,4 +135,9 @@ Partial Public Class Frm_CashBackFidelizacion
         End Try
     End Sub
 
+    ''' <summary>The designer layout is lost; DisenoFormulario builds the declared controls.</summary>
+    Private Sub InitializeComponent()
+        components = New System.ComponentModel.Container()
+        DisenoFormulario.Construir(Me, components, "CashBack de fidelización")
+    End Sub
 End Class

@@ -60,4 +60,10 @@ Partial Class Frm_Pago
     Friend WithEvents Txt_RestanMasIGTF As DevComponents.DotNetBar.Controls.TextBoxX
     Friend WithEvents Txt_aPagarMasIGTF As DevComponents.DotNetBar.Controls.TextBoxX
     Friend WithEvents ColorGroupBox4 As KLK_ComponentesVisuales.Containers.ColorGroupBox
+
+    ''' <summary>The designer layout is lost; DisenoFormulario builds the declared controls.</summary>
+    Private Sub InitializeComponent()
+        components = New System.ComponentModel.Container()
+        DisenoFormulario.Construir(Me, components, "Pago")
+    End Sub
 End Class

@@ -57,4 +57,10 @@ Partial Class Frm_PagoCred
     Friend WithEvents Btn_Eliminar As KLK_ComponentesVisuales.Buttons.RJButton
     Friend WithEvents Btn_Banco As KLK_ComponentesVisuales.Buttons.RJButton
     Friend WithEvents ColorGroupBox4 As KLK_ComponentesVisuales.Containers.ColorGroupBox
+
+    ''' <summary>The designer layout is lost; DisenoFormulario builds the declared controls.</summary>
+    Private Sub InitializeComponent()
+        components = New System.ComponentModel.Container()
+        DisenoFormulario.Construir(Me, components, "Cobro de facturas")
+    End Sub
 End Class
