@@ -202,7 +202,6 @@ Partial Class Frm_Vueltos
         '
         'Label4
         '
-        Me.Label4.AutoSize = False
         Me.Label4.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
         Me.Label4.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Label4.Location = New System.Drawing.Point(380, 14)
@@ -212,7 +211,6 @@ Partial Class Frm_Vueltos
         '
         'Label5
         '
-        Me.Label5.AutoSize = False
         Me.Label5.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
         Me.Label5.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Label5.Location = New System.Drawing.Point(540, 14)
@@ -222,7 +220,6 @@ Partial Class Frm_Vueltos
         '
         'Label1
         '
-        Me.Label1.AutoSize = False
         Me.Label1.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
         Me.Label1.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Label1.Location = New System.Drawing.Point(280, 38)
@@ -252,7 +249,6 @@ Partial Class Frm_Vueltos
         '
         'Label2
         '
-        Me.Label2.AutoSize = False
         Me.Label2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
         Me.Label2.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Label2.Location = New System.Drawing.Point(280, 68)
@@ -282,7 +278,6 @@ Partial Class Frm_Vueltos
         '
         'Label3
         '
-        Me.Label3.AutoSize = False
         Me.Label3.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
         Me.Label3.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Label3.Location = New System.Drawing.Point(280, 98)
@@ -312,27 +307,22 @@ Partial Class Frm_Vueltos
         '
         'Label6
         '
-        Me.Label6.AutoSize = False
         Me.Label6.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
         Me.Label6.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Label6.Location = New System.Drawing.Point(280, 138)
         Me.Label6.Name = "Label6"
-        Me.Label6.Size = New System.Drawing.Size(95, 15)
+        Me.Label6.Size = New System.Drawing.Size(100, 15)
         Me.Label6.Text = "Forma de pago"
         '
         'Lbl_FormaPago
         '
-        Me.Lbl_FormaPago.AutoSize = False
-        Me.Lbl_FormaPago.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular)
-        Me.Lbl_FormaPago.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Lbl_FormaPago.Location = New System.Drawing.Point(380, 138)
         Me.Lbl_FormaPago.Name = "Lbl_FormaPago"
-        Me.Lbl_FormaPago.Size = New System.Drawing.Size(310, 15)
+        Me.Lbl_FormaPago.Size = New System.Drawing.Size(230, 15)
         Me.Lbl_FormaPago.Text = "-"
         '
         'Label7
         '
-        Me.Label7.AutoSize = False
         Me.Label7.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
         Me.Label7.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Label7.Location = New System.Drawing.Point(280, 165)
@@ -342,9 +332,6 @@ Partial Class Frm_Vueltos
         '
         'Lbl_Banco
         '
-        Me.Lbl_Banco.AutoSize = False
-        Me.Lbl_Banco.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular)
-        Me.Lbl_Banco.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Lbl_Banco.Location = New System.Drawing.Point(380, 165)
         Me.Lbl_Banco.Name = "Lbl_Banco"
         Me.Lbl_Banco.Size = New System.Drawing.Size(230, 15)
@@ -362,9 +349,9 @@ Partial Class Frm_Vueltos
         Me.Btn_Banco.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.Btn_Banco.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
         Me.Btn_Banco.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
-        Me.Btn_Banco.Location = New System.Drawing.Point(620, 155)
+        Me.Btn_Banco.Location = New System.Drawing.Point(620, 150)
         Me.Btn_Banco.Name = "Btn_Banco"
-        Me.Btn_Banco.Size = New System.Drawing.Size(70, 32)
+        Me.Btn_Banco.Size = New System.Drawing.Size(70, 35)
         Me.Btn_Banco.TabIndex = 7
         Me.Btn_Banco.Text = "Banco"
         Me.Btn_Banco.TextColorChecked = System.Drawing.Color.White
@@ -373,7 +360,6 @@ Partial Class Frm_Vueltos
         '
         'Label8
         '
-        Me.Label8.AutoSize = False
         Me.Label8.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
         Me.Label8.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Label8.Location = New System.Drawing.Point(280, 198)
@@ -384,14 +370,13 @@ Partial Class Frm_Vueltos
         'Txt_NroTransaccion
         '
         Me.Txt_NroTransaccion.Location = New System.Drawing.Point(380, 195)
+        Me.Txt_NroTransaccion.MaxLength = 30
         Me.Txt_NroTransaccion.Name = "Txt_NroTransaccion"
         Me.Txt_NroTransaccion.Size = New System.Drawing.Size(310, 20)
         Me.Txt_NroTransaccion.TabIndex = 8
-        Me.Txt_NroTransaccion.MaxLength = 30
         '
         'Label9
         '
-        Me.Label9.AutoSize = False
         Me.Label9.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
         Me.Label9.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Label9.Location = New System.Drawing.Point(280, 228)
