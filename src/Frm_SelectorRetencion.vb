@@ -13,13 +13,16 @@ Public Class Frm_SelectorRetencion
     Private Sub Frm_SelectorRetencion_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         KLK_ComponentesVisuales.UI.UiUtils.ConfigurarAtajosGlobal(Me, ConfigPOS.Interfaces.AtajosVisibles)
         Me.Text = If(TipoRetencion = "ISLR", "Retención ISLR", "Retención Municipal")
-        If Txt_CodRetencion.Text <> "" Then
-            Dim Retencion As DataSet = Ws.GetRetencionAllByCodigo(Txt_CodRetencion.Text)
-            If Retencion.Tables.Count > 0 AndAlso Retencion.Tables(0).Rows.Count > 0 Then
+        ' The current code is shown with its name and rate; a code the service no longer knows is
+        ' shown alone.
+        Try
+            If Txt_CodRetencion.Text <> "" Then
+                Dim Retencion As DataSet = Ws.GetRetencionAllByCodigo(Txt_CodRetencion.Text)
                 Txt_DescRetencion.Text = Retencion.Tables(0).Rows(0)("Nombre")
                 Txt_PorcRetencion.Text = FormatNumber(CDec(Retencion.Tables(0).Rows(0)("Porcentaje")), 2)
             End If
-        End If
+        Catch ex As Exception
+        End Try
     End Sub
 
     Private Sub Btn_Buscar_Click(sender As Object, e As EventArgs) Handles Btn_Buscar.Click

@@ -281,6 +281,7 @@ Public Class Frm_Vueltos
                 If Moneda = "COP" Then MontoOM = Monto / TasaUsd() * TasaCop()
             Case "TRANSFERENCIA OM"
                 Moneda = "USD"
+                Txt_NroTransaccion.Text = Frm_VueltoTransferenciaOM.Txt_NtransaccionUSD.Text
         End Select
         Dim CodigoBanco As String = ""
         Dim Banco() As DataRow = DatosBancos.Tables(0).Select(String.Format("NombreBanco = '{0}'", Lbl_Banco.Text.Replace("'", "''")))
