@@ -71,12 +71,9 @@ Partial Class Frm_CopiarFactura
         '
         Me.Btn_Buscar.BackColor = System.Drawing.Color.Transparent
         Me.Btn_Buscar.BackgroundColor = System.Drawing.Color.White
-        Me.Btn_Buscar.BackgroundColorChecked = System.Drawing.SystemColors.Highlight
-        Me.Btn_Buscar.BackgroundColorDisabled = System.Drawing.Color.LightGray
         Me.Btn_Buscar.BorderColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Buscar.BorderRadius = 15
         Me.Btn_Buscar.BorderSize = 1
-        Me.Btn_Buscar.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.Btn_Buscar.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
         Me.Btn_Buscar.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Buscar.Location = New System.Drawing.Point(370, 5)
@@ -85,7 +82,6 @@ Partial Class Frm_CopiarFactura
         Me.Btn_Buscar.TabIndex = 2
         Me.Btn_Buscar.Text = "Buscar"
         Me.Btn_Buscar.TextColorChecked = System.Drawing.Color.White
-        Me.Btn_Buscar.TextColorDisabled = System.Drawing.Color.DarkGray
         Me.Btn_Buscar.ShortcutText = "F3"
         Me.Btn_Buscar.ShowShortcut = True
         Me.Btn_Buscar.UseVisualStyleBackColor = False
@@ -106,12 +102,9 @@ Partial Class Frm_CopiarFactura
         '
         Me.Btn_Copiar.BackColor = System.Drawing.Color.Transparent
         Me.Btn_Copiar.BackgroundColor = System.Drawing.Color.White
-        Me.Btn_Copiar.BackgroundColorChecked = System.Drawing.SystemColors.Highlight
-        Me.Btn_Copiar.BackgroundColorDisabled = System.Drawing.Color.LightGray
         Me.Btn_Copiar.BorderColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Copiar.BorderRadius = 15
         Me.Btn_Copiar.BorderSize = 1
-        Me.Btn_Copiar.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.Btn_Copiar.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
         Me.Btn_Copiar.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Copiar.Location = New System.Drawing.Point(472, 365)
@@ -120,7 +113,6 @@ Partial Class Frm_CopiarFactura
         Me.Btn_Copiar.TabIndex = 4
         Me.Btn_Copiar.Text = "Copiar"
         Me.Btn_Copiar.TextColorChecked = System.Drawing.Color.White
-        Me.Btn_Copiar.TextColorDisabled = System.Drawing.Color.DarkGray
         Me.Btn_Copiar.ShortcutText = "F2"
         Me.Btn_Copiar.ShowShortcut = True
         Me.Btn_Copiar.UseVisualStyleBackColor = False
@@ -129,12 +121,9 @@ Partial Class Frm_CopiarFactura
         '
         Me.Btn_Cancelar.BackColor = System.Drawing.Color.Transparent
         Me.Btn_Cancelar.BackgroundColor = System.Drawing.Color.White
-        Me.Btn_Cancelar.BackgroundColorChecked = System.Drawing.SystemColors.Highlight
-        Me.Btn_Cancelar.BackgroundColorDisabled = System.Drawing.Color.LightGray
         Me.Btn_Cancelar.BorderColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Cancelar.BorderRadius = 15
         Me.Btn_Cancelar.BorderSize = 1
-        Me.Btn_Cancelar.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.Btn_Cancelar.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
         Me.Btn_Cancelar.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Cancelar.Location = New System.Drawing.Point(593, 365)
@@ -143,7 +132,6 @@ Partial Class Frm_CopiarFactura
         Me.Btn_Cancelar.TabIndex = 5
         Me.Btn_Cancelar.Text = "Cancelar"
         Me.Btn_Cancelar.TextColorChecked = System.Drawing.Color.White
-        Me.Btn_Cancelar.TextColorDisabled = System.Drawing.Color.DarkGray
         Me.Btn_Cancelar.ShortcutText = "ESC"
         Me.Btn_Cancelar.ShowShortcut = True
         Me.Btn_Cancelar.UseVisualStyleBackColor = False

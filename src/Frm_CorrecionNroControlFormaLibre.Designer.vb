@@ -88,12 +88,9 @@ Partial Class Frm_CorrecionNroControlFormaLibre
         '
         Me.Btn_Aceptar.BackColor = System.Drawing.Color.Transparent
         Me.Btn_Aceptar.BackgroundColor = System.Drawing.Color.White
-        Me.Btn_Aceptar.BackgroundColorChecked = System.Drawing.SystemColors.Highlight
-        Me.Btn_Aceptar.BackgroundColorDisabled = System.Drawing.Color.LightGray
         Me.Btn_Aceptar.BorderColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Aceptar.BorderRadius = 15
         Me.Btn_Aceptar.BorderSize = 1
-        Me.Btn_Aceptar.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.Btn_Aceptar.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
         Me.Btn_Aceptar.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Aceptar.Location = New System.Drawing.Point(114, 100)
@@ -102,7 +99,6 @@ Partial Class Frm_CorrecionNroControlFormaLibre
         Me.Btn_Aceptar.TabIndex = 2
         Me.Btn_Aceptar.Text = "Aceptar"
         Me.Btn_Aceptar.TextColorChecked = System.Drawing.Color.White
-        Me.Btn_Aceptar.TextColorDisabled = System.Drawing.Color.DarkGray
         Me.Btn_Aceptar.ShortcutText = "F2"
         Me.Btn_Aceptar.ShowShortcut = True
         Me.Btn_Aceptar.UseVisualStyleBackColor = False
@@ -111,12 +107,9 @@ Partial Class Frm_CorrecionNroControlFormaLibre
         '
         Me.Btn_Cancelar.BackColor = System.Drawing.Color.Transparent
         Me.Btn_Cancelar.BackgroundColor = System.Drawing.Color.White
-        Me.Btn_Cancelar.BackgroundColorChecked = System.Drawing.SystemColors.Highlight
-        Me.Btn_Cancelar.BackgroundColorDisabled = System.Drawing.Color.LightGray
         Me.Btn_Cancelar.BorderColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Cancelar.BorderRadius = 15
         Me.Btn_Cancelar.BorderSize = 1
-        Me.Btn_Cancelar.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.Btn_Cancelar.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
         Me.Btn_Cancelar.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Cancelar.Location = New System.Drawing.Point(235, 100)
@@ -125,7 +118,6 @@ Partial Class Frm_CorrecionNroControlFormaLibre
         Me.Btn_Cancelar.TabIndex = 4
         Me.Btn_Cancelar.Text = "Cancelar"
         Me.Btn_Cancelar.TextColorChecked = System.Drawing.Color.White
-        Me.Btn_Cancelar.TextColorDisabled = System.Drawing.Color.DarkGray
         Me.Btn_Cancelar.ShortcutText = "ESC"
         Me.Btn_Cancelar.ShowShortcut = True
         Me.Btn_Cancelar.UseVisualStyleBackColor = False

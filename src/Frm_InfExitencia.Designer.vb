@@ -213,12 +213,9 @@ Partial Class Frm_InfExitencia
         '
         Me.Btn_Cerrar.BackColor = System.Drawing.Color.Transparent
         Me.Btn_Cerrar.BackgroundColor = System.Drawing.Color.White
-        Me.Btn_Cerrar.BackgroundColorChecked = System.Drawing.SystemColors.Highlight
-        Me.Btn_Cerrar.BackgroundColorDisabled = System.Drawing.Color.LightGray
         Me.Btn_Cerrar.BorderColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Cerrar.BorderRadius = 15
         Me.Btn_Cerrar.BorderSize = 1
-        Me.Btn_Cerrar.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.Btn_Cerrar.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
         Me.Btn_Cerrar.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Cerrar.Location = New System.Drawing.Point(513, 352)
@@ -227,7 +224,6 @@ Partial Class Frm_InfExitencia
         Me.Btn_Cerrar.TabIndex = 1
         Me.Btn_Cerrar.Text = "Cerrar"
         Me.Btn_Cerrar.TextColorChecked = System.Drawing.Color.White
-        Me.Btn_Cerrar.TextColorDisabled = System.Drawing.Color.DarkGray
         Me.Btn_Cerrar.ShortcutText = "ESC"
         Me.Btn_Cerrar.ShowShortcut = True
         Me.Btn_Cerrar.UseVisualStyleBackColor = False

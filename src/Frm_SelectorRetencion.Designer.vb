@@ -93,12 +93,9 @@ Partial Class Frm_SelectorRetencion
         '
         Me.Btn_Buscar.BackColor = System.Drawing.Color.Transparent
         Me.Btn_Buscar.BackgroundColor = System.Drawing.Color.White
-        Me.Btn_Buscar.BackgroundColorChecked = System.Drawing.SystemColors.Highlight
-        Me.Btn_Buscar.BackgroundColorDisabled = System.Drawing.Color.LightGray
         Me.Btn_Buscar.BorderColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Buscar.BorderRadius = 15
         Me.Btn_Buscar.BorderSize = 1
-        Me.Btn_Buscar.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.Btn_Buscar.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
         Me.Btn_Buscar.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Buscar.Location = New System.Drawing.Point(12, 100)
@@ -107,7 +104,6 @@ Partial Class Frm_SelectorRetencion
         Me.Btn_Buscar.TabIndex = 3
         Me.Btn_Buscar.Text = "Buscar"
         Me.Btn_Buscar.TextColorChecked = System.Drawing.Color.White
-        Me.Btn_Buscar.TextColorDisabled = System.Drawing.Color.DarkGray
         Me.Btn_Buscar.ShortcutText = "F3"
         Me.Btn_Buscar.ShowShortcut = True
         Me.Btn_Buscar.UseVisualStyleBackColor = False
@@ -116,12 +112,9 @@ Partial Class Frm_SelectorRetencion
         '
         Me.Btn_Quitar.BackColor = System.Drawing.Color.Transparent
         Me.Btn_Quitar.BackgroundColor = System.Drawing.Color.White
-        Me.Btn_Quitar.BackgroundColorChecked = System.Drawing.SystemColors.Highlight
-        Me.Btn_Quitar.BackgroundColorDisabled = System.Drawing.Color.LightGray
         Me.Btn_Quitar.BorderColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Quitar.BorderRadius = 15
         Me.Btn_Quitar.BorderSize = 1
-        Me.Btn_Quitar.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.Btn_Quitar.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
         Me.Btn_Quitar.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Quitar.Location = New System.Drawing.Point(128, 100)
@@ -130,7 +123,6 @@ Partial Class Frm_SelectorRetencion
         Me.Btn_Quitar.TabIndex = 4
         Me.Btn_Quitar.Text = "Quitar"
         Me.Btn_Quitar.TextColorChecked = System.Drawing.Color.White
-        Me.Btn_Quitar.TextColorDisabled = System.Drawing.Color.DarkGray
         Me.Btn_Quitar.ShortcutText = "F4"
         Me.Btn_Quitar.ShowShortcut = True
         Me.Btn_Quitar.UseVisualStyleBackColor = False
@@ -139,12 +131,9 @@ Partial Class Frm_SelectorRetencion
         '
         Me.Btn_Aceptar.BackColor = System.Drawing.Color.Transparent
         Me.Btn_Aceptar.BackgroundColor = System.Drawing.Color.White
-        Me.Btn_Aceptar.BackgroundColorChecked = System.Drawing.SystemColors.Highlight
-        Me.Btn_Aceptar.BackgroundColorDisabled = System.Drawing.Color.LightGray
         Me.Btn_Aceptar.BorderColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Aceptar.BorderRadius = 15
         Me.Btn_Aceptar.BorderSize = 1
-        Me.Btn_Aceptar.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.Btn_Aceptar.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
         Me.Btn_Aceptar.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Aceptar.Location = New System.Drawing.Point(254, 100)
@@ -153,7 +142,6 @@ Partial Class Frm_SelectorRetencion
         Me.Btn_Aceptar.TabIndex = 5
         Me.Btn_Aceptar.Text = "Aceptar"
         Me.Btn_Aceptar.TextColorChecked = System.Drawing.Color.White
-        Me.Btn_Aceptar.TextColorDisabled = System.Drawing.Color.DarkGray
         Me.Btn_Aceptar.ShortcutText = "F2"
         Me.Btn_Aceptar.ShowShortcut = True
         Me.Btn_Aceptar.UseVisualStyleBackColor = False
@@ -162,12 +150,9 @@ Partial Class Frm_SelectorRetencion
         '
         Me.Btn_Cancelar.BackColor = System.Drawing.Color.Transparent
         Me.Btn_Cancelar.BackgroundColor = System.Drawing.Color.White
-        Me.Btn_Cancelar.BackgroundColorChecked = System.Drawing.SystemColors.Highlight
-        Me.Btn_Cancelar.BackgroundColorDisabled = System.Drawing.Color.LightGray
         Me.Btn_Cancelar.BorderColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Cancelar.BorderRadius = 15
         Me.Btn_Cancelar.BorderSize = 1
-        Me.Btn_Cancelar.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.Btn_Cancelar.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
         Me.Btn_Cancelar.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Cancelar.Location = New System.Drawing.Point(370, 100)
@@ -176,7 +161,6 @@ Partial Class Frm_SelectorRetencion
         Me.Btn_Cancelar.TabIndex = 6
         Me.Btn_Cancelar.Text = "Cancelar"
         Me.Btn_Cancelar.TextColorChecked = System.Drawing.Color.White
-        Me.Btn_Cancelar.TextColorDisabled = System.Drawing.Color.DarkGray
         Me.Btn_Cancelar.ShortcutText = "ESC"
         Me.Btn_Cancelar.ShowShortcut = True
         Me.Btn_Cancelar.UseVisualStyleBackColor = False

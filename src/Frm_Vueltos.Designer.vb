@@ -65,12 +65,9 @@ Partial Class Frm_Vueltos
         '
         Me.Btn_Efectivo.BackColor = System.Drawing.Color.Transparent
         Me.Btn_Efectivo.BackgroundColor = System.Drawing.Color.White
-        Me.Btn_Efectivo.BackgroundColorChecked = System.Drawing.SystemColors.Highlight
-        Me.Btn_Efectivo.BackgroundColorDisabled = System.Drawing.Color.LightGray
         Me.Btn_Efectivo.BorderColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Efectivo.BorderRadius = 15
         Me.Btn_Efectivo.BorderSize = 1
-        Me.Btn_Efectivo.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.Btn_Efectivo.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
         Me.Btn_Efectivo.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Efectivo.Location = New System.Drawing.Point(5, 5)
@@ -79,19 +76,15 @@ Partial Class Frm_Vueltos
         Me.Btn_Efectivo.TabIndex = 0
         Me.Btn_Efectivo.Text = "Efectivo"
         Me.Btn_Efectivo.TextColorChecked = System.Drawing.Color.White
-        Me.Btn_Efectivo.TextColorDisabled = System.Drawing.Color.DarkGray
         Me.Btn_Efectivo.UseVisualStyleBackColor = False
         '
         'Btn_EfectivoOM
         '
         Me.Btn_EfectivoOM.BackColor = System.Drawing.Color.Transparent
         Me.Btn_EfectivoOM.BackgroundColor = System.Drawing.Color.White
-        Me.Btn_EfectivoOM.BackgroundColorChecked = System.Drawing.SystemColors.Highlight
-        Me.Btn_EfectivoOM.BackgroundColorDisabled = System.Drawing.Color.LightGray
         Me.Btn_EfectivoOM.BorderColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_EfectivoOM.BorderRadius = 15
         Me.Btn_EfectivoOM.BorderSize = 1
-        Me.Btn_EfectivoOM.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.Btn_EfectivoOM.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
         Me.Btn_EfectivoOM.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_EfectivoOM.Location = New System.Drawing.Point(125, 5)
@@ -100,19 +93,15 @@ Partial Class Frm_Vueltos
         Me.Btn_EfectivoOM.TabIndex = 1
         Me.Btn_EfectivoOM.Text = "Efectivo OM"
         Me.Btn_EfectivoOM.TextColorChecked = System.Drawing.Color.White
-        Me.Btn_EfectivoOM.TextColorDisabled = System.Drawing.Color.DarkGray
         Me.Btn_EfectivoOM.UseVisualStyleBackColor = False
         '
         'Btn_Transferencia
         '
         Me.Btn_Transferencia.BackColor = System.Drawing.Color.Transparent
         Me.Btn_Transferencia.BackgroundColor = System.Drawing.Color.White
-        Me.Btn_Transferencia.BackgroundColorChecked = System.Drawing.SystemColors.Highlight
-        Me.Btn_Transferencia.BackgroundColorDisabled = System.Drawing.Color.LightGray
         Me.Btn_Transferencia.BorderColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Transferencia.BorderRadius = 15
         Me.Btn_Transferencia.BorderSize = 1
-        Me.Btn_Transferencia.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.Btn_Transferencia.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
         Me.Btn_Transferencia.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Transferencia.Location = New System.Drawing.Point(5, 80)
@@ -121,19 +110,15 @@ Partial Class Frm_Vueltos
         Me.Btn_Transferencia.TabIndex = 2
         Me.Btn_Transferencia.Text = "Transferencia"
         Me.Btn_Transferencia.TextColorChecked = System.Drawing.Color.White
-        Me.Btn_Transferencia.TextColorDisabled = System.Drawing.Color.DarkGray
         Me.Btn_Transferencia.UseVisualStyleBackColor = False
         '
         'Btn_TransferenciaOM
         '
         Me.Btn_TransferenciaOM.BackColor = System.Drawing.Color.Transparent
         Me.Btn_TransferenciaOM.BackgroundColor = System.Drawing.Color.White
-        Me.Btn_TransferenciaOM.BackgroundColorChecked = System.Drawing.SystemColors.Highlight
-        Me.Btn_TransferenciaOM.BackgroundColorDisabled = System.Drawing.Color.LightGray
         Me.Btn_TransferenciaOM.BorderColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_TransferenciaOM.BorderRadius = 15
         Me.Btn_TransferenciaOM.BorderSize = 1
-        Me.Btn_TransferenciaOM.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.Btn_TransferenciaOM.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
         Me.Btn_TransferenciaOM.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_TransferenciaOM.Location = New System.Drawing.Point(125, 80)
@@ -142,19 +127,15 @@ Partial Class Frm_Vueltos
         Me.Btn_TransferenciaOM.TabIndex = 3
         Me.Btn_TransferenciaOM.Text = "Transferencia OM"
         Me.Btn_TransferenciaOM.TextColorChecked = System.Drawing.Color.White
-        Me.Btn_TransferenciaOM.TextColorDisabled = System.Drawing.Color.DarkGray
         Me.Btn_TransferenciaOM.UseVisualStyleBackColor = False
         '
         'Btn_PagoMovil
         '
         Me.Btn_PagoMovil.BackColor = System.Drawing.Color.Transparent
         Me.Btn_PagoMovil.BackgroundColor = System.Drawing.Color.White
-        Me.Btn_PagoMovil.BackgroundColorChecked = System.Drawing.SystemColors.Highlight
-        Me.Btn_PagoMovil.BackgroundColorDisabled = System.Drawing.Color.LightGray
         Me.Btn_PagoMovil.BorderColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_PagoMovil.BorderRadius = 15
         Me.Btn_PagoMovil.BorderSize = 1
-        Me.Btn_PagoMovil.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.Btn_PagoMovil.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
         Me.Btn_PagoMovil.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_PagoMovil.Location = New System.Drawing.Point(5, 155)
@@ -163,19 +144,15 @@ Partial Class Frm_Vueltos
         Me.Btn_PagoMovil.TabIndex = 4
         Me.Btn_PagoMovil.Text = "Pago móvil"
         Me.Btn_PagoMovil.TextColorChecked = System.Drawing.Color.White
-        Me.Btn_PagoMovil.TextColorDisabled = System.Drawing.Color.DarkGray
         Me.Btn_PagoMovil.UseVisualStyleBackColor = False
         '
         'Btn_AnticipoCliente
         '
         Me.Btn_AnticipoCliente.BackColor = System.Drawing.Color.Transparent
         Me.Btn_AnticipoCliente.BackgroundColor = System.Drawing.Color.White
-        Me.Btn_AnticipoCliente.BackgroundColorChecked = System.Drawing.SystemColors.Highlight
-        Me.Btn_AnticipoCliente.BackgroundColorDisabled = System.Drawing.Color.LightGray
         Me.Btn_AnticipoCliente.BorderColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_AnticipoCliente.BorderRadius = 15
         Me.Btn_AnticipoCliente.BorderSize = 1
-        Me.Btn_AnticipoCliente.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.Btn_AnticipoCliente.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
         Me.Btn_AnticipoCliente.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_AnticipoCliente.Location = New System.Drawing.Point(125, 155)
@@ -184,7 +161,6 @@ Partial Class Frm_Vueltos
         Me.Btn_AnticipoCliente.TabIndex = 5
         Me.Btn_AnticipoCliente.Text = "Anticipo Cliente"
         Me.Btn_AnticipoCliente.TextColorChecked = System.Drawing.Color.White
-        Me.Btn_AnticipoCliente.TextColorDisabled = System.Drawing.Color.DarkGray
         Me.Btn_AnticipoCliente.UseVisualStyleBackColor = False
         '
         'Panel_FormaPago
@@ -341,12 +317,9 @@ Partial Class Frm_Vueltos
         '
         Me.Btn_Banco.BackColor = System.Drawing.Color.Transparent
         Me.Btn_Banco.BackgroundColor = System.Drawing.Color.White
-        Me.Btn_Banco.BackgroundColorChecked = System.Drawing.SystemColors.Highlight
-        Me.Btn_Banco.BackgroundColorDisabled = System.Drawing.Color.LightGray
         Me.Btn_Banco.BorderColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Banco.BorderRadius = 15
         Me.Btn_Banco.BorderSize = 1
-        Me.Btn_Banco.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.Btn_Banco.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
         Me.Btn_Banco.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Banco.Location = New System.Drawing.Point(620, 150)
@@ -355,7 +328,6 @@ Partial Class Frm_Vueltos
         Me.Btn_Banco.TabIndex = 7
         Me.Btn_Banco.Text = "Banco"
         Me.Btn_Banco.TextColorChecked = System.Drawing.Color.White
-        Me.Btn_Banco.TextColorDisabled = System.Drawing.Color.DarkGray
         Me.Btn_Banco.UseVisualStyleBackColor = False
         '
         'Label8
@@ -406,12 +378,9 @@ Partial Class Frm_Vueltos
         '
         Me.Btn_Agregar.BackColor = System.Drawing.Color.Transparent
         Me.Btn_Agregar.BackgroundColor = System.Drawing.Color.White
-        Me.Btn_Agregar.BackgroundColorChecked = System.Drawing.SystemColors.Highlight
-        Me.Btn_Agregar.BackgroundColorDisabled = System.Drawing.Color.LightGray
         Me.Btn_Agregar.BorderColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Agregar.BorderRadius = 15
         Me.Btn_Agregar.BorderSize = 1
-        Me.Btn_Agregar.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.Btn_Agregar.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
         Me.Btn_Agregar.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Agregar.Location = New System.Drawing.Point(12, 255)
@@ -420,7 +389,6 @@ Partial Class Frm_Vueltos
         Me.Btn_Agregar.TabIndex = 10
         Me.Btn_Agregar.Text = "Agregar"
         Me.Btn_Agregar.TextColorChecked = System.Drawing.Color.White
-        Me.Btn_Agregar.TextColorDisabled = System.Drawing.Color.DarkGray
         Me.Btn_Agregar.ShortcutText = "F5"
         Me.Btn_Agregar.ShowShortcut = True
         Me.Btn_Agregar.UseVisualStyleBackColor = False
@@ -429,12 +397,9 @@ Partial Class Frm_Vueltos
         '
         Me.Btn_Eliminar.BackColor = System.Drawing.Color.Transparent
         Me.Btn_Eliminar.BackgroundColor = System.Drawing.Color.White
-        Me.Btn_Eliminar.BackgroundColorChecked = System.Drawing.SystemColors.Highlight
-        Me.Btn_Eliminar.BackgroundColorDisabled = System.Drawing.Color.LightGray
         Me.Btn_Eliminar.BorderColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Eliminar.BorderRadius = 15
         Me.Btn_Eliminar.BorderSize = 1
-        Me.Btn_Eliminar.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.Btn_Eliminar.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
         Me.Btn_Eliminar.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Eliminar.Location = New System.Drawing.Point(137, 255)
@@ -443,7 +408,6 @@ Partial Class Frm_Vueltos
         Me.Btn_Eliminar.TabIndex = 11
         Me.Btn_Eliminar.Text = "Eliminar"
         Me.Btn_Eliminar.TextColorChecked = System.Drawing.Color.White
-        Me.Btn_Eliminar.TextColorDisabled = System.Drawing.Color.DarkGray
         Me.Btn_Eliminar.ShortcutText = "F6"
         Me.Btn_Eliminar.ShowShortcut = True
         Me.Btn_Eliminar.UseVisualStyleBackColor = False
@@ -464,12 +428,9 @@ Partial Class Frm_Vueltos
         '
         Me.Btn_Aceptar.BackColor = System.Drawing.Color.Transparent
         Me.Btn_Aceptar.BackgroundColor = System.Drawing.Color.White
-        Me.Btn_Aceptar.BackgroundColorChecked = System.Drawing.SystemColors.Highlight
-        Me.Btn_Aceptar.BackgroundColorDisabled = System.Drawing.Color.LightGray
         Me.Btn_Aceptar.BorderColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Aceptar.BorderRadius = 15
         Me.Btn_Aceptar.BorderSize = 1
-        Me.Btn_Aceptar.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.Btn_Aceptar.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
         Me.Btn_Aceptar.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Aceptar.Location = New System.Drawing.Point(512, 428)
@@ -478,7 +439,6 @@ Partial Class Frm_Vueltos
         Me.Btn_Aceptar.TabIndex = 13
         Me.Btn_Aceptar.Text = "Aceptar"
         Me.Btn_Aceptar.TextColorChecked = System.Drawing.Color.White
-        Me.Btn_Aceptar.TextColorDisabled = System.Drawing.Color.DarkGray
         Me.Btn_Aceptar.ShortcutText = "F2"
         Me.Btn_Aceptar.ShowShortcut = True
         Me.Btn_Aceptar.UseVisualStyleBackColor = False
@@ -487,12 +447,9 @@ Partial Class Frm_Vueltos
         '
         Me.Btn_Salir.BackColor = System.Drawing.Color.Transparent
         Me.Btn_Salir.BackgroundColor = System.Drawing.Color.White
-        Me.Btn_Salir.BackgroundColorChecked = System.Drawing.SystemColors.Highlight
-        Me.Btn_Salir.BackgroundColorDisabled = System.Drawing.Color.LightGray
         Me.Btn_Salir.BorderColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Salir.BorderRadius = 15
         Me.Btn_Salir.BorderSize = 1
-        Me.Btn_Salir.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.Btn_Salir.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
         Me.Btn_Salir.ForeColor = System.Drawing.Color.FromArgb(CType(CType(1, Byte), Integer), CType(CType(25, Byte), Integer), CType(CType(91, Byte), Integer))
         Me.Btn_Salir.Location = New System.Drawing.Point(633, 428)
@@ -501,7 +458,6 @@ Partial Class Frm_Vueltos
         Me.Btn_Salir.TabIndex = 14
         Me.Btn_Salir.Text = "Salir"
         Me.Btn_Salir.TextColorChecked = System.Drawing.Color.White
-        Me.Btn_Salir.TextColorDisabled = System.Drawing.Color.DarkGray
         Me.Btn_Salir.ShortcutText = "ESC"
         Me.Btn_Salir.ShowShortcut = True
         Me.Btn_Salir.UseVisualStyleBackColor = False
