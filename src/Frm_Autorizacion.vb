@@ -109,8 +109,8 @@ Public Class Frm_Autorizacion
 
         ' A refusal closes the form with nothing granted, so the caller reads False.
         If Motivo <> "" Then
-            Me.Close()
             FrmMensaje_SoloAceptar.Show(Motivo, "Información de sistema")
+            Me.Close()
             Exit Sub
         End If
 
