@@ -17,7 +17,7 @@ Module ImpresionBemaTech
         Public Property mensaje As String = ""
     End Class
 
-    Private ReadOnly baseUrl As String = "http://localhost:7036/api/impresoraBematech/"
+    Private ReadOnly baseUrl As String = "http://localhost:7037/api/impresoraBematech/"
     Private helperProcess As Process = Nothing
     ''' <summary>Port set by CambiarPuertoIniNF/RestaurarPuertoIni; Nothing uses the one passed in.</summary>
     Private PuertoIni As String = Nothing
