@@ -31,6 +31,11 @@ Partial Public Class Frm_Main
         End If
 
         ' La licencia es válida. Continuar con la carga normal del formulario.
+        CargarTrasLicencia()
+    End Sub
+
+    ' The form's setup once the licence check has passed.
+    Private Sub CargarTrasLicencia()
         UpdateLicenseUI()
         EnableMainControls(True)
 
