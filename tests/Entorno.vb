@@ -1,0 +1,132 @@
+' The tests' surroundings: one UI thread for the program's forms, the stand-in web services
+' (stubs/StandInServer) on a fresh copy of their seed, a watcher that answers the program's modal
+' dialogs as a person would, and the start path up to Frm_Main behind the licence check.
+Imports System.Reflection
+Imports System.Threading
+Imports System.Collections.Concurrent
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Public Module Entorno
+    Private ReadOnly Cola As New BlockingCollection(Of Action)
+    Private Hilo As Thread
+    Private Servidor As Process
+
+    ' The texts of the message boxes the program showed, in order, since the last Limpiar.
+    Public ReadOnly Mensajes As New List(Of String)
+    ' Answers for the modal forms the program opens: the first that takes a form (returns True) acts on it.
+    Public ReadOnly Respuestas As New List(Of Func(Of Form, Boolean))
+    Private ReadOnly Vistos As New HashSet(Of Form)
+
+    Public ReadOnly Property Carpeta As String = AppDomain.CurrentDomain.BaseDirectory
+    Public ReadOnly Property Raiz As String = Path.GetFullPath(Path.Combine(Carpeta, "..", "..", "..", ".."))
+    Public ReadOnly Property DatosServidor As String = Path.Combine(Path.GetTempPath(), "evsaza-tests-" & Process.GetCurrentProcess().Id)
+
+    Public Sub Limpiar()
+        Mensajes.Clear()
+        Respuestas.Clear()
+    End Sub
+
+    ' Runs the action on the UI thread, with the dialog watcher going, and hands back its exception.
+    Public Sub EnUi(accion As Action)
+        If Hilo Is Nothing Then
+            Hilo = New Thread(Sub()
+                                  For Each a As Action In Cola.GetConsumingEnumerable()
+                                      a()
+                                  Next
+                              End Sub) With {.IsBackground = True}
+            Hilo.SetApartmentState(ApartmentState.STA)
+            Hilo.Start()
+        End If
+        Dim fallo As Exception = Nothing
+        Using hecho As New ManualResetEventSlim()
+            Cola.Add(Sub()
+                         Dim vigia As New Windows.Forms.Timer With {.Interval = 100}
+                         AddHandler vigia.Tick, AddressOf Vigilar
+                         vigia.Start()
+                         Try
+                             accion()
+                             Application.DoEvents()
+                         Catch ex As Exception
+                             fallo = ex
+                         Finally
+                             vigia.Dispose()
+                             hecho.Set()
+                         End Try
+                     End Sub)
+            hecho.Wait()
+        End Using
+        If fallo IsNot Nothing Then Throw New Exception("En el hilo de la interfaz: " & fallo.Message, fallo)
+    End Sub
+
+    ' Each modal form the program opens is handed to the answers; a message box nobody expects is
+    ' read and accepted.
+    Private Sub Vigilar(sender As Object, e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+            If Not f.Visible OrElse Not f.Modal OrElse Vistos.Contains(f) Then Continue For
+            Vistos.Add(f)
+            If Respuestas.Any(Function(r) r(f)) Then Continue For
+            Dim texto As Control = f.Controls.Find("LblMensaje", True).FirstOrDefault()
+            Mensajes.Add(If(texto IsNot Nothing, texto.Text, f.GetType().Name))
+            Dim boton As Control = f.Controls.Find("Btn_Aceptar", True).Concat(f.Controls.Find("Btn1", True)).FirstOrDefault()
+            If boton IsNot Nothing Then CType(boton, Object).PerformClick() Else f.Close()
+        Next
+    End Sub
+
+    ' An answer for the first modal form of type T: the action fills it in and closes it.
+    Public Sub Responder(Of T As Form)(accion As Action(Of T))
+        Dim usada As Boolean = False
+        Respuestas.Add(Function(f)
+                           If usada OrElse TypeOf f IsNot T Then Return False
+                           usada = True
+                           accion(CType(f, T))
+                           Return True
+                       End Function)
+    End Sub
+
+    ' The stand-in web services, started once for the whole run on a fresh copy of the seed.
+    Public Sub IniciarServidor()
+        If Servidor IsNot Nothing Then Exit Sub
+        If Directory.Exists(DatosServidor) Then Directory.Delete(DatosServidor, True)
+        Directory.CreateDirectory(DatosServidor)
+        Dim inicio As New ProcessStartInfo("mono", $"""{Path.Combine(Raiz, "stubs", "StandInServer", "bin", "Debug", "net48", "StandInServer.exe")}"" ""{Path.Combine(Carpeta, "EVSAZA.exe")}""") With {
+            .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True}
+        inicio.EnvironmentVariables("STANDIN_DATA") = DatosServidor
+        Servidor = Process.Start(inicio)
+        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() If Not Servidor.HasExited Then Servidor.Kill()
+        Dim limite As Date = Now.AddSeconds(60)
+        Do
+            Try
+                Using c As New Net.Sockets.TcpClient("127.0.0.1", 1623)
+                    Exit Do
+                End Using
+            Catch When Now < limite AndAlso Not Servidor.HasExited
+                Thread.Sleep(300)
+            End Try
+        Loop
+        File.WriteAllText(Path.Combine(Carpeta, "config_file.xml"), "<?xml version=""1.0"" standalone=""yes""?><NewDataSet><Servidores><Servidor>CENTRAL</Servidor><URL>http://localhost:1623/FRONTWS.asmx</URL></Servidores></NewDataSet>")
+        File.WriteAllText(Path.Combine(Carpeta, "caja.sys"), "01" & vbCrLf)
+        Environment.CurrentDirectory = Carpeta
+    End Sub
+
+    ' A table of the stand-in's saved data, as the program's operations left it.
+    Public Function TablaServidor(nombre As String) As DataTable
+        Dim ds As New DataSet
+        ds.ReadXml(Path.Combine(DatosServidor, "datos.xml"), XmlReadMode.ReadSchema)
+        Return ds.Tables(nombre)
+    End Function
+
+    ' Frm_Main's Load begins with the licence check, which refuses here: the tests begin behind it.
+    ' Its Load handler is taken off, and what Load sets up once the check has passed is run instead.
+    Public Sub QuitarCargaDe(f As Form)
+        Dim eventos = CType(GetType(Component).GetProperty("Events", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), EventHandlerList)
+        For Each clave As FieldInfo In GetType(Form).GetFields(BindingFlags.NonPublic Or BindingFlags.Static).Where(Function(c) c.Name.ToUpper().Replace("_", "") Like "*EVENTLOAD" OrElse c.Name = "LoadEvent")
+            Dim k As Object = clave.GetValue(Nothing)
+            If eventos(k) IsNot Nothing Then eventos.RemoveHandler(k, eventos(k))
+        Next
+    End Sub
+
+    Public Sub Invocar(objeto As Object, metodo As String, ParamArray args() As Object)
+        objeto.GetType().GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(objeto, args)
+    End Sub
+End Module
