@@ -24,7 +24,13 @@ Public Module Servidor
         Dim ruta As String = If(args.Length > 0, args(0), Path.Combine(base, "..", "..", "..", "..", "..", "src", "bin", "Debug", "net48", "EVSAZA.exe"))
         Dim ensamblado As Assembly = Assembly.LoadFrom(Path.GetFullPath(ruta))
         Dim urls As New List(Of String) From {"http://localhost:7036/"}
-        For Each t As Type In ensamblado.GetTypes()
+        Dim tipos() As Type
+        Try
+            tipos = ensamblado.GetTypes()
+        Catch ex As ReflectionTypeLoadException
+            tipos = ex.Types.Where(Function(t) t IsNot Nothing).ToArray()
+        End Try
+        For Each t As Type In tipos
             If t.IsSubclassOf(GetType(SoapHttpClientProtocol)) Then
                 Dim ops As New Dictionary(Of String, MethodInfo)
                 For Each m As MethodInfo In t.GetMethods()
