@@ -111,6 +111,8 @@ Public Module Servidor
             Dim f As New XmlDocument
             f.LoadXml($"<soap:Fault xmlns:soap=""{SoapNs}""><faultcode>soap:Server</faultcode><faultstring/></soap:Fault>")
             f.DocumentElement.LastChild.InnerText = ex.Message
+            ' A fault of the body carries a detail element; one of the token header does not.
+            If TypeOf ex IsNot UnauthorizedAccessException Then f.DocumentElement.AppendChild(f.CreateElement("detail"))
             respuesta = f.DocumentElement
         End Try
         Try
