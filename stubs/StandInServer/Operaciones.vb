@@ -219,6 +219,23 @@ Partial Public NotInheritable Class Operaciones
     End Function
 #End Region
 
+#Region "Avisos al abrirse la pantalla principal"
+    ' Delivery notes not yet invoiced from an earlier month (and not yet reported).
+    Public Shared Function GetNotaDeEntregaPorFacturarPeriodosAnteriores() As Integer
+        Dim mes As New Date(Today.Year, Today.Month, 1)
+        Return Filas("NotasEntrega", "Facturada", False, "Enviado", False).Count(Function(n) CDate(n("Fecha")) < mes)
+    End Function
+
+    ' Delivery notes not yet invoiced after 48 hours.
+    Public Shared Function GetNotaDeEntregaPorFacturarPeriodosAnterioresRecordatorio() As Integer
+        Return Filas("NotasEntrega", "Facturada", False).Count(Function(n) CDate(n("Fecha")) <= Now.AddHours(-48))
+    End Function
+
+    Public Shared Function GetCantidadCombosyPromocionesActivas() As Integer
+        Return Filas("Promociones", "Activa", True).Count(Function(p) CDate(p("FechaInicio")) <= Now AndAlso Today <= CDate(p("FechaFin")))
+    End Function
+#End Region
+
 #Region "Actualización de la copia local (StandAloneUpdateService)"
     ' The stand-in runs no SQL: it keeps the control table of the scripts the program sends.
     Public Shared Function AsegurarTablaControl() As Boolean
