@@ -50,18 +50,19 @@ Public Module Servidor
         urls.AddRange(args.Skip(1))
         Datos.Cargar(Path.Combine(base, "seed.xml"))
 
-        ' One listener per loopback host and port, so a port that can't be had leaves the others serving.
-        For Each prefijo In urls.Select(Function(u) New Uri(u)).Where(Function(u) u.IsLoopback).
-                Select(Function(u) $"http://{u.Host.ToLower()}:{u.Port}/").Distinct()
+        ' One listener per loopback port (named localhost or 127.0.0.1), so a port that can't be had
+        ' leaves the others serving.
+        For Each puerto In urls.Select(Function(u) New Uri(u)).Where(Function(u) u.IsLoopback).Select(Function(u) u.Port).Distinct()
             Try
                 Dim l As New HttpListener
-                l.Prefixes.Add(prefijo)
+                l.Prefixes.Add($"http://localhost:{puerto}/")
+                l.Prefixes.Add($"http://127.0.0.1:{puerto}/")
                 l.Start()
                 Dim hilo As New Thread(Sub() Escuchar(l)) With {.IsBackground = True}
                 hilo.Start()
-                Console.WriteLine("Sirviendo en " & prefijo)
+                Console.WriteLine("Sirviendo en el puerto " & puerto)
             Catch ex As Exception
-                Console.Error.WriteLine("No se pudo escuchar en " & prefijo & ": " & ex.Message)
+                Console.Error.WriteLine("No se pudo escuchar en el puerto " & puerto & ": " & ex.Message)
             End Try
         Next
         Thread.Sleep(Timeout.Infinite)
