@@ -43,4 +43,6 @@ cd "$app"
 EOF
 [ -f caja.sys ] || printf '01\r\n' >caja.sys
 
+# The program reads and writes amounts in the store's locale (es-VE: "0,00").
+export LANG="${POS_LANG:-es_VE.UTF-8}"
 if [ -n "${DISPLAY:-}" ]; then mono EVSAZA.exe; else xvfb-run -a mono EVSAZA.exe; fi
