@@ -268,6 +268,22 @@ Module Globales
 
     Friend LimiteCredito As Decimal = 0.0
 
+    ' Customer read by DataOne.GetDatosCliente, for restoring a saved invoice.
+    Friend Codigo_Telefono_Cliente As String = ""
+    Friend Correo_Cliente As String = ""
+    Friend Direccion_Cliente As String = ""
+    Friend AgenteIVA As String = "NO"
+    Friend PorcIVACliente As Decimal = 0
+    Friend CodRetIVACliente As String = ""
+    Friend NomRetIVA As String = ""
+    Friend AgenteISLR As Boolean = False
+    Friend CodRetISLRCliente As String = ""
+    Friend AgenteRRMM As Boolean = False
+    Friend CodRetRRMMCliente As String = ""
+    Friend PorcDescFidelizacionCliente As Decimal = 0
+    Friend PorcDescAdicionalFidelizacion As Decimal = 0
+    Friend PuntosGastados As Decimal = 0
+
     Friend PorcentajeDescuentoCabecera As Decimal = 0
 
     Friend UltFPago_Seleccionada As String = ""
@@ -1549,6 +1565,11 @@ Module Globales
     End Sub
     '/* * * * * * * * * * * * * * * Impresoras Fiscales * * * * * * * * * * * * * * *  */
 
+
+    ''' <summary>Durations for Show_Progress; Infinity keeps the splash until CerrarSplashRobusto.</summary>
+    Friend Enum progress_bar
+        Infinity = -1
+    End Enum
 
     Friend Sub Show_Progress(ByVal Message As String, ByVal Duration As Integer)
         Try
