@@ -65,7 +65,7 @@ Public Module Entorno
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
             If Not f.Visible OrElse Not f.Modal OrElse Vistos.Contains(f) Then Continue For
             Vistos.Add(f)
-            If Respuestas.Any(Function(r) r(f)) Then Continue For
+            If Respuestas.Any(Function(r) r(f)) OrElse Not f.GetType().Name.StartsWith("FrmMensaje") Then Continue For
             Dim texto As Control = f.Controls.Find("LblMensaje", True).FirstOrDefault()
             Mensajes.Add(If(texto IsNot Nothing, texto.Text, f.GetType().Name))
             Dim boton As Control = f.Controls.Find("Btn_Aceptar", True).Concat(f.Controls.Find("Btn1", True)).FirstOrDefault()
@@ -119,12 +119,43 @@ Public Module Entorno
     ' Frm_Main's Load begins with the licence check, which refuses here: the tests begin behind it.
     ' Its Load handler is taken off, and what Load sets up once the check has passed is run instead.
     Public Sub QuitarCargaDe(f As Form)
-        Dim eventos = CType(GetType(Component).GetProperty("Events", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), EventHandlerList)
+        Dim eventos = CType(GetType(ComponentModel.Component).GetProperty("Events", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), ComponentModel.EventHandlerList)
         For Each clave As FieldInfo In GetType(Form).GetFields(BindingFlags.NonPublic Or BindingFlags.Static).Where(Function(c) c.Name.ToUpper().Replace("_", "") Like "*EVENTLOAD" OrElse c.Name = "LoadEvent")
             Dim k As Object = clave.GetValue(Nothing)
             If eventos(k) IsNot Nothing Then eventos.RemoveHandler(k, eventos(k))
         Next
     End Sub
+
+    ' The start path: Login_Login takes the password; where the register has no opening, Frm_MontoApertura
+    ' takes the float in USD (and, as its case asks, the supervisor's password); then Frm_Main opens, behind
+    ' the licence check. Hands back the login form and Frm_Main.
+    Public Function IniciarCaja(Optional clave As String = "1234", Optional fondo As String = "100", Optional supervisor As String = "9999") As Frm_Main
+        IniciarServidor()
+        Dim principal As Frm_Main = Nothing
+        EnUi(Sub()
+                 principal = EVSAZA.My.MyProject.Forms.Frm_Main
+                 QuitarCargaDe(principal)
+                 Responder(Of Frm_MontoApertura)(Sub(f)
+                                                     f.Txt_Montoapertura.Text = fondo
+                                                     f.cbo_NomMoneda.SelectedIndex = Math.Max(0, f.cbo_NomMoneda.FindStringExact("USD"))
+                                                     f.Btn_Agregar.PerformClick()
+                                                     If f.Txt_con.Text = "" Then f.Txt_con.Text = supervisor
+                                                     f.Btn_Aceptar.PerformClick()
+                                                 End Sub)
+                 Entrar(clave)
+                 If principal.Visible Then Invocar(principal, "CargarTrasLicencia")
+             End Sub)
+        Return principal
+    End Function
+
+    ' Login_Login as the program opens it, with the password typed and accepted.
+    Public Function Entrar(clave As String) As Login_Login
+        Dim login As Login_Login = EVSAZA.My.MyProject.Forms.Login_Login
+        login.Show()
+        login.Txt_Pass.Text = clave
+        login.Btn_Aceptar.PerformClick()
+        Return login
+    End Function
 
     Public Sub Invocar(objeto As Object, metodo As String, ParamArray args() As Object)
         objeto.GetType().GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(objeto, args)

@@ -1,4 +1,5 @@
-' The stand-in server's tables: a DataSet loaded from the seed (seed.xml, DataSet XML with schema)
+' The stand-in server's tables: a DataSet loaded from the seed (seed.xml and semillas/*.xml, DataSet XML
+' with schema)
 ' into a working copy (folder STANDIN_DATA, by default "datos" beside the server) and saved back there
 ' after each write, so the seed in the repository stays as it is.
 Public Module Datos
@@ -9,8 +10,19 @@ Public Module Datos
         Dim carpeta As String = If(Environment.GetEnvironmentVariable("STANDIN_DATA"), Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "datos"))
         Directory.CreateDirectory(carpeta)
         Archivo = Path.Combine(carpeta, "datos.xml")
-        If Not File.Exists(Archivo) Then File.Copy(semilla, Archivo)
-        Db.ReadXml(Archivo, XmlReadMode.ReadSchema)
+        If File.Exists(Archivo) Then
+            Db.ReadXml(Archivo, XmlReadMode.ReadSchema)
+        Else
+            ' The seed, and each job's own tables and rows in semillas/*.xml (DataSet XML with schema).
+            Db.ReadXml(semilla, XmlReadMode.ReadSchema)
+            Dim partes As String = Path.Combine(Path.GetDirectoryName(semilla), "semillas")
+            For Each parte As String In If(Directory.Exists(partes), Directory.GetFiles(partes, "*.xml"), {}).OrderBy(Function(n) n)
+                Dim ds As New DataSet
+                ds.ReadXml(parte, XmlReadMode.ReadSchema)
+                Db.Merge(ds, False, MissingSchemaAction.Add)
+            Next
+            Guardar()
+        End If
         Db.AcceptChanges()
         Console.WriteLine("Tablas: " & Archivo)
     End Sub
