@@ -87,27 +87,31 @@ Public Module Entorno
     ' The stand-in web services, started once for the whole run on a fresh copy of the seed.
     Public Sub IniciarServidor()
         If Servidor IsNot Nothing Then Exit Sub
+        If Sirve(1623) Then Throw New InvalidOperationException("Another stand-in already serves on port 1623: run the tests alone, or in a network namespace of their own: unshare -n sh -c 'ip link set lo up; MONO_IOMAP=all xvfb-run -a dotnet test tests/EVSAZA.Tests.vbproj --no-build'")
         If Directory.Exists(DatosServidor) Then Directory.Delete(DatosServidor, True)
         Directory.CreateDirectory(DatosServidor)
-        Dim inicio As New ProcessStartInfo("mono", $"""{Path.Combine(Raiz, "stubs", "StandInServer", "bin", "Debug", "net48", "StandInServer.exe")}"" ""{Path.Combine(Carpeta, "EVSAZA.exe")}""") With {
-            .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True}
+        Dim inicio As New ProcessStartInfo("sh", $"-c 'exec mono ""{Path.Combine(Raiz, "stubs", "StandInServer", "bin", "Debug", "net48", "StandInServer.exe")}"" ""{Path.Combine(Carpeta, "EVSAZA.exe")}"" > ""{DatosServidor}/servidor.log"" 2>&1'") With {.UseShellExecute = False}
         inicio.EnvironmentVariables("STANDIN_DATA") = DatosServidor
         Servidor = Process.Start(inicio)
         AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() If Not Servidor.HasExited Then Servidor.Kill()
         Dim limite As Date = Now.AddSeconds(60)
-        Do
-            Try
-                Using c As New Net.Sockets.TcpClient("127.0.0.1", 1623)
-                    Exit Do
-                End Using
-            Catch When Now < limite AndAlso Not Servidor.HasExited
-                Thread.Sleep(300)
-            End Try
+        Do Until Sirve(1623) OrElse Now > limite OrElse Servidor.HasExited
+            Thread.Sleep(300)
         Loop
         File.WriteAllText(Path.Combine(Carpeta, "config_file.xml"), "<?xml version=""1.0"" standalone=""yes""?><NewDataSet><Servidores><Servidor>CENTRAL</Servidor><URL>http://localhost:1623/FRONTWS.asmx</URL></Servidores></NewDataSet>")
         File.WriteAllText(Path.Combine(Carpeta, "caja.sys"), "01" & vbCrLf)
         Environment.CurrentDirectory = Carpeta
     End Sub
+
+    Public Function Sirve(puerto As Integer) As Boolean
+        Try
+            Using c As New Net.Sockets.TcpClient("127.0.0.1", puerto)
+                Return True
+            End Using
+        Catch
+            Return False
+        End Try
+    End Function
 
     ' A table of the stand-in's saved data, as the program's operations left it.
     Public Function TablaServidor(nombre As String) As DataTable
