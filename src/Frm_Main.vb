@@ -31,11 +31,11 @@ Partial Public Class Frm_Main
     Private PuertotCOM_Balanza2 As System.IO.Ports.SerialPort
     Dim Value As String
     ''' <summary>
-    ''' Every DataSet and DataTable field here starts as Nothing. Reading Tables from one before it
-    ''' is assigned throws NullReferenceException.
+    ''' Every DataSet and DataTable field here but DatosFactura and EPCDictionary starts as Nothing. Reading Tables from
+    ''' one before it is assigned throws NullReferenceException.
     ''' </summary>
     Public DatosCliente As DataSet
-    Public DatosFactura As DataSet
+    Public DatosFactura As New DataSet
     Public RespaldoFactura As DataSet
     Public DatosCorrelativos As DataSet
     Public DatosArticulos As DataSet
@@ -105,7 +105,7 @@ Partial Public Class Frm_Main
     Public PuntosGastados As Decimal
 
     Public RFID_UHF As UHFReader18.Reader.RFID_UHFREADER18
-    Public EPCDictionary As DataTable
+    Public EPCDictionary As New DataTable
 
     Dim RecuperandoRespaldo As Boolean
 
@@ -113,7 +113,7 @@ Partial Public Class Frm_Main
     ''' <summary>
     ''' Instancia del Almacen
     ''' </summary>
-    Public Almacen As Almacen
+    Public Almacen As New Almacen
 
     Public DesLogearUser As Boolean
     Public CierreEjecutado As Boolean
@@ -185,5 +185,8 @@ Partial Public Class Frm_Main
     ''' bit is 1 while the key is toggled on and the sign bit is set while the key is held down.
     ''' Test the toggle with And 1 rather than comparing the whole value to 1.
     ''' </summary>
-    Public Declare Function GetKeyState Lib "user32" (ByVal ByValnVirtKey As Integer) As Short
+    ' user32 can't be called under Mono: the same toggle bit through Windows Forms.
+    Public Shared Function GetKeyState(ByVal ByValnVirtKey As Integer) As Short
+        Return If(Control.IsKeyLocked(CType(ByValnVirtKey, Keys)), 1S, 0S)
+    End Function
 End Class
