@@ -65,12 +65,17 @@ Public Module Entorno
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
             If Not f.Visible OrElse Not f.Modal OrElse Vistos.Contains(f) Then Continue For
             Vistos.Add(f)
-            If Respuestas.Any(Function(r) r(f)) OrElse Not f.GetType().Name.StartsWith("FrmMensaje") Then Continue For
-            Dim texto As Control = f.Controls.Find("LblMensaje", True).FirstOrDefault()
-            Mensajes.Add(If(texto IsNot Nothing, texto.Text, f.GetType().Name))
-            Dim boton As Control = f.Controls.Find("Btn_Aceptar", True).Concat(f.Controls.Find("Btn1", True)).FirstOrDefault()
-            If boton IsNot Nothing Then CType(boton, Object).PerformClick() Else f.Close()
+            ' Answered from the message loop, so that the watcher goes on for the forms the answer opens.
+            f.BeginInvoke(New Action(Sub() Atender(f)))
         Next
+    End Sub
+
+    Private Sub Atender(f As Form)
+        If Respuestas.Any(Function(r) r(f)) OrElse Not f.GetType().Name.StartsWith("FrmMensaje") Then Exit Sub
+        Dim texto As Control = f.Controls.Find("LblMensaje", True).FirstOrDefault()
+        Mensajes.Add(If(texto IsNot Nothing, texto.Text, f.GetType().Name))
+        Dim boton As Control = f.Controls.Find("Btn_Aceptar", True).Concat(f.Controls.Find("Btn1", True)).FirstOrDefault()
+        If boton IsNot Nothing Then CType(boton, Object).PerformClick() Else f.Close()
     End Sub
 
     ' An answer for the first modal form of type T: the action fills it in and closes it.

@@ -4,20 +4,45 @@ Public Class InicioTests
         Limpiar()
     End Sub
 
+    ' The login lists config_file.xml's servers (written with the program's default when missing);
+    ' Config_Servers (Button1) adds, edits and deletes entries, and the list follows.
     <Fact>
-    Public Sub ElLoginListaLosServidoresDeConfigFile()
-        Dim servidores As New List(Of String)
+    Public Sub ElLoginListaLosServidoresQueConfigServersAgregaEditaYBorra()
+        Dim listas As New List(Of String())
         EnUi(Sub()
                  Environment.CurrentDirectory = Carpeta
                  File.Delete("config_file.xml")
                  Dim login As New Login_Login
                  login.Show()
-                 servidores.AddRange(login.Combo_Servers.Items.Cast(Of Object).Select(Function(i) i.ToString()))
+                 Dim lista = Sub() listas.Add(login.Combo_Servers.Items.Cast(Of Object).Select(Function(i) i.ToString().Split(";"c)(0).Trim() & ";" & i.ToString().Split(";"c)(1)).ToArray())
+                 lista()
+                 For Each paso As Action(Of Config_Servers) In {
+                         Sub(c As Config_Servers)
+                             c.Btn_Nuevo.PerformClick() : c.Txt_Server.Text = "CENTRAL" : c.Txt_URL.Text = "http://localhost:1623/FRONTWS.asmx" : c.Btn_Modificar.PerformClick()
+                         End Sub,
+                         Sub(c As Config_Servers)
+                             c.Tabla_Servers.CurrentCell = c.Tabla_Servers.Rows(0).Cells(0)
+                             Invocar(c, "Tabla_Servers_CellClick", c.Tabla_Servers, New DataGridViewCellEventArgs(0, 0))
+                             c.Btn_Modificar.PerformClick() : c.Txt_URL.Text = "http://localhost:7036/FRONTWS.Asmx" : c.Btn_Modificar.PerformClick()
+                         End Sub,
+                         Sub(c As Config_Servers)
+                             c.Tabla_Servers.CurrentCell = c.Tabla_Servers.Rows(0).Cells(0)
+                             Invocar(c, "Tabla_Servers_CellClick", c.Tabla_Servers, New DataGridViewCellEventArgs(0, 0))
+                             c.Btn_Eliminar.PerformClick()
+                         End Sub}
+                     Responder(Of Config_Servers)(Sub(c)
+                                                      paso(c)
+                                                      c.Close()
+                                                  End Sub)
+                     login.Button1.PerformClick()
+                     lista()
+                 Next
                  login.Close()
              End Sub)
-        Assert.True(servidores.Count = 1, String.Join("|", Mensajes) & " / " & String.Join("|", servidores))
-        Assert.StartsWith("LOCAL", servidores(0))
-        Assert.EndsWith(";http://Localhost/Pos/FRONTWS.asmx", servidores(0))
+        Assert.Equal({"LOCAL;http://Localhost/Pos/FRONTWS.asmx"}, listas(0))
+        Assert.Equal({"LOCAL;http://Localhost/Pos/FRONTWS.asmx", "CENTRAL;http://localhost:1623/FRONTWS.asmx"}, listas(1))
+        Assert.Equal({"LOCAL;http://localhost:7036/FRONTWS.Asmx", "CENTRAL;http://localhost:1623/FRONTWS.asmx"}, listas(2))
+        Assert.Equal({"CENTRAL;http://localhost:1623/FRONTWS.asmx"}, listas(3))
     End Sub
 
     ' A cashier with no open register logs in, gives the float, and the register opens; logging in
