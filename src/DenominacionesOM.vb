@@ -29,6 +29,16 @@ Module DenominacionesOM
         Next
     End Sub
 
+    ''' <summary>Face value of a note button, read from its name: Btn_d20 is 20, Btn_p10mil is 10000.</summary>
+    Function ValorDenominacion(c As Control) As Decimal
+        Return CDec(Replace(Mid(c.Name, 6), "mil", "000"))
+    End Function
+
+    ''' <summary>Currency code of a note button, as the Alt shortcuts set CodMoneda.</summary>
+    Function MonedaDenominacion(c As Control) As String
+        Return Choose(InStr("dep", Mid(c.Name, 5, 1)), "USD", "EUR", "COP")
+    End Function
+
     Sub DeseleccionarDenominacion(f As Control)
         For Each c As Object In Denominaciones(f)
             c.Checked = False

@@ -399,4 +399,25 @@ Partial Public Class Frm_CashBackFidelEfectivoOM
 
         txt_Pagado.Text = FormatNumber(0, 2)
     End Sub
+
+    ''' <summary>
+    ''' A note button does what its Alt shortcut in KeyDown does: it selects the note and adds it.
+    ''' </summary>
+    Private Sub Btn_Denominacion_Click(sender As Object, e As EventArgs) Handles Btn_d1.Click, Btn_d2.Click, Btn_d5.Click, Btn_d10.Click, Btn_d20.Click, Btn_d50.Click, Btn_d100.Click, Btn_e5.Click, Btn_e10.Click, Btn_e20.Click, Btn_e50.Click, Btn_e100.Click, Btn_e200.Click, Btn_e500.Click, Btn_p50.Click, Btn_p100.Click, Btn_p200.Click, Btn_p500.Click, Btn_p1000.Click, Btn_p2000.Click, Btn_p5000.Click, Btn_p10mil.Click, Btn_p20mil.Click, Btn_p50mil.Click, Btn_p100mil.Click
+        DeseleccionarDenominacion()
+        sender.Checked = True
+        Txt_serial.Focus()
+        ValorUsd = ValorDenominacion(sender)
+        Btn_Agregar.PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' Focus given in Load does not take while the form is not yet shown, so it is given again once.
+    ''' </summary>
+    Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
+        Timer1.Stop()
+        Txt_Montous.Focus()
+        Txt_Montous.SelectAll()
+    End Sub
+
 End Class

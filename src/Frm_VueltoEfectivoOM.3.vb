@@ -463,4 +463,67 @@ Partial Public Class Frm_VueltoEfectivoOM
         Me.txt_Pagado.Text = FormatNumber(0, 2)
     End Sub
 
+    ''' <summary>
+    ''' Euros and pesos work as Btn_DolarM does, with the change owed converted as Btn_Aceptar
+    ''' converts it back: MontoVuelto / TasaEuro, and MontoVuelto * TasaPesos / TasaUsd.
+    ''' </summary>
+    Private Sub Btn_EuroM_Click(sender As Object, e As EventArgs) Handles Btn_EuroM.Click
+        If Grd_Pagos2.RowCount > 0 Then Exit Sub
+        Btn_EuroM.Checked = True
+        Btn_DolarM.Checked = False
+        Btn_PesoM.Checked = False
+        montousc = Frm_Vueltos.MontoVuelto / ConfigPOS.TasaCambio.TasaEuro
+        CambiarMoneda(1, "E", "EUROS")
+    End Sub
+
+    Private Sub Btn_PesoM_Click(sender As Object, e As EventArgs) Handles Btn_PesoM.Click
+        If Grd_Pagos2.RowCount > 0 Then Exit Sub
+        Btn_PesoM.Checked = True
+        Btn_EuroM.Checked = False
+        Btn_DolarM.Checked = False
+        montousc = Frm_Vueltos.MontoVuelto * (ConfigPOS.TasaCambio.TasaPesos / ConfigPOS.TasaCambio.TasaUsd)
+        CambiarMoneda(2, "P", "PESOS")
+    End Sub
+
+    ''' <summary>
+    ''' The rest of Btn_DolarM for the currency at Indice in ComboBox1 and Cbo_denominacion.
+    ''' DecimalesOM keeps the digits past the cent, as Btn_DolarM rebuilds them.
+    ''' </summary>
+    Private Sub CambiarMoneda(Indice As Integer, Tag As String, Moneda As String)
+        Me.ComboBox1.SelectedIndex = Indice
+        FormatoPantalla()
+        HabilitarDenomiacion(Tag)
+        DecimalesOM = montousc - Math.Truncate(montousc * 100) / 100
+        Me.Txt_comentario.Text = Moneda
+        Me.txt_serial.Text = ""
+        Me.Cbo_denominacion.SelectedIndex = Indice
+        Me.txt_aPagar.Text = FormatNumber(montousc, 2)
+        Me.txt_Restan.Text = FormatNumber(CDec(Me.txt_aPagar.Text))
+        Me.Txt_Montous.Text = Me.txt_aPagar.Text
+        Me.Txt_Montous.Focus()
+        Me.Txt_Montous.SelectAll()
+        Me.txt_Pagado.Text = FormatNumber(0, 2)
+    End Sub
+
+
+    ''' <summary>
+    ''' A note button does what its Alt shortcut in KeyDown does: it selects the note and adds it.
+    ''' </summary>
+    Private Sub Btn_Denominacion_Click(sender As Object, e As EventArgs) Handles Btn_d1.Click, Btn_d2.Click, Btn_d5.Click, Btn_d10.Click, Btn_d20.Click, Btn_d50.Click, Btn_d100.Click, Btn_e5.Click, Btn_e10.Click, Btn_e20.Click, Btn_e50.Click, Btn_e100.Click, Btn_e200.Click, Btn_e500.Click, Btn_p50.Click, Btn_p100.Click, Btn_p200.Click, Btn_p500.Click, Btn_p1000.Click, Btn_p2000.Click, Btn_p5000.Click, Btn_p10mil.Click, Btn_p20mil.Click, Btn_p50mil.Click, Btn_p100mil.Click
+        DeseleccionarDenominacion()
+        sender.Checked = True
+        Txt_serial.Focus()
+        ValorUsd = ValorDenominacion(sender)
+        Btn_Agregar.PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' Focus given in Load does not take while the form is not yet shown, so it is given again once.
+    ''' </summary>
+    Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
+        Timer1.Stop()
+        Txt_Montous.Focus()
+        Txt_Montous.SelectAll()
+    End Sub
+
 End Class
