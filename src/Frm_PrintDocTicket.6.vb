@@ -6,9 +6,9 @@ Partial Public Class Frm_PrintDocTicket
 
     ''' <summary>
     ''' Draws the whole copy on one page. e.HasMorePages is never set, so the job ends after this
-    ''' page.
+    ''' page. PrintNotaEntrega prints the same note as the original, without the COPIA line.
     ''' </summary>
-    Private Sub ReImpNotaEntrega_PrintPage(sender As Object, e As PrintPageEventArgs) Handles ReImpNotaEntrega.PrintPage
+    Private Sub ReImpNotaEntrega_PrintPage(sender As Object, e As PrintPageEventArgs) Handles ReImpNotaEntrega.PrintPage, PrintNotaEntrega.PrintPage
 
         Try
             'Busco los datos para la impresoras
@@ -199,6 +199,7 @@ Partial Public Class Frm_PrintDocTicket
             e.Graphics.DrawString("Doc. POS: " & DatosImpresion.Tables("HDR").Rows(0).Item("NumFactura"), fuente, Brushes.Black, 10, Posicion_Y)
 
             Posicion_Y = Posicion_Y + ConfigTickera.PrinterInterlineHeader
+            If sender Is ReImpNotaEntrega Then
             myMsg = "COPIA"
             nopc3 = myMsg.Length
             apnt3 = nopc3 * fuente.SizeInPoints
@@ -208,6 +209,7 @@ Partial Public Class Frm_PrintDocTicket
             e.Graphics.DrawString("COPIA", fuente, Brushes.Black, (ConfigTickera.PrinterPaperWidth - apnt3 + nopc3) / 2, Posicion_Y)
 
             Posicion_Y = Posicion_Y + ConfigTickera.PrinterInterlineHeader
+            End If
             myMsg = "NOTA DE ENTREGA"
             nopc3 = myMsg.Length
             apnt3 = nopc3 * fuente.SizeInPoints
