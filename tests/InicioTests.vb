@@ -69,5 +69,18 @@ Public Class InicioTests
             EnUi(Sub() Entrar(caso(0)))
             Assert.Contains(Mensajes, Function(m) m.StartsWith(caso(1)))
         Next
+
+        ' A supervisor, with the register open and no X count yet, gets the cashier's count (its own
+        ' licence check taken off as Frm_Main's).
+        Dim pantalla As String = Nothing
+        EnUi(Sub()
+                 QuitarCargaDe(EVSAZA.My.MyProject.Forms.Frm_ArqueoCaja_X)
+                 Responder(Of Frm_ArqueoCaja_X)(Sub(f)
+                                                    pantalla = f.Name
+                                                    f.Close()
+                                                End Sub)
+                 Entrar("9999")
+             End Sub)
+        Assert.Equal("Frm_ArqueoCaja_X", pantalla)
     End Sub
 End Class
