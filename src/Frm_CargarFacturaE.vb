@@ -486,9 +486,8 @@ Public Class Frm_CargarFacturaE
                 End Try
                 ' The form and Frm_Opciones are closed here, but the Finally block below still
                 ' runs afterwards.
-                Me.Dispose()
-
                 Me.Close()
+                Me.Dispose()
                 Frm_Opciones.Close()
                 Frm_Opciones.Dispose()
                 Frm_Main.TimerFocoCodBarra.Start()

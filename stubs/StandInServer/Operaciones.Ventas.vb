@@ -24,6 +24,10 @@ Partial Public NotInheritable Class Operaciones
         Return Conjunto(Completar(t, "RifCliente", Rif, "ListaPrecio", DBNull.Value, "NombreListaPrecio", DBNull.Value))
     End Function
 
+    Public Shared Function GetSapVendedoresById(CodigoVendedor As String) As DataSet
+        Return Consulta("Vendedores", "CodigoVendedor", CodigoVendedor)
+    End Function
+
     ' The customer's withholdings, of one type (ISLR, RRMM, IVA) or all.
     Public Shared Function GetRetencionAllByCodCliente(CodCliente As String, TipoRet As String) As DataSet
         Return Conjunto(Tabla("ClienteRetenciones", Filas("ClienteRetenciones", "CodCliente", CodCliente).Where(Function(r) TipoRet = "" OrElse TipoRet.Equals(r("Tipo")))))
@@ -31,11 +35,11 @@ Partial Public NotInheritable Class Operaciones
 #End Region
 
 #Region "Artículos"
-    ' An article by code or barcode, with its price in the list (0 when the list has none) and, in
-    ' a second table, its stock per warehouse. The program reads Pesable as SI/NO and the tax code
-    ' as Impuesto; an article the seed leaves unmarked is on sale.
-    Public Shared Function GetArticuloConsultaPrecioByListaPrecio(CodigoBarra As String, CodListaPrecio As String) As DataSet
-        Dim a As DataRow = If(Fila("Articulos", "CodArticulo", CodigoBarra), Fila("Articulos", "CodBarra", CodigoBarra))
+    ' An article by code or barcode, with its price in the list (0 when the list has none). The
+    ' program reads Pesable as SI/NO and the tax code as Impuesto; an article the seed leaves
+    ' unmarked is on sale.
+    Private Shared Function Articulo(Codigo As String, CodListaPrecio As String) As DataTable
+        Dim a As DataRow = If(Fila("Articulos", "CodArticulo", Codigo), Fila("Articulos", "CodBarra", Codigo))
         Dim t As DataTable = Tabla("Articulos", If(a Is Nothing, {}, {a}))
         t.Columns("Pesable").ColumnName = "EsPesable"
         For Each c As String In {"Pesable", "Impuesto", "CodigoListaPrecio"}
@@ -48,7 +52,172 @@ Partial Public NotInheritable Class Operaciones
             Asignar(r, "Pesable", If(r("EsPesable") IsNot DBNull.Value AndAlso r("EsPesable"), "SI", "NO"), "Impuesto", r("CodImpuesto"), "CodigoListaPrecio", CodListaPrecio,
                     "Precio", If(p?("Precio"), 0D), "PrecioUsd", If(p?("PrecioUsd"), 0D))
         Next
-        Return Conjunto(Completar(t, "ArtVent", True), Tabla("Existencias", If(a Is Nothing, {}, Filas("Existencias", "CodArticulo", a("CodArticulo")))))
+        Return Completar(t, "ArtVent", True)
+    End Function
+
+    ' The article, and in a second table its stock per warehouse.
+    Public Shared Function GetArticuloConsultaPrecioByListaPrecio(CodigoBarra As String, CodListaPrecio As String) As DataSet
+        Dim t As DataTable = Articulo(CodigoBarra, CodListaPrecio)
+        Return Conjunto(t, Tabla("Existencias", Filas("Existencias", "CodArticulo", If(t.Rows.Count > 0, t.Rows(0)("CodArticulo"), "-"))))
+    End Function
+
+    Public Shared Function GetListasDePrecioVenta() As DataSet
+        Return Tablas("ListasPrecio")
+    End Function
+
+    ' Whether an article is a service (kept out of the stock).
+    Public Shared Function GetArticuloServicio(Codigo As String) As Boolean
+        Return Articulo(Codigo, "").Rows.Cast(Of DataRow)().Any(Function(r) Not r("ArtInv"))
+    End Function
+
+    ' The stock of each article and warehouse on a document's lines (its second table), and the
+    ' lots held there.
+    Public Shared Function GetExistenciaPOS(DatosArticulo As DataSet) As DataSet
+        Dim l = DatosArticulo.Tables(1).Rows.Cast(Of DataRow)()
+        Dim enLineas As Func(Of DataRow, Boolean) = Function(x) l.Any(Function(r) x("CodArticulo").Equals(r("CodArticulo")) AndAlso x("CodigoAlmacen").Equals(r("CodigoAlmacen")))
+        Dim t As New DataTable("ExistenciaPOS")
+        t.Columns.Add("CodArticulo")
+        t.Columns.Add("CodigoAlmacen")
+        t.Columns.Add("Exist_Disponible", GetType(Decimal))
+        For Each e As DataRow In Db.Tables("Existencias").Rows.Cast(Of DataRow)().Where(enLineas)
+            t.Rows.Add(e("CodArticulo"), e("CodigoAlmacen"), e("Existencia"))
+        Next
+        Return Conjunto(t, Tabla("Lotes", Db.Tables("Lotes").Rows.Cast(Of DataRow)().Where(enLineas)))
+    End Function
+
+    Public Shared Function GetExistenciaDisponiblePOS(DatosArticulo As DataSet, NumPedido As String) As DataSet
+        Return GetExistenciaPOS(DatosArticulo)
+    End Function
+#End Region
+
+#Region "Procesar la venta"
+    ' The articles sold only on a prescription or order.
+    Public Shared Function GetArticulosVentaControlada() As DataSet
+        Return Tablas("ArticulosVentaControlada")
+    End Function
+
+    ' What the register's invoices of a Z count add up to.
+    Public Shared Function GetTotalVentaPorZ(NCorteZ As String) As DataSet
+        Dim t As New DataTable("Table")
+        t.Columns.Add("Column1", GetType(Decimal))
+        t.Rows.Add(Filas("FacturaHDR", "NCorteZ", NCorteZ).Sum(Function(h) If(IsDBNull(h("Total")), 0D, CDec(h("Total")))))
+        Return Conjunto(t)
+    End Function
+#End Region
+
+#Region "Ventas en espera"
+    ' The tables of the sales on hold: those of an invoice, the header with its permanent-hold mark.
+    Private Shared ReadOnly PartesEspera() As String = {"HDR", "LINE", "SERIAL", "UBICACIONES", "LOTES"}
+
+    Private Shared Function Espera(parte As String) As DataTable
+        If Not Db.Tables.Contains("Espera" & parte) Then
+            Dim t As DataTable = Db.Tables("Factura" & parte).Clone()
+            t.TableName = "Espera" & parte
+            If parte = "HDR" Then t.Columns.Add("EsperaPermanente", GetType(Boolean))
+            Db.Tables.Add(t)
+        End If
+        Return Db.Tables("Espera" & parte)
+    End Function
+
+    Private Shared Sub BorrarEspera(NumFactura As String)
+        For Each parte As String In PartesEspera
+            For Each r As DataRow In Filas(Espera(parte).TableName, "NumFactura", NumFactura)
+                r.Delete()
+            Next
+        Next
+    End Sub
+
+    ' Holds a sale: a sale recalled from hold and held again replaces the one it came from.
+    Public Shared Function CreateUpdateFacturaenEsperaTrans(DatosFactura As DataSet, ContabilizarFecha As Boolean, DatosDocRecuperado As DataTable) As String
+        Dim h As DataRow = DatosFactura.Tables("HDR").Rows(0)
+        If DatosDocRecuperado IsNot Nothing AndAlso DatosDocRecuperado.Rows.Count > 0 AndAlso "FA".Equals(DatosDocRecuperado.Rows(0)("TipoDoc")) Then BorrarEspera(DatosDocRecuperado.Rows(0)("NumDoc"))
+        BorrarEspera(h("NumFactura"))
+        For Each parte As String In PartesEspera
+            For Each r As DataRow In DatosFactura.Tables(parte).Rows
+                Dim n As DataRow = Espera(parte).NewRow()
+                Copiar(r, n)
+                Espera(parte).Rows.Add(n)
+            Next
+        Next
+        Fila("EsperaHDR", "NumFactura", h("NumFactura"))("EsperaPermanente") = False
+        Guardar()
+        Return "0"
+    End Function
+
+    Public Shared Function GetVerificaFacturaEnEspera(NDocumento As String) As DataSet
+        Return Conjunto(Tabla("EsperaHDR", Filas(Espera("HDR").TableName, "NumFactura", NDocumento)))
+    End Function
+
+    ' The register's sales on hold: those of the opening and those held for good.
+    Public Shared Function GetFacturasenEsperaNuevo(CodCaja As String, CodApertura As String) As DataSet
+        Return Conjunto(Tabla("EsperaHDR", Filas(Espera("HDR").TableName, "CodCaja", CodCaja).Where(Function(h) CodApertura.Equals(h("CodApertura")) OrElse True.Equals(h("EsperaPermanente")))))
+    End Function
+
+    Public Shared Function GetFacturaLineEnEsperaNew(NDocumento As String, CodCaja As String, CodApertura As String) As DataSet
+        Return Conjunto(Tabla("EsperaLINE", Filas(Espera("LINE").TableName, "NumFactura", NDocumento, "CodCaja", CodCaja)))
+    End Function
+
+    ' A sale on hold, with the articles of its lines as they stand now in their price lists.
+    Public Shared Function GetTablasFacturasByCodigoEspera(NDocumento As String) As DataSet
+        Dim ds As DataSet = Conjunto(PartesEspera.Select(Function(p) Tabla(p, Filas(Espera(p).TableName, "NumFactura", NDocumento), "Espera" & p)).ToArray())
+        Dim a As DataTable = Articulo("-", "")
+        a.TableName = "DatosArticulos"
+        For Each l As DataRow In ds.Tables("LINE").Rows
+            a.Merge(Articulo(l("CodArticulo"), l("CodigoListaPrecio").ToString()))
+        Next
+        ds.Tables.Add(a)
+        ds.Tables.Add(New DataTable("DatosArticulosCombo"))
+        Return ds
+    End Function
+
+    Public Shared Function DeleteFacturasEnEspera(NumFactura As String, Rif As String, CodApertura As String) As String
+        BorrarEspera(NumFactura)
+        Guardar()
+        Return "0"
+    End Function
+
+    Public Shared Function UpdateFacturaEsperaPermanente(NumFactura As String, CodCaja As String, CodApertura As String, Valor As Boolean) As String
+        For Each h As DataRow In Filas(Espera("HDR").TableName, "NumFactura", NumFactura, "CodCaja", CodCaja)
+            h("EsperaPermanente") = Valor
+        Next
+        Guardar()
+        Return "0"
+    End Function
+#End Region
+
+#Region "Promociones"
+    ' The active promotions an article takes part in: among the articles of the promotion's group
+    ' and not excluded from it.
+    Private Shared Function PromocionesDe(CodArticulo As String) As IEnumerable(Of DataRow)
+        Return Filas("Promociones", "Activa", True).Where(Function(p) CDate(p("FechaInicio")) <= Now AndAlso Today <= CDate(p("FechaFin")) AndAlso
+            Filas("GrupoPromocionArticulos", "CodGrupoPromo", p("CodGrupoPromo"), "CodArticulo", CodArticulo, "Excluido", False).Any())
+    End Function
+
+    Public Shared Function GetVerificacionArticuloEnPromocion(CodArticulo As String) As Boolean
+        Return PromocionesDe(CodArticulo).Any()
+    End Function
+
+    Public Shared Function GetPromocionesActivasByArticulo(CodArticulo As String) As DataSet
+        Return Conjunto(Completar(Tabla("Promociones", PromocionesDe(CodArticulo))))
+    End Function
+
+    Public Shared Function GetPromocionHdrSelect(Codigo As String) As DataSet
+        Return Conjunto(Completar(Tabla("Promociones", Filas("Promociones", "Codigo", Codigo))))
+    End Function
+
+    Public Shared Function GetPromocionLineDetalleByCodigo(CodigoPromocion As String) As DataSet
+        Return Consulta("PromocionLINE", "CodPromocion", CodigoPromocion)
+    End Function
+
+    Public Shared Function GetParametrizacionPromociones() As DataSet
+        Return Tablas("ParametrizacionPromociones")
+    End Function
+
+    ' A promotion group: its conditions, the articles it takes and those it leaves out.
+    Public Shared Function GetGrupoPromocionSelectAllByCodigo(Codigo As String) As DataSet
+        Return Conjunto(Tabla("GruposPromocion", Filas("GruposPromocion", "CodGrupoPromo", Codigo)),
+                        Tabla("Articulos", Filas("GrupoPromocionArticulos", "CodGrupoPromo", Codigo, "Excluido", False), "GrupoPromocionArticulos"),
+                        Tabla("Excluidos", Filas("GrupoPromocionArticulos", "CodGrupoPromo", Codigo, "Excluido", True), "GrupoPromocionArticulos"))
     End Function
 #End Region
 End Class
