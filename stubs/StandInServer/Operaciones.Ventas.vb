@@ -3,25 +3,76 @@
 ' sale's processing before the payment.
 Partial Public NotInheritable Class Operaciones
     ' The columns a row of the seed leaves without a value get the empty value of their type (or
-    ' the one given), as the service's tables have none empty.
+    ' the one given), as the service's tables have none empty; dates stay unset.
     Private Shared Function Completar(t As DataTable, ParamArray omisiones() As Object) As DataTable
         For Each r As DataRow In t.Rows
             For Each c As DataColumn In t.Columns
                 Dim i As Integer = Array.IndexOf(omisiones, c.ColumnName)
-                If IsDBNull(r(c)) Then r(c) = If(i >= 0, omisiones(i + 1), If(c.DataType Is GetType(String), "", If(c.DataType Is GetType(Date), CObj(Date.MinValue), Convert.ChangeType(0, c.DataType))))
+                If IsDBNull(r(c)) AndAlso (i >= 0 OrElse c.DataType IsNot GetType(Date)) Then r(c) = If(i >= 0, omisiones(i + 1), If(c.DataType Is GetType(String), "", Convert.ChangeType(0, c.DataType)))
             Next
         Next
         Return t
     End Function
 
 #Region "Clientes"
-    ' A customer by RIF or code, written with or without hyphens. A row with no RifCliente answers
-    ' with the RIF searched; one with no price list takes the store's.
+    ' A customer by RIF or code, written with or without hyphens, with the names of its price list
+    ' and seller. A row with no RifCliente answers with its code as a RIF (V-12345678); one with
+    ' no price list takes the store's.
     Public Shared Function GetClienteSelectRif(Rif As String) As DataSet
         Dim clave As String = Rif.Replace("-", "")
         Dim t As DataTable = Tabla("Clientes", Db.Tables("Clientes").Rows.Cast(Of DataRow)().Where(
             Function(c) {"CodCliente", "RifCliente"}.Any(Function(n) Convert.ToString(c(n)).Replace("-", "").Equals(clave, StringComparison.OrdinalIgnoreCase))))
-        Return Conjunto(Completar(t, "RifCliente", Rif, "ListaPrecio", DBNull.Value, "NombreListaPrecio", DBNull.Value))
+        If clave.Length > 1 Then Completar(t, "RifCliente", clave.Substring(0, 1).ToUpper() & "-" & clave.Substring(1), "ListaPrecio", DBNull.Value, "NombreListaPrecio", DBNull.Value)
+        For Each r As DataRow In t.Rows
+            If r("ListaPrecio") IsNot DBNull.Value Then r("NombreListaPrecio") = If(Fila("ListasPrecio", "CodigoListaPrecio", r("ListaPrecio"))?("NombreListaPrecio"), DBNull.Value)
+            r("NombreVendedor") = If(Fila("Vendedores", "CodigoVendedor", r("CodigoVendedorAsignado"))?("NombreVendedor"), DBNull.Value)
+        Next
+        Return Conjunto(t)
+    End Function
+
+    ' A customer's record, withholdings and addresses, as the program fills them in to save it.
+    Public Shared Function GetClienteEstructura(CodCliente As String) As DataSet
+        Return Conjunto(Tabla("GENERAL", Filas("Clientes", "CodCliente", CodCliente), "Clientes"), Tabla("RETENCIONES", Filas("ClienteRetenciones", "CodCliente", CodCliente), "ClienteRetenciones"),
+                        Tabla("DIRECCIONES", Filas("ClienteDirecciones", "CodCliente", CodCliente), "ClienteDirecciones"))
+    End Function
+
+    ' Creates or updates customers, each with its withholdings and addresses.
+    Public Shared Function CreateUpdateCliente(DatosCliente As DataSet) As String
+        For Each g As DataRow In DatosCliente.Tables("GENERAL").Rows
+            Dim cod As String = g("CodCliente")
+            Copiar(g, If(Fila("Clientes", "CodCliente", cod), Agregar("Clientes")))
+            For Each parte As String In {"RETENCIONES", "DIRECCIONES"}
+                Dim tabla As String = If(parte = "RETENCIONES", "ClienteRetenciones", "ClienteDirecciones")
+                For Each r As DataRow In Filas(tabla, "CodCliente", cod)
+                    r.Delete()
+                Next
+                For Each r As DataRow In DatosCliente.Tables(parte).Rows.Cast(Of DataRow)().Where(Function(x) cod.Equals(x("CodCliente")))
+                    Copiar(r, Agregar(tabla))
+                Next
+            Next
+        Next
+        Guardar()
+        Return "SUCCESSFULL"
+    End Function
+
+    Public Shared Function GetDireccionesClienteByCodCliente(CodCliente As String) As DataSet
+        Return Consulta("ClienteDirecciones", "CodCliente", CodCliente)
+    End Function
+
+    Public Shared Function GetTipoContribuyentesAll() As DataSet
+        Return Tablas("TiposContribuyente")
+    End Function
+
+    Public Shared Function GetTipoClienteAll() As DataSet
+        Return Tablas("TiposCliente")
+    End Function
+
+    Public Shared Function GetParametrizacionFidelizacion() As DataSet
+        Return Tablas("ParametrizacionFidelizacion")
+    End Function
+
+    Public Shared Function GetFidelizacionesActivasSelectAll() As DataSet
+        Return Consulta("Fidelizaciones", "Bloqueado", False)
     End Function
 
     Public Shared Function GetSapVendedoresById(CodigoVendedor As String) As DataSet

@@ -1,0 +1,113 @@
+' Selling on the main screen (issue 11): the customer, the articles and their lines, the sale held and
+' recalled, and its processing up to the payment, through Frm_Main's own handlers and keys.
+Public Class VentasTests
+    Private ReadOnly P As Frm_Main
+
+    ' Each test begins at an empty sale of the open register (the start path runs once per process).
+    Public Sub New()
+        Limpiar()
+        Dim f As Frm_Main = Nothing
+        EnUi(Sub() f = EVSAZA.My.MyProject.Forms.Frm_Main)
+        P = If(f.EPCDictionary.Columns.Count > 0, f, IniciarCaja())
+        EnUi(Sub()
+                 Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-VE")
+                 P.Reiniciar()
+             End Sub)
+    End Sub
+
+    Private Sub Tecla(k As Keys)
+        Invocar(P, "Frm_Main_KeyDown", P, New KeyEventArgs(k))
+    End Sub
+
+    Private Sub Cliente(rif As String, Optional prefijo As String = "V")
+        P.Cmb_Prefijo.Text = prefijo
+        P.txt_cedula.Text = rif
+        Invocar(P, "Txt_cedula_KeyDown", P.txt_cedula, New KeyEventArgs(Keys.Enter))
+    End Sub
+
+    Private Sub Articulo(codigo As String)
+        P.txt_barra.Text = codigo
+        Invocar(P, "Txt_barra_KeyDown", P.txt_barra, New KeyEventArgs(Keys.Enter))
+    End Sub
+
+    Private Shared Sub Autorizar(clave As String)
+        Responder(Of Frm_Autorizacion)(Sub(a)
+                                           a.Txt_con.Text = clave
+                                           a.Btn_Aceptar.PerformClick()
+                                       End Sub)
+    End Sub
+
+    Private ReadOnly Property Lineas As DataRow()
+        Get
+            Return P.DatosFactura.Tables("LINE").Rows.Cast(Of DataRow)().ToArray()
+        End Get
+    End Property
+
+    Private Shared Function Monto(texto As String) As Decimal
+        Return Decimal.Parse(EVSAZA.Globales.RemCurSymbol(texto), Globalization.CultureInfo.GetCultureInfo("es-VE"))
+    End Function
+
+    ' A customer by id, articles by barcode and by code (one on promotion, one exempt); the same
+    ' article again adds to its line; another customer, a VAT withholding agent, takes the sale.
+    <Fact>
+    Public Sub LosArticulosDelClienteSumanSusLineasPromocionesEImpuestos()
+        EnUi(Sub()
+                 Cliente("12345678")
+                 Articulo("7591234500011")
+                 Articulo("7591234500011")
+                 Articulo("A0006")
+                 Articulo("a0002")
+             End Sub)
+        Assert.Equal("Pedro González", P.txt_nombre.Text)
+        Assert.Equal({"A0001:2", "A0006:1", "A0002:1"}, Lineas.Select(Function(l) l("CodArticulo") & ":" & CInt(l("Cantidad"))))
+        Assert.Equal({"", "03", ""}, Lineas.Select(Function(l) CStr(l("TienePromocion"))))
+        Assert.Equal(10D, CDec(Lineas(1)("PorcDescuento")))
+        ' 2 x 1,20 + 16% + (2,00 - 10%) + 16% + 1,10 exempt = 5,97 USD, at 36,50 Bs.
+        Assert.Equal(5.97D, Monto(P.Txt_TotalUSD.Text))
+        Assert.InRange(Monto(P.txt_total.Text), 217.9D, 218.1D)
+        Assert.Equal(0D, Monto(P.txt_retencion.Text))
+
+        EnUi(Sub() Cliente("30987654", "J"))
+        Assert.Equal("Distribuidora Los Andes, C.A.", P.txt_nombre.Text)
+        Assert.Equal("J-30987654", P.lbl_idcliente.Text)
+        ' 75% of the VAT is withheld.
+        Assert.InRange(Monto(P.Txt_RetencionUSD.Text), 0.5D, 0.53D)
+        Assert.Empty(Mensajes)
+    End Sub
+
+    ' A line's quantity through Frm_Monto (the cashier holds the right); deleting a line needs a
+    ' supervisor: the cashier's own password is refused with the program's message, the
+    ' supervisor's lets it through.
+    <Fact>
+    Public Sub LaCantidadSeCambiaYLaLineaSeBorraConAutorizacion()
+        EnUi(Sub()
+                 Cliente("12345678")
+                 Articulo("A0001")
+                 Articulo("A0003")
+                 P.grd_articulos.CurrentCell = P.grd_articulos.Rows(0).Cells("Cantidad")
+                 Responder(Of Frm_Monto)(Sub(m)
+                                             m.txt_filtro.Text = "3"
+                                             m.Btn_Aceptar.PerformClick()
+                                         End Sub)
+                 Invocar(P, "Grd_articulos_KeyDown", P.grd_articulos, New KeyEventArgs(Keys.Enter))
+             End Sub)
+        Assert.Equal(3D, CDec(Lineas(0)("Cantidad")))
+        Assert.Equal(3.6D, Math.Round(CDec(Lineas(0)("TotalLineaUSD")), 2))
+        ' (3 x 1,20 + 3,50) + 16% = 8,24 USD.
+        Assert.Equal(8.24D, Monto(P.Txt_TotalUSD.Text))
+
+        EnUi(Sub()
+                 P.grd_articulos.CurrentCell = P.grd_articulos.Rows(1).Cells("Descripcion")
+                 Autorizar("1234")
+                 Tecla(Keys.F2)
+             End Sub)
+        Assert.Equal({"El usuario no posee privilegios para autorizar esta transacción"}, Mensajes)
+        Assert.Equal(2, Lineas.Length)
+        EnUi(Sub()
+                 Autorizar("9999")
+                 Tecla(Keys.F2)
+             End Sub)
+        Assert.Equal({"A0001"}, Lineas.Select(Function(l) CStr(l("CodArticulo"))))
+        Assert.Equal(4.18D, Monto(P.Txt_TotalUSD.Text))
+    End Sub
+End Class
