@@ -110,4 +110,42 @@ Public Class VentasTests
         Assert.Equal({"A0001"}, Lineas.Select(Function(l) CStr(l("CodArticulo"))))
         Assert.Equal(4.18D, Monto(P.Txt_TotalUSD.Text))
     End Sub
+
+    ' F4 holds the sale on the server under the customer's code and clears the screen; F5 brings it
+    ' back; F3 on the recalled sale cancels it and deletes it from hold.
+    <Fact>
+    Public Sub LaVentaSePoneEnEsperaSeRecuperaYSeCancela()
+        Dim codigo As String = Nothing
+        EnUi(Sub()
+                 Cliente("30987654", "J")
+                 Articulo("A0004")
+                 Articulo("A0002")
+                 Responder(Of Frm_SelcNumCorrelativo)(Sub(c)
+                                                          codigo = c.txt_filtro.Text
+                                                          c.Btn_Aceptar.PerformClick()
+                                                      End Sub)
+                 Tecla(Keys.F4)
+             End Sub)
+        Assert.StartsWith("J-30987654-E", codigo)
+        Assert.Equal(1, TablaServidor("EsperaHDR").Select($"NumFactura = '{codigo}' AND Rif = 'J-30987654'").Length)
+        Assert.Equal(2, TablaServidor("EsperaLINE").Select($"NumFactura = '{codigo}'").Length)
+        Assert.Empty(Lineas)
+        Assert.Equal("", P.txt_cedula.Text)
+
+        EnUi(Sub()
+                 Responder(Of Frm_CargarFacturaE)(Sub(c)
+                                                      c.Grd_Facturas.CurrentCell = c.Grd_Facturas.Rows.Cast(Of DataGridViewRow).First(Function(r) codigo.Equals(r.Cells("NumFactura").Value)).Cells("NumFactura")
+                                                      c.Btn_guardar.PerformClick()
+                                                  End Sub)
+                 Tecla(Keys.F5)
+             End Sub)
+        Assert.Equal({"A0004", "A0002"}, Lineas.Select(Function(l) CStr(l("CodArticulo"))))
+        Assert.Equal("Distribuidora Los Andes, C.A.", P.txt_nombre.Text)
+        Assert.True(P.Enabled)
+
+        EnUi(Sub() Tecla(Keys.F3))
+        Assert.Equal({"Se cancelara el documento actual, ¿Desea continuar?", "¿Desea eliminar la factura en espera?"}, Mensajes)
+        Assert.Empty(TablaServidor("EsperaHDR").Select($"NumFactura = '{codigo}'"))
+        Assert.Empty(Lineas)
+    End Sub
 End Class
