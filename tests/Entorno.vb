@@ -11,6 +11,7 @@ Public Module Entorno
     Private ReadOnly Cola As New BlockingCollection(Of Action)
     Private Hilo As Thread
     Private Servidor As Process
+    Private Iniciada As Frm_Main
 
     ' The texts of the message boxes the program showed, in order, since the last Limpiar.
     Public ReadOnly Mensajes As New List(Of String)
@@ -31,6 +32,9 @@ Public Module Entorno
     Public Sub EnUi(accion As Action)
         If Hilo Is Nothing Then
             Hilo = New Thread(Sub()
+                                  ' An exception in a form's event is recorded, as the program's own would be shown.
+                                  Application.SetUnhandledExceptionMode(UnhandledExceptionMode.CatchException)
+                                  AddHandler Application.ThreadException, Sub(s, e) Mensajes.Add("Excepción: " & e.Exception.Message)
                                   For Each a As Action In Cola.GetConsumingEnumerable()
                                       a()
                                   Next
@@ -62,6 +66,7 @@ Public Module Entorno
     ' Each modal form the program opens is handed to the answers; a message box nobody expects is
     ' read and accepted.
     Private Sub Vigilar(sender As Object, e As EventArgs)
+        Vistos.RemoveWhere(Function(x) Not x.Visible)
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
             If Not f.Visible OrElse Not f.Modal OrElse Vistos.Contains(f) Then Continue For
             Vistos.Add(f)
@@ -140,7 +145,8 @@ Public Module Entorno
     ' the licence check. Hands back the login form and Frm_Main.
     Public Function IniciarCaja(Optional clave As String = "1234", Optional fondo As String = "100", Optional supervisor As String = "9999") As Frm_Main
         IniciarServidor()
-        Dim principal As Frm_Main = Nothing
+        Dim principal As Frm_Main = Iniciada
+        If principal IsNot Nothing AndAlso principal.Visible Then Return principal
         EnUi(Sub()
                  principal = EVSAZA.My.MyProject.Forms.Frm_Main
                  QuitarCargaDe(principal)
@@ -154,12 +160,13 @@ Public Module Entorno
                  Entrar(clave)
                  If principal.Visible Then Invocar(principal, "CargarTrasLicencia")
              End Sub)
+        Iniciada = principal
         Return principal
     End Function
 
-    ' Login_Login as the program opens it, with the password typed and accepted.
+    ' Login_Login as the program opens it at its start, with the password typed and accepted.
     Public Function Entrar(clave As String) As Login_Login
-        Dim login As Login_Login = EVSAZA.My.MyProject.Forms.Login_Login
+        Dim login As New Login_Login
         login.Show()
         login.Txt_Pass.Text = clave
         login.Btn_Aceptar.PerformClick()

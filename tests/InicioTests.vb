@@ -50,11 +50,11 @@ Public Class InicioTests
     <Fact>
     Public Sub ElCajeroAbreLaCajaConSuFondoYVuelveAEntrarSinOtraApertura()
         Dim principal As Frm_Main = IniciarCaja("1234", "100")
-        Dim aperturas As DataTable = TablaServidor("AperturaCaja")
+        Dim abiertas As DataRow() = TablaServidor("AperturaCaja").Select("CodCaja = '01' AND Cerrada = false")
         Assert.True(principal.Visible, String.Join("|", Mensajes))
-        Assert.Equal(1, aperturas.Select("CodCaja = '01'").Length)
-        Assert.Equal(1, TablaServidor("FondoCajaHDR").Rows.Count)
-        Assert.Equal(CodApertura, aperturas.Rows(0)("CodApertura").ToString())
+        Assert.Equal(CodApertura, Assert.Single(abiertas)("CodApertura").ToString())
+        Assert.NotEmpty(TablaServidor("FondoCajaHDR").Select("CodApertura = '" & CodApertura & "'"))
+        Dim todas As Integer = TablaServidor("AperturaCaja").Rows.Count
 
         Limpiar()
         EnUi(Sub()
@@ -62,7 +62,7 @@ Public Class InicioTests
                  Entrar("1234")
              End Sub)
         Assert.True(principal.Visible, String.Join("|", Mensajes))
-        Assert.Equal(1, TablaServidor("AperturaCaja").Rows.Count)
+        Assert.Equal(todas, TablaServidor("AperturaCaja").Rows.Count)
 
         For Each caso In {({"4321", "Contraseña incorrecta"}), ({"0000", "El usuario ingresado no existe"})}
             Limpiar()

@@ -30,8 +30,8 @@ Public Module Datos
     Public Sub Guardar()
         Db.AcceptChanges()
         Db.WriteXml(Archivo & ".tmp", XmlWriteMode.WriteSchema)
-        File.Copy(Archivo & ".tmp", Archivo, True)
-        File.Delete(Archivo & ".tmp")
+        ' Replaced in one step, so a reader never sees half a file.
+        If File.Exists(Archivo) Then File.Replace(Archivo & ".tmp", Archivo, Nothing) Else File.Move(Archivo & ".tmp", Archivo)
     End Sub
 
     ' The operations that carry the AutorizationToken header take only a token GetToken issued.

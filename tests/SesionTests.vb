@@ -1,0 +1,75 @@
+' The session: locking the register, the local database update at login, and the licence's
+' activation, which the licence server (not reachable here) refuses (issue 21).
+Public Class SesionTests
+    Public Sub New()
+        Limpiar()
+    End Sub
+
+    <Fact>
+    Public Sub LaCajaBloqueadaSoloLaAbreElMismoUsuario()
+        Dim principal As Frm_Main = IniciarCaja()
+        Dim bloqueada As Boolean, abierta As Boolean = True
+        EnUi(Sub()
+                 Responder(Of Login_Login)(Sub(l)
+                                               l.Txt_Pass.Text = "9999"
+                                               l.Btn_Aceptar.PerformClick()
+                                               bloqueada = l.Visible AndAlso l.Text = "Caja Bloqueada"
+                                               l.Txt_Pass.Text = "1234"
+                                               l.Btn_Aceptar.PerformClick()
+                                               abierta = l.Visible
+                                           End Sub)
+                 principal.btn_bloquear.PerformClick()
+             End Sub)
+        Assert.Contains("Contraseña incorrecta", Mensajes)
+        Assert.True(bloqueada)
+        Assert.False(abierta)
+        Assert.True(principal.Visible)
+    End Sub
+
+    ' The N.sql files beside the program run once each, in the order of their numbers, through the
+    ' local StandAloneUpdateService, which records them; each file is deleted once done.
+    <Fact>
+    Public Sub LaActualizacionLocalEjecutaCadaScriptUnaVezYEnOrden()
+        IniciarCaja()
+        Dim scripts As String = Path.Combine(Carpeta, "ScriptsUpdateDBStda")
+        Directory.CreateDirectory(scripts)
+        Dim ultimo As Integer = TablaServidor("ControlScripts").Rows.Cast(Of DataRow).Select(Function(r) CInt(r("Numero"))).DefaultIfEmpty(0).Max()
+        File.WriteAllText(Path.Combine(scripts, (ultimo + 10) & ".sql"), "SELECT 2")
+        File.WriteAllText(Path.Combine(scripts, (ultimo + 9) & ".sql"), "SELECT 1")
+        For vez = 1 To 2
+            EnUi(Sub() EVSAZA.My.MyProject.Forms.Frm_ActualizadorStandAlone.ShowDialog())
+        Next
+        Dim hechos = TablaServidor("ControlScripts").Rows.Cast(Of DataRow).Where(Function(r) CInt(r("Numero")) > ultimo).Select(Function(r) r("Contenido").ToString()).ToArray()
+        Assert.Equal({"SELECT 1", "SELECT 2"}, hechos)
+        Assert.Empty(Directory.GetFiles(scripts, "*.sql"))
+    End Sub
+
+    ' With no saved licence the activation form asks for one; the licence server refuses it, the
+    ' form says so and the licence stays invalid.
+    <Fact>
+    Public Sub LaActivacionDeLicenciaEsRechazada()
+        IniciarServidor()
+        Dim aviso As String = Nothing
+        EnUi(Sub()
+                 Respuestas.Add(Function(f)
+                                    If f.GetType().Name <> "MessageBoxForm" Then Return False
+                                    aviso = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
+                                    f.Close()
+                                    Return True
+                                End Function)
+                 Dim activacion As New Frm_ActivacionLicencia
+                 activacion.Show()
+                 activacion.Txt_Licencia.Text = "LIC-0001"
+                 activacion.Btn_Activar.PerformClick()
+                 Dim limite As Date = Now.AddSeconds(60)
+                 Do While aviso Is Nothing AndAlso Now < limite
+                     Application.DoEvents()
+                     Threading.Thread.Sleep(50)
+                 Loop
+                 activacion.Hide()
+             End Sub)
+        Assert.NotNull(aviso)
+        Assert.True(aviso.StartsWith("No se pudo activar la licencia") OrElse aviso.StartsWith("Error:"), aviso)
+        Assert.False(LicenseValidator.IsLicenseValid)
+    End Sub
+End Class
