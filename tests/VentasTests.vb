@@ -3,12 +3,10 @@
 Public Class VentasTests
     Private ReadOnly P As Frm_Main
 
-    ' Each test begins at an empty sale of the open register (the start path runs once per process).
+    ' Each test begins at an empty sale of the open register.
     Public Sub New()
         Limpiar()
-        Dim f As Frm_Main = Nothing
-        EnUi(Sub() f = EVSAZA.My.MyProject.Forms.Frm_Main)
-        P = If(f.EPCDictionary.Columns.Count > 0, f, IniciarCaja())
+        P = IniciarCaja()
         EnUi(Sub()
                  Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-VE")
                  P.Reiniciar()
