@@ -146,4 +146,42 @@ Public Class VentasTests
         Assert.Empty(TablaServidor("EsperaHDR").Select($"NumFactura = '{codigo}'"))
         Assert.Empty(Lineas)
     End Sub
+
+    ' The program's messages: unknown, blocked and unsold codes, an empty password or quantity, a
+    ' wrong password, a blocked customer, and a document left without its customer.
+    <Fact>
+    Public Sub LasFaltasDanLosMensajesDelPrograma()
+        EnUi(Sub()
+                 Cliente("81234567", "E")
+                 Cliente("12345678")
+                 Articulo("7590000000000")
+                 Articulo("A0008")
+                 Articulo("A0001")
+                 P.grd_articulos.CurrentCell = P.grd_articulos.Rows(0).Cells("Cantidad")
+                 Responder(Of Frm_Monto)(Sub(m)
+                                             m.txt_filtro.Text = ""
+                                             m.Btn_Aceptar.PerformClick()
+                                             Mensajes.Add(m.Etiqueta.Text)
+                                             m.Btn_Cancelar.PerformClick()
+                                         End Sub)
+                 Invocar(P, "Grd_articulos_KeyDown", P.grd_articulos, New KeyEventArgs(Keys.Enter))
+                 Responder(Of Frm_Autorizacion)(Sub(a)
+                                                    a.Btn_Aceptar.PerformClick()
+                                                    a.Btn_Cancelar.PerformClick()
+                                                End Sub)
+                 Tecla(Keys.F2)
+                 Autorizar("0000")
+                 Tecla(Keys.F2)
+                 P.txt_cedula.Text = ""
+                 Tecla(Keys.F4)
+             End Sub)
+        Assert.Equal({"El cliente se encuetra bloqueado, no se permiten ventas al cliente seleccionado",
+                      "El producto seleccionado no existe, por favor verifique",
+                      "El artículo se encuentra bloquedo",
+                      "Debe ingresar la cantidad",
+                      "Debe introducir la contraseña",
+                      "Usuario incorrecto",
+                      "El documento esta incompleto, debe seleccionar el Cliente"}, Mensajes)
+        Assert.Equal(1, Lineas.Length)
+    End Sub
 End Class
