@@ -147,6 +147,36 @@ Public Class VentasTests
         Assert.Empty(Lineas)
     End Sub
 
+    ' An unknown id offers to create the customer (Frm_Clientes saves it with its fiscal address and
+    ' the sale takes it); editing a customer needs a supervisor and saves the change.
+    <Fact>
+    Public Sub ElClienteNuevoSeCreaYSeEdita()
+        EnUi(Sub()
+                 Responder(Of Frm_Clientes)(Sub(c)
+                                                c.Txt_Nombre.Text = "Rosa Díaz"
+                                                c.Txt_Direccion.Text = "Calle 10, Barquisimeto"
+                                                c.Txt_Telefono.Text = "04125550606"
+                                                c.Btn_guardar.PerformClick()
+                                            End Sub)
+                 Cliente("11222333")
+             End Sub)
+        Assert.Equal({"El cliente no existe, ¿Desea crearlo?"}, Mensajes)
+        Assert.Equal("Rosa Díaz", P.txt_nombre.Text)
+        Assert.Equal(1, TablaServidor("Clientes").Select("CodCliente = 'V-11222333' AND Telefono = '04125550606'").Length)
+        Assert.Equal(1, TablaServidor("ClienteDirecciones").Select("CodCliente = 'V-11222333' AND CodDireccion = 'FISCAL'").Length)
+
+        EnUi(Sub()
+                 Autorizar("9999")
+                 Responder(Of Frm_Clientes)(Sub(c)
+                                                c.Txt_Telefono.Text = "04165550707"
+                                                c.Btn_guardar.PerformClick()
+                                            End Sub)
+                 Invocar(P, "Label2_Click", P.Label2, EventArgs.Empty)
+             End Sub)
+        Assert.Equal(1, TablaServidor("Clientes").Select("CodCliente = 'V-11222333' AND Telefono = '04165550707'").Length)
+        Assert.Equal("04165550707", P.txt_telefono.Text)
+    End Sub
+
     ' The program's messages: unknown, blocked and unsold codes, an empty password or quantity, a
     ' wrong password, a blocked customer, and a document left without its customer.
     <Fact>
