@@ -177,6 +177,26 @@ Public Class VentasTests
         Assert.Equal("04165550707", P.txt_telefono.Text)
     End Sub
 
+    ' F6 checks the sale and opens Frm_Pago with its totals in Bs and USD.
+    <Fact>
+    Public Sub ProcesarAbreElPagoConLosTotalesDeLaVenta()
+        Dim aPagar As String = Nothing, usd As String = Nothing
+        EnUi(Sub()
+                 Cliente("12345678")
+                 Articulo("A0003")
+                 Articulo("A0002")
+                 Responder(Of Frm_Pago)(Sub(f)
+                                            aPagar = f.Txt_aPagar.Text
+                                            usd = f.Txt_Usd.Text
+                                            f.Close()
+                                        End Sub)
+                 Tecla(Keys.F6)
+             End Sub)
+        Assert.Equal(EVSAZA.Globales.RemCurSymbol(P.txt_total.Text), aPagar)
+        ' 3,50 + 16% + 1,10 exempt.
+        Assert.Equal(5.16D, Monto(usd))
+    End Sub
+
     ' The program's messages: unknown, blocked and unsold codes, an empty password or quantity, a
     ' wrong password, a blocked customer, and a document left without its customer.
     <Fact>
