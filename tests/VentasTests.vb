@@ -177,6 +177,24 @@ Public Class VentasTests
         Assert.Equal("04165550707", P.txt_telefono.Text)
     End Sub
 
+    ' A weighed article takes the weight typed in Frm_Monto, or the one its scale label carries
+    ' (20 + code A0005 + 01250 grams + check digit: 1,250 kg).
+    <Fact>
+    Public Sub ElPesableTomaElPesoEscritoODeSuEtiqueta()
+        EnUi(Sub()
+                 Cliente("12345678")
+                 Responder(Of Frm_Monto)(Sub(m)
+                                             m.txt_filtro.Text = "0,75"
+                                             m.Btn_Aceptar.PerformClick()
+                                         End Sub)
+                 Articulo("A0005")
+                 Articulo("20A0005012507")
+             End Sub)
+        Assert.Equal({0.75D, 1.25D}, Lineas.Select(Function(l) CDec(l("Cantidad"))))
+        ' 2 kg at 5,00 + 16%.
+        Assert.Equal(11.6D, Monto(P.Txt_TotalUSD.Text))
+    End Sub
+
     ' F6 checks the sale and opens Frm_Pago with its totals in Bs and USD.
     <Fact>
     Public Sub ProcesarAbreElPagoConLosTotalesDeLaVenta()
