@@ -28,7 +28,7 @@ Partial Public Class Frm_Main
     ''' on the same port fails until this one is closed or disposed, whether it comes from this
     ''' process or another.
     ''' </summary>
-    Private PuertotCOM_Balanza2 As System.IO.Ports.SerialPort
+    Private PuertotCOM_Balanza2 As New System.IO.Ports.SerialPort
     Dim Value As String
     ''' <summary>
     ''' Every DataSet and DataTable field here but DatosCliente, DatosFactura, RespaldoFactura and EPCDictionary starts as
