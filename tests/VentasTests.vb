@@ -35,6 +35,30 @@ Public Class VentasTests
                                        End Sub)
     End Sub
 
+    ' Runs the action once the condition holds, as a person waits for a screen to fill.
+    Private Shared Sub Cuando(condicion As Func(Of Boolean), accion As Action)
+        Dim t As New Windows.Forms.Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               If Not condicion() Then Exit Sub
+                               t.Dispose()
+                               accion()
+                           End Sub
+        t.Start()
+    End Sub
+
+    ' In the search form, once it has loaded, the text is typed and the only row it leaves is taken.
+    Private Shared Sub Buscar(texto As String)
+        Responder(Of Frm_Busqueda)(Sub(b) Cuando(Function() b.Grd_Busqueda.Rows.Count > 1,
+                                                Sub()
+                                                    b.txt_filtro.Text = texto
+                                                    Cuando(Function() b.Grd_Busqueda.Rows.Count = 1,
+                                                           Sub()
+                                                               b.Grd_Busqueda.CurrentCell = b.Grd_Busqueda.Rows(0).Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
+                                                               b.Btn_Aceptar.PerformClick()
+                                                           End Sub)
+                                                End Sub))
+    End Sub
+
     Private ReadOnly Property Lineas As DataRow()
         Get
             Return P.DatosFactura.Tables("LINE").Rows.Cast(Of DataRow)().ToArray()
@@ -193,6 +217,20 @@ Public Class VentasTests
         Assert.Equal({0.75D, 1.25D}, Lineas.Select(Function(l) CDec(l("Cantidad"))))
         ' 2 kg at 5,00 + 16%.
         Assert.Equal(11.6D, Monto(P.Txt_TotalUSD.Text))
+    End Sub
+
+    ' The customer found by name (Ctrl+Shift) and the article by name (Alt+B) in Frm_Busqueda.
+    <Fact>
+    Public Sub ElClienteYElArticuloSeBuscanPorNombre()
+        EnUi(Sub()
+                 Buscar("Andes")
+                 Tecla(Keys.Control Or Keys.Shift Or Keys.ShiftKey)
+                 Buscar("arroz")
+                 Tecla(Keys.Alt Or Keys.B)
+             End Sub)
+        Assert.Equal("J-30987654", P.lbl_idcliente.Text)
+        Assert.Equal({"A0002"}, Lineas.Select(Function(l) CStr(l("CodArticulo"))))
+        Assert.Empty(Mensajes)
     End Sub
 
     ' F6 checks the sale and opens Frm_Pago with its totals in Bs and USD.

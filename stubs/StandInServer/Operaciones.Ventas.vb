@@ -79,6 +79,20 @@ Partial Public NotInheritable Class Operaciones
         Return Consulta("Vendedores", "CodigoVendedor", CodigoVendedor)
     End Function
 
+    ' A page of the customers whose RIF or name holds the text.
+    Public Shared Function GetClientesPaginadosFront(filtroTexto As String, paginaActual As Integer, tamanoPagina As Integer) As DataSet
+        Return Conjunto(Completar(Tabla("Clientes", Db.Tables("Clientes").Rows.Cast(Of DataRow)().Where(Function(r) {"CodCliente", "RifCliente", "NomCliente"}.Any(
+            Function(c) Convert.ToString(r(c)).IndexOf(filtroTexto, StringComparison.OrdinalIgnoreCase) >= 0)).Skip((paginaActual - 1) * tamanoPagina).Take(tamanoPagina))))
+    End Function
+
+    Public Shared Function Listar_Clientes_Paginados(paginaActual As Integer, tamanoPagina As Integer) As DataSet
+        Return GetClientesPaginadosFront("", paginaActual, tamanoPagina)
+    End Function
+
+    Public Shared Function Listar_Clientes_Paginados(paginaActual As Integer, tamanoPagina As Integer, filtroTexto As String) As DataSet
+        Return GetClientesPaginadosFront(filtroTexto, paginaActual, tamanoPagina)
+    End Function
+
     ' The customer's withholdings, of one type (ISLR, RRMM, IVA) or all.
     Public Shared Function GetRetencionAllByCodCliente(CodCliente As String, TipoRet As String) As DataSet
         Return Conjunto(Tabla("ClienteRetenciones", Filas("ClienteRetenciones", "CodCliente", CodCliente).Where(Function(r) TipoRet = "" OrElse TipoRet.Equals(r("Tipo")))))
@@ -114,6 +128,64 @@ Partial Public NotInheritable Class Operaciones
 
     Public Shared Function GetListasDePrecioVenta() As DataSet
         Return Tablas("ListasPrecio")
+    End Function
+
+    ' A page of the articles whose code, barcode or name holds the text, with their price in the list,
+    ' their stock in the warehouse and what the search filters by.
+    Private Shared Function Productos(filtro As String, pagina As Integer, tamano As Integer, CodAlmacen As String, CodListaPrecio As String) As DataSet
+        Dim t As DataTable = Articulo("-", "")
+        t.Columns.Add("Existencia", GetType(Decimal))
+        For Each a As DataRow In Db.Tables("Articulos").Rows.Cast(Of DataRow)().Where(Function(r) {"CodArticulo", "CodBarra", "NomArticulo"}.Any(
+                Function(c) Convert.ToString(r(c)).IndexOf(filtro, StringComparison.OrdinalIgnoreCase) >= 0)).Skip((pagina - 1) * tamano).Take(tamano)
+            t.Merge(Articulo(a("CodArticulo"), CodListaPrecio))
+            t.Rows(t.Rows.Count - 1)("Existencia") = If(Fila("Existencias", "CodArticulo", a("CodArticulo"), "CodigoAlmacen", CodAlmacen)?("Existencia"), 0D)
+        Next
+        For Each c As String() In {({"Marca", "NombreMarca"}), ({"CodMarca", "NombreMarca"}), ({"GrpArticulo", "NomGrpArticulo"}), ({"CodigoAlmacen", ""}), ({"CodDepartamento", ""}), ({"Cod_Categoria", ""})}
+            t.Columns.Add(c(0), GetType(String), If(c(1) = "", "'" & If(c(0) = "CodigoAlmacen", CodAlmacen, "") & "'", c(1)))
+        Next
+        Return Conjunto(t)
+    End Function
+
+    Public Shared Function GetProductosPaginadosFront(filtroTexto As String, paginaActual As Integer, tamanoPagina As Integer, CodAlmacen As String, CodListaPrecio As String) As DataSet
+        Return Productos(filtroTexto, paginaActual, tamanoPagina, CodAlmacen, CodListaPrecio)
+    End Function
+
+    Public Shared Function Listar_Productos_Paginados(CodAlmacen As String, CodListaPrecio As String, paginaActual As Integer, tamanoPagina As Integer) As DataSet
+        Return Productos("", paginaActual, tamanoPagina, CodAlmacen, CodListaPrecio)
+    End Function
+
+    Public Shared Function Listar_Productos_Paginados(CodAlmacen As String, CodListaPrecio As String, filtroTexto As String, TipoBusqueda As String) As DataSet
+        Return Productos(filtroTexto, 1, Integer.MaxValue, CodAlmacen, CodListaPrecio)
+    End Function
+
+    ' The filters of the article search: brands and groups of the articles; no departments or
+    ' categories are kept.
+    Private Shared Function Distintos(nombre As String, codigo As String, descripcion As String, columna As String) As DataSet
+        Dim t As New DataTable(nombre)
+        t.Columns.Add(codigo)
+        t.Columns.Add(descripcion)
+        If columna <> "" Then
+            For Each v As String In Db.Tables("Articulos").Rows.Cast(Of DataRow)().Select(Function(r) Convert.ToString(r(columna))).Where(Function(x) x <> "").Distinct()
+                t.Rows.Add(v, v)
+            Next
+        End If
+        Return Conjunto(t)
+    End Function
+
+    Public Shared Function GetMarcaAll() As DataSet
+        Return Distintos("Marcas", "Codigo", "Nombre", "NombreMarca")
+    End Function
+
+    Public Shared Function GetGrupoArticuloSAPB1All() As DataSet
+        Return Distintos("Grupos", "id", "Descripcion", "NomGrpArticulo")
+    End Function
+
+    Public Shared Function GetDepartamentoSelectAll() As DataSet
+        Return Distintos("Departamentos", "CodDepartamento", "Descripcion", "")
+    End Function
+
+    Public Shared Function GetCategoriasAll() As DataSet
+        Return Distintos("Categorias", "IdCategoria", "NombreCategoria", "")
     End Function
 
     ' Whether an article is a service (kept out of the stock).

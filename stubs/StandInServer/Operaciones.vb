@@ -10,7 +10,9 @@ Partial Public NotInheritable Class Operaciones
 
     Public Shared Function Ejecutar(metodo As MethodInfo, args() As Object) As Object
         Dim f As BindingFlags = BindingFlags.Public Or BindingFlags.Static
-        Dim h As MethodInfo = If(GetType(Operaciones).GetMethod(metodo.DeclaringType.Name & "_" & metodo.Name, f), GetType(Operaciones).GetMethod(metodo.Name, f))
+        ' An overloaded operation has a handler of each overload's parameters.
+        Dim tipos() As Type = metodo.GetParameters().Select(Function(p) p.ParameterType).ToArray()
+        Dim h As MethodInfo = If(GetType(Operaciones).GetMethod(metodo.DeclaringType.Name & "_" & metodo.Name, f, Nothing, tipos, Nothing), GetType(Operaciones).GetMethod(metodo.Name, f, Nothing, tipos, Nothing))
         If h Is Nothing Then Throw New NotImplementedException("El servidor de prueba no atiende " & metodo.DeclaringType.Name & "." & metodo.Name)
         Respuesta = metodo.ReturnType
         Return h.Invoke(Nothing, args)
