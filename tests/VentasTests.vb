@@ -28,6 +28,14 @@ Public Class VentasTests
         Invocar(P, "Txt_barra_KeyDown", P.txt_barra, New KeyEventArgs(Keys.Enter))
     End Sub
 
+    Private Sub Editar(fila As Integer, columna As String)
+        P.grd_articulos.CurrentCell = P.grd_articulos.Rows(fila).Cells(columna)
+    End Sub
+
+    Private Sub Enter()
+        Invocar(P, "Grd_articulos_KeyDown", P.grd_articulos, New KeyEventArgs(Keys.Enter))
+    End Sub
+
     Private Shared Sub Autorizar(clave As String)
         Responder(Of Frm_Autorizacion)(Sub(a)
                                            a.Txt_con.Text = clave
@@ -106,12 +114,12 @@ Public Class VentasTests
                  Cliente("12345678")
                  Articulo("A0001")
                  Articulo("A0003")
-                 P.grd_articulos.CurrentCell = P.grd_articulos.Rows(0).Cells("Cantidad")
+                 Editar(0, "Cantidad")
                  Responder(Of Frm_Monto)(Sub(m)
                                              m.txt_filtro.Text = "3"
                                              m.Btn_Aceptar.PerformClick()
                                          End Sub)
-                 Invocar(P, "Grd_articulos_KeyDown", P.grd_articulos, New KeyEventArgs(Keys.Enter))
+                 Enter()
              End Sub)
         Assert.Equal(3D, CDec(Lineas(0)("Cantidad")))
         Assert.Equal(3.6D, Math.Round(CDec(Lineas(0)("TotalLineaUSD")), 2))
@@ -230,6 +238,58 @@ Public Class VentasTests
              End Sub)
         Assert.Equal("J-30987654", P.lbl_idcliente.Text)
         Assert.Equal({"A0002"}, Lineas.Select(Function(l) CStr(l("CodArticulo"))))
+        Assert.Empty(Mensajes)
+    End Sub
+
+    ' Editing a line by its cells (Enter on the grid): the price, the discount and (in a store that
+    ' keeps price lists) the price list, each with a supervisor's authorisation, and the stock.
+    <Fact>
+    Public Sub LaLineaSeEditaEnPrecioListaDescuentoYMuestraSuExistencia()
+        Dim existencia As Object = Nothing
+        EVSAZA.Globales.ConfigPOS.ListaPrecio.ManejaListasdePrecios = True
+        Try
+            EnUi(Sub()
+                     Cliente("12345678")
+                     Articulo("A0001")
+                     Articulo("A0004")
+                     Articulo("A0002")
+                     P.DarFormato()
+                     Editar(0, "PrecioUSD")
+                     Autorizar("9999")
+                     Responder(Of Frm_CambioPrecio)(Sub(c)
+                                                        c.Txt_PrecioUSD.Focus()
+                                                        c.Txt_PrecioUSD.Text = "1,00"
+                                                        c.Btn_Aceptar.PerformClick()
+                                                    End Sub)
+                     Enter()
+                     Editar(1, "PorcDescuento")
+                     Autorizar("9999")
+                     Responder(Of Frm_Opciones_descuento)(Sub(d)
+                                                              d.txt_porc.Text = "10"
+                                                              d.Btn_guardar.PerformClick()
+                                                          End Sub)
+                     Enter()
+                     Editar(2, "CodigoListaPrecio")
+                     Autorizar("9999")
+                     Responder(Of Frm_ListaPrecioSelect)(Sub(l)
+                                                             l.cmb_ListaPrecio.SelectedIndex = l.cmb_ListaPrecio.FindStringExact("Mayoristas")
+                                                             l.Btn_Aceptar.PerformClick()
+                                                         End Sub)
+                     Enter()
+                     Editar(1, "CodArticulo")
+                     Responder(Of Frm_InfExitencia)(Sub(i)
+                                                        existencia = i.Grd_Existencia.Rows(0).Cells("Existencia").Value
+                                                        i.Btn_Cerrar.PerformClick()
+                                                    End Sub)
+                     Enter()
+                 End Sub)
+        Finally
+            EVSAZA.Globales.ConfigPOS.ListaPrecio.ManejaListasdePrecios = False
+        End Try
+        Assert.Equal({"1:1,00:0:1", "1:4,80:10:1", "2:1,00:0:1"}, Lineas.Select(Function(l) $"{l("CodigoListaPrecio")}:{CDec(l("PrecioUsd")).ToString("N2", Globalization.CultureInfo.GetCultureInfo("es-VE"))}:{CDec(l("PorcDescuento"))}:{CDec(l("Cantidad"))}"))
+        Assert.Equal(30D, CDec(existencia))
+        ' 1,00 + 16% + (4,80 - 10%) + 16% + 1,00 exempt.
+        Assert.Equal(7.17D, Monto(P.Txt_TotalUSD.Text))
         Assert.Empty(Mensajes)
     End Sub
 

@@ -188,6 +188,16 @@ Partial Public NotInheritable Class Operaciones
         Return Distintos("Categorias", "IdCategoria", "NombreCategoria", "")
     End Function
 
+    ' The article in the store's price list.
+    Public Shared Function GetArticuloConsultaPrecio(CodigoBarra As String) As DataSet
+        Return GetArticuloConsultaPrecioByListaPrecio(CodigoBarra, Db.Tables("Principal").Rows(0)("CodListaPrecio").ToString())
+    End Function
+
+    ' The article's stock in the warehouse.
+    Public Shared Function GetExistenciaDisponibleByCodigo(CodArticulo As String, CodAlmacen As String, NumDoc As String, NumPicking As String) As DataSet
+        Return Consulta("Existencias", "CodArticulo", CodArticulo, "CodigoAlmacen", CodAlmacen)
+    End Function
+
     ' Whether an article is a service (kept out of the stock).
     Public Shared Function GetArticuloServicio(Codigo As String) As Boolean
         Return Articulo(Codigo, "").Rows.Cast(Of DataRow)().Any(Function(r) Not r("ArtInv"))
