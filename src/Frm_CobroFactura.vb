@@ -119,7 +119,7 @@ Public Class Frm_CobroFactura
             Frm_PagoCred.Txt_TpagarIGTF.Text = FormatNumber(Txt_aCobrar.Text, 2)
             Frm_PagoCred.Txt_TMontoIGTF.Text = FormatNumber(Txt_aCobrar.Text, 2)
 
-            Frm_PagoCred.ShowDialog()
+            If Frm_PagoCred.ShowDialog() = DialogResult.OK Then Close()
         Catch ex As Exception
             FrmMensaje_SoloAceptar.Show(ex.Message, "Información del Sistema")
         End Try
@@ -200,7 +200,7 @@ Public Class Frm_CobroFactura
         Grd_Facturas.Columns("Tipo").HeaderText = "Tipo"
         Grd_Facturas.Columns("FechaDoc").HeaderText = "Fecha"
         Grd_Facturas.Columns("Total").HeaderText = "Total Doc."
-        Grd_Facturas.Columns("TotalUsd").HeaderText = "Total Doc. Usd"
+        Grd_Facturas.Columns("TotalUSD").HeaderText = "Total Doc. Usd"
         Grd_Facturas.Columns("MontoSinAplicar").HeaderText = "Pendiente"
         Grd_Facturas.Columns("MontoSinAplicarUSD").HeaderText = "Pendiente USD"
         Grd_Facturas.Columns("Diferencial").HeaderText = "Diferencial Cambiario"

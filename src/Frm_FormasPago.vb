@@ -210,21 +210,16 @@ Public Class Frm_FormasPago
                     Frm_PagoCred.Timer1.Enabled = True
                     Frm_PagoCred.Timer1.Start()
                     FPagoselected = True
-                    Me.Close()
 
-                    If TipoCobro = "Pagos Ecommerce" Then
-                        Exit Select
-                    ElseIf TipoCobro = "Pago móvil" Then
+                    ' The follow-up dialog opens before this one closes: under Mono a modal form
+                    ' disposed in its FormClosing leaves its loop waiting for a quit message that a
+                    ' dialog opened meanwhile would take.
+                    If TipoCobro = "Pago móvil" Then
                         Frm_PagoCred.ValidarPagoMovilSinPasarelaPago()
-                    Else
-                        If {"Tarjeta débito", "Tarjeta crédito"}.Contains(TipoCobro) Then
-                            If Globales.ConfigPOS.NoRequerirBancoTarjeta Then
-                                Exit Select
-                            End If
-                        End If
-
+                    ElseIf TipoCobro <> "Pagos Ecommerce" AndAlso Not ({"Tarjeta débito", "Tarjeta crédito"}.Contains(TipoCobro) AndAlso Globales.ConfigPOS.NoRequerirBancoTarjeta) Then
                         Frm_PagoCred.Btn_Banco.PerformClick()
                     End If
+                    Me.Close()
 
                 ' Unlike the other cases, no timer is started here, and bank selection always
                 ' opens whatever the type.

@@ -691,15 +691,14 @@ Partial Public Class Frm_PagoCred
                 Catch
                 End Try
 
-                ' After success, this form closes, the main screen resets and the collection form
-                ' is closed too.
+                ' After success, this form closes, the main screen resets and the collection form,
+                ' told by the OK result, closes once this dialog has (under Mono a modal form
+                ' disposed while another one's loop runs never leaves its own loop).
                 Btn_guardar.Enabled = True
+                DialogResult = DialogResult.OK
                 Me.Close()
                 MyBase.Dispose()
                 Frm_Main.Reiniciar()
-
-                Frm_CobroFactura.Close()
-                Frm_CobroFactura.Dispose()
 
             Else
                 Try

@@ -239,6 +239,21 @@ Namespace KLK_ComponentesVisuales.Buttons
     Public Class RJButton
         Inherits Button
 
+        ' Mono turns off every other form while a modal one is open, and Button.PerformClick then does
+        ' nothing; .NET leaves their controls enabled, and the program's modal forms click buttons of
+        ' the form beneath them. So only the state of the button and of its containers below the form
+        ' counts here (Mono's own flag, not the one its parents pass down).
+        Private Shared ReadOnly Habilitado As Reflection.FieldInfo = GetType(Control).GetField("is_enabled", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Public Shadows Sub PerformClick()
+            If Habilitado Is Nothing Then MyBase.PerformClick() : Exit Sub
+            Dim c As Control = Me
+            Do While c IsNot Nothing AndAlso TypeOf c IsNot Form
+                If Not CBool(Habilitado.GetValue(c)) OrElse Not c.Visible Then Exit Sub
+                c = c.Parent
+            Loop
+            OnClick(EventArgs.Empty)
+        End Sub
+
         Public Enum BadgeLocation
             TopLeft = ContentAlignment.TopLeft
             TopCenter = ContentAlignment.TopCenter

@@ -7,13 +7,12 @@ Partial Public NotInheritable Class Operaciones
     ' (suffix # Integer, $ Decimal, @ date, ? Boolean, ~ time of day; none is text).
     Private Shared ReadOnly Esquemas As New Dictionary(Of String, String) From {
         {"CobrosHDR", "NroCobro Fecha@ Rif CodCliente Cliente MontoCobro$ NFactura NCorteZ CodCaja NomCaja EnviadoASAP? CodApertura CodigoVendedorPOS Orden# NumCobroConsPOS# Contado? Error FechaCreacion@ FechaModificacion@ Usuario TasaUSD$ TasaEUR$ TasaCOP$ NumFactFiscal NomVendedorCobroPOS CodVendedorCobroPOS NroTurno#"},
-        {"CobrosLINE", "NroCobro NroLinea# Fecha@ NFactura Monto$ FormadePago CuentaSAP CodFPago NCorteZ CodCaja NomCaja Usuario EnviadoASAP? TipoCobro NTransaccion CodigoBanco NombreBanco CodApertura CodigoVendedorPOS Orden# TarjetaCredito IdFPagoSAP PorcISLR$ MontoISLR$ PorcITF$ MontoItf$ Tasa$ MontoUSD$ BancotransferenciaUSD NTransaccionUSD ComentarioUSD MontoCambio$ TasaUSD$ TasaEUR$ TasaCOP$ IDpagoOM# TipoCobroIGTF FormadePagoIGTF CuentaSAPIGTF CodFPagoIGTF CodigoCuentaBancaria CodigoTarjeta CodigoBancoFPago CodigoCajaERP FormaPagoERP CodCondicionDePago RifTrasnferencia TelefonoTrasnferencia FechaTransferencia@"},
+        {"CobrosLINE", "NroCobro NroLinea# Fecha@ NFactura Monto$ FormadePago CuentaSAP CodFPago NCorteZ CodCaja NomCaja Usuario EnviadoASAP? TipoCobro NTransaccion CodigoBanco NombreBanco CodApertura CodigoVendedorPOS Orden# TarjetaCredito IdFPagoSAP PorcISLR$ MontoISLR$ PorcITF$ MontoItf$ Tasa$ MontoUsd$ BancotransferenciaUSD NTransaccionUSD ComentarioUSD MontoCambio$ TasaUSD$ TasaEUR$ TasaCOP$ IDpagoOM# TipoCobroIGTF FormadePagoIGTF CuentaSAPIGTF CodFPagoIGTF CodigoCuentaBancaria CodigoTarjeta CodigoBancoFPago CodigoCajaERP FormaPagoERP CodCondicionDePago RifTrasnferencia TelefonoTrasnferencia FechaTransferencia@"},
         {"RecibosCobroHDR", "NroRecibo CodCliente NomCliente TotalDeuda$ TotalAbonado$ MontoSinAplicar$ TotalDeudaUSD$ TotalAbonadoUSD$ MontoSinAplicarUSD$ Fecha@ CodCaja NomCaja EnviadoASAP? CodApertura NomVendedorPOS CodigoVendedorPOS Anulado? TasaUsd$ TasaEUR$ TasaCOP$ FechaCreacion@ FechaModificacion@"},
         {"RecibosCobroLINE", "NroRecibo NFactura NroCobro RefFactCredito TotalDeuda$ TotalAbonado$ MontoSinAplicar$ TotalDeudaUSD$ TotalAbonadoUSD$ MontoSinAplicarUSD$ Fecha@ CodCaja NomCaja CodApertura FechaFactura@ CodCajaFactura CodAperturaFactura CodigoVendedorPOS Anulado? TasaUsd$ TasaEUR$ TasaCOP$ FechaCreacion@ FechaModificacion@ NumFactFiscal TipoDoc MontoDifCambiaria$ TasaUSDDocBase$ TasaEURDocBase$ TasaCOPDocBase$ BaseIGTF$ MontoIGTF$ BaseIGTF_Usd$ MontoIGTF_Usd$ PuntosFidelizacionGanados$ PuntosFidelizacionGastados$"},
         {"VueltosHDR", "NDocumento NroLinea# Fecha@ CodCaja CodApertura CodigoVendedorPOS NroTurno# TipoCobro FormadePago CodFPago CuentaSAP CodigoBanco NombreBanco NTransaccion CodMoneda MontoOM$ Tasa$ MontoVuelto$ TotalUsd$ IDPagoOM#"},
         {"ReintegrosHDR", "NroReintegro Fecha@ CodCaja CodApertura CodigoVendedorPOS NroTurno# Cedula NomCliente NumNotaCredito NumNCFiscal Monto$ MontoUsd$ TasaUSD$ TasaEUR$ TasaCOP$"},
         {"ReintegrosLINE", "NroReintegro NroLinea# Fecha@ CodCaja CodApertura CodigoVendedorPOS NroTurno# TipoCobro FormadePago CodFPago CuentaSAP CodigoBanco NombreBanco NTransaccion CodMoneda MontoOM$ Tasa$ MontoVuelto$ TotalUsd$ IDPagoOM#"},
-        {"DenominacionesLINE", "NCobro NFactura CodCaja Fecha@ IDPagoOM# TipoMoneda Denominacion$ MontoPago$ Serial Comentario TipoTransaccion"},
         {"AnticiposHDR", "NroDoc CodCliente Rif NomCliente Telefono Direccion CodApertura CodCaja NombreVendedorPOS CodigoVendedorPOS SaldoAnterior$ SaldoAnteriorUSD$ Monto$ MontoUSD$ Comentario Fecha@ Hora~ TasaUSD$ TasaEUR$ TasaCOP$ Anulado FechaAnulacion@ NumDocAfectado IDTrans IDTransDocAfec NroTurno#"},
         {"AnticiposLINE", "NroDoc NroLinea# Fecha@ CodApertura CodCaja NomCaja CodigoVendedorPOS Usuario NCorteZ Anulado Monto$ MontoUsd$ MontoOM$ MontoCambio$ MontoCambioUsd$ MontoCambioOM$ CodMoneda TasaUSD$ TasaEUR$ TasaCOP$ TipoCobro CodFPago FormadePago CuentaSAP NroLote NroTransaccion FechaTransferencia@ CodigoBanco NombreBanco TarjetaCredito IdFPagoSAP PorcISLR$ MontoISLR$ PorcITF$ MontoItf$ IDpagoOM# TipoCobroIGTF FormadePagoIGTF CuentaSAPIGTF CodFPagoIGTF CodigoCuentaBancaria CodigoTarjeta CodigoBancoFPago CodigoCajaERP FormaPagoERP RifTrasnferencia TelefonoTrasnferencia"},
         {"AnticiposHIST", "CodCliente NomCliente Fecha@ Hora~ NumDoc TipoDoc CodApertura CodCaja MontoUSD$ SaldoAnteriorUSD$ SaldoUSD$ Tasa$"}}
@@ -43,11 +42,13 @@ Partial Public NotInheritable Class Operaciones
         Return Conjunto(partes.Split(" "c).Select(Function(p) Tabla(p, Documentos(prefijo & p).Rows.Cast(Of DataRow)().Where(filtro), prefijo & p)).ToArray())
     End Function
 
-    ' Adds the rows the program sent, table by table, to the server's tables of that kind.
+    ' Adds the rows the program sent, table by table, to the server's tables of that kind (prefix and
+    ' the table's name).
     Private Shared Sub Anexar(prefijo As String, ds As DataSet)
         If ds Is Nothing Then Exit Sub
         For Each t As DataTable In ds.Tables
-            If Not Esquemas.ContainsKey(prefijo & t.TableName) Then Continue For
+            If Esquemas.ContainsKey(prefijo & t.TableName) Then Documentos(prefijo & t.TableName)
+            If Not Db.Tables.Contains(prefijo & t.TableName) Then Continue For
             For Each r As DataRow In t.Rows
                 If r.RowState <> DataRowState.Deleted Then Copiar(r, Agregar(prefijo & t.TableName))
             Next
@@ -121,10 +122,6 @@ Partial Public NotInheritable Class Operaciones
         Return Documento("Reintegros", "HDR LINE", Function(r) r("NroReintegro").Equals(NDocumento) AndAlso r("CodCaja").Equals(CodCaja))
     End Function
 
-    Public Shared Function GetTablasCobrosDenominacionUsByCodigo(NCobro As String) As DataSet
-        Return Documento("Denominaciones", "LINE", Function(r) r("NCobro").Equals(NCobro))
-    End Function
-
     ' Saves a collection: its lines and header, the receipt, whose lines leave each document with
     ' its new balance, the change, refunds, cash denominations and any advance it moves.
     Public Shared Function CreateUpdateCobroTrans(DatosCobro As DataSet, DatosReciboCobro As DataSet, DenominacionEfectivoOM As DataSet, DatosVueltos As DataSet, DenominacionEfectivoVueltosOM As DataSet, DatosAnticipo As DataSet, DatosReintegro As DataSet, DenominacionEfectivoReintegroOM As DataSet, ContabilizarFecha As Boolean) As String
@@ -141,7 +138,7 @@ Partial Public NotInheritable Class Operaciones
         Anexar("Vueltos", DatosVueltos)
         Anexar("Reintegros", DatosReintegro)
         For Each d In {DenominacionEfectivoOM, DenominacionEfectivoVueltosOM, DenominacionEfectivoReintegroOM}
-            Anexar("Denominaciones", d)
+            Anexar("Denominacion", d)
         Next
         Consumir("Cobro", h("CodCaja"), h("NroCobro"))
         For Each r As DataRow In DatosReciboCobro.Tables("HDR").Rows
