@@ -59,5 +59,6 @@ Partial Class Frm_CargarAnticipo
     Private Sub InitializeComponent()
         components = New System.ComponentModel.Container()
         DisenoFormulario.Construir(Me, components, "Anticipo de clientes")
+        Me.Cmb_Prefijo.Items.AddRange(New Object() {"V", "J", "G", "E", "C"})
     End Sub
 End Class

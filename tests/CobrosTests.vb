@@ -1,6 +1,6 @@
 ' Collecting credit invoices and customers' advances, from Frm_Opciones (Frm_Main F7) (issue 15).
 Public Class CobrosTests
-    Private Const Ana As String = "V-20111222", Luis As String = "V-20333444"
+    Private Const Ana As String = "V-20111222", Luis As String = "V-20333444", Carla As String = "V-20555666"
     Private ReadOnly Impresion As String = Path.Combine(Path.GetTempPath(), "evsaza-cobros-" & Process.GetCurrentProcess().Id & ".txt")
     Private ReadOnly Principal As Frm_Main
 
@@ -9,7 +9,14 @@ Public Class CobrosTests
     Public Sub New()
         Limpiar()
         EnUi(Sub() Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.GetCultureInfo("es-VE"))
-        Principal = IniciarCaja()
+        ' The cashier logs in again to the register an earlier test left open (Frm_Main's setup runs
+        ' once, as its Load), or goes through the start.
+        Dim p As Frm_Main = Nothing
+        EnUi(Sub()
+                 p = Application.OpenForms.OfType(Of Frm_Main)().FirstOrDefault(Function(f) f.Visible)
+                 If p IsNot Nothing Then p.Hide() : Entrar("1234")
+             End Sub)
+        Principal = If(p, IniciarCaja())
         Limpiar()
         EVSAZA.Globales.ConfigPOS.Modulos.ManejaFacturacionACredito = True
         EVSAZA.Globales.ConfigPOS.Modulos.ManejaSaldoAfavor = True
@@ -17,8 +24,10 @@ Public Class CobrosTests
         File.Delete(Impresion)
     End Sub
 
-    ' Frm_Main F7 opens the options, and the key opens the job.
+    ' Frm_Main F7 opens the options, and the key opens the job. Frm_Opciones closes without being
+    ' disposed and shows again: the watcher forgets the forms no longer shown.
     Private Sub Opciones(k As Keys)
+        CType(GetType(Entorno).GetField("Vistos", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing), HashSet(Of Form)).RemoveWhere(Function(f) Not f.Visible)
         Responder(Of Frm_Opciones)(Sub(f) Tecla(f, k))
         EnUi(Sub() Tecla(Principal, Keys.F7))
     End Sub
@@ -78,5 +87,81 @@ Public Class CobrosTests
         Assert.Equal(0D, Saldo("FC00000101"))
         Assert.Equal(30D, Saldo("FC00000102"))
         Assert.Contains("ReciboCobro.rpt", File.ReadAllText(Impresion))
+    End Sub
+
+    ' Luis owes nothing: collecting asks for an invoice; more than Ana's balance is refused.
+    <Fact>
+    Public Sub SinDeudaOMasQueElSaldoDanLosMensajesDelPrograma()
+        Responder(Of Frm_CobroFactura)(Sub(f)
+                                           Buscar(f, Luis)
+                                           f.Btn_guardar.PerformClick()
+                                           Buscar(f, Ana, "FC00000102")
+                                           f.Txt_aCobrarUsd.Text = FormatNumber(CDec(f.Txt_aPagarUSD.Text) + 1, 2)
+                                           f.Btn_guardar.PerformClick()
+                                           f.Btn_Cancelar.PerformClick()
+                                       End Sub)
+        Opciones(Keys.F5)
+        Assert.Equal({"Debe seleccionar una factura para procesar el pago", "El monto ingresado es mayor a monto a pagar"}, Mensajes)
+    End Sub
+
+    Private Function SaldoAFavor(cliente As String) As Decimal
+        Return If(TablaServidor("AnticiposHIST")?.Select($"CodCliente = '{cliente}'").Sum(Function(h) CDec(h("MontoUSD"))), 0D)
+    End Function
+
+    ' Frm_CargarAnticipo (F8): the customer found, an advance of that many USD in cash saved.
+    Private Sub TomarAnticipo(f As Frm_CargarAnticipo, cliente As String, usd As Decimal)
+        Responder(Of Frm_Busqueda)(Sub(b) Elegir(b, "CodCliente", cliente))
+        f.Btn_BuscarCliente.PerformClick()
+        f.Btn_Efectivo.PerformClick()
+        f.Txt_MontoUsd.Text = FormatNumber(usd, 2)
+        f.Txt_MontoBs.Text = FormatNumber(usd * 36.5D, 2)
+        f.Btn_Agregar.PerformClick()
+        f.Btn_Guardar.PerformClick()
+    End Sub
+
+    ' Luis leaves 25 USD in advance, its receipt is printed, and it is cancelled through the search
+    ' of advances: his balance in favour goes up and back.
+    <Fact>
+    Public Sub UnAnticipoSeTomaYSeAnula()
+        Dim antes As Decimal = SaldoAFavor(Luis), tomado As Decimal
+        Responder(Of Frm_CargarAnticipo)(Sub(f)
+                                             TomarAnticipo(f, Luis, 25)
+                                             tomado = SaldoAFavor(Luis)
+                                             f.Btn_CargaAnticipo.PerformClick()
+                                             Elegir(Application.OpenForms.OfType(Of Frm_Busqueda)().Last(), "CodCliente", Luis)
+                                             f.Btn_Anular.PerformClick()
+                                             f.Btn_Salir.PerformClick()
+                                         End Sub)
+        Opciones(Keys.F8)
+        Assert.Equal({"Anticipo guardado con exito", "Anticipo anulado"}, Mensajes)
+        Assert.Equal(antes + 25, tomado)
+        Assert.Equal(antes, SaldoAFavor(Luis))
+        Assert.Empty(TablaServidor("AnticiposHDR").Select($"CodCliente = '{Luis}' AND Anulado = 'N'"))
+        Assert.Contains("ReciboAnticipo.rpt", File.ReadAllText(Impresion))
+    End Sub
+
+    ' Carla leaves 60 USD in advance and later pays her 40 USD invoice with it (Frm_PagoCred's
+    ' "Anticipo Cliente", Frm_PagoAnticipoCliente): 20 USD stay in her favour.
+    <Fact>
+    Public Sub ElAnticipoPagaUnaFacturaPosterior()
+        Dim antes As Decimal = SaldoAFavor(Carla)
+        Responder(Of Frm_CargarAnticipo)(Sub(f)
+                                             TomarAnticipo(f, Carla, 60)
+                                             f.Btn_Salir.PerformClick()
+                                         End Sub)
+        Opciones(Keys.F8)
+        Responder(Of Frm_CobroFactura)(Sub(f)
+                                           Buscar(f, Carla, "FC00000103")
+                                           f.Btn_guardar.PerformClick()
+                                       End Sub)
+        Responder(Of Frm_PagoAnticipoCliente)(Sub(a) a.Btn_Aceptar.PerformClick())
+        Responder(Of Frm_PagoCred)(Sub(f)
+                                       f.Btn_PagoNotaCredito.PerformClick()
+                                       f.Btn_guardar.PerformClick()
+                                   End Sub)
+        Opciones(Keys.F5)
+        Assert.Equal(0D, Saldo("FC00000103"))
+        Assert.Equal(antes + 20, SaldoAFavor(Carla))
+        Assert.Equal("Anticipo Cliente", TablaServidor("CobrosLINE").Select("NFactura = 'FC00000103'")(0)("TipoCobro"))
     End Sub
 End Class

@@ -49,8 +49,12 @@ Partial Public NotInheritable Class Operaciones
         For Each t As DataTable In ds.Tables
             If Esquemas.ContainsKey(prefijo & t.TableName) Then Documentos(prefijo & t.TableName)
             If Not Db.Tables.Contains(prefijo & t.TableName) Then Continue For
+            Dim destino As DataTable = Db.Tables(prefijo & t.TableName)
             For Each r As DataRow In t.Rows
-                If r.RowState <> DataRowState.Deleted Then Copiar(r, Agregar(prefijo & t.TableName))
+                If r.RowState = DataRowState.Deleted Then Continue For
+                Dim n As DataRow = destino.NewRow()
+                Copiar(r, n)
+                destino.Rows.Add(n)
             Next
         Next
     End Sub
