@@ -20,7 +20,7 @@ Module DisenoFormulario
         {"Btn_TarjetaCredito", "Tarjeta crédito"}, {"Btn_TarjetaDebito", "Tarjeta débito"}, {"Btn_Wallet", "Wallet"},
         {"Btn_PagoNotaCredito", "Pago Nota de crédito"}, {"Btn_BeneficioCorp", "Beneficio Corporativo"},
         {"Btn_PagosEcommerce", "Pagos Ecommerce"}, {"Btn_MegaSoft", "MegaSoft"}, {"Btn_Cashea", "Cashea"},
-        {"Btn_PuntosFidelidad", "Puntos Fidelidad"}, {"Btn_AnticipoDifCambiario", "Anticipo Cliente"}, {"Btn_Cheque", "Cheque"},
+        {"Btn_PuntosFidelidad", "Puntos Fidelidad"}, {"Btn_AnticipoDifCambiario", "Anticipo Diferencial Cambiario"}, {"Btn_Cheque", "Cheque"},
         {"Btn_TarjAlimentacion", "Tarjeta alimentación"}, {"Btn_TckAlimentacion", "Ticket alimentación"},
         {"Btn_OtrasRetenciones", "Otras Retenciones"}}
 

@@ -119,22 +119,25 @@ Public Class CobrosTests
         f.Btn_Guardar.PerformClick()
     End Sub
 
-    ' Luis leaves 25 USD in advance, its receipt is printed, and it is cancelled through the search
-    ' of advances: his balance in favour goes up and back.
+    ' Luis leaves 25 USD in advance, its receipt is printed, his statement lists it, and it is
+    ' cancelled through the search of advances: his balance in favour goes up and back.
     <Fact>
     Public Sub UnAnticipoSeTomaYSeAnula()
-        Dim antes As Decimal = SaldoAFavor(Luis), tomado As Decimal
+        Dim antes As Decimal = SaldoAFavor(Luis), tomado As Decimal, movimientos As Integer
         Responder(Of Frm_CargarAnticipo)(Sub(f)
                                              TomarAnticipo(f, Luis, 25)
                                              tomado = SaldoAFavor(Luis)
                                              f.Btn_CargaAnticipo.PerformClick()
                                              Elegir(Application.OpenForms.OfType(Of Frm_Busqueda)().Last(), "CodCliente", Luis)
+                                             f.Btn_EstadoCuenta.PerformClick()
+                                             movimientos = Application.OpenForms.OfType(Of Frm_ListaMovSaldoCliente)().Last().Data_Auditoria.RowCount
                                              f.Btn_Anular.PerformClick()
                                              f.Btn_Salir.PerformClick()
                                          End Sub)
         Opciones(Keys.F8)
         Assert.Equal({"Anticipo guardado con exito", "Anticipo anulado"}, Mensajes)
         Assert.Equal(antes + 25, tomado)
+        Assert.Equal(TablaServidor("AnticiposHIST").Select($"CodCliente = '{Luis}'").Length - 1, movimientos)
         Assert.Equal(antes, SaldoAFavor(Luis))
         Assert.Empty(TablaServidor("AnticiposHDR").Select($"CodCliente = '{Luis}' AND Anulado = 'N'"))
         Assert.Contains("ReciboAnticipo.rpt", File.ReadAllText(Impresion))
