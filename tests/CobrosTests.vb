@@ -9,14 +9,12 @@ Public Class CobrosTests
     Public Sub New()
         Limpiar()
         EnUi(Sub() Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.GetCultureInfo("es-VE"))
-        ' The cashier logs in again to the register an earlier test left open (Frm_Main's setup runs
-        ' once, as its Load), or goes through the start.
-        Dim p As Frm_Main = Nothing
+        ' The register open, and the cashier logged in again whoever an earlier test left in.
+        Principal = IniciarCaja()
         EnUi(Sub()
-                 p = Application.OpenForms.OfType(Of Frm_Main)().FirstOrDefault(Function(f) f.Visible)
-                 If p IsNot Nothing Then p.Hide() : Entrar("1234")
+                 Principal.Hide()
+                 Entrar("1234")
              End Sub)
-        Principal = If(p, IniciarCaja())
         Limpiar()
         EVSAZA.Globales.ConfigPOS.Modulos.ManejaFacturacionACredito = True
         EVSAZA.Globales.ConfigPOS.Modulos.ManejaSaldoAfavor = True
@@ -24,10 +22,8 @@ Public Class CobrosTests
         File.Delete(Impresion)
     End Sub
 
-    ' Frm_Main F7 opens the options, and the key opens the job. Frm_Opciones closes without being
-    ' disposed and shows again: the watcher forgets the forms no longer shown.
+    ' Frm_Main F7 opens the options, and the key opens the job.
     Private Sub Opciones(k As Keys)
-        CType(GetType(Entorno).GetField("Vistos", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing), HashSet(Of Form)).RemoveWhere(Function(f) Not f.Visible)
         Responder(Of Frm_Opciones)(Sub(f) Tecla(f, k))
         EnUi(Sub() Tecla(Principal, Keys.F7))
     End Sub
