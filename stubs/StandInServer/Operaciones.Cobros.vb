@@ -38,7 +38,7 @@ Partial Public NotInheritable Class Operaciones
 
     ' Tables of one kind of document under the names the program uses (HDR, LINE, HIST), with the
     ' rows that pass the filter.
-    Private Shared Function Documento(prefijo As String, partes As String, filtro As Func(Of DataRow, Boolean)) As DataSet
+    Private Shared Function DeDocumento(prefijo As String, partes As String, filtro As Func(Of DataRow, Boolean)) As DataSet
         Return Conjunto(partes.Split(" "c).Select(Function(p) Tabla(p, Documentos(prefijo & p).Rows.Cast(Of DataRow)().Where(filtro), prefijo & p)).ToArray())
     End Function
 
@@ -111,19 +111,19 @@ Partial Public NotInheritable Class Operaciones
     End Function
 
     Public Shared Function GetTablaCobrosByCodigo(NDocumento As String) As DataSet
-        Return Documento("Cobros", "HDR LINE", Function(r) r("NroCobro").Equals(NDocumento))
+        Return DeDocumento("Cobros", "HDR LINE", Function(r) r("NroCobro").Equals(NDocumento))
     End Function
 
     Public Shared Function GetTablasReciboCobroByCodigo(NDocumento As String, CodCaja As String) As DataSet
-        Return Documento("RecibosCobro", "HDR LINE", Function(r) r("NroRecibo").Equals(NDocumento) AndAlso r("CodCaja").Equals(CodCaja))
+        Return DeDocumento("RecibosCobro", "HDR LINE", Function(r) r("NroRecibo").Equals(NDocumento) AndAlso r("CodCaja").Equals(CodCaja))
     End Function
 
     Public Shared Function GetTablaVueltosSelectRow(NDocumento As String, CodCaja As String, CodApertura As String) As DataSet
-        Return Documento("Vueltos", "HDR", Function(r) r("NDocumento").Equals(NDocumento) AndAlso r("CodCaja").Equals(CodCaja) AndAlso r("CodApertura").Equals(CodApertura))
+        Return DeDocumento("Vueltos", "HDR", Function(r) r("NDocumento").Equals(NDocumento) AndAlso r("CodCaja").Equals(CodCaja) AndAlso r("CodApertura").Equals(CodApertura))
     End Function
 
     Public Shared Function GetTablaReitegroByCodigo(NDocumento As String, CodCaja As String) As DataSet
-        Return Documento("Reintegros", "HDR LINE", Function(r) r("NroReintegro").Equals(NDocumento) AndAlso r("CodCaja").Equals(CodCaja))
+        Return DeDocumento("Reintegros", "HDR LINE", Function(r) r("NroReintegro").Equals(NDocumento) AndAlso r("CodCaja").Equals(CodCaja))
     End Function
 
     ' Saves a collection: its lines and header, the receipt, whose lines leave each document with
@@ -173,7 +173,7 @@ Partial Public NotInheritable Class Operaciones
     End Function
 
     Public Shared Function GetAnticipoClienteRecibo(NumDoc As String, CodCaja As String, CodApertura As String) As DataSet
-        Return Documento("Anticipos", "HDR LINE HIST", Function(r) r(If(r.Table.Columns.Contains("NroDoc"), "NroDoc", "NumDoc")).Equals(NumDoc) AndAlso r("CodCaja").Equals(CodCaja) AndAlso r("CodApertura").Equals(CodApertura))
+        Return DeDocumento("Anticipos", "HDR LINE HIST", Function(r) r(If(r.Table.Columns.Contains("NroDoc"), "NroDoc", "NumDoc")).Equals(NumDoc) AndAlso r("CodCaja").Equals(CodCaja) AndAlso r("CodApertura").Equals(CodApertura))
     End Function
 
     ' The advances taken and not cancelled.
@@ -216,7 +216,7 @@ Partial Public NotInheritable Class Operaciones
     End Function
 
     Public Shared Function GetSaldoAFavorCliente_EstadoCuenta(CodCliente As String) As DataSet
-        Return Documento("Anticipos", "HIST", Function(r) r("CodCliente").Equals(CodCliente))
+        Return DeDocumento("Anticipos", "HIST", Function(r) r("CodCliente").Equals(CodCliente))
     End Function
 #End Region
 End Class
