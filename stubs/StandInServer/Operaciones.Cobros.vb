@@ -76,9 +76,6 @@ Partial Public NotInheritable Class Operaciones
         Return Tablas("Clientes")
     End Function
 
-    Public Shared Function GetClienteSelectRif(Rif As String) As DataSet
-        Return Conjunto(Tabla("Clientes", Filas("Clientes", "RifCliente", Rif).Union(Filas("Clientes", "CodCliente", Rif))))
-    End Function
 #End Region
 
 #Region "Cobro de facturas a crédito"
