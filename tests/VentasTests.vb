@@ -293,6 +293,76 @@ Public Class VentasTests
         Assert.Empty(Mensajes)
     End Sub
 
+    ' On the sale's second page (F12), the seller changed through its search (Alt+V) and the
+    ' warehouse through its combo with a supervisor's authorisation; the manual and contingency
+    ' modes, which exclude each other.
+    <Fact>
+    Public Sub ElVendedorElAlmacenYLaModalidadDeLaVentaSeCambian()
+        EnUi(Sub()
+                 Cliente("12345678")
+                 Tecla(Keys.F12)
+                 Buscar("josé")
+                 Tecla(Keys.Alt Or Keys.V)
+                 Autorizar("9999")
+                 Invocar(P, "Cmb_Alm_Click", P.Cmb_Alm, EventArgs.Empty)
+                 P.Cmb_Alm.SelectedValue = "02"
+                 Articulo("A0001")
+                 Tecla(Keys.Control Or Keys.M)
+                 Tecla(Keys.Control Or Keys.Alt Or Keys.C)
+             End Sub)
+        Assert.Equal({"V02", "José Rodríguez"}, {P.Txt_Vendedor.Tag, P.Txt_Vendedor.Text})
+        Assert.Equal({"02:V02"}, Lineas.Select(Function(l) $"{l("CodigoAlmacen")}:{l("CodVendedorPOS")}"))
+        Assert.Equal("MANUAL", P.TipoFacturacion)
+        Assert.Equal({"¿Desea autorizar la emisión de una factura manual?", "No se puede activar la modalidad de contigencia,modalidad de factura manual activa"}, Mensajes)
+
+        Limpiar()
+        EnUi(Sub()
+                 Tecla(Keys.Control Or Keys.M)
+                 Autorizar("9999")
+                 Tecla(Keys.Control Or Keys.Alt Or Keys.C)
+                 P.Cmb_Alm.SelectedValue = "01"
+                 Tecla(Keys.F11)
+             End Sub)
+        Assert.Equal({"¿Desea desactivar emisión de una factura manual?"}, Mensajes)
+        Assert.True(P.chk_factcont.Checked)
+        Assert.Equal("CONTINGENCIA", P.TipoFacturacion)
+        ' Contingency lasts over sales until its box is cleared.
+        EnUi(Sub() P.chk_factcont.Checked = False)
+        Assert.Equal("", P.TipoFacturacion)
+    End Sub
+
+    ' A back posting date through Frm_FechaContabilizacion with a supervisor: a rate below the one
+    ' in force on that date is refused; a higher one needs another authorisation and reprices the
+    ' sale, which can then no longer be held.
+    <Fact>
+    Public Sub LaFechaDeContabilizacionCambiaLaTasaDeLaVenta()
+        Dim tasas = EVSAZA.Globales.ConfigPOS.TasaCambio
+        Try
+            EnUi(Sub()
+                     Cliente("12345678")
+                     Articulo("A0003")
+                     For Each tasa As String In {"30,00", "40,00"}
+                         Autorizar("9999")
+                         Responder(Of Frm_FechaContabilizacion)(Sub(f)
+                                                                    f.DT_FechaContailizacion.Value = Today.AddDays(-1)
+                                                                    f.Txt_TasaUSD.Text = tasa
+                                                                    f.Btn_Aceptar.PerformClick()
+                                                                    If f.Visible Then f.Btn_Cancelar.PerformClick()
+                                                                End Sub)
+                         Autorizar("9999")
+                         Invocar(P, "Label12_Click", P.Label12, EventArgs.Empty)
+                     Next
+                 End Sub)
+        Finally
+            tasas.TasaUsd = tasas.TasaUsdResp
+        End Try
+        Assert.Equal({"La tasa de cambio(USD) ingresada es menor a la tasa registrada en el sistema para la fecha seleccionada."}, Mensajes)
+        Assert.Equal(Today.AddDays(-1).ToString("d", Globalization.CultureInfo.GetCultureInfo("es-VE")), P.lblfecha.Text)
+        ' 3,50 + 16% at 40,00 Bs.
+        Assert.Equal(162.4D, Monto(P.txt_total.Text))
+        Assert.False(P.btn_VentaenEspera.Enabled)
+    End Sub
+
     ' F6 checks the sale and opens Frm_Pago with its totals in Bs and USD.
     <Fact>
     Public Sub ProcesarAbreElPagoConLosTotalesDeLaVenta()

@@ -238,6 +238,13 @@ Partial Public NotInheritable Class Operaciones
     End Function
 #End Region
 
+#Region "Fecha de contabilización"
+    ' The exchange rates in force on a date: the last ones set on or before it.
+    Public Shared Function Get_UltimaTasaCambioByFecha(Fecha As Date) As DataSet
+        Return Conjunto(Tabla("TasasCambio", Db.Tables("TasasCambio").Rows.Cast(Of DataRow)().Where(Function(r) CDate(r("Fecha")) <= Fecha).OrderBy(Function(r) CDate(r("Fecha"))).Reverse().Take(1)))
+    End Function
+#End Region
+
 #Region "Ventas en espera"
     ' The tables of the sales on hold: those of an invoice, the header with its permanent-hold mark.
     Private Shared ReadOnly PartesEspera() As String = {"HDR", "LINE", "SERIAL", "UBICACIONES", "LOTES"}
