@@ -363,6 +363,48 @@ Public Class VentasTests
         Assert.False(P.btn_VentaenEspera.Enabled)
     End Sub
 
+    ' A discount on the whole sale from the options (F7, F2) with a supervisor, and the breakdowns
+    ' of its discounts, taxes and VAT withholding (the customer withholds 75%).
+    <Fact>
+    Public Sub ElDescuentoDeLaVentaYSusDesgloses()
+        Dim desglose As New List(Of String)
+        EnUi(Sub()
+                 Cliente("30987654", "J")
+                 Articulo("A0001")
+                 Articulo("A0004")
+                 Responder(Of Frm_Opciones)(Sub(o)
+                                                Autorizar("9999")
+                                                Responder(Of Frm_Opciones_descuento)(Sub(d)
+                                                                                         d.btn_descuentototal.PerformClick()
+                                                                                         d.txt_porc.Text = "5"
+                                                                                         d.Btn_guardar.PerformClick()
+                                                                                     End Sub)
+                                                Invocar(o, "Frm_Opciones_KeyDown", o, New KeyEventArgs(Keys.F2))
+                                                o.Close()
+                                            End Sub)
+                 Tecla(Keys.F7)
+                 Responder(Of Frm_InfoDescuento)(Sub(f)
+                                                     desglose.Add(f.Lbl_TotalDscto.Text)
+                                                     f.Close()
+                                                 End Sub)
+                 Responder(Of Frm_InfoImpuestos)(Sub(f)
+                                                     desglose.Add(f.Lbl_BaseGravableUsd.Text & " " & f.Lbl_IvaGravableUsd.Text)
+                                                     f.Close()
+                                                 End Sub)
+                 Responder(Of Frm_InfoRetenciones)(Sub(f)
+                                                       desglose.Add(f.Lbl_RetencionIVAUsd.Text)
+                                                       f.Close()
+                                                   End Sub)
+                 For Each etiqueta As Control In {P.Label8, P.Label9, P.Label20}
+                     Invocar(P, etiqueta.Name & "_Click", etiqueta, EventArgs.Empty)
+                 Next
+             End Sub)
+        Assert.Equal({5D, 5D}, Lineas.Select(Function(l) CDec(l("PorcDescuento"))))
+        ' 6,00 less 5% is 5,70; its VAT 0,91, of which 75% is withheld.
+        Assert.Equal({"$0.30", "$5.70 $0.91", "$0.68"}, desglose)
+        Assert.Empty(Mensajes)
+    End Sub
+
     ' F6 checks the sale and opens Frm_Pago with its totals in Bs and USD.
     <Fact>
     Public Sub ProcesarAbreElPagoConLosTotalesDeLaVenta()
