@@ -405,6 +405,38 @@ Public Class VentasTests
         Assert.Empty(Mensajes)
     End Sub
 
+    ' Ctrl+P lists the promotions in force, of which only a combo can be taken; an earlier invoice
+    ' is copied into the sale (Label17, with a supervisor) with its customer and lines at today's
+    ' prices.
+    <Fact>
+    Public Sub LasPromocionesSeListanYLaFacturaAnteriorSeCopia()
+        Dim promociones As New List(Of String)
+        EnUi(Sub()
+                 Responder(Of Frm_Busqueda)(Sub(b) Cuando(Function() b.Grd_Busqueda.Rows.Count > 0,
+                                                         Sub()
+                                                             promociones.AddRange(b.Grd_Busqueda.Rows.Cast(Of DataGridViewRow).Select(Function(r) $"{r.Cells("Codigo").Value}:{r.Cells("Tipo").Value}"))
+                                                             b.Grd_Busqueda.CurrentCell = b.Grd_Busqueda.Rows(0).Cells("Nombre")
+                                                             b.Btn_Aceptar.PerformClick()
+                                                             b.btn_salir.PerformClick()
+                                                         End Sub))
+                 Tecla(Keys.Control Or Keys.P)
+                 Autorizar("9999")
+                 Responder(Of Frm_CopiarFactura)(Sub(c)
+                                                     c.Dt_Desde.Value = New Date(2025, 6, 1)
+                                                     c.Btn_Buscar.PerformClick()
+                                                     c.Grd_Facturas.CurrentCell = c.Grd_Facturas.Rows.Cast(Of DataGridViewRow).First(Function(r) "A01-00000100".Equals(r.Cells("NumFactura").Value)).Cells("NumFactura")
+                                                     c.Btn_Copiar.PerformClick()
+                                                 End Sub)
+                 Invocar(P, "Label17_Click", P.Label17, EventArgs.Empty)
+             End Sub)
+        Assert.Equal({"P001:PROMOCION"}, promociones)
+        Assert.Equal({"Solo puedes seleccionar combos por esta opción."}, Mensajes)
+        Assert.Equal("Pedro González", P.txt_nombre.Text)
+        Assert.Equal({"A0001:2", "A0002:1"}, Lineas.Select(Function(l) l("CodArticulo") & ":" & CInt(l("Cantidad"))))
+        ' 2 x 1,20 + 16% + 1,10 exempt.
+        Assert.Equal(3.88D, Monto(P.Txt_TotalUSD.Text))
+    End Sub
+
     ' F6 checks the sale and opens Frm_Pago with its totals in Bs and USD.
     <Fact>
     Public Sub ProcesarAbreElPagoConLosTotalesDeLaVenta()

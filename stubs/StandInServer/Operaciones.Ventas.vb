@@ -245,6 +245,19 @@ Partial Public NotInheritable Class Operaciones
     End Function
 #End Region
 
+#Region "Copiar una factura"
+    Public Shared Function GetFacturasCopiarPorFecha(FechaDesde As Date, FechaHasta As Date) As DataSet
+        Return Conjunto(Tabla("FacturaHDR", Db.Tables("FacturaHDR").Rows.Cast(Of DataRow)().Where(Function(h) Not IsDBNull(h("FechaFactura")) AndAlso CDate(h("FechaFactura")).Date >= FechaDesde.Date AndAlso CDate(h("FechaFactura")).Date <= FechaHasta.Date)))
+    End Function
+
+    ' An invoice to copy into a new sale: its tables, with the articles of its lines as they stand now.
+    Public Shared Function GetTablasFacturasByCodigoACopiar(NDocumento As String) As DataSet
+        Dim ds As DataSet = GetTablasFacturasByCodigo(NDocumento, "")
+        Completar(ds.Tables("LINE"))
+        Return Conjunto(ds.Tables.Cast(Of DataTable)().Select(Function(t) t.Copy()).Concat(ArticulosDe(ds.Tables("LINE"))).ToArray())
+    End Function
+#End Region
+
 #Region "Ventas en espera"
     ' The tables of the sales on hold: those of an invoice, the header with its permanent-hold mark.
     Private Shared ReadOnly PartesEspera() As String = {"HDR", "LINE", "SERIAL", "UBICACIONES", "LOTES"}
@@ -300,14 +313,18 @@ Partial Public NotInheritable Class Operaciones
     ' A sale on hold, with the articles of its lines as they stand now in their price lists.
     Public Shared Function GetTablasFacturasByCodigoEspera(NDocumento As String) As DataSet
         Dim ds As DataSet = Conjunto(PartesEspera.Select(Function(p) Tabla(p, Filas(Espera(p).TableName, "NumFactura", NDocumento), "Espera" & p)).ToArray())
+        ds.Tables.AddRange(ArticulosDe(ds.Tables("LINE")))
+        Return ds
+    End Function
+
+    ' The articles of a document's lines in their price lists, and its combos' articles (none kept).
+    Private Shared Function ArticulosDe(lineas As DataTable) As DataTable()
         Dim a As DataTable = Articulo("-", "")
         a.TableName = "DatosArticulos"
-        For Each l As DataRow In ds.Tables("LINE").Rows
+        For Each l As DataRow In lineas.Rows
             a.Merge(Articulo(l("CodArticulo"), l("CodigoListaPrecio").ToString()))
         Next
-        ds.Tables.Add(a)
-        ds.Tables.Add(New DataTable("DatosArticulosCombo"))
-        Return ds
+        Return {a, New DataTable("DatosArticulosCombo")}
     End Function
 
     Public Shared Function DeleteFacturasEnEspera(NumFactura As String, Rif As String, CodApertura As String) As String
@@ -347,6 +364,21 @@ Partial Public NotInheritable Class Operaciones
 
     Public Shared Function GetPromocionLineDetalleByCodigo(CodigoPromocion As String) As DataSet
         Return Consulta("PromocionLINE", "CodPromocion", CodigoPromocion)
+    End Function
+
+    ' What Ctrl+P lists: the promotions in force and the combos (articles of the COMBO group).
+    Public Shared Function GetListaCombosyPromocionesActivas() As DataSet
+        Dim t As New DataTable("Activas")
+        For Each c As String In {"Codigo", "Nombre", "Tipo"}
+            t.Columns.Add(c)
+        Next
+        For Each p As DataRow In Filas("Promociones", "Activa", True).Where(Function(x) CDate(x("FechaInicio")) <= Now AndAlso Today <= CDate(x("FechaFin")))
+            t.Rows.Add(p("Codigo"), p("Descripcion"), "PROMOCION")
+        Next
+        For Each a As DataRow In Filas("Articulos", "NomGrpArticulo", "COMBO")
+            t.Rows.Add(a("CodArticulo"), a("NomArticulo"), "COMBO")
+        Next
+        Return Conjunto(t)
     End Function
 
     Public Shared Function GetParametrizacionPromociones() As DataSet
