@@ -437,6 +437,32 @@ Public Class VentasTests
         Assert.Equal(3.88D, Monto(P.Txt_TotalUSD.Text))
     End Sub
 
+    ' With the register's RFID reader (the GReader stand-in on its port, reading the tags of its tag
+    ' file; a tag holds its article's barcode and a 0), F10 adds the tagged articles, under the
+    ' program's splash; a tag read again is not added twice.
+    <Fact>
+    Public Sub LasEtiquetasRFIDAgreganSusArticulos()
+        Dim puerto As String = Path.Combine(DatosServidor, "lector-rfid")
+        File.WriteAllText(puerto, "")
+        Dim etiquetas As String = CStr(Type.GetType("GDotnet.Reader.Api.DAL.GClient, GReaderApi").GetField("Archivo", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing))
+        File.WriteAllLines(etiquetas, {"759123450001100000000000;E2801170000002000000A001;;", "759123450004200000000000;E2801170000002000000A002;;"})
+        Dim pos = EVSAZA.Globales.ConfigPOS, lector = EVSAZA.Globales.ConfigCaja.RFID
+        pos.RFID = True
+        lector.TipoConexionRFID = "0"
+        lector.PuertoRFID = puerto
+        Try
+            EnUi(Sub()
+                     Cliente("12345678")
+                     Tecla(Keys.F10)
+                     Tecla(Keys.F10)
+                 End Sub)
+        Finally
+            pos.RFID = False
+        End Try
+        Assert.Equal({"A0001:1", "A0004:1"}, Lineas.Select(Function(l) l("CodArticulo") & ":" & CInt(l("Cantidad"))))
+        Assert.Empty(Mensajes)
+    End Sub
+
     ' F6 checks the sale and opens Frm_Pago with its totals in Bs and USD.
     <Fact>
     Public Sub ProcesarAbreElPagoConLosTotalesDeLaVenta()
