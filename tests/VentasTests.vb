@@ -463,6 +463,42 @@ Public Class VentasTests
         Assert.Empty(Mensajes)
     End Sub
 
+    ' In a store with price lists and sales to third parties: the sale's price list changed with
+    ' Ctrl+L (supervisor) reprices the lines, and the customer's other address (Lbl_Nombre) becomes
+    ' the delivery address.
+    <Fact>
+    Public Sub LaListaDeLaVentaYLaDireccionDeDespachoSeEligen()
+        Dim pos = EVSAZA.Globales.ConfigPOS
+        pos.ListaPrecio.ManejaListasdePrecios = True
+        pos.DocATerceros = True
+        Try
+            EnUi(Sub()
+                     ' The button such a store shows from the start.
+                     P.Btn_CambiarListaPrecios.Visible = True
+                     P.Btn_CambiarListaPrecios.Enabled = True
+                     Cliente("30987654", "J")
+                     Articulo("A0001")
+                     Articulo("A0006")
+                     Tecla(Keys.F12)
+                     Autorizar("9999")
+                     Buscar("mayor")
+                     Tecla(Keys.Control Or Keys.L)
+                     Buscar("almacen")
+                     Invocar(P, "Lbl_Nombre_Click", P.Lbl_Nombre, EventArgs.Empty)
+                     Tecla(Keys.F11)
+                     P.Btn_CambiarListaPrecios.Visible = False
+                     P.Btn_CambiarListaPrecios.Enabled = False
+                 End Sub)
+        Finally
+            pos.ListaPrecio.ManejaListasdePrecios = False
+            pos.DocATerceros = False
+        End Try
+        Assert.Equal({"¿Desea actualizar los precios de los artículos ya agregados?"}, Mensajes)
+        Assert.Equal({"A0001:2:1,10", "A0006:2:1,80"}, Lineas.Select(Function(l) $"{l("CodArticulo")}:{l("CodigoListaPrecio")}:{CDec(l("PrecioUsd")).ToString("N2", Globalization.CultureInfo.GetCultureInfo("es-VE"))}"))
+        Dim h As DataRow = P.DatosFactura.Tables("HDR").Rows(0)
+        Assert.Equal({"ALMACEN2", "Zona industrial, El Vigía"}, {h("CodDireccion"), h("DireccionDespacho")})
+    End Sub
+
     ' F6 checks the sale and opens Frm_Pago with its totals in Bs and USD.
     <Fact>
     Public Sub ProcesarAbreElPagoConLosTotalesDeLaVenta()
