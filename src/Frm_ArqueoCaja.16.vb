@@ -215,6 +215,11 @@ Partial Public Class Frm_ArqueoCaja
             SuscritedPortal = True
         End If
 
+        CargarTrasLicencia()
+    End Sub
+
+    ' The form's setup once the licence check has passed.
+    Private Sub CargarTrasLicencia()
         Autorizado = False
         TipoReporte = "Z"
         Try

@@ -249,6 +249,11 @@ Partial Public Class Frm_ArqueoCaja_X
         End If
 
 
+        CargarTrasLicencia()
+    End Sub
+
+    ' The form's setup once the licence check has passed.
+    Private Sub CargarTrasLicencia()
         Autorizado = False
         Try
             ' The screen always starts on the primary printer port, whatever a previous alternate
