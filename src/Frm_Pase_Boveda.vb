@@ -482,7 +482,7 @@ Public Class Frm_Pase_Boveda
             Datarow("Rechazado") = True
 
             Datarow("FechaContabilizado") = Today.Date
-            Datarow("Comentario") = ""
+            Datarow("Comentario") = Me.Motivo
             Datarow("Comentario1") = ""
             Datarow("CodBovedaPrincipal") = Txt_idcajaoperativa.Text
             Datarow("NombreBoveda") = Txt_nomcajaoperativa.Text

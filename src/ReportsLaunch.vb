@@ -1636,8 +1636,14 @@ Public Class ReportsLaunch
 
                     CRDocument.Load(rutaArchivos & "ReciboEgreso.rpt")
 
-                    CRDocument.SetParameterValue("Recibo", "")
-                    CRDocument.SetParameterValue("Monto", 0)
+                    CRDocument.SetParameterValue("Recibo", Frm_Egresos.Txt_codigo.Text)
+                    CRDocument.SetParameterValue("Monto", CDec(Frm_Egresos.Txt_monto.Text))
+
+                    CRTar.ReportSource = CRDocument
+                    If ConfigPOS.ImprimirDocAuto = True Then
+                        CRDocument.PrintToPrinter(1, False, 1, 1)
+                    End If
+                    CRTar.Refresh()
                     CRDocument.SetParameterValue("Comentario", "")
                     CRDocument.SetParameterValue("Compañia", "")
                     CRDocument.SetParameterValue("Rif", "")
