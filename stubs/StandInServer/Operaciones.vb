@@ -195,7 +195,7 @@ Partial Public NotInheritable Class Operaciones
         Return Conjunto(Tabla("HDR", h, "FondoCajaHDR"), Tabla("LINE", l, "FondoCajaLINE"))
     End Function
 
-    ' Saves the float; its total becomes the opening amount of the cashier's open turn.
+    ' Saves a float (the opening's or an increase); the floats of the cashier's turn add up to its opening amount.
     Public Shared Function CreateUpdateFondoDeCaja(DatosFDC As DataSet) As String
         For Each h As DataRow In DatosFDC.Tables("HDR").Rows
             Dim nro As String = h("NroFDC")
@@ -212,7 +212,7 @@ Partial Public NotInheritable Class Operaciones
                 If nro.Equals(Convert.ToString(l("NroFDC"))) Then Copiar(l, Agregar("FondoCajaLINE"))
             Next
             Dim u As DataRow = Fila("AperturaCajaUser", "CodApertura", h("CodApertura"), "CodigoVendedorPOS", h("CodVendedorPOS"), "Arqueado", False)
-            If u IsNot Nothing Then u("MontoApertura") = h("MontoApertura")
+            If u IsNot Nothing Then u("MontoApertura") = Filas("FondoCajaHDR", "CodApertura", h("CodApertura"), "CodVendedorPOS", h("CodVendedorPOS"), "NroTurno", h("NroTurno")).Sum(Function(x) CDec(x("MontoApertura")))
         Next
         Guardar()
         Return "0"

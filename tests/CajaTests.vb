@@ -1,0 +1,128 @@
+' The register's cash jobs (issue 16): the float's increase, cash expenses, transfers to the vault,
+' the cashier's X count and the register's Z closing, from Frm_Opciones (Frm_Main F7).
+Imports EVSAZA.Globales
+
+Public Class CajaTests
+    Private Shared ReadOnly Log As String = If(Environment.GetEnvironmentVariable("EVSAZA_PRINTER_LOG"), Path.Combine(Path.GetTempPath(), "evsaza_printer.log"))
+    Private Shared ReadOnly Impresos As String = If(Environment.GetEnvironmentVariable("EVSAZA_PRINT_FILE"), Path.Combine(Path.GetTempPath(), "evsaza_print.txt"))
+
+    Public Sub New()
+        Limpiar()
+    End Sub
+
+    ' The answer to the next modal form of type T, given once the watcher has let go of it, so that the
+    ' dialogs it opens are answered too.
+    Private Shared Sub Atender(Of T As Form)(accion As Action(Of T))
+        Responder(Of T)(Sub(f) f.BeginInvoke(New Action(Sub() accion(f))))
+    End Sub
+
+    ' Frm_Opciones as Frm_Main opens it (F7), a key pressed there, then closed.
+    Private Shared Sub EnOpciones(principal As Frm_Main, tecla As Keys)
+        Atender(Of Frm_Opciones)(Sub(o)
+                                       Invocar(o, "Frm_Opciones_KeyDown", o, New KeyEventArgs(tecla))
+                                       o.btn_cancelar.PerformClick()
+                                   End Sub)
+        principal.btn_opciones.PerformClick()
+    End Sub
+
+    ' The supervisor's password in the next Frm_Autorizacion.
+    Private Shared Sub Autorizar()
+        Atender(Of Frm_Autorizacion)(Sub(a)
+                                           a.Txt_con.Text = "9999"
+                                           a.Btn_Aceptar.PerformClick()
+                                       End Sub)
+    End Sub
+
+    ' The answer to the next question that begins so.
+    Private Shared Sub Contestar(pregunta As String, aceptar As Boolean)
+        Dim usada As Boolean = False
+        Respuestas.Add(Function(f)
+                           If usada OrElse TypeOf f IsNot FrmMensaje_AceptarCancelar OrElse Not CType(f, FrmMensaje_AceptarCancelar).LblMensaje.Text.StartsWith(pregunta) Then Return False
+                           usada = True
+                           Mensajes.Add(CType(f, FrmMensaje_AceptarCancelar).LblMensaje.Text)
+                           CType(f, FrmMensaje_AceptarCancelar).Btn_Cancelar.PerformClick()
+                           Return True
+                       End Function)
+    End Sub
+
+    ' The register's printer: its model as ConfigCaja holds it, on a port this machine has.
+    Private Shared Sub ImpresoraHKA()
+        ConfigCaja.ModeloImpresora = "Factory HKA"
+        ConfigCaja.PuertoImpresora = Path.Combine(Path.GetTempPath(), "evsaza-hka")
+        If Not File.Exists(ConfigCaja.PuertoImpresora) Then File.WriteAllText(ConfigCaja.PuertoImpresora, "")
+    End Sub
+
+    Private Shared Function Comandos() As String()
+        Return If(File.Exists(Log), File.ReadAllLines(Log).Where(Function(l) l.Contains(vbTab & "Tfhka" & vbTab)).Select(Function(l) l.Substring(l.LastIndexOf(vbTab) + 1)).ToArray(), {})
+    End Function
+
+    Private Shared Function DeApertura(tabla As String) As DataRow()
+        Return TablaServidor(tabla).Select($"CodApertura = '{CodApertura}'")
+    End Function
+
+    ' The float grows by 50 USD; an expense of 10 USD is made and one of 5 USD voided; an expense
+    ' above the cash in the register is refused with the program's message.
+    <Fact>
+    Public Sub ElFondoCreceYLosEgresosSeHacenYAnulan()
+        Dim principal As Frm_Main = IniciarCaja()
+        Dim fondos As Integer = DeApertura("FondoCajaHDR").Length, antes As Decimal = MontoApertura
+        EnUi(Sub()
+                 Atender(Of Frm_AmpliarFondoCaja)(Sub(f)
+                                                        f.Txt_Montoapertura.Text = "50"
+                                                        f.cbo_NomMoneda.SelectedIndex = f.cbo_NomMoneda.FindStringExact("Dólares")
+                                                        f.Btn_Agregar.PerformClick()
+                                                        f.Btn_Aceptar.PerformClick()
+                                                    End Sub)
+                 EnOpciones(principal, Keys.Alt Or Keys.F)
+             End Sub)
+        Dim turno As DataRow = DeApertura("AperturaCajaUser").First(Function(u) u("CodigoVendedorPOS") = CodigoVendedorPOS AndAlso Not CBool(u("Arqueado")))
+        Assert.True(DeApertura("FondoCajaHDR").Length = fondos + 1, String.Join("|", Mensajes))
+        Assert.Equal(antes + 50 * ConfigPOS.TasaCambio.TasaUsd, MontoApertura)
+        Assert.Equal(MontoApertura, CDec(turno("MontoApertura")))
+
+        Dim egresos As Integer = DeApertura("Egresos").Length
+        For Each monto In {"10", "5"}
+            EnUi(Sub()
+                     Atender(Of Frm_Egresos)(Sub(f)
+                                                   f.Cmb_tipo.SelectedIndex = 0
+                                                   f.Txt_monto.Text = monto
+                                                   f.Txt_comentario.Text = "Agua potable"
+                                                   f.Btn_Aceptar.PerformClick()
+                                               End Sub)
+                     EnOpciones(principal, Keys.Alt Or Keys.G)
+                 End Sub)
+        Next
+        Dim hechos = DeApertura("Egresos").Skip(egresos).ToArray()
+        Assert.True(hechos.Length = 2, String.Join("|", Mensajes))
+        Assert.Equal(10D * ConfigPOS.TasaCambio.TasaUsd, CDec(hechos(0)("Monto")))
+        Assert.Contains("ReciboEgreso", File.ReadAllText(Impresos))
+
+        ' The second is found (Btn_Busqueda) and voided with the supervisor's authorisation.
+        EnUi(Sub()
+                 Atender(Of Frm_Busqueda)(Sub(b)
+                                                b.Grd_Busqueda.CurrentCell = b.Grd_Busqueda.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("CodEgreso").Value = hechos(1)("CodEgreso")).Cells("CodEgreso")
+                                                Invocar(b, "Pasar")
+                                            End Sub)
+                 Autorizar()
+                 Atender(Of Frm_Egresos)(Sub(f)
+                                               f.Btn_Busqueda.PerformClick()
+                                               f.Btn_Anular.PerformClick()
+                                               f.Btn_Cancelar.PerformClick()
+                                           End Sub)
+                 EnOpciones(principal, Keys.Alt Or Keys.G)
+             End Sub)
+        Assert.Equal({False, True}, DeApertura("Egresos").Skip(egresos).Select(Function(e) CBool(e("Anulado"))).ToArray())
+
+        EnUi(Sub()
+                 Atender(Of Frm_Egresos)(Sub(f)
+                                               f.Cmb_tipo.SelectedIndex = 0
+                                               f.Txt_monto.Text = "100000"
+                                               f.Btn_Aceptar.PerformClick()
+                                               f.Btn_Cancelar.PerformClick()
+                                           End Sub)
+                 EnOpciones(principal, Keys.Alt Or Keys.G)
+             End Sub)
+        Assert.Contains("El monto del egreso es mayor al monto disponible en caja", Mensajes)
+        Assert.Equal(egresos + 2, DeApertura("Egresos").Length)
+    End Sub
+End Class
