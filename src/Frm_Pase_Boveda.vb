@@ -252,7 +252,7 @@ Public Class Frm_Pase_Boveda
             Grd_Monedas.Columns("NroLinea").Visible = True
             Grd_Monedas.Columns("CodApertura").Visible = False
             Grd_Monedas.Columns("CodCaja").Visible = False
-            Grd_Monedas.Columns("Nomcaja").Visible = True
+            Grd_Monedas.Columns("NomCaja").Visible = True
             Grd_Monedas.Columns("Fecha").Visible = True
             Grd_Monedas.Columns("Tipo_Pase").Visible = True
             Grd_Monedas.Columns("TipoMoneda").Visible = True

@@ -6,21 +6,34 @@ Public Class CajaTests
     Private Shared ReadOnly Log As String = If(Environment.GetEnvironmentVariable("EVSAZA_PRINTER_LOG"), Path.Combine(Path.GetTempPath(), "evsaza_printer.log"))
     Private Shared ReadOnly Impresos As String = If(Environment.GetEnvironmentVariable("EVSAZA_PRINT_FILE"), Path.Combine(Path.GetTempPath(), "evsaza_print.txt"))
 
+    Private Shared Atento As Boolean
+
+    ' An exception a form's Load lets go of would make Mono close every form (and Frm_Main ends the
+    ' program): it is told in Mensajes instead.
     Public Sub New()
         Limpiar()
+        If Not Atento Then EnUi(Sub() AddHandler Application.ThreadException, Sub(o, e) Mensajes.Add(e.Exception.ToString()))
+        Atento = True
     End Sub
 
     ' The answer to the next modal form of type T, given once the watcher has let go of it, so that the
-    ' dialogs it opens are answered too.
+    ' dialogs it opens are answered too. A failure is told in Mensajes and closes the form.
     Private Shared Sub Atender(Of T As Form)(accion As Action(Of T))
-        Responder(Of T)(Sub(f) f.BeginInvoke(New Action(Sub() accion(f))))
+        Responder(Of T)(Sub(f) f.BeginInvoke(New Action(Sub()
+                                                           Try
+                                                               accion(f)
+                                                           Catch ex As Exception
+                                                               Mensajes.Add(ex.ToString())
+                                                               f.Close()
+                                                           End Try
+                                                       End Sub)))
     End Sub
 
     ' Frm_Opciones as Frm_Main opens it (F7), a key pressed there, then closed.
     Private Shared Sub EnOpciones(principal As Frm_Main, tecla As Keys)
         Atender(Of Frm_Opciones)(Sub(o)
                                        Invocar(o, "Frm_Opciones_KeyDown", o, New KeyEventArgs(tecla))
-                                       o.btn_cancelar.PerformClick()
+                                       If o.Visible Then o.btn_cancelar.PerformClick() Else o.Dispose()
                                    End Sub)
         principal.btn_opciones.PerformClick()
     End Sub
@@ -124,5 +137,40 @@ Public Class CajaTests
              End Sub)
         Assert.Contains("El monto del egreso es mayor al monto disponible en caja", Mensajes)
         Assert.Equal(egresos + 2, DeApertura("Egresos").Length)
+    End Sub
+
+    ' A transfer of 20 USD to the vault is made and another voided with its reason, each with the
+    ' supervisor's authorisation.
+    <Fact>
+    Public Sub UnPaseABovedaSeHaceYOtroSeAnula()
+        Dim principal As Frm_Main = IniciarCaja()
+        Dim pases As Integer = DeApertura("PaseBovedaHDR").Length
+        For Each anular In {False, True}
+            EnUi(Sub()
+                     Autorizar()
+                     Autorizar()
+                     Atender(Of Frm_Motivo)(Sub(m)
+                                                m.Txt_Motivo.Text = "Conteo errado"
+                                                m.Btn_Aceptar.PerformClick()
+                                            End Sub)
+                     Atender(Of Frm_Pase_Boveda)(Sub(p)
+                                                     p.Cbo_nombre.SelectedIndex = p.Cbo_nombre.FindStringExact("Dólares")
+                                                     p.Txt_monto.Text = "20"
+                                                     p.Btn_Agregar.PerformClick()
+                                                     p.Btn_Busqueda.PerformClick()
+                                                     Dim b As Frm_Busqueda = Application.OpenForms.OfType(Of Frm_Busqueda)().Last()
+                                                     b.Grd_Busqueda.CurrentCell = b.Grd_Busqueda.Rows(0).Cells(0)
+                                                     Invocar(b, "Pasar")
+                                                     If anular Then p.Btn_Anular.PerformClick() Else p.Btn_Aceptar.PerformClick()
+                                                 End Sub)
+                     EnOpciones(principal, Keys.Alt Or Keys.A)
+                 End Sub)
+            Respuestas.Clear()
+        Next
+        Dim hechos = DeApertura("PaseBovedaHDR").Skip(pases).ToArray()
+        Assert.True(hechos.Length = 2, String.Join("|", Mensajes))
+        Assert.Equal({False, True}, hechos.Select(Function(h) CBool(h("Rechazado"))).ToArray())
+        Assert.Equal({"Bóveda principal", "Conteo errado"}, {hechos(0)("NombreBoveda"), hechos(1)("Comentario")})
+        Assert.Equal(20D, CDec(TablaServidor("PaseBovedaLINE").Select($"NroPase = '{hechos(0)("NroPase")}' AND TipoMoneda = 'Dólares'").Single()("Monto")))
     End Sub
 End Class
