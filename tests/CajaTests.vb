@@ -38,6 +38,13 @@ Public Class CajaTests
         principal.btn_opciones.PerformClick()
     End Sub
 
+    ' The start path (IniciarCaja). It runs Frm_Main's setup on each call, where the program's Load runs
+    ' once a form: a form set up already gets back the one table the setup can't make twice.
+    Private Shared Function Abrir() As Frm_Main
+        EnUi(Sub() If EVSAZA.My.MyProject.Forms.Frm_Main.EPCDictionary.Columns.Count > 0 Then EVSAZA.My.MyProject.Forms.Frm_Main.EPCDictionary = New DataTable)
+        Return IniciarCaja()
+    End Function
+
     ' The supervisor's password in the next Frm_Autorizacion.
     Private Shared Sub Autorizar()
         Atender(Of Frm_Autorizacion)(Sub(a)
@@ -69,6 +76,12 @@ Public Class CajaTests
         Return If(File.Exists(Log), File.ReadAllLines(Log).Where(Function(l) l.Contains(vbTab & "Tfhka" & vbTab)).Select(Function(l) l.Substring(l.LastIndexOf(vbTab) + 1)).ToArray(), {})
     End Function
 
+    ' A column's total over the rows of a saved table that match; 0 where there are none.
+    Private Shared Function Suma(t As DataTable, filtro As String, columna As String) As Decimal
+        If t Is Nothing OrElse Not t.Columns.Contains(columna) Then Return 0D
+        Return t.Select(filtro).Sum(Function(r) If(IsDBNull(r(columna)), 0D, CDec(r(columna))))
+    End Function
+
     Private Shared Function DeApertura(tabla As String) As DataRow()
         Return TablaServidor(tabla).Select($"CodApertura = '{CodApertura}'")
     End Function
@@ -77,7 +90,7 @@ Public Class CajaTests
     ' above the cash in the register is refused with the program's message.
     <Fact>
     Public Sub ElFondoCreceYLosEgresosSeHacenYAnulan()
-        Dim principal As Frm_Main = IniciarCaja()
+        Dim principal As Frm_Main = Abrir()
         Dim fondos As Integer = DeApertura("FondoCajaHDR").Length, antes As Decimal = MontoApertura
         EnUi(Sub()
                  Atender(Of Frm_AmpliarFondoCaja)(Sub(f)
@@ -143,7 +156,7 @@ Public Class CajaTests
     ' supervisor's authorisation.
     <Fact>
     Public Sub UnPaseABovedaSeHaceYOtroSeAnula()
-        Dim principal As Frm_Main = IniciarCaja()
+        Dim principal As Frm_Main = Abrir()
         Dim pases As Integer = DeApertura("PaseBovedaHDR").Length
         For Each anular In {False, True}
             EnUi(Sub()
@@ -172,5 +185,54 @@ Public Class CajaTests
         Assert.Equal({False, True}, hechos.Select(Function(h) CBool(h("Rechazado"))).ToArray())
         Assert.Equal({"Bóveda principal", "Conteo errado"}, {hechos(0)("NombreBoveda"), hechos(1)("Comentario")})
         Assert.Equal(20D, CDec(TablaServidor("PaseBovedaLINE").Select($"NroPase = '{hechos(0)("NroPase")}' AND TipoMoneda = 'Dólares'").Single()("Monto")))
+    End Sub
+
+    ' The cashier's X (F11): each method's amount is the turn's movements on the stand-in (payment
+    ' lines, float, expenses and transfers not voided); F8 prints the X report on the register's
+    ' printer; F3 keeps the count with its number, counts the turn and opens the drawer.
+    <Fact>
+    Public Sub ElArqueoXCuadraConLosMovimientosDelTurno()
+        Dim principal As Frm_Main = Abrir()
+        Dim vistos As New Dictionary(Of String, Decimal), numero As String = "", antes As Integer = Comandos().Length
+        EnUi(Sub()
+                 QuitarCargaDe(EVSAZA.My.MyProject.Forms.Frm_ArqueoCaja_X)
+                 Autorizar()
+                 Contestar("¿Desea realizar el cierre de la caja?", False)
+                 Atender(Of Frm_ArqueoCaja_X)(Sub(x)
+                                                  Invocar(x, "CargarTrasLicencia")
+                                                  For Each c In "Efectivo Dolares TarjDebito TarjCredito Transferencia PagoMovil Egresos PaseBoveda MontoApertura".Split(" "c)
+                                                      vistos(c) = CDec(x.Controls.Find("Txt_" & c, True)(0).Text)
+                                                  Next
+                                                  numero = x.Lbl_NumCierre.Text
+                                                  ImpresoraHKA()
+                                                  Invocar(x, "Frm_ArqueoCaja_X_KeyDown", x, New KeyEventArgs(Keys.F8))
+                                                  Invocar(x, "Frm_ArqueoCaja_X_KeyDown", x, New KeyEventArgs(Keys.F3))
+                                              End Sub)
+                 EnOpciones(principal, Keys.F11)
+             End Sub)
+        Dim turno As String = $"CodApertura = '{CodApertura}' AND NroTurno = {NroTurno}", yo As String = $" AND CodigoVendedorPOS = '{CodigoVendedorPOS}'"
+        Dim fdc = TablaServidor("FondoCajaHDR").Select(turno & yo.Replace("Codigo", "Cod")).Select(Function(h) $"'{h("NroFDC")}'")
+        Dim lineas As DataTable = TablaServidor("FondoCajaLINE"), cobros As DataTable = TablaServidor("CobroLINE"), tasas = ConfigPOS.TasaCambio
+        Dim fondo = Function(moneda As String) Suma(lineas, $"NroFDC IN ({String.Join(",", fdc.DefaultIfEmpty("''"))}) AND TipoMoneda LIKE '{moneda}'", "MontoBs")
+        Dim cobro = Function(tipo As String, moneda As String) Suma(cobros, $"CodApertura = '{CodApertura}' AND Orden = {Orden}{yo} AND TipoCobro = '{tipo}' AND ComentarioUSD LIKE '{moneda}'", "Monto")
+        Dim pases As DataTable = TablaServidor("PaseBovedaLINE")
+        Dim boveda As Decimal = TablaServidor("PaseBovedaHDR").Select(turno & yo & " AND Rechazado = false").Sum(Function(h) pases.Select($"NroPase = '{h("NroPase")}'").Sum(
+            Function(l) CDec(l("Monto")) * If(l("TipoMoneda") = "Dólares", CDec(h("TasaUSD")), If(l("TipoMoneda") = "Euros", CDec(h("TasaEUR")), 1D))))
+        Dim esperado As New Dictionary(Of String, Decimal) From {
+            {"Efectivo", fondo("VES") + cobro("Efectivo", "*")}, {"Dolares", fondo("USD") + cobro("Efectivo OM", "DOLARES")},
+            {"TarjDebito", cobro("Tarjeta débito", "*")}, {"TarjCredito", cobro("Tarjeta crédito", "*")}, {"Transferencia", cobro("Transferencia", "*")},
+            {"PagoMovil", cobro("Pago móvil", "*")}, {"Egresos", Suma(TablaServidor("Egresos"), turno & yo & " AND Anulado = false AND CodTipoEgreso <> '04'", "Monto")},
+            {"PaseBoveda", boveda}, {"MontoApertura", fondo("*")}}
+        Assert.True(vistos.Count = esperado.Count, String.Join("|", Mensajes))
+        Assert.Equal(esperado.Select(Function(p) p.Key & "=" & p.Value.ToString("0.00")), vistos.Select(Function(p) p.Key & "=" & p.Value.ToString("0.00")))
+        Assert.True(vistos("MontoApertura") > 0)
+
+        Dim corte = TablaServidor("CortesX").Select($"CodApertura = '{CodApertura}' AND NroCorte = '{numero}'")
+        Assert.True(corte.Length = 4, String.Join("|", Mensajes))
+        Assert.Equal(vistos("Efectivo"), CDec(corte.Single(Function(r) r("Moneda") = "Bs")("Efectivo")))
+        Assert.True(CBool(TablaServidor("AperturaCajaUser").Select(turno & yo)(0)("Arqueado")))
+        Assert.Equal((CInt(numero) + 1).ToString("D8"), TablaServidor("CajaCorrelativos").Rows(0)("NCorteX"))
+        Assert.Equal({"I0X", "0"}, Comandos().Skip(antes).Where(Function(c) c = "I0X" OrElse c = "0").ToArray())
+        Assert.Contains("Cierre X de caja ejecutado satisfactoriamente", Mensajes)
     End Sub
 End Class

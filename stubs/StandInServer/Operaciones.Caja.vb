@@ -142,8 +142,11 @@ Partial Public NotInheritable Class Operaciones
     End Function
 
 #Region "Fondo de caja"
+    ' The floats of the cashier's open turn in the opening.
     Public Shared Function GetTotalFondoCajaByCodApertura(CodApertura As String, CodVendedorPOS As String) As DataSet
-        Return Conjunto(Uno("Table", New Dictionary(Of String, Object) From {{"MontoApertura", DeApertura("FondoCajaHDR", CodApertura, CodVendedorPOS).Sum(Function(h) Num(h("MontoApertura")))}}))
+        Dim u As DataRow = Fila("AperturaCajaUser", "CodApertura", CodApertura, "CodigoVendedorPOS", CodVendedorPOS, "Arqueado", False)
+        Dim h = DeApertura("FondoCajaHDR", CodApertura, CodVendedorPOS, If(u Is Nothing, 0, CInt(u("NroTurno"))))
+        Return Conjunto(Uno("Table", New Dictionary(Of String, Object) From {{"MontoApertura", h.Sum(Function(x) Num(x("MontoApertura")))}}))
     End Function
 #End Region
 
