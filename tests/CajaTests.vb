@@ -3,6 +3,7 @@
 Imports EVSAZA.Globales
 
 Public Class CajaTests
+    Implements IDisposable
     Private Shared ReadOnly Log As String = If(Environment.GetEnvironmentVariable("EVSAZA_PRINTER_LOG"), Path.Combine(Path.GetTempPath(), "evsaza_printer.log"))
     Private Shared ReadOnly Impresos As String = If(Environment.GetEnvironmentVariable("EVSAZA_PRINT_FILE"), Path.Combine(Path.GetTempPath(), "evsaza_print.txt"))
 
@@ -10,10 +11,18 @@ Public Class CajaTests
 
     ' An exception a form's Load lets go of would make Mono close every form (and Frm_Main ends the
     ' program): it is told in Mensajes instead.
+    Private ReadOnly Impresora() As String = {ConfigCaja.ModeloImpresora, ConfigCaja.PuertoImpresora}
+
     Public Sub New()
         Limpiar()
         If Not Atento Then EnUi(Sub() AddHandler Application.ThreadException, Sub(o, e) Mensajes.Add(e.Exception.ToString()))
         Atento = True
+    End Sub
+
+    ' The register's printer as it was, for the tests that follow.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        ConfigCaja.ModeloImpresora = Impresora(0)
+        ConfigCaja.PuertoImpresora = Impresora(1)
     End Sub
 
     ' The answer to the next modal form of type T, given once the watcher has let go of it, so that the
@@ -121,7 +130,7 @@ Public Class CajaTests
         Dim hechos = DeApertura("Egresos").Skip(egresos).ToArray()
         Assert.True(hechos.Length = 2, String.Join("|", Mensajes))
         Assert.Equal(10D * ConfigPOS.TasaCambio.TasaUsd, CDec(hechos(0)("Monto")))
-        Assert.Contains("ReciboEgreso", File.ReadAllText(Impresos))
+        Assert.Contains("Recibo = " & hechos(0)("CodEgreso"), File.ReadAllText(Impresos))
 
         ' The second is found (Btn_Busqueda) and voided with the supervisor's authorisation.
         EnUi(Sub()
@@ -234,5 +243,97 @@ Public Class CajaTests
         Assert.Equal((CInt(numero) + 1).ToString("D8"), TablaServidor("CajaCorrelativos").Rows(0)("NCorteX"))
         Assert.Equal({"I0X", "0"}, Comandos().Skip(antes).Where(Function(c) c = "I0X" OrElse c = "0").ToArray())
         Assert.Contains("Cierre X de caja ejecutado satisfactoriamente", Mensajes)
+    End Sub
+
+    ' The X of the open turn (F11), its Z question declined.
+    Private Shared Sub ArqueoX(principal As Frm_Main)
+        EnUi(Sub()
+                 QuitarCargaDe(EVSAZA.My.MyProject.Forms.Frm_ArqueoCaja_X)
+                 Autorizar()
+                 Contestar("¿Desea realizar el cierre de la caja?", False)
+                 Atender(Of Frm_ArqueoCaja_X)(Sub(x)
+                                                  Invocar(x, "CargarTrasLicencia")
+                                                  Invocar(x, "Frm_ArqueoCaja_X_KeyDown", x, New KeyEventArgs(Keys.F3))
+                                              End Sub)
+                 EnOpciones(principal, Keys.F11)
+             End Sub)
+    End Sub
+
+    ' The register's Z (F12, then F2 or the given key in Frm_ArqueoCaja), on the register's printer.
+    Private Shared Sub CierreZ(principal As Frm_Main, tecla As Keys)
+        EnUi(Sub()
+                 QuitarCargaDe(EVSAZA.My.MyProject.Forms.Frm_ArqueoCaja)
+                 Autorizar()
+                 Atender(Of Frm_ArqueoCaja)(Sub(z)
+                                                Invocar(z, "CargarTrasLicencia")
+                                                ImpresoraHKA()
+                                                Invocar(z, "Frm_ArqueoCaja_KeyDown", z, New KeyEventArgs(tecla))
+                                                z.Close()
+                                            End Sub)
+                 EnOpciones(principal, Keys.F12)
+             End Sub)
+    End Sub
+
+    ' The program started again after its Z: a fresh Frm_Main (the old one, hidden and its timers
+    ' stopped, is let go without its Dispose, which ends the program) and the globals a start sets.
+    Private Shared Sub Reiniciar()
+        EnUi(Sub()
+                 Dim viejo As Frm_Main = EVSAZA.My.MyProject.Forms.Frm_Main
+                 viejo.Hide()
+                 For Each t In CType(GetType(Frm_Main).GetField("components", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(viejo), ComponentModel.IContainer).Components.OfType(Of Timer)()
+                     t.Stop()
+                 Next
+                 EVSAZA.My.MyProject.Forms.m_Frm_Main = Nothing
+                 cargandoFormulario = True
+                 G_SysClose = False
+             End Sub)
+    End Sub
+
+    ' The Z after the cashier's X: the Z report on the register's printer, the register closed on the
+    ' stand-in with its closing kept, and the next login (the program started again) opens a new
+    ' register, whose Z is refused, by F2 and by the emergency close (Ctrl+Alt+K), until its X is made.
+    <Fact>
+    Public Sub ElCierreZCierraLaCajaYElSiguienteIngresoAbreOtra()
+        Dim principal As Frm_Main = Abrir()
+        Dim apertura As String = CodApertura, z As String = TablaServidor("CajaCorrelativos").Rows(0)("NTicketFiscal"), antes As Integer = Comandos().Length
+        ArqueoX(principal)
+        CierreZ(principal, Keys.F2)
+        Assert.True(CBool(TablaServidor("AperturaCaja").Select($"CodApertura = '{apertura}'")(0)("Cerrada")), String.Join("|", Mensajes))
+        Assert.Equal(4, TablaServidor("CierresZ").Select($"CodApertura = '{apertura}' AND NroCierre = '{z}'").Length)
+        Assert.Contains("I0Z", Comandos().Skip(antes))
+        Assert.Contains("Reporte Z impreso correctamente", Mensajes)
+
+        Reiniciar()
+        principal = Abrir()
+        Assert.NotEqual(apertura, CodApertura)
+        Assert.False(CBool(TablaServidor("AperturaCaja").Select($"CodApertura = '{CodApertura}'")(0)("Cerrada")))
+        For Each tecla In {Keys.F2, Keys.Control Or Keys.Alt Or Keys.K}
+            Limpiar()
+            CierreZ(principal, tecla)
+            Assert.Equal({"Falta realizar el arqueo de caja"}, Mensajes)
+        Next
+    End Sub
+
+    ' The drawer (F1 in Frm_Opciones) opens on the register's printer; in back-office mode the X (F11)
+    ' gives the supervisor's options, whose F5 prints the X report and F1 opens the drawer.
+    <Fact>
+    Public Sub LaGavetaYElCorteXDelSupervisorVanALaImpresoraDeLaCaja()
+        Dim principal As Frm_Main = Abrir()
+        Dim antes As Integer = Comandos().Length
+        EnUi(Sub()
+                 ImpresoraHKA()
+                 EnOpciones(principal, Keys.F1)
+                 ConfigPOS.CierreCajaBackoffice = True
+                 Atender(Of Frm_OpcionesSupervisor)(Sub(s)
+                                                        ImpresoraHKA()
+                                                        Invocar(s, "Frm_OpcionesSupervisor_KeyDown", s, New KeyEventArgs(Keys.F5))
+                                                        Invocar(s, "Frm_OpcionesSupervisor_KeyDown", s, New KeyEventArgs(Keys.F1))
+                                                        s.Close()
+                                                    End Sub)
+                 EnOpciones(principal, Keys.F11)
+                 ConfigPOS.CierreCajaBackoffice = False
+             End Sub)
+        Assert.Equal({"0", "I0X", "0"}, Comandos().Skip(antes).ToArray())
+        Assert.Equal({"Corte X generado satisfactoriamente"}, Mensajes)
     End Sub
 End Class
