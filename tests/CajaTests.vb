@@ -197,12 +197,13 @@ Public Class CajaTests
     End Sub
 
     ' The cashier's X (F11): each method's amount is the turn's movements on the stand-in (payment
-    ' lines, float, expenses and transfers not voided); F8 prints the X report on the register's
-    ' printer; F3 keeps the count with its number, counts the turn and opens the drawer.
+    ' lines, float, expenses and transfers not voided), the expenses' drill-down (Frm_ListaMov) adds
+    ' up to theirs; F8 prints the X report on the register's printer; F3 keeps the count with its
+    ' number, counts the turn and opens the drawer.
     <Fact>
     Public Sub ElArqueoXCuadraConLosMovimientosDelTurno()
         Dim principal As Frm_Main = Abrir()
-        Dim vistos As New Dictionary(Of String, Decimal), numero As String = "", antes As Integer = Comandos().Length
+        Dim vistos As New Dictionary(Of String, Decimal), numero As String = "", detalle As String = "", antes As Integer = Comandos().Length
         EnUi(Sub()
                  QuitarCargaDe(EVSAZA.My.MyProject.Forms.Frm_ArqueoCaja_X)
                  Autorizar()
@@ -213,6 +214,11 @@ Public Class CajaTests
                                                       vistos(c) = CDec(x.Controls.Find("Txt_" & c, True)(0).Text)
                                                   Next
                                                   numero = x.Lbl_NumCierre.Text
+                                                  Atender(Of Frm_ListaMov)(Sub(l)
+                                                                               detalle = l.txt_total.Text
+                                                                               l.Close()
+                                                                           End Sub)
+                                                  Invocar(x, "lnk_egresos_LinkClicked", x.lnk_egresos, Nothing)
                                                   ImpresoraHKA()
                                                   Invocar(x, "Frm_ArqueoCaja_X_KeyDown", x, New KeyEventArgs(Keys.F8))
                                                   Invocar(x, "Frm_ArqueoCaja_X_KeyDown", x, New KeyEventArgs(Keys.F3))
@@ -221,7 +227,7 @@ Public Class CajaTests
              End Sub)
         Dim turno As String = $"CodApertura = '{CodApertura}' AND NroTurno = {NroTurno}", yo As String = $" AND CodigoVendedorPOS = '{CodigoVendedorPOS}'"
         Dim fdc = TablaServidor("FondoCajaHDR").Select(turno & yo.Replace("Codigo", "Cod")).Select(Function(h) $"'{h("NroFDC")}'")
-        Dim lineas As DataTable = TablaServidor("FondoCajaLINE"), cobros As DataTable = TablaServidor("CobroLINE"), tasas = ConfigPOS.TasaCambio
+        Dim lineas As DataTable = TablaServidor("FondoCajaLINE"), cobros As DataTable = TablaServidor("CobrosLINE"), tasas = ConfigPOS.TasaCambio
         Dim fondo = Function(moneda As String) Suma(lineas, $"NroFDC IN ({String.Join(",", fdc.DefaultIfEmpty("''"))}) AND TipoMoneda LIKE '{moneda}'", "MontoBs")
         Dim cobro = Function(tipo As String, moneda As String) Suma(cobros, $"CodApertura = '{CodApertura}' AND Orden = {Orden}{yo} AND TipoCobro = '{tipo}' AND ComentarioUSD LIKE '{moneda}'", "Monto")
         Dim pases As DataTable = TablaServidor("PaseBovedaLINE")
@@ -235,6 +241,7 @@ Public Class CajaTests
         Assert.True(vistos.Count = esperado.Count, String.Join("|", Mensajes))
         Assert.Equal(esperado.Select(Function(p) p.Key & "=" & p.Value.ToString("0.00")), vistos.Select(Function(p) p.Key & "=" & p.Value.ToString("0.00")))
         Assert.True(vistos("MontoApertura") > 0)
+        Assert.Equal(vistos("Egresos"), CDec(detalle))
 
         Dim corte = TablaServidor("CortesX").Select($"CodApertura = '{CodApertura}' AND NroCorte = '{numero}'")
         Assert.True(corte.Length = 4, String.Join("|", Mensajes))

@@ -3,8 +3,8 @@
 ' and Z screens and their drill-downs (Frm_ListaMov) show. Amounts are in bolívares; the payment
 ' lines are the program's own (TipoCobro, ComentarioUSD, Monto, MontoUSD).
 Partial Public NotInheritable Class Operaciones
-    ' The sales' payment lines.
-    Private Const Cobros As String = "CobroLINE"
+    ' The sales' payment lines and change given (as the invoice's save keeps them).
+    Private Const Cobros As String = "CobrosLINE", Vueltos As String = "VueltosHDR"
 
     ' Each payment method: its amount in Montos, its count in Contadores, the TipoCobro and currency
     ' (ComentarioUSD) of its lines, and the column summed (Monto unless named).
@@ -22,6 +22,12 @@ Partial Public NotInheritable Class Operaciones
         "MontoDolaresE||Efectivo OM|DOLARES|MontoUSD", "MontoDolaresT||Transferencia OM|DOLARES|MontoUSD", "TarjetaOMUsd||Tarjeta OM||MontoUSD",
         "MontoEurosE||Efectivo OM|EUROS|MontoUSD", "MontoEurosT||Transferencia OM|EUROS|MontoUSD", "MontoPesosE||Efectivo OM|PESOS|MontoUSD",
         "MontoPesosT||Transferencia OM|PESOS|MontoUSD"}.Select(Function(m) m.Split("|"c)).ToArray()
+
+    ' Change given by method: its amount in Vueltos, its count in Contadores, TipoCobro and currency (CodMoneda).
+    Private Shared ReadOnly MetodosVuelto As String()() = {"MontoVueltoEfectivo|TotalVueltoEfectivo|Efectivo|", "MontoVueltoUSD|TotalVueltoEfectivoUSD|Efectivo OM|USD",
+        "MontoVueltoEUR|TotalVueltoEfectivoEUR|Efectivo OM|EUR", "MontoVueltoCOP|TotalVueltoEfectivoCOP|Efectivo OM|COP", "MontoVueltoPagoMovil|TotalVueltoPagoMovil|Pago móvil|",
+        "MontoVueltoMerchant|TotalVueltoMerchant|Merchant|", "MontoVueltoTransferencia|TotalVueltoTransferencia|Transferencia|",
+        "MontoVueltoTransferenciaOM|TotalVueltoTransferenciaOM|Transferencia OM|", "MontoSobrantes|TotalSobrante|Sobrante|", "MontoDonaciones||Donación|"}.Select(Function(m) m.Split("|"c)).ToArray()
 
     ' The counted amounts of an X count (its bolívar row) as the Z screen reads them: name=column.
     Private Const Contados As String = "MontoEfectivo=Efectivo1 MontoDolares=Dolares1 MontoEUROS=Euros1 MontoPESOS=Pesos1 MontoTarjetadebito=Debito1 " &
@@ -106,15 +112,21 @@ Partial Public NotInheritable Class Operaciones
         Return Db.Tables("FondoCajaLINE").Rows.Cast(Of DataRow)().Where(Function(l) h.Any(Function(x) Igual(x("NroFDC"), l("NroFDC")))).ToArray()
     End Function
 
-    ' The movements of an opening (of a seller's turn when given), as the X and Z screens read them.
-    Private Shared Function Movimientos(CodApertura As String, Vendedor As String, Turno As Integer) As DataSet
-        Dim c = Cobrado(CodApertura, Vendedor, Turno)
-        Dim m As New Dictionary(Of String, Object), k As New Dictionary(Of String, Object)
-        For Each x In Metodos
-            Dim s = c.Where(Function(r) Igual(r("TipoCobro"), x(2)) AndAlso (x(3) = "" OrElse Igual(r("ComentarioUSD"), x(3)))).ToArray()
-            m(x(0)) = s.Sum(Function(r) Num(r, If(x.Length > 4, x(4), "Monto")))
+    ' Lines by method: the amount (and count) of each into the tables given.
+    Private Shared Sub PorMetodo(lineas As DataRow(), metodos As String()(), moneda As String, monto As String, m As Dictionary(Of String, Object), k As Dictionary(Of String, Object))
+        For Each x In metodos
+            Dim s = lineas.Where(Function(r) Igual(r("TipoCobro"), x(2)) AndAlso (x(3) = "" OrElse Igual(r(moneda), x(3)))).ToArray()
+            m(x(0)) = s.Sum(Function(r) Num(r, If(x.Length > 4, x(4), monto)))
             If x(1) <> "" Then k(x(1)) = s.Length
         Next
+    End Sub
+
+    ' The movements of an opening (of a seller's turn when given), as the X and Z screens read them.
+    Private Shared Function Movimientos(CodApertura As String, Vendedor As String, Turno As Integer) As DataSet
+        Dim c = Cobrado(CodApertura, Vendedor, Turno), vu = DeApertura(Vueltos, CodApertura, Vendedor, Turno)
+        Dim m As New Dictionary(Of String, Object), k As New Dictionary(Of String, Object), v As New Dictionary(Of String, Object)
+        PorMetodo(c, Metodos, "ComentarioUSD", "Monto", m, k)
+        PorMetodo(vu, MetodosVuelto, "CodMoneda", "MontoVuelto", v, k)
         Dim nc = DeApertura("NotaCreditoHDR", CodApertura, Vendedor)
         m("MontoFacturaContado") = c.Where(Function(r) Not Igual(r("TipoCobro"), "IGTF")).Sum(Function(r) Num(r("Monto")))
         m("MontoNotadecredito") = nc.Sum(Function(r) Num(r, "Total"))
@@ -126,19 +138,13 @@ Partial Public NotInheritable Class Operaciones
             k("TotalFondoCaja" & mo(0)) = f.Count(Function(l) Igual(l("TipoMoneda"), mo(1)))
         Next
         k("TotalPaseaBoveda") = p.Select(Function(x) x.Hdr).Distinct().Count()
-        For Each n In "TotalFactCredito TotalRet TotalAnticipos TotalReintegros TotalVueltoEfectivo TotalVueltoEfectivoUSD TotalVueltoEfectivoEUR TotalVueltoEfectivoCOP TotalVueltoPagoMovil TotalVueltoMerchant TotalVueltoTransferencia TotalVueltoTransferenciaOM TotalSobrante".Split(" "c)
-            k(n) = 0
-        Next
-        Dim v As New Dictionary(Of String, Object)
-        For Each n In "Efectivo USD EUR COP PagoMovil Merchant Transferencia TransferenciaOM".Split(" "c)
-            v("MontoVuelto" & n) = 0D
-        Next
-        v("MontoSobrantes") = 0D : v("MontoDonaciones") = 0D
+        Dim an = vu.Where(Function(r) Igual(r("TipoCobro"), "Anticipo Cliente")).ToArray(), re = DeApertura("ReintegrosHDR", CodApertura, Vendedor, Turno)
+        k("TotalAnticipos") = an.Length : k("TotalReintegros") = re.Length : k("TotalFactCredito") = 0 : k("TotalRet") = 0
         Dim fm = Function(cod As String) f.Where(Function(l) Igual(l("TipoMoneda"), cod)).Sum(Function(l) Num(l("MontoBs")))
         Dim fd As New Dictionary(Of String, Object) From {{"TotalMontoApertura", f.Sum(Function(l) Num(l("MontoBs")))}, {"MontoEfectivo", fm("VES")}, {"MontoUSD", fm("USD")}, {"MontoEUR", fm("EUR")}, {"MontoCOP", fm("COP")}}
         Return Conjunto(Uno("Montos", m), Uno("Vueltos", v), Tabla("Egresos", eg), Uno("Boveda", New Dictionary(Of String, Object) From {{"Monto", p.Sum(Function(x) x.Bs)}}),
-                        Uno("Anticipos", New Dictionary(Of String, Object) From {{"Monto", 0D}}), Uno("FondoDeCaja", fd),
-                        Uno("Reintegros", New Dictionary(Of String, Object) From {{"MontoTotalReintegros", 0D}}), Uno("Contadores", k))
+                        Uno("Anticipos", New Dictionary(Of String, Object) From {{"Monto", an.Sum(Function(r) Num(r, "MontoVuelto"))}}), Uno("FondoDeCaja", fd),
+                        Uno("Reintegros", New Dictionary(Of String, Object) From {{"MontoTotalReintegros", re.Sum(Function(r) Num(r, "Monto"))}}), Uno("Contadores", k))
     End Function
 
 #Region "Fondo de caja"
@@ -159,11 +165,12 @@ Partial Public NotInheritable Class Operaciones
         Return Conjunto(Uno("Table", New Dictionary(Of String, Object) From {{"CodEgreso", Siguiente("Egreso", CodCaja)}}))
     End Function
 
-    ' The cash in the register, in USD: the float and the cash taken, less the expenses and the
-    ' transfers to the vault.
+    ' The cash in the register, in USD: the float and the cash taken, less the cash change given, the
+    ' expenses and the transfers to the vault.
     Public Shared Function GetEfectivoDisponibleEgresosCaja(CodApertura As String, CodCaja As String) As DataSet
-        Dim bs As Decimal = Fondo(CodApertura).Sum(Function(l) Num(l("MontoBs"))) +
-            Cobrado(CodApertura, "", 0).Where(Function(r) Igual(r("TipoCobro"), "Efectivo") OrElse Igual(r("TipoCobro"), "Efectivo OM")).Sum(Function(r) Num(r("Monto"))) -
+        Dim efectivo = Function(r As DataRow) Igual(r("TipoCobro"), "Efectivo") OrElse Igual(r("TipoCobro"), "Efectivo OM")
+        Dim bs As Decimal = Fondo(CodApertura).Sum(Function(l) Num(l("MontoBs"))) + Cobrado(CodApertura, "", 0).Where(efectivo).Sum(Function(r) Num(r("Monto"))) -
+            DeApertura(Vueltos, CodApertura).Where(efectivo).Sum(Function(r) Num(r, "MontoVuelto")) -
             EgresosVigentes(CodApertura).Sum(Function(e) Num(e("Monto"))) - Pases(CodApertura).Sum(Function(x) x.Bs)
         Return Conjunto(Uno("Table", New Dictionary(Of String, Object) From {{"Disponible", Math.Round(bs / Tasa(), 2)}}))
     End Function
@@ -383,6 +390,74 @@ Partial Public NotInheritable Class Operaciones
             t.Rows.Add(cols.Select(Function(c) If(r.Table.Columns.Contains(c), r(c), DBNull.Value)).ToArray())
         Next
         Return Conjunto(t)
+    End Function
+
+    ' A drill-down's rows with the columns its grid reads ("name" or "name=column read"): each from
+    ' the row, or else from the row's invoice; amounts and rates as Decimal.
+    Private Shared Function Detalle(columnas As String, filas As IEnumerable(Of DataRow)) As DataSet
+        Dim cs = columnas.Split(" "c).Select(Function(c) c.Split("="c)).ToArray(), t As New DataTable("Table")
+        For Each c In cs
+            t.Columns.Add(c(0), If({"monto", "total", "tasa"}.Any(Function(p) c(0).ToLower().StartsWith(p)), GetType(Decimal), GetType(Object)))
+        Next
+        For Each r In filas
+            Dim n As String = {"NFactura", "NumFactura"}.Where(Function(c) r.Table.Columns.Contains(c)).Select(Function(c) Convert.ToString(r(c))).FirstOrDefault()
+            Dim fac As DataRow = If(Db.Tables.Contains("FacturaHDR") AndAlso n IsNot Nothing, Fila("FacturaHDR", "NumFactura", n), Nothing)
+            t.Rows.Add(cs.Select(Function(c)
+                                     Dim v As Object = If(r.Table.Columns.Contains(c.Last()), r(c.Last()), If(fac IsNot Nothing AndAlso fac.Table.Columns.Contains(c.Last()), fac(c.Last()), DBNull.Value))
+                                     Return If(IsDBNull(v) AndAlso t.Columns(c(0)).DataType Is GetType(Decimal), 0D, v)
+                                 End Function).ToArray())
+        Next
+        Return Conjunto(t)
+    End Function
+
+    Private Shared Function VueltosDe(CodApertura As String, CodigoVendedorPOS As String, NroTurno As Integer, TipoReporte As String) As DataRow()
+        Return DeApertura(Vueltos, CodApertura, Vendedor(TipoReporte, CodigoVendedorPOS), Turno(TipoReporte, NroTurno))
+    End Function
+
+    Private Const ColsVuelto As String = "NumFactura=NFactura CodCliente NomCliente Ncobro=NroCobro TipoCobro Montovuelto=MontoVuelto TotalUSD=TotalUsd"
+
+    Public Shared Function GetArqueoCaja_Vueltos(CodApertura As String, CodigoVendedorPOS As String, NroTurno As Integer, TipoCobro As String, TipoCobro2 As String, TipoReporte As String) As DataSet
+        Return Detalle(ColsVuelto, VueltosDe(CodApertura, CodigoVendedorPOS, NroTurno, TipoReporte).Where(Function(r) Igual(r("TipoCobro"), TipoCobro) OrElse (TipoCobro2 <> "" AndAlso Igual(r("TipoCobro"), TipoCobro2))))
+    End Function
+
+    ' Cash change: in bolívares, or in the foreign currency given.
+    Public Shared Function GetArqueoCaja_Vueltos_Efectivo_EOM(CodApertura As String, CodigoVendedorPOS As String, NroTurno As Integer, TipoReporte As String, TipoMoneda As String) As DataSet
+        Return Detalle(ColsVuelto & " TipoMoneda=CodMoneda", VueltosDe(CodApertura, CodigoVendedorPOS, NroTurno, TipoReporte).Where(
+            Function(r) If(TipoMoneda = "", Igual(r("TipoCobro"), "Efectivo"), Igual(r("TipoCobro"), "Efectivo OM") AndAlso Igual(r("CodMoneda"), TipoMoneda))))
+    End Function
+
+    Public Shared Function GetArqueoCaja_AnticiposGenerados(CodApertura As String, CodigoVendedorPOS As String, NroTurno As Integer, TipoReporte As String) As DataSet
+        Return Detalle("NroDoc=NroCobro CodCliente NomCliente Fecha Monto=MontoVuelto MontoUSD=TotalUsd TasaUSD=Tasa", VueltosDe(CodApertura, CodigoVendedorPOS, NroTurno, TipoReporte).Where(Function(r) Igual(r("TipoCobro"), "Anticipo Cliente")))
+    End Function
+
+    Public Shared Function GetArqueoCaja_Reintegros(CodApertura As String, CodigoVendedorPOS As String, NroTurno As Integer, TipoReporte As String) As DataSet
+        Return Detalle("NumNCFiscal FormadePago NTransaccion Monto MontoOM MontoUsd Tasa=TasaUSD TipoMonedaOM", DeApertura("ReintegrosHDR", CodApertura, Vendedor(TipoReporte, CodigoVendedorPOS), Turno(TipoReporte, NroTurno)))
+    End Function
+
+    Private Shared Function Facturas(CodApertura As String, CodigoVendedorPOS As String, NroTurno As Integer, TipoReporte As String, credito As Boolean) As IEnumerable(Of DataRow)
+        Return DeApertura("FacturaHDR", CodApertura, Vendedor(TipoReporte, CodigoVendedorPOS), Turno(TipoReporte, NroTurno)).Where(Function(f) Igual(f("FacturaACredito"), credito))
+    End Function
+
+    Public Shared Function GetArqueoCaja_FacturaDeContado(CodApertura As String, CodigoVendedorPOS As String, NroTurno As Integer, TipoReporte As String) As DataSet
+        Return Detalle("NumFactura CodCliente NomCliente Total TotalUSD", Facturas(CodApertura, CodigoVendedorPOS, NroTurno, TipoReporte, False))
+    End Function
+
+    Public Shared Function GetArqueoCaja_FacturaCredito(CodApertura As String, CodigoVendedorPOS As String, NroTurno As Integer, TipoReporte As String) As DataSet
+        Return Detalle("NumFactura CodCliente NomCliente Total TotalUSD MontoSinAplicar=TotalDeuda MontoSinAplicarUSD=TotalDeudaUSD", Facturas(CodApertura, CodigoVendedorPOS, NroTurno, TipoReporte, True))
+    End Function
+
+    Public Shared Function GetArqueoCaja_MovimientosNC(CodApertura As String, CodigoVendedorPOS As String, NroTurno As Integer, TipoCobro As String, TipoReporte As String) As DataSet
+        Return Detalle("NumNota=NumNotaCredito FacturaAfectada=NumFactura fechafactura=Fecha NomCliente Total TotalUSD", DeApertura("NotaCreditoHDR", CodApertura, Vendedor(TipoReporte, CodigoVendedorPOS)))
+    End Function
+
+    ' Refunds of credit-note differences (expense type 04).
+    Public Shared Function GetArqueoCaja_EgresosNC(CodApertura As String, CodigoVendedorPOS As String, NroTurno As Integer, TipoReporte As String) As DataSet
+        Return Detalle("CodEgreso TipoEgreso Comentario Monto MontoUsd TasaUSD", EgresosVigentes(CodApertura, Vendedor(TipoReporte, CodigoVendedorPOS), Turno(TipoReporte, NroTurno)).Where(Function(e) Igual(e("CodTipoEgreso"), "04")))
+    End Function
+
+    ' The payments in foreign currency.
+    Public Shared Function GetTotales_OM(CodApertura As String, CodigoVendedorPOS As String, NroTurno As Integer, TipoReporte As String) As DataSet
+        Return Detalle("TipoCobro ComentarioUSD Monto MontoUsd", Cobrado(CodApertura, Vendedor(TipoReporte, CodigoVendedorPOS), Turno(TipoReporte, NroTurno)).Where(Function(r) Convert.ToString(r("TipoCobro")).EndsWith(" OM")))
     End Function
 
     Public Shared Function GetArqueoCaja_IGTF(CodApertura As String, CodigoVendedorPOS As String, NroTurno As Integer, TipoReporte As String) As DataSet
