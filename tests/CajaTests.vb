@@ -8,11 +8,10 @@ Public Class CajaTests
     Private Shared ReadOnly Impresos As String = If(Environment.GetEnvironmentVariable("EVSAZA_PRINT_FILE"), Path.Combine(Path.GetTempPath(), "evsaza_print.txt"))
 
     Private Shared Atento As Boolean
+    Private ReadOnly Impresora() As String = {ConfigCaja.ModeloImpresora, ConfigCaja.PuertoImpresora}
 
     ' An exception a form's Load lets go of would make Mono close every form (and Frm_Main ends the
     ' program): it is told in Mensajes instead.
-    Private ReadOnly Impresora() As String = {ConfigCaja.ModeloImpresora, ConfigCaja.PuertoImpresora}
-
     Public Sub New()
         Limpiar()
         If Not Atento Then EnUi(Sub() AddHandler Application.ThreadException, Sub(o, e) Mensajes.Add(e.Exception.ToString()))
@@ -25,17 +24,16 @@ Public Class CajaTests
         ConfigCaja.PuertoImpresora = Impresora(1)
     End Sub
 
-    ' The answer to the next modal form of type T, given once the watcher has let go of it, so that the
-    ' dialogs it opens are answered too. A failure is told in Mensajes and closes the form.
+    ' The answer to the next modal form of type T; a failure is told in Mensajes and closes the form.
     Private Shared Sub Atender(Of T As Form)(accion As Action(Of T))
-        Responder(Of T)(Sub(f) f.BeginInvoke(New Action(Sub()
-                                                           Try
-                                                               accion(f)
-                                                           Catch ex As Exception
-                                                               Mensajes.Add(ex.ToString())
-                                                               f.Close()
-                                                           End Try
-                                                       End Sub)))
+        Responder(Of T)(Sub(f)
+                            Try
+                                accion(f)
+                            Catch ex As Exception
+                                Mensajes.Add(ex.ToString())
+                                f.Close()
+                            End Try
+                        End Sub)
     End Sub
 
     ' Frm_Opciones as Frm_Main opens it (F7), a key pressed there, then closed.
@@ -62,8 +60,8 @@ Public Class CajaTests
                                        End Sub)
     End Sub
 
-    ' The answer to the next question that begins so.
-    Private Shared Sub Contestar(pregunta As String, aceptar As Boolean)
+    ' "Cancelar" to the next question that begins so.
+    Private Shared Sub Declinar(pregunta As String)
         Dim usada As Boolean = False
         Respuestas.Add(Function(f)
                            If usada OrElse TypeOf f IsNot FrmMensaje_AceptarCancelar OrElse Not CType(f, FrmMensaje_AceptarCancelar).LblMensaje.Text.StartsWith(pregunta) Then Return False
@@ -96,7 +94,7 @@ Public Class CajaTests
     End Function
 
     ' The float grows by 50 USD; an expense of 10 USD is made and one of 5 USD voided; an expense
-    ' above the cash in the register is refused with the program's message.
+    ' with no type, no amount or above the cash in the register is refused with the program's message.
     <Fact>
     Public Sub ElFondoCreceYLosEgresosSeHacenYAnulan()
         Dim principal As Frm_Main = Abrir()
@@ -148,16 +146,20 @@ Public Class CajaTests
              End Sub)
         Assert.Equal({False, True}, DeApertura("Egresos").Skip(egresos).Select(Function(e) CBool(e("Anulado"))).ToArray())
 
-        EnUi(Sub()
-                 Atender(Of Frm_Egresos)(Sub(f)
-                                               f.Cmb_tipo.SelectedIndex = 0
-                                               f.Txt_monto.Text = "100000"
-                                               f.Btn_Aceptar.PerformClick()
-                                               f.Btn_Cancelar.PerformClick()
-                                           End Sub)
-                 EnOpciones(principal, Keys.Alt Or Keys.G)
-             End Sub)
-        Assert.Contains("El monto del egreso es mayor al monto disponible en caja", Mensajes)
+        ' The program's refusals: no type, no amount, more than the cash in the register.
+        Limpiar()
+        For Each caso In {({-1, 10}), ({0, 0}), ({0, 100000})}
+            EnUi(Sub()
+                     Atender(Of Frm_Egresos)(Sub(f)
+                                                   f.Cmb_tipo.SelectedIndex = caso(0)
+                                                   f.Txt_monto.Text = caso(1)
+                                                   f.Btn_Aceptar.PerformClick()
+                                                   f.Btn_Cancelar.PerformClick()
+                                               End Sub)
+                     EnOpciones(principal, Keys.Alt Or Keys.G)
+                 End Sub)
+        Next
+        Assert.Equal({"Debe seleccionar el tipo de egreso", "El monto del egreso debe ser mayor a cero", "El monto del egreso es mayor al monto disponible en caja"}, Mensajes)
         Assert.Equal(egresos + 2, DeApertura("Egresos").Length)
     End Sub
 
@@ -207,7 +209,7 @@ Public Class CajaTests
         EnUi(Sub()
                  QuitarCargaDe(EVSAZA.My.MyProject.Forms.Frm_ArqueoCaja_X)
                  Autorizar()
-                 Contestar("¿Desea realizar el cierre de la caja?", False)
+                 Declinar("¿Desea realizar el cierre de la caja?")
                  Atender(Of Frm_ArqueoCaja_X)(Sub(x)
                                                   Invocar(x, "CargarTrasLicencia")
                                                   For Each c In "Efectivo Dolares TarjDebito TarjCredito Transferencia PagoMovil Egresos PaseBoveda MontoApertura".Split(" "c)
@@ -257,7 +259,7 @@ Public Class CajaTests
         EnUi(Sub()
                  QuitarCargaDe(EVSAZA.My.MyProject.Forms.Frm_ArqueoCaja_X)
                  Autorizar()
-                 Contestar("¿Desea realizar el cierre de la caja?", False)
+                 Declinar("¿Desea realizar el cierre de la caja?")
                  Atender(Of Frm_ArqueoCaja_X)(Sub(x)
                                                   Invocar(x, "CargarTrasLicencia")
                                                   Invocar(x, "Frm_ArqueoCaja_X_KeyDown", x, New KeyEventArgs(Keys.F3))
