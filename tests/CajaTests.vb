@@ -18,10 +18,12 @@ Public Class CajaTests
         Atento = True
     End Sub
 
-    ' The register's printer as it was, for the tests that follow.
+    ' The register's printer as it was, and Frm_Main ready for the next start path, for the tests
+    ' that follow.
     Public Sub Dispose() Implements IDisposable.Dispose
         ConfigCaja.ModeloImpresora = Impresora(0)
         ConfigCaja.PuertoImpresora = Impresora(1)
+        Preparar()
     End Sub
 
     ' The answer to the next modal form of type T; a failure is told in Mensajes and closes the form.
@@ -45,10 +47,15 @@ Public Class CajaTests
         principal.btn_opciones.PerformClick()
     End Sub
 
-    ' The start path (IniciarCaja). It runs Frm_Main's setup on each call, where the program's Load runs
-    ' once a form: a form set up already gets back the one table the setup can't make twice.
+    ' IniciarCaja runs Frm_Main's setup on each call, where the program's Load runs once a form: a
+    ' form set up already gets back the one table the setup can't make twice.
+    Private Shared Sub Preparar()
+        EnUi(Sub() EVSAZA.My.MyProject.Forms.Frm_Main.EPCDictionary = New DataTable)
+    End Sub
+
+    ' The start path.
     Private Shared Function Abrir() As Frm_Main
-        EnUi(Sub() If EVSAZA.My.MyProject.Forms.Frm_Main.EPCDictionary.Columns.Count > 0 Then EVSAZA.My.MyProject.Forms.Frm_Main.EPCDictionary = New DataTable)
+        Preparar()
         Return IniciarCaja()
     End Function
 
