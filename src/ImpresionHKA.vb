@@ -13,28 +13,16 @@ Public Class ImpresionHKA
     ''' VB Declare with no Ansi or Unicode modifier marshals strings as ANSI. Accented text such as
     ''' "Fidelización" is converted with the system code page.
     ''' </summary>
-    ' tfhkaif.dll is the native form of the TfhkaNet driver (ImpresionHKA_DotNET): opening, closing,
-    ' status and commands go to the same printer through it.
-    Private Shared Function OpenFpctrl(ByVal lpPortName As String) As Boolean
-        Return ImpresionHKA_DotNET.AbrirpuertoFHKA(lpPortName)
-    End Function
-    Private Shared Function CloseFpctrl() As Boolean
-        Return ImpresionHKA_DotNET.CerrarpuertoFHKA()
-    End Function
+    Private Declare Function OpenFpctrl Lib "tfhkaif.dll" (ByVal lpPortName As String) As Boolean
+    Private Declare Function CloseFpctrl Lib "tfhkaif.dll" () As Boolean
     Private Declare Function CheckFprinter Lib "tfhkaif.dll" () As Boolean
-    Private Shared Function ReadFpStatus(ByRef status As Integer, ByRef [error] As Integer) As Boolean
-        Return ImpresionHKA_DotNET.ValidarStatus(status, [error])
-    End Function
+    Private Declare Function ReadFpStatus Lib "tfhkaif.dll" (ByRef status As Integer, ByRef [error] As Integer) As Boolean
     Private Declare Function SendNcmd Lib "tfhkaif.dll" (ByRef status As Integer, ByRef [error] As Integer, ByVal buffer As String) As Integer
     Private Declare Function SendFileCmd Lib "tfhkaif.dll" (ByRef status As Integer, ByRef [error] As Integer, ByVal file As String) As Integer
     Private Declare Function UploadStatusCmd Lib "tfhkaif.dll" (ByRef status As Integer, ByRef [error] As Integer, ByVal cmd As String, ByVal file As String) As Boolean
     Private Declare Function UploadStatusDin Lib "tfhkaif.dll" (ByRef status As Integer, ByRef [error] As Integer, ByVal cmd As String, ByVal Cadena As String) As Boolean
     Private Declare Function UploadReportCmd Lib "tfhkaif.dll" (ByRef status As Integer, ByRef [error] As Integer, ByVal cmd As String, ByVal file As String) As Boolean
-    Private Shared Function SendCmd(ByRef status As Integer, ByRef [error] As Integer, ByVal cmd As String) As Boolean
-        Dim Resp As Boolean = ImpresionHKA_DotNET.ImpresoraHKA.SendCmd(cmd)
-        ImpresionHKA_DotNET.ValidarStatus(status, [error])
-        Return Resp
-    End Function
+    Private Declare Function SendCmd Lib "tfhkaif.dll" (ByRef status As Integer, ByRef [error] As Integer, ByVal cmd As String) As Boolean
 
     Private Shared bRet As Boolean
     Private Shared iStatus, iError As Integer

@@ -19,7 +19,7 @@ Partial Module ImpresionHKA_DotNET
     ''' <summary>
     ''' One driver instance, created with the module, serves every open and close call.
     ''' </summary>
-    Friend ImpresoraHKA As New TfhkaNet.IF.VE.Tfhka
+    Dim ImpresoraHKA As New TfhkaNet.IF.VE.Tfhka
     ''' <summary>
     ''' VB array bounds are inclusive, so this holds five messages, 0 to 4.
     ''' </summary>

@@ -7,23 +7,18 @@ Public Class CajaTests
     Private Shared ReadOnly Log As String = If(Environment.GetEnvironmentVariable("EVSAZA_PRINTER_LOG"), Path.Combine(Path.GetTempPath(), "evsaza_printer.log"))
     Private Shared ReadOnly Impresos As String = If(Environment.GetEnvironmentVariable("EVSAZA_PRINT_FILE"), Path.Combine(Path.GetTempPath(), "evsaza_print.txt"))
 
-    Private Shared Atento As Boolean
     Private ReadOnly Impresora() As String = {ConfigCaja.ModeloImpresora, ConfigCaja.PuertoImpresora}
 
-    ' An exception a form's Load lets go of would make Mono close every form (and Frm_Main ends the
-    ' program): it is told in Mensajes instead.
     Public Sub New()
         Limpiar()
-        If Not Atento Then EnUi(Sub() AddHandler Application.ThreadException, Sub(o, e) Mensajes.Add(e.Exception.ToString()))
-        Atento = True
     End Sub
 
-    ' The register's printer as it was, and Frm_Main ready for the next start path, for the tests
-    ' that follow.
+    ' The register's printer as it was, and the program closed after a count (X or Z disables Frm_Main's
+    ' sales): the tests that follow begin at a new start.
     Public Sub Dispose() Implements IDisposable.Dispose
         ConfigCaja.ModeloImpresora = Impresora(0)
         ConfigCaja.PuertoImpresora = Impresora(1)
-        Preparar()
+        Reiniciar()
     End Sub
 
     ' The answer to the next modal form of type T; a failure is told in Mensajes and closes the form.
@@ -47,18 +42,6 @@ Public Class CajaTests
         principal.btn_opciones.PerformClick()
     End Sub
 
-    ' IniciarCaja runs Frm_Main's setup on each call, where the program's Load runs once a form: a
-    ' form set up already gets back the one table the setup can't make twice.
-    Private Shared Sub Preparar()
-        EnUi(Sub() EVSAZA.My.MyProject.Forms.Frm_Main.EPCDictionary = New DataTable)
-    End Sub
-
-    ' The start path.
-    Private Shared Function Abrir() As Frm_Main
-        Preparar()
-        Return IniciarCaja()
-    End Function
-
     ' The supervisor's password in the next Frm_Autorizacion.
     Private Shared Sub Autorizar()
         Atender(Of Frm_Autorizacion)(Sub(a)
@@ -80,14 +63,14 @@ Public Class CajaTests
     End Sub
 
     ' The register's printer: its model as ConfigCaja holds it, on a port this machine has.
-    Private Shared Sub ImpresoraHKA()
-        ConfigCaja.ModeloImpresora = "Factory HKA"
-        ConfigCaja.PuertoImpresora = Path.Combine(Path.GetTempPath(), "evsaza-hka")
+    Private Shared Sub ImpresoraFiscal()
+        ConfigCaja.ModeloImpresora = "VMAX"
+        ConfigCaja.PuertoImpresora = Path.Combine(Path.GetTempPath(), "evsaza-vmax")
         If Not File.Exists(ConfigCaja.PuertoImpresora) Then File.WriteAllText(ConfigCaja.PuertoImpresora, "")
     End Sub
 
     Private Shared Function Comandos() As String()
-        Return If(File.Exists(Log), File.ReadAllLines(Log).Where(Function(l) l.Contains(vbTab & "Tfhka" & vbTab)).Select(Function(l) l.Substring(l.LastIndexOf(vbTab) + 1)).ToArray(), {})
+        Return If(File.Exists(Log), File.ReadAllLines(Log).Where(Function(l) l.Contains(vbTab & "VMAX" & vbTab)).Select(Function(l) l.Split(vbTab(0))(2)).ToArray(), {})
     End Function
 
     ' A column's total over the rows of a saved table that match; 0 where there are none.
@@ -104,7 +87,7 @@ Public Class CajaTests
     ' with no type, no amount or above the cash in the register is refused with the program's message.
     <Fact>
     Public Sub ElFondoCreceYLosEgresosSeHacenYAnulan()
-        Dim principal As Frm_Main = Abrir()
+        Dim principal As Frm_Main = IniciarCaja()
         Dim fondos As Integer = DeApertura("FondoCajaHDR").Length, antes As Decimal = MontoApertura
         EnUi(Sub()
                  Atender(Of Frm_AmpliarFondoCaja)(Sub(f)
@@ -174,7 +157,7 @@ Public Class CajaTests
     ' supervisor's authorisation.
     <Fact>
     Public Sub UnPaseABovedaSeHaceYOtroSeAnula()
-        Dim principal As Frm_Main = Abrir()
+        Dim principal As Frm_Main = IniciarCaja()
         Dim pases As Integer = DeApertura("PaseBovedaHDR").Length
         For Each anular In {False, True}
             EnUi(Sub()
@@ -211,7 +194,7 @@ Public Class CajaTests
     ' number, counts the turn and opens the drawer.
     <Fact>
     Public Sub ElArqueoXCuadraConLosMovimientosDelTurno()
-        Dim principal As Frm_Main = Abrir()
+        Dim principal As Frm_Main = IniciarCaja()
         Dim vistos As New Dictionary(Of String, Decimal), numero As String = "", detalle As String = "", antes As Integer = Comandos().Length
         EnUi(Sub()
                  QuitarCargaDe(EVSAZA.My.MyProject.Forms.Frm_ArqueoCaja_X)
@@ -228,7 +211,7 @@ Public Class CajaTests
                                                                                l.Close()
                                                                            End Sub)
                                                   Invocar(x, "lnk_egresos_LinkClicked", x.lnk_egresos, Nothing)
-                                                  ImpresoraHKA()
+                                                  ImpresoraFiscal()
                                                   Invocar(x, "Frm_ArqueoCaja_X_KeyDown", x, New KeyEventArgs(Keys.F8))
                                                   Invocar(x, "Frm_ArqueoCaja_X_KeyDown", x, New KeyEventArgs(Keys.F3))
                                               End Sub)
@@ -257,7 +240,7 @@ Public Class CajaTests
         Assert.Equal(vistos("Efectivo"), CDec(corte.Single(Function(r) r("Moneda") = "Bs")("Efectivo")))
         Assert.True(CBool(TablaServidor("AperturaCajaUser").Select(turno & yo)(0)("Arqueado")))
         Assert.Equal((CInt(numero) + 1).ToString("D8"), TablaServidor("CajaCorrelativos").Rows(0)("NCorteX"))
-        Assert.Equal({"I0X", "0"}, Comandos().Skip(antes).Where(Function(c) c = "I0X" OrElse c = "0").ToArray())
+        Assert.Equal({"ReporteX", "AbrirCajonDinero"}, Comandos().Skip(antes).ToArray())
         Assert.Contains("Cierre X de caja ejecutado satisfactoriamente", Mensajes)
     End Sub
 
@@ -282,7 +265,7 @@ Public Class CajaTests
                  Autorizar()
                  Atender(Of Frm_ArqueoCaja)(Sub(z)
                                                 Invocar(z, "CargarTrasLicencia")
-                                                ImpresoraHKA()
+                                                ImpresoraFiscal()
                                                 Invocar(z, "Frm_ArqueoCaja_KeyDown", z, New KeyEventArgs(tecla))
                                                 z.Close()
                                             End Sub)
@@ -290,7 +273,7 @@ Public Class CajaTests
              End Sub)
     End Sub
 
-    ' The program started again after its Z: a fresh Frm_Main (the old one, hidden and its timers
+    ' The program closed, to start again: a fresh Frm_Main (the old one, hidden and its timers
     ' stopped, is let go without its Dispose, which ends the program) and the globals a start sets.
     Private Shared Sub Reiniciar()
         EnUi(Sub()
@@ -310,17 +293,17 @@ Public Class CajaTests
     ' register, whose Z is refused, by F2 and by the emergency close (Ctrl+Alt+K), until its X is made.
     <Fact>
     Public Sub ElCierreZCierraLaCajaYElSiguienteIngresoAbreOtra()
-        Dim principal As Frm_Main = Abrir()
+        Dim principal As Frm_Main = IniciarCaja()
         Dim apertura As String = CodApertura, z As String = TablaServidor("CajaCorrelativos").Rows(0)("NTicketFiscal"), antes As Integer = Comandos().Length
         ArqueoX(principal)
         CierreZ(principal, Keys.F2)
         Assert.True(CBool(TablaServidor("AperturaCaja").Select($"CodApertura = '{apertura}'")(0)("Cerrada")), String.Join("|", Mensajes))
         Assert.Equal(4, TablaServidor("CierresZ").Select($"CodApertura = '{apertura}' AND NroCierre = '{z}'").Length)
-        Assert.Contains("I0Z", Comandos().Skip(antes))
+        Assert.Contains("ReporteZ", Comandos().Skip(antes))
         Assert.Contains("Reporte Z impreso correctamente", Mensajes)
 
         Reiniciar()
-        principal = Abrir()
+        principal = IniciarCaja()
         Assert.NotEqual(apertura, CodApertura)
         Assert.False(CBool(TablaServidor("AperturaCaja").Select($"CodApertura = '{CodApertura}'")(0)("Cerrada")))
         For Each tecla In {Keys.F2, Keys.Control Or Keys.Alt Or Keys.K}
@@ -334,14 +317,14 @@ Public Class CajaTests
     ' gives the supervisor's options, whose F5 prints the X report and F1 opens the drawer.
     <Fact>
     Public Sub LaGavetaYElCorteXDelSupervisorVanALaImpresoraDeLaCaja()
-        Dim principal As Frm_Main = Abrir()
+        Dim principal As Frm_Main = IniciarCaja()
         Dim antes As Integer = Comandos().Length
         EnUi(Sub()
-                 ImpresoraHKA()
+                 ImpresoraFiscal()
                  EnOpciones(principal, Keys.F1)
                  ConfigPOS.CierreCajaBackoffice = True
                  Atender(Of Frm_OpcionesSupervisor)(Sub(s)
-                                                        ImpresoraHKA()
+                                                        ImpresoraFiscal()
                                                         Invocar(s, "Frm_OpcionesSupervisor_KeyDown", s, New KeyEventArgs(Keys.F5))
                                                         Invocar(s, "Frm_OpcionesSupervisor_KeyDown", s, New KeyEventArgs(Keys.F1))
                                                         s.Close()
@@ -349,7 +332,7 @@ Public Class CajaTests
                  EnOpciones(principal, Keys.F11)
                  ConfigPOS.CierreCajaBackoffice = False
              End Sub)
-        Assert.Equal({"0", "I0X", "0"}, Comandos().Skip(antes).ToArray())
+        Assert.Equal({"AbrirCajonDinero", "ReporteX", "AbrirCajonDinero"}, Comandos().Skip(antes).ToArray())
         Assert.Equal({"Corte X generado satisfactoriamente"}, Mensajes)
     End Sub
 End Class
