@@ -191,7 +191,7 @@ Public Class CajaTests
     ' The cashier's X (F11): each method's amount is the turn's movements on the stand-in (payment
     ' lines, float, expenses and transfers not voided), the expenses' drill-down (Frm_ListaMov) adds
     ' up to theirs; F8 prints the X report on the register's printer; F3 keeps the count with its
-    ' number, counts the turn and opens the drawer.
+    ' number, counts the turn and opens the drawer. The register is closed after (Z), for the tests that follow.
     <Fact>
     Public Sub ElArqueoXCuadraConLosMovimientosDelTurno()
         Dim principal As Frm_Main = IniciarCaja()
@@ -242,6 +242,7 @@ Public Class CajaTests
         Assert.Equal((CInt(numero) + 1).ToString("D8"), TablaServidor("CajaCorrelativos").Rows(0)("NCorteX"))
         Assert.Equal({"ReporteX", "AbrirCajonDinero"}, Comandos().Skip(antes).ToArray())
         Assert.Contains("Cierre X de caja ejecutado satisfactoriamente", Mensajes)
+        CierreZ(principal, Keys.F2)
     End Sub
 
     ' The X of the open turn (F11), its Z question declined.

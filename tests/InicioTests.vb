@@ -71,7 +71,7 @@ Public Class InicioTests
         Next
 
         ' A supervisor, with the register open and no X count yet, gets the cashier's count (its own
-        ' licence check taken off as Frm_Main's).
+        ' licence check taken off as Frm_Main's); the cashier then logs in again.
         Dim pantalla As String = Nothing
         EnUi(Sub()
                  QuitarCargaDe(EVSAZA.My.MyProject.Forms.Frm_ArqueoCaja_X)
@@ -80,6 +80,7 @@ Public Class InicioTests
                                                     f.Close()
                                                 End Sub)
                  Entrar("9999")
+                 Entrar("1234")
              End Sub)
         Assert.Equal("Frm_ArqueoCaja_X", pantalla)
     End Sub
