@@ -11,10 +11,11 @@ Public Class CajaTests
 
     Public Sub New()
         Limpiar()
+        Reiniciar()
     End Sub
 
-    ' The register's printer as it was, and the program closed after a count (X or Z disables Frm_Main's
-    ' sales): the tests that follow begin at a new start.
+    ' The register's printer as it was, and the program closed (after a count, X or Z, Frm_Main's sales
+    ' stay disabled): each test here and those that follow begin at a new start.
     Public Sub Dispose() Implements IDisposable.Dispose
         ConfigCaja.ModeloImpresora = Impresora(0)
         ConfigCaja.PuertoImpresora = Impresora(1)
@@ -278,7 +279,8 @@ Public Class CajaTests
     ' stopped, is let go without its Dispose, which ends the program) and the globals a start sets.
     Private Shared Sub Reiniciar()
         EnUi(Sub()
-                 Dim viejo As Frm_Main = EVSAZA.My.MyProject.Forms.Frm_Main
+                 Dim viejo As Frm_Main = EVSAZA.My.MyProject.Forms.m_Frm_Main
+                 If viejo Is Nothing Then Exit Sub
                  viejo.Hide()
                  For Each t In CType(GetType(Frm_Main).GetField("components", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(viejo), ComponentModel.IContainer).Components.OfType(Of Timer)()
                      t.Stop()
