@@ -1,0 +1,166 @@
+' Collecting credit invoices and customers' advances, from Frm_Opciones (Frm_Main F7) (issue 15).
+Public Class CobrosTests
+    Private Const Ana As String = "V-20111222", Luis As String = "V-20333444", Carla As String = "V-20555666"
+    Private ReadOnly Impresion As String = Path.Combine(Path.GetTempPath(), "evsaza-cobros-" & Process.GetCurrentProcess().Id & ".txt")
+    Private ReadOnly Principal As Frm_Main
+
+    ' The program reads and writes amounts in the store's locale (es-VE); the store works with credit
+    ' invoices and balances in favour.
+    Public Sub New()
+        Limpiar()
+        EnUi(Sub() Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.GetCultureInfo("es-VE"))
+        ' The register open, and the cashier logged in again whoever an earlier test left in.
+        Principal = IniciarCaja()
+        EnUi(Sub()
+                 Principal.Hide()
+                 Entrar("1234")
+             End Sub)
+        Limpiar()
+        EVSAZA.Globales.ConfigPOS.Modulos.ManejaFacturacionACredito = True
+        EVSAZA.Globales.ConfigPOS.Modulos.ManejaSaldoAfavor = True
+        Environment.SetEnvironmentVariable("EVSAZA_PRINT_FILE", Impresion)
+        File.Delete(Impresion)
+    End Sub
+
+    ' Frm_Main F7 opens the options, and the key opens the job.
+    Private Sub Opciones(k As Keys)
+        Responder(Of Frm_Opciones)(Sub(f) Tecla(f, k))
+        EnUi(Sub() Tecla(Principal, Keys.F7))
+    End Sub
+
+    Private Sub Tecla(c As Control, k As Keys)
+        Invocar(c, "OnKeyDown", New KeyEventArgs(k))
+    End Sub
+
+    ' The search form's row whose column holds the value, accepted.
+    Private Sub Elegir(b As Frm_Busqueda, columna As String, valor As String)
+        b.Grd_Busqueda.CurrentCell = b.Grd_Busqueda.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(columna).Value) = valor).Cells(columna)
+        b.Btn_Aceptar.PerformClick()
+    End Sub
+
+    ' The customer found through the search, and its documents ticked as a click on "Sel" does.
+    Private Sub Buscar(f As Frm_CobroFactura, cliente As String, ParamArray docs() As String)
+        Responder(Of Frm_Busqueda)(Sub(b) Elegir(b, "CodCliente", cliente))
+        f.Btn_Buscar.PerformClick()
+        For Each r As DataGridViewRow In f.Grd_Facturas.Rows
+            If Not docs.Contains(CStr(r.Cells("NumDoc").Value)) Then Continue For
+            r.Cells("Sel").Value = True
+            Invocar(f, "SeleccionarLinea", f.Grd_Facturas, New DataGridViewCellEventArgs(r.Cells("Sel").ColumnIndex, r.Index))
+        Next
+    End Sub
+
+    Private Function Saldo(doc As String) As Decimal
+        Return TablaServidor("FacturasCredito").Select($"NumDoc = '{doc}'")(0)("MontoSinAplicarUSD")
+    End Function
+
+    ' Ana owes 100 and 50 USD; 120 USD are collected in cash and by transfer: the first invoice is
+    ' paid in full, the second in part, and the collection receipt is printed.
+    <Fact>
+    Public Sub SeCobranDosFacturasConEfectivoYTransferencia()
+        Responder(Of Frm_CobroFactura)(Sub(f)
+                                           Buscar(f, Ana, "FC00000101", "FC00000102")
+                                           f.Txt_aCobrarUsd.Text = FormatNumber(120, 2)
+                                           f.Txt_aCobrar.Text = FormatNumber(120 * 36.5, 2)
+                                           f.Btn_guardar.PerformClick()
+                                       End Sub)
+        Responder(Of Frm_FormasPago)(Sub(f) f.FLPanel_FormaPago.Controls.OfType(Of Button)().First().PerformClick())
+        Responder(Of Frm_Bancos)(Sub(f) f.FLPanel_Bancos.Controls.OfType(Of Button)().First(Function(b) b.Text = "Banesco").PerformClick())
+        Responder(Of Frm_PagoCred)(Sub(f)
+                                       f.Btn_Efectivo.PerformClick()
+                                       f.Txt_Monto.Text = FormatNumber(100 * 36.5, 2)
+                                       f.Btn_Agregar.PerformClick()
+                                       f.Btn_Transferencia.PerformClick()
+                                       f.Txt_NroTransaccion.Text = "00123456"
+                                       f.Btn_Agregar.PerformClick()
+                                       f.Btn_guardar.PerformClick()
+                                   End Sub)
+        Opciones(Keys.F5)
+        Dim cobro As String = TablaServidor("RecibosCobroLINE").Select("NFactura = 'FC00000102'")(0)("NroCobro")
+        Dim lineas = TablaServidor("CobrosLINE").Select($"NroCobro = '{cobro}'")
+        Assert.True(lineas.Length = 2, String.Join("|", Mensajes))
+        Assert.Equal({"EFECTIVO", "TRANSFERENCIA"}, lineas.Select(Function(l) UCase(l("TipoCobro"))).OrderBy(Function(t) t))
+        Assert.Equal(120D, lineas.Sum(Function(l) CDec(l("MontoUsd"))))
+        Assert.Equal(0D, Saldo("FC00000101"))
+        Assert.Equal(30D, Saldo("FC00000102"))
+        Assert.Contains("ReciboCobro.rpt", File.ReadAllText(Impresion))
+    End Sub
+
+    ' Luis owes nothing: collecting asks for an invoice; more than Ana's balance is refused.
+    <Fact>
+    Public Sub SinDeudaOMasQueElSaldoDanLosMensajesDelPrograma()
+        Responder(Of Frm_CobroFactura)(Sub(f)
+                                           Buscar(f, Luis)
+                                           f.Btn_guardar.PerformClick()
+                                           Buscar(f, Ana, "FC00000102")
+                                           f.Txt_aCobrarUsd.Text = FormatNumber(CDec(f.Txt_aPagarUSD.Text) + 1, 2)
+                                           f.Btn_guardar.PerformClick()
+                                           f.Btn_Cancelar.PerformClick()
+                                       End Sub)
+        Opciones(Keys.F5)
+        Assert.Equal({"Debe seleccionar una factura para procesar el pago", "El monto ingresado es mayor a monto a pagar"}, Mensajes)
+    End Sub
+
+    Private Function SaldoAFavor(cliente As String) As Decimal
+        Return If(TablaServidor("AnticiposHIST")?.Select($"CodCliente = '{cliente}'").Sum(Function(h) CDec(h("MontoUSD"))), 0D)
+    End Function
+
+    ' Frm_CargarAnticipo (F8): the customer found, an advance of that many USD in cash saved.
+    Private Sub TomarAnticipo(f As Frm_CargarAnticipo, cliente As String, usd As Decimal)
+        Responder(Of Frm_Busqueda)(Sub(b) Elegir(b, "CodCliente", cliente))
+        f.Btn_BuscarCliente.PerformClick()
+        f.Btn_Efectivo.PerformClick()
+        f.Txt_MontoUsd.Text = FormatNumber(usd, 2)
+        f.Txt_MontoBs.Text = FormatNumber(usd * 36.5D, 2)
+        f.Btn_Agregar.PerformClick()
+        f.Btn_Guardar.PerformClick()
+    End Sub
+
+    ' Luis leaves 25 USD in advance, its receipt is printed, his statement lists it, and it is
+    ' cancelled through the search of advances: his balance in favour goes up and back.
+    <Fact>
+    Public Sub UnAnticipoSeTomaYSeAnula()
+        Dim antes As Decimal = SaldoAFavor(Luis), tomado As Decimal, movimientos As Integer
+        Responder(Of Frm_CargarAnticipo)(Sub(f)
+                                             TomarAnticipo(f, Luis, 25)
+                                             tomado = SaldoAFavor(Luis)
+                                             f.Btn_CargaAnticipo.PerformClick()
+                                             Elegir(Application.OpenForms.OfType(Of Frm_Busqueda)().Last(), "CodCliente", Luis)
+                                             f.Btn_EstadoCuenta.PerformClick()
+                                             movimientos = Application.OpenForms.OfType(Of Frm_ListaMovSaldoCliente)().Last().Data_Auditoria.RowCount
+                                             f.Btn_Anular.PerformClick()
+                                             f.Btn_Salir.PerformClick()
+                                         End Sub)
+        Opciones(Keys.F8)
+        Assert.Equal({"Anticipo guardado con exito", "Anticipo anulado"}, Mensajes)
+        Assert.Equal(antes + 25, tomado)
+        Assert.Equal(TablaServidor("AnticiposHIST").Select($"CodCliente = '{Luis}'").Length - 1, movimientos)
+        Assert.Equal(antes, SaldoAFavor(Luis))
+        Assert.Empty(TablaServidor("AnticiposHDR").Select($"CodCliente = '{Luis}' AND Anulado = 'N'"))
+        Assert.Contains("ReciboAnticipo.rpt", File.ReadAllText(Impresion))
+    End Sub
+
+    ' Carla leaves 60 USD in advance and later pays her 40 USD invoice with it (Frm_PagoCred's
+    ' "Anticipo Cliente", Frm_PagoAnticipoCliente): 20 USD stay in her favour.
+    <Fact>
+    Public Sub ElAnticipoPagaUnaFacturaPosterior()
+        Dim antes As Decimal = SaldoAFavor(Carla)
+        Responder(Of Frm_CargarAnticipo)(Sub(f)
+                                             TomarAnticipo(f, Carla, 60)
+                                             f.Btn_Salir.PerformClick()
+                                         End Sub)
+        Opciones(Keys.F8)
+        Responder(Of Frm_CobroFactura)(Sub(f)
+                                           Buscar(f, Carla, "FC00000103")
+                                           f.Btn_guardar.PerformClick()
+                                       End Sub)
+        Responder(Of Frm_PagoAnticipoCliente)(Sub(a) a.Btn_Aceptar.PerformClick())
+        Responder(Of Frm_PagoCred)(Sub(f)
+                                       f.Btn_PagoNotaCredito.PerformClick()
+                                       f.Btn_guardar.PerformClick()
+                                   End Sub)
+        Opciones(Keys.F5)
+        Assert.Equal(0D, Saldo("FC00000103"))
+        Assert.Equal(antes + 20, SaldoAFavor(Carla))
+        Assert.Equal("Anticipo Cliente", TablaServidor("CobrosLINE").Select("NFactura = 'FC00000103'")(0)("TipoCobro"))
+    End Sub
+End Class
