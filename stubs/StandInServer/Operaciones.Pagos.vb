@@ -1,0 +1,199 @@
+' Handlers of the payment screen (Frm_Pago and its payment forms) and of saving an invoice with its
+' payments (issue 12): the register's payment and payout methods, banks and merchant accounts, the
+' empty collection, change, refund and note tables the screens fill, correlatives, and
+' CreateUpdateFacturaTrans, which stores what the program sends, each table under the name of its
+' document (CobrosLINE, VueltosHDR...), and takes the numbers it used.
+Partial Public NotInheritable Class Operaciones
+
+    ' The tables <prefijo><parte> the server has, named <parte>, with the rows whose column equals valor.
+    Private Shared Function Documento(prefijo As String, columna As String, valor As String, ParamArray partes() As String) As DataSet
+        Return Conjunto(partes.Where(Function(p) Db.Tables.Contains(prefijo & p)).Select(Function(p) Tabla(p, Filas(prefijo & p, columna, valor), prefijo & p)).ToArray())
+    End Function
+
+    ' Stores each table of a DataSet the program sent under <prefijo><tabla>, made from the table's
+    ' own columns when the server has none yet, with the given column/value pairs set in each row.
+    Private Shared Sub Almacenar(prefijo As String, ds As Object, ParamArray pares() As Object)
+        Dim tablas As IEnumerable(Of DataTable) = If(TypeOf ds Is DataTable, {CType(ds, DataTable)}, If(CType(ds, DataSet)?.Tables.Cast(Of DataTable)(), {}))
+        For Each t As DataTable In tablas
+            Dim nombre As String = prefijo & If(TypeOf ds Is DataTable, "", t.TableName)
+            If Not Db.Tables.Contains(nombre) Then
+                Dim nueva As DataTable = t.Clone()
+                nueva.TableName = nombre
+                Db.Tables.Add(nueva)
+            End If
+            Dim destino As DataTable = Db.Tables(nombre)
+            For Each c As DataColumn In t.Columns
+                If Not destino.Columns.Contains(c.ColumnName) Then destino.Columns.Add(c.ColumnName, c.DataType)
+            Next
+            For Each r As DataRow In t.Rows
+                If r.RowState = DataRowState.Deleted Then Continue For
+                Dim n As DataRow = destino.NewRow()
+                Copiar(r, n)
+                For i As Integer = 0 To pares.Length - 1 Step 2
+                    If destino.Columns.Contains(pares(i)) Then n(pares(i)) = pares(i + 1)
+                Next
+                destino.Rows.Add(n)
+            Next
+        Next
+    End Sub
+
+#Region "Formas de pago, bancos y cuentas"
+    Public Shared Function GetFormaPagoPorCaja(CodCaja As String) As DataSet
+        Return Conjunto(Tabla("FormasPago", Filas("FormasPago", "CodCaja", CodCaja, "Cobro", True)))
+    End Function
+
+    ' The methods the register gives change and refunds with.
+    Public Shared Function GetFormaReintegroPorCaja(CodCaja As String) As DataSet
+        Return Conjunto(Tabla("FormasPago", Filas("FormasPago", "CodCaja", CodCaja, "Reintegro", True)))
+    End Function
+
+    Public Shared Function GetBancoAll() As DataSet
+        Return Tablas("Bancos")
+    End Function
+
+    Public Shared Function GetBancosMerchantSelectAll() As DataSet
+        Return Tablas("BancosMerchant")
+    End Function
+
+    Public Shared Function GetDenominaciosByCodMoneda(CodMoneda As String) As DataSet
+        Return Consulta("Denominaciones", "CodMoneda", CodMoneda)
+    End Function
+
+    ' The accounts of a merchant affiliation, by acquiring bank and card type.
+    Public Shared Function GetBuscarCtaMerchant(Codigo As String) As DataSet
+        Return Consulta("CuentasMerchant", "CodAfiliacion", Codigo)
+    End Function
+
+    Public Shared Function CreateUpdateRespuestaMerchant(CodRespuesta As String, MensajeRespuesta As String, NumSeq As String, NumeroTarjeta As String, Cedula As String, MontoTransaccion As String, TipoCuenta As String, TipoTarjeta As String, FechaTransaccion As String, HoraTransaccion As String, TerminalVirtual As String, TipoTransaccion As String, NumeroAutorizacion As String, CodigoAfiliacion As String, Tid As String, NumeroReferencia As String, NombreAutorizador As String, CodigoAdquiriente As String, NumeroLote As String, TipoProducto As String, TipoMoneda As String, DescrMoneda As String, TipoCriptomoneda As String, DescrCriptomoneda As String, MontoCriptomoneda As String) As String
+        Agregar("RespuestasMerchant", "NumSeq", NumSeq, "CodRespuesta", CodRespuesta, "MensajeRespuesta", MensajeRespuesta, "NumeroTarjeta", NumeroTarjeta,
+                "Cedula", Cedula, "MontoTransaccion", MontoTransaccion, "TipoTransaccion", TipoTransaccion, "NumeroAutorizacion", NumeroAutorizacion,
+                "CodigoAfiliacion", CodigoAfiliacion, "NumeroReferencia", NumeroReferencia, "NumeroLote", NumeroLote, "TipoProducto", TipoProducto,
+                "DescrMoneda", DescrMoneda, "Fecha", Now)
+        Guardar()
+        Return "0"
+    End Function
+#End Region
+
+#Region "Tablas de cobro vacías o de un documento"
+    Public Shared Function GetTablaCobrosByCodigo(NDocumento As String) As DataSet
+        Return Documento("Cobros", "NroCobro", NDocumento, "HDR", "LINE")
+    End Function
+
+    Public Shared Function GetTablasReciboCobroByCodigo(NDocumento As String, CodCaja As String) As DataSet
+        Return Documento("RecibosCobro", "NroRecibo", NDocumento, "HDR", "LINE")
+    End Function
+
+    Public Shared Function GetTablaVueltosSelectRow(NDocumento As String, CodCaja As String, CodApertura As String) As DataSet
+        Return Documento("Vueltos", "NroCobro", NDocumento, "HDR")
+    End Function
+
+    Public Shared Function GetTablaReitegroByCodigo(NDocumento As String, CodCaja As String) As DataSet
+        Return Documento("Reintegros", "NroReintegro", NDocumento, "HDR", "LINE")
+    End Function
+
+    Public Shared Function GetTablasCobrosDenominacionUsByCodigo(NCobro As String) As DataSet
+        Return Documento("DenominacionesCobro", "NCobro", NCobro, "LINE")
+    End Function
+
+    Public Shared Function GetAnticipoClienteRecibo(NumDoc As String, CodCaja As String, CodApertura As String) As DataSet
+        Return Documento("Anticipos", "NroDoc", NumDoc, "HDR", "LINE", "HIST")
+    End Function
+#End Region
+
+#Region "Correlativos"
+    Public Shared Function GetNextNumCobro(CodCaja As String) As String
+        Return Siguiente("Cobro", CodCaja)
+    End Function
+
+    Public Shared Function GetNextCorrelativoReciboCobro(CodCaja As String) As String
+        Return Siguiente("ReciboCobro", CodCaja)
+    End Function
+
+    Public Shared Function GetNextNumReintegro(CodCaja As String) As String
+        Return Siguiente("Reintegro", CodCaja)
+    End Function
+
+    Public Shared Function GetNextCorrelativoReciboAnticipoCliente(CodCaja As String) As String
+        Return Siguiente("ReciboAnticipo", CodCaja)
+    End Function
+
+    ' The Zelle sequence of the register at Sitef: the last one the register used, plus one.
+    Public Shared Function GetNextNunSeqTraferenciaInternacionalSitefByCaja(CodCaja As String) As Integer
+        Return CInt(Siguiente("ZelleSitef", CodCaja))
+    End Function
+
+    Public Shared Function UpdateNunSeqTraferenciaIntSitefByCaja(CodCaja As String, NunSequencia As Integer) As String
+        Consumir("ZelleSitef", CodCaja, NunSequencia.ToString())
+        Guardar()
+        Return "0"
+    End Function
+#End Region
+
+#Region "Guardar la factura"
+    Public Shared Function GetFacturaExistePOS(NumFactura As String, Caja As String, CodApertura As String) As Boolean
+        Return Db.Tables.Contains("FacturaHDR") AndAlso Filas("FacturaHDR", "NumFactura", NumFactura, "CodCaja", Caja).Any(Function(f) Convert.ToString(f("NumTicketFiscal")) <> "")
+    End Function
+
+    ' The invoice with its collection, receipt, change, advances and refunds, in one step: a number
+    ' already saved is refused, and the correlatives the program used are taken.
+    Public Shared Function CreateUpdateFacturaTrans(DatosFactura As DataSet, DatosCobro As DataSet, DatosReciboCobro As DataSet, DenominacionEfectivoOM As DataSet, DatosVueltos As DataSet, DenominacionEfectivoVueltosOM As DataSet, DatosAnticipo As DataSet, DatosReintegro As DataSet, DenominacionEfectivoReintegroOM As DataSet, DatosDocRecuperado As DataTable, TipoFactura As String, NoFiscal As Boolean, Manual As Boolean, FormaLibre As Boolean, DespacharSeriales As Boolean, ContabilizarFecha As Boolean) As String
+        Dim hdr As DataRow = DatosFactura.Tables("HDR").Rows(0)
+        Dim numero As String = hdr("NumFactura"), caja As String = hdr("CodCaja")
+        If Db.Tables.Contains("FacturaHDR") AndAlso Filas("FacturaHDR", "NumFactura", numero, "CodCaja", caja).Length > 0 Then Return $"La factura {numero} ya fue registrada en la caja {caja}"
+        Dim cobro As String = If(DatosCobro.Tables("HDR").Rows.Count > 0, CStr(DatosCobro.Tables("HDR").Rows(0)("NroCobro")), "")
+        Almacenar("Factura", DatosFactura, "TipoFactura", TipoFactura, "NoFiscal", NoFiscal, "Manual", Manual, "FechaRegistro", Now)
+        Almacenar("Cobros", DatosCobro)
+        Almacenar("RecibosCobro", DatosReciboCobro)
+        Almacenar("DenominacionesCobro", DenominacionEfectivoOM)
+        Almacenar("Vueltos", DatosVueltos, "NroCobro", cobro, "NFactura", numero)
+        Almacenar("DenominacionesVuelto", DenominacionEfectivoVueltosOM)
+        Almacenar("Anticipos", DatosAnticipo)
+        Almacenar("Reintegros", DatosReintegro)
+        Almacenar("DenominacionesReintegro", DenominacionEfectivoReintegroOM)
+        ' A delivery note or quote the invoice was made from is marked as invoiced.
+        For Each d As DataRow In If(DatosDocRecuperado?.Rows.Cast(Of DataRow)(), {})
+            If d.Table.Columns.Contains("NumDoc") AndAlso Db.Tables.Contains("NotasEntrega") Then
+                For Each n As DataRow In Filas("NotasEntrega", "NumNotaEntrega", d("NumDoc"))
+                    n("Facturada") = True
+                Next
+            End If
+        Next
+        Consumir("Factura", caja, numero)
+        If cobro <> "" Then Consumir("Cobro", caja, cobro)
+        For Each r As DataRow In If(DatosReciboCobro.Tables("HDR")?.Rows.Cast(Of DataRow)(), {})
+            Consumir("ReciboCobro", caja, r("NroRecibo"))
+        Next
+        Guardar()
+        Return "0"
+    End Function
+
+    ' A credit note used as payment is marked as applied.
+    Public Shared Function UpdateNCreditoAplicado(NumNota As String, CodCaja As String, CodApertura As String) As String
+        If Db.Tables.Contains("NotaCreditoHDR") Then
+            For Each n As DataRow In Filas("NotaCreditoHDR", "NumNotaCredito", NumNota)
+                If n.Table.Columns.Contains("Aplicada") Then n("Aplicada") = True
+            Next
+            Guardar()
+        End If
+        Return "0"
+    End Function
+#End Region
+
+#Region "Sorteos"
+    Public Shared Function GetSorteosActivosSelectAll() As DataSet
+        Return Conjunto(Tabla("Sorteos", Filas("Sorteos", "Activo", True)))
+    End Function
+
+    Public Shared Function GetSorteoSelectByCodigo(Codigo As String) As DataSet
+        Return Consulta("Sorteos", "Codigo", Codigo)
+    End Function
+
+    ' A raffle ticket for the invoice; its number is the next of the raffle.
+    Public Shared Function CreateTicketSorteoCodSorteo(CodSorteo As String, CodCliente As String, NumFactura As String, FechaFactura As Date) As String
+        Dim n As Integer = Filas("TicketsSorteo", "CodSorteo", CodSorteo).Length + 1
+        Agregar("TicketsSorteo", "NroTicket", n, "CodSorteo", CodSorteo, "CodCliente", CodCliente, "NumFactura", NumFactura, "Fecha", FechaFactura)
+        Guardar()
+        Return n.ToString()
+    End Function
+#End Region
+End Class
