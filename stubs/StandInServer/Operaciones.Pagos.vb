@@ -91,10 +91,6 @@ Partial Public NotInheritable Class Operaciones
         Return Documento("Reintegros", "NroReintegro", NDocumento, "HDR", "LINE")
     End Function
 
-    Public Shared Function GetTablasCobrosDenominacionUsByCodigo(NCobro As String) As DataSet
-        Return Documento("DenominacionesCobro", "NCobro", NCobro, "LINE")
-    End Function
-
     Public Shared Function GetAnticipoClienteRecibo(NumDoc As String, CodCaja As String, CodApertura As String) As DataSet
         Return Documento("Anticipos", "NroDoc", NumDoc, "HDR", "LINE", "HIST")
     End Function
@@ -144,7 +140,7 @@ Partial Public NotInheritable Class Operaciones
         Almacenar("Factura", DatosFactura, "TipoFactura", TipoFactura, "NoFiscal", NoFiscal, "Manual", Manual, "FechaRegistro", Now)
         Almacenar("Cobros", DatosCobro)
         Almacenar("RecibosCobro", DatosReciboCobro)
-        Almacenar("DenominacionesCobro", DenominacionEfectivoOM)
+        Almacenar("Denominacion", DenominacionEfectivoOM)
         Almacenar("Vueltos", DatosVueltos, "NroCobro", cobro, "NFactura", numero)
         Almacenar("DenominacionesVuelto", DenominacionEfectivoVueltosOM)
         Almacenar("Anticipos", DatosAnticipo)
