@@ -14,12 +14,12 @@ Module DisenoFormulario
     ''' <summary>Payment-method names, by button.</summary>
     Private ReadOnly FormasPago As New Dictionary(Of String, String) From {
         {"Btn_Efectivo", "Efectivo"}, {"Btn_EfectivoOM", "Efectivo OM"}, {"Btn_PagoRapidoOM", "Pago Rapido OM"},
-        {"Btn_OtrasFormasPago", "Otras Formas de Pago"}, {"Btn_Transferencia", "Transferencia"}, {"Btn_Cupon", "Cupón"},
+        {"Btn_OtrasFormasPago", "Otras Formas de Pago"}, {"Btn_Transferencia", "Transferencia"}, {"Btn_Cupon", "Cupon"},
         {"Btn_Merchant", "Merchant"}, {"Btn_TransferenciaOM", "Transferencia OM"}, {"Btn_PagoMovil", "Pago móvil"},
         {"Btn_BioPago", "BioPago"}, {"Btn_TarjetaOM", "Tarjeta OM"}, {"Btn_GiftCard", "Gift Card"},
         {"Btn_TarjetaCredito", "Tarjeta crédito"}, {"Btn_TarjetaDebito", "Tarjeta débito"}, {"Btn_Wallet", "Wallet"},
         {"Btn_PagoNotaCredito", "Pago Nota de crédito"}, {"Btn_BeneficioCorp", "Beneficio Corporativo"},
-        {"Btn_PagosEcommerce", "Pagos Ecommerce"}, {"Btn_MegaSoft", "MegaSoft"}, {"Btn_Cashea", "Cashea"},
+        {"Btn_PagosEcommerce", "Pagos Ecommerce"}, {"Btn_MegaSoft", "Transferencia Merchant"}, {"Btn_Cashea", "Cashea"},
         {"Btn_PuntosFidelidad", "Puntos Fidelidad"}, {"Btn_AnticipoDifCambiario", "Anticipo Cliente"}, {"Btn_Cheque", "Cheque"},
         {"Btn_TarjAlimentacion", "Tarjeta alimentación"}, {"Btn_TckAlimentacion", "Ticket alimentación"},
         {"Btn_OtrasRetenciones", "Otras Retenciones"}}

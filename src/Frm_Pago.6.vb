@@ -396,14 +396,14 @@ Partial Public Class Frm_Pago
                                     Frm_TarjetaSitef.BringToFront()
                                 End If
                             Case "I"
-                                If Not Frm_PagoMovilInstaPago.Created Then
-                                    Frm_PagoMovilInstaPago.StartPosition = FormStartPosition.CenterScreen
-                                    Frm_PagoMovilInstaPago.Caso = "1"
-                                    Frm_PagoMovilInstaPago.NumDocumento = Frm_Main.Lbl_NumFactFiscal.Text
-                                    Frm_PagoMovilInstaPago.DatosCliente = Frm_Main.DatosCliente.Copy
-                                    Frm_PagoMovilInstaPago.ShowDialog()
+                                If Not Frm_TarjetaInstaPago.Created Then
+                                    Frm_TarjetaInstaPago.StartPosition = FormStartPosition.CenterScreen
+                                    Frm_TarjetaInstaPago.Caso = "1"
+                                    Frm_TarjetaInstaPago.NumDocumento = Frm_Main.Lbl_NumFactFiscal.Text
+                                    Frm_TarjetaInstaPago.DatosCliente = Frm_Main.DatosCliente.Copy
+                                    Frm_TarjetaInstaPago.ShowDialog()
                                 Else
-                                    Frm_PagoMovilInstaPago.BringToFront()
+                                    Frm_TarjetaInstaPago.BringToFront()
                                 End If
                         End Select
                     Else
@@ -478,14 +478,14 @@ Partial Public Class Frm_Pago
                                     Frm_TarjetaSitef.BringToFront()
                                 End If
                             Case "I"
-                                If Not Frm_PagoMovilInstaPago.Created Then
-                                    Frm_PagoMovilInstaPago.StartPosition = FormStartPosition.CenterScreen
-                                    Frm_PagoMovilInstaPago.Caso = "1"
-                                    Frm_PagoMovilInstaPago.NumDocumento = Frm_Main.Lbl_NumFactFiscal.Text
-                                    Frm_PagoMovilInstaPago.DatosCliente = Frm_Main.DatosCliente.Copy
-                                    Frm_PagoMovilInstaPago.ShowDialog()
+                                If Not Frm_TarjetaInstaPago.Created Then
+                                    Frm_TarjetaInstaPago.StartPosition = FormStartPosition.CenterScreen
+                                    Frm_TarjetaInstaPago.Caso = "1"
+                                    Frm_TarjetaInstaPago.NumDocumento = Frm_Main.Lbl_NumFactFiscal.Text
+                                    Frm_TarjetaInstaPago.DatosCliente = Frm_Main.DatosCliente.Copy
+                                    Frm_TarjetaInstaPago.ShowDialog()
                                 Else
-                                    Frm_PagoMovilInstaPago.BringToFront()
+                                    Frm_TarjetaInstaPago.BringToFront()
                                 End If
                         End Select
                     Else

@@ -164,4 +164,27 @@ Public Module Entorno
     Public Sub Invocar(objeto As Object, metodo As String, ParamArray args() As Object)
         objeto.GetType().GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(objeto, args)
     End Sub
+
+#Region "Pagos: la pasarela de pago de prueba (stubs/Pasarelas)"
+    Private Pasarelas As Process
+    ' The gateways' operations file, and the amounts they decline.
+    Public ReadOnly Property OperacionesPasarela As String = Path.Combine(DatosServidor, "pasarelas.jsonl")
+    Public Const MontoRechazado As String = "66.60"
+
+    ' Starts the payment gateways' stand-in on port 5000 once for the run.
+    Public Sub IniciarPasarelas()
+        If Pasarelas IsNot Nothing Then Exit Sub
+        IniciarServidor()
+        If Sirve(5000) Then Throw New InvalidOperationException("Another program serves on port 5000: run the tests alone")
+        Dim inicio As New ProcessStartInfo("mono", $"""{Path.Combine(Raiz, "stubs", "Pasarelas", "bin", "Debug", "net48", "Pasarelas.exe")}""") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        inicio.EnvironmentVariables("PASARELAS_DATOS") = OperacionesPasarela
+        inicio.EnvironmentVariables("PASARELAS_RECHAZAR") = MontoRechazado
+        Pasarelas = Process.Start(inicio)
+        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() If Not Pasarelas.HasExited Then Pasarelas.Kill()
+        Dim limite As Date = Now.AddSeconds(30)
+        Do Until Sirve(5000) OrElse Now > limite OrElse Pasarelas.HasExited
+            Thread.Sleep(200)
+        Loop
+    End Sub
+#End Region
 End Module
