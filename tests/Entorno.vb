@@ -176,7 +176,7 @@ Public Module Entorno
         If Pasarelas IsNot Nothing Then Exit Sub
         IniciarServidor()
         If Sirve(5000) Then Throw New InvalidOperationException("Another program serves on port 5000: run the tests alone")
-        Dim inicio As New ProcessStartInfo("mono", $"""{Path.Combine(Raiz, "stubs", "Pasarelas", "bin", "Debug", "net48", "Pasarelas.exe")}""") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Dim inicio As New ProcessStartInfo("sh", $"-c 'exec mono ""{Path.Combine(Raiz, "stubs", "Pasarelas", "bin", "Debug", "net48", "Pasarelas.exe")}"" > ""{DatosServidor}/pasarelas.log"" 2>&1'") With {.UseShellExecute = False}
         inicio.EnvironmentVariables("PASARELAS_DATOS") = OperacionesPasarela
         inicio.EnvironmentVariables("PASARELAS_RECHAZAR") = MontoRechazado
         Pasarelas = Process.Start(inicio)

@@ -257,6 +257,27 @@ Namespace KLK_ComponentesVisuales.Buttons
         End Enum
 
         Private Radio As Integer, Marcado As Boolean, Encima As Boolean, Pulsado As Boolean, Atajo As String = "", VerAtajo As Boolean
+
+        ''' <summary>Clicks the button as Windows does when it and its containers are visible and enabled.
+        ''' A modal dialog leaves the form under it enabled there (Mono disables that form while the dialog
+        ''' is open), so a dialog can click a button of the form that opened it.</summary>
+        Public Shadows Sub PerformClick()
+            For Each c As Control In New Control() {Me}.Concat(Contenedores())
+                If Not c.Visible OrElse Not (TypeOf c Is Form OrElse CBool(If(Habilitado?.GetValue(c), c.Enabled))) Then Exit Sub
+            Next
+            OnClick(EventArgs.Empty)
+        End Sub
+
+        ' Mono keeps a control's own Enabled apart from the one its containers give it.
+        Private Shared ReadOnly Habilitado As Reflection.FieldInfo = GetType(Control).GetField("is_enabled", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+
+        Private Iterator Function Contenedores() As IEnumerable(Of Control)
+            Dim c As Control = Parent
+            Do While c IsNot Nothing
+                Yield c
+                c = c.Parent
+            Loop
+        End Function
         Public Property BackgroundColor As Color = Color.White
         Public Property BackgroundColorChecked As Color = SystemColors.Highlight
         Public Property BackgroundColorDisabled As Color = Color.LightGray
