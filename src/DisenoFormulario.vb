@@ -73,6 +73,8 @@ Module DisenoFormulario
                 ElseIf (TypeOf ctl Is Label OrElse TypeOf ctl Is ButtonBase) AndAlso Not ctl.Name Like "Label#*" Then
                     ctl.Text = ctl.Name.Substring(ctl.Name.IndexOf("_"c) + 1)
                 End If
+                ' The payment grids list the lines the screen adds; the user neither types nor adds rows there.
+                If TypeOf ctl Is DataGridView Then CType(ctl, DataGridView).AllowUserToAddRows = False : CType(ctl, DataGridView).ReadOnly = True
                 Dim w As Integer = If(TypeOf ctl Is DataGridView, 640, If(TypeOf ctl Is ButtonBase, 110, 150))
                 Dim h As Integer = If(TypeOf ctl Is DataGridView, 200, If(TypeOf ctl Is ButtonBase, 40, 26))
                 If x + w > 1090 Then

@@ -180,9 +180,6 @@ Public Class Frm_FormasPago
                     Frm_Pago.Timer1.Start()
                     ' Must be set before Close, since FormClosing reads it during the Close call.
                     FPagoselected = True
-                    ' Close does not end this handler, so the checks below still run, reading
-                    ' TipoCobro from this closed form's field.
-                    Me.Close()
 
                     ' Ecommerce skips bank selection and mobile payment runs its own check
                     ' instead. Debit and credit cards skip it when NoRequerirBancoTarjeta is set.
@@ -210,7 +207,6 @@ Public Class Frm_FormasPago
                     Frm_PagoCred.Timer1.Enabled = True
                     Frm_PagoCred.Timer1.Start()
                     FPagoselected = True
-                    Me.Close()
 
                     If TipoCobro = "Pagos Ecommerce" Then
                         Exit Select
@@ -234,7 +230,6 @@ Public Class Frm_FormasPago
                     Frm_Vueltos.Lbl_FormaPago.Text = CType(DirectCast(sender, RJButton).Text, String)
                     Frm_Vueltos.Txt_NroTransaccion.Focus()
                     FPagoselected = True
-                    Me.Close()
                     Frm_Vueltos.Btn_Banco.PerformClick()
 
                 Case 4
@@ -246,7 +241,6 @@ Public Class Frm_FormasPago
                     Frm_CargarAnticipo.Timer1.Enabled = True
                     Frm_CargarAnticipo.Timer1.Start()
                     FPagoselected = True
-                    Me.Close()
 
                     ' There is no Ecommerce branch here, so that type opens bank selection in this
                     ' case.
@@ -271,7 +265,6 @@ Public Class Frm_FormasPago
                     Frm_Reintegro.Timer1.Enabled = True
                     Frm_Reintegro.Timer1.Start()
                     FPagoselected = True
-                    Me.Close()
                     ' Cases 5 and 6 always open bank selection, regardless of the type.
                     Frm_Reintegro.Btn_Banco.PerformClick()
 
@@ -284,9 +277,11 @@ Public Class Frm_FormasPago
                     Frm_CashBackFidelizacion.Timer1.Enabled = True
                     Frm_CashBackFidelizacion.Timer1.Start()
                     FPagoselected = True
-                    Me.Close()
                     Frm_CashBackFidelizacion.Btn_Banco.PerformClick()
             End Select
+            ' Closed once the bank or mobile-payment dialog it opens is done (under Mono a dialog opened
+            ' after its opener closed returns at once).
+            Me.Close()
         Catch ex As Exception
 
         End Try
