@@ -1,21 +1,16 @@
-' Handlers of the payment screen (Frm_Pago and its payment forms) and of saving an invoice with its
-' payments (issue 12): the register's payment and payout methods, banks and merchant accounts, the
-' empty collection, change, refund and note tables the screens fill, correlatives, and
-' CreateUpdateFacturaTrans, which stores what the program sends, each table under the name of its
-' document (CobrosLINE, VueltosHDR...), and takes the numbers it used.
+' Handlers of the payment screen's forms (Frm_Pago and the payment dialogs) and of saving an invoice
+' with its payments (issue 12): merchant banks and accounts, note denominations, the register's Zelle
+' sequence at Sitef, raffles, and CreateUpdateFacturaTrans, which stores what the program sends, each
+' table under the name of its document (FacturaHDR, CobrosLINE, VueltosHDR...), and takes the numbers
+' it used. The payment methods, banks and collection tables are those of Operaciones.Cobros.vb.
 Partial Public NotInheritable Class Operaciones
-
-    ' The tables <prefijo><parte> the server has, named <parte>, with the rows whose column equals valor.
-    Private Shared Function Documento(prefijo As String, columna As String, valor As String, ParamArray partes() As String) As DataSet
-        Return Conjunto(partes.Where(Function(p) Db.Tables.Contains(prefijo & p)).Select(Function(p) Tabla(p, Filas(prefijo & p, columna, valor), prefijo & p)).ToArray())
-    End Function
 
     ' Stores each table of a DataSet the program sent under <prefijo><tabla>, made from the table's
     ' own columns when the server has none yet, with the given column/value pairs set in each row.
-    Private Shared Sub Almacenar(prefijo As String, ds As Object, ParamArray pares() As Object)
-        Dim tablas As IEnumerable(Of DataTable) = If(TypeOf ds Is DataTable, {CType(ds, DataTable)}, If(CType(ds, DataSet)?.Tables.Cast(Of DataTable)(), {}))
-        For Each t As DataTable In tablas
-            Dim nombre As String = prefijo & If(TypeOf ds Is DataTable, "", t.TableName)
+    Private Shared Sub Almacenar(prefijo As String, ds As DataSet, ParamArray pares() As Object)
+        For Each t As DataTable In If(ds?.Tables.Cast(Of DataTable)(), {})
+            Dim nombre As String = prefijo & t.TableName
+            If Esquemas.ContainsKey(nombre) Then Documentos(nombre)
             If Not Db.Tables.Contains(nombre) Then
                 Dim nueva As DataTable = t.Clone()
                 nueva.TableName = nombre
@@ -37,20 +32,7 @@ Partial Public NotInheritable Class Operaciones
         Next
     End Sub
 
-#Region "Formas de pago, bancos y cuentas"
-    Public Shared Function GetFormaPagoPorCaja(CodCaja As String) As DataSet
-        Return Conjunto(Tabla("FormasPago", Filas("FormasPago", "CodCaja", CodCaja, "Cobro", True)))
-    End Function
-
-    ' The methods the register gives change and refunds with.
-    Public Shared Function GetFormaReintegroPorCaja(CodCaja As String) As DataSet
-        Return Conjunto(Tabla("FormasPago", Filas("FormasPago", "CodCaja", CodCaja, "Reintegro", True)))
-    End Function
-
-    Public Shared Function GetBancoAll() As DataSet
-        Return Tablas("Bancos")
-    End Function
-
+#Region "Bancos y cuentas de los comercios"
     Public Shared Function GetBancosMerchantSelectAll() As DataSet
         Return Tablas("BancosMerchant")
     End Function
@@ -74,45 +56,7 @@ Partial Public NotInheritable Class Operaciones
     End Function
 #End Region
 
-#Region "Tablas de cobro vacías o de un documento"
-    Public Shared Function GetTablaCobrosByCodigo(NDocumento As String) As DataSet
-        Return Documento("Cobros", "NroCobro", NDocumento, "HDR", "LINE")
-    End Function
-
-    Public Shared Function GetTablasReciboCobroByCodigo(NDocumento As String, CodCaja As String) As DataSet
-        Return Documento("RecibosCobro", "NroRecibo", NDocumento, "HDR", "LINE")
-    End Function
-
-    Public Shared Function GetTablaVueltosSelectRow(NDocumento As String, CodCaja As String, CodApertura As String) As DataSet
-        Return Documento("Vueltos", "NroCobro", NDocumento, "HDR")
-    End Function
-
-    Public Shared Function GetTablaReitegroByCodigo(NDocumento As String, CodCaja As String) As DataSet
-        Return Documento("Reintegros", "NroReintegro", NDocumento, "HDR", "LINE")
-    End Function
-
-    Public Shared Function GetAnticipoClienteRecibo(NumDoc As String, CodCaja As String, CodApertura As String) As DataSet
-        Return Documento("Anticipos", "NroDoc", NumDoc, "HDR", "LINE", "HIST")
-    End Function
-#End Region
-
 #Region "Correlativos"
-    Public Shared Function GetNextNumCobro(CodCaja As String) As String
-        Return Siguiente("Cobro", CodCaja)
-    End Function
-
-    Public Shared Function GetNextCorrelativoReciboCobro(CodCaja As String) As String
-        Return Siguiente("ReciboCobro", CodCaja)
-    End Function
-
-    Public Shared Function GetNextNumReintegro(CodCaja As String) As String
-        Return Siguiente("Reintegro", CodCaja)
-    End Function
-
-    Public Shared Function GetNextCorrelativoReciboAnticipoCliente(CodCaja As String) As String
-        Return Siguiente("ReciboAnticipo", CodCaja)
-    End Function
-
     ' The Zelle sequence of the register at Sitef: the last one the register used, plus one.
     Public Shared Function GetNextNunSeqTraferenciaInternacionalSitefByCaja(CodCaja As String) As Integer
         Return CInt(Siguiente("ZelleSitef", CodCaja))
@@ -141,11 +85,11 @@ Partial Public NotInheritable Class Operaciones
         Almacenar("Cobros", DatosCobro)
         Almacenar("RecibosCobro", DatosReciboCobro)
         Almacenar("Denominacion", DenominacionEfectivoOM)
-        Almacenar("Vueltos", DatosVueltos, "NroCobro", cobro, "NFactura", numero)
-        Almacenar("DenominacionesVuelto", DenominacionEfectivoVueltosOM)
+        Almacenar("Vueltos", DatosVueltos, "NDocumento", numero)
+        Almacenar("Denominacion", DenominacionEfectivoVueltosOM)
         Almacenar("Anticipos", DatosAnticipo)
         Almacenar("Reintegros", DatosReintegro)
-        Almacenar("DenominacionesReintegro", DenominacionEfectivoReintegroOM)
+        Almacenar("Denominacion", DenominacionEfectivoReintegroOM)
         ' A delivery note or quote the invoice was made from is marked as invoiced.
         For Each d As DataRow In If(DatosDocRecuperado?.Rows.Cast(Of DataRow)(), {})
             If d.Table.Columns.Contains("NumDoc") AndAlso Db.Tables.Contains("NotasEntrega") Then
