@@ -98,13 +98,50 @@ Partial Public NotInheritable Class Operaciones
                 Next
             End If
         Next
-        Consumir("Factura", caja, numero)
+        ' A credit invoice is a document to collect later, for what the payment left unpaid.
+        If TipoFactura = "CREDITO" AndAlso Db.Tables.Contains("FacturasCredito") Then
+            Dim c As DataRow = Agregar("FacturasCredito")
+            Copiar(hdr, c)
+            Asignar(c, "NumDoc", numero, "FechaDoc", Today, "Tipo", "Factura", "TipoDoc", "FA")
+        End If
+        Avanzar(caja, numero, CStr(hdr("NumTicketFiscal")), NoFiscal)
         If cobro <> "" Then Consumir("Cobro", caja, cobro)
         For Each r As DataRow In If(DatosReciboCobro.Tables("HDR")?.Rows.Cast(Of DataRow)(), {})
             Consumir("ReciboCobro", caja, r("NroRecibo"))
         Next
         Guardar()
         Return "0"
+    End Function
+
+    ' The register's invoice numbers move past the ones an invoice used: its own and the printer's (the
+    ' fiscal printer's, or the register's non-fiscal series).
+    Private Shared Sub Avanzar(CodCaja As String, NumPOS As String, NumFiscal As String, NoFiscal As Boolean)
+        Dim c As DataRow = Fila("CajaCorrelativos", "CodCaja", CodCaja)
+        If c Is Nothing Then Exit Sub
+        Asignar(c, "NumActualFactPOS", Proximo(NumPOS), If(NoFiscal, "NumFacturaNF", "NumActualFact"), Proximo(NumFiscal))
+    End Sub
+
+    ' The number after a document number, with its prefix and width: A01-00000009 gives A01-00000010.
+    Private Shared Function Proximo(numero As String) As String
+        Dim m = Text.RegularExpressions.Regex.Match(numero, "^(.*?)(\d+)$")
+        Return If(m.Success, m.Groups(1).Value & (CLng(m.Groups(2).Value) + 1).ToString().PadLeft(m.Groups(2).Length, "0"c), numero)
+    End Function
+
+    Public Shared Function UpdateCorrelativoCajaFactura(CodCaja As String, NumActualFactPOS As String, NumActualFactFiscal As String, Manual As Boolean) As String
+        Dim c As DataRow = Fila("CajaCorrelativos", "CodCaja", CodCaja)
+        Avanzar(CodCaja, NumActualFactPOS, NumActualFactFiscal, c IsNot Nothing AndAlso {"TICKET", "PRINTERX"}.Contains(UCase(c("ModeloImpresora"))))
+        Guardar()
+        Return "0"
+    End Function
+
+    ' The customer's debt in USD and the date of the oldest document still owed (today with none).
+    Public Shared Function GetDatosCreditoByCodCliente(Cedula As String) As DataSet
+        Dim docs = Filas("FacturasCredito", "CodCliente", Cedula).Where(Function(f) CDec(f("MontoSinAplicarUSD")) > 0)
+        Dim t As New DataTable("Credito")
+        t.Columns.Add("Deuda", GetType(Decimal))
+        t.Columns.Add("Fecha", GetType(Date))
+        t.Rows.Add(docs.Sum(Function(f) CDec(f("MontoSinAplicarUSD"))), docs.Select(Function(f) CDate(f("FechaDoc"))).DefaultIfEmpty(Today).Min())
+        Return Conjunto(t)
     End Function
 
     ' A credit note used as payment is marked as applied.
