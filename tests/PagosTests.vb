@@ -1,0 +1,151 @@
+' Paying a sale and saving it with its payments (issue 12): Frm_Pago opened by F6 on Frm_Main, the
+' payment methods through their own forms and the stand-in gateways (stubs/Pasarelas), change, and
+' the invoice saved on the stand-in server with its payments. The register prints on "PrinterX",
+' whose branch only shows the invoice report; printing itself is issue 12's other half.
+Public Class PagosTests
+    Private ReadOnly P As Frm_Main
+
+    Public Sub New()
+        Limpiar()
+        P = IniciarCaja()
+        IniciarPasarelas()
+        EnUi(Sub()
+                 Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-VE")
+                 P.Reiniciar()
+             End Sub)
+    End Sub
+
+    ' A customer and three articles by barcode, then F6 with the register on the given gateway
+    ' ("S" Sitef, "" none); the payment form is answered by the action. Hands back the invoice number.
+    Private Function Vender(tipo As String, accion As Action(Of Frm_Pago)) As String
+        Dim numero As String = ""
+        EnUi(Sub()
+                 P.txt_cedula.Text = "12345678"
+                 Invocar(P, "Txt_cedula_KeyDown", P.txt_cedula, New KeyEventArgs(Keys.Enter))
+                 For i As Integer = 1 To 3
+                     P.txt_barra.Text = "7591234500011"
+                     Invocar(P, "Txt_barra_KeyDown", P.txt_barra, New KeyEventArgs(Keys.Enter))
+                 Next
+                 numero = P.Lbl_NroFactura.Text
+                 Dim modelo As String = EVSAZA.Globales.ConfigCaja.ModeloImpresora, auto As Boolean = EVSAZA.Globales.ConfigPOS.ImprimirDocAuto
+                 EVSAZA.Globales.ConfigCaja.ModeloImpresora = "PrinterX"
+                 EVSAZA.Globales.ConfigPOS.ImprimirDocAuto = False
+                 Pasarela(tipo)
+                 Responder(Of ReportsLaunch)(Sub(r) r.Close())
+                 Responder(Of Frm_Pago)(Sub(f)
+                                            accion(f)
+                                            If f.Visible Then f.Btn_Cancelar.PerformClick()
+                                        End Sub)
+                 Invocar(P, "Frm_Main_KeyDown", P, New KeyEventArgs(Keys.F6))
+                 Pasarela("")
+                 EVSAZA.Globales.ConfigCaja.ModeloImpresora = modelo
+                 EVSAZA.Globales.ConfigPOS.ImprimirDocAuto = auto
+             End Sub)
+        Return numero
+    End Function
+
+    ' The register's gateway ("S" Sitef, "" none) as its configuration loads it, with the Sitef sign-in
+    ' Frm_Main's setup makes.
+    Private Shared Sub Pasarela(tipo As String)
+        Dim caja As Object = EVSAZA.Globales.ConfigCaja
+        caja.GetType().GetProperty("PasarelaPago").SetValue(caja, tipo <> "")
+        caja.GetType().GetProperty("TipoPasarelaPago").SetValue(caja, tipo)
+        EVSAZA.Globales.stf.CargarConfiguracion()
+        If tipo = "S" Then EVSAZA.Globales.stf.Login()
+    End Sub
+
+    Private Shared Sub Tecla(f As Frm_Pago, k As Keys)
+        Invocar(f, "Frm_Pago_KeyDown", f, New KeyEventArgs(k))
+    End Sub
+
+    Private Shared Function Filas(tabla As String, columna As String, valor As String) As DataRow()
+        Return TablaServidor(tabla).Select($"{columna} = '{valor}'")
+    End Function
+
+    ' A debit card through Sitef for 100 Bs, then 10 USD in cash for the rest; the change goes back
+    ' in Bs and the invoice is saved with both payments, its change and a raffle ticket.
+    <Fact>
+    Public Sub LaVentaSePagaConTarjetaYDolaresDaVueltoYSeGuarda()
+        Dim restan As Decimal, vuelto As Decimal
+        Responder(Of Frm_SelectorTipoTarjetaNacional)(Sub(s) s.Btn_PasarelaPago.PerformClick())
+        Responder(Of Frm_TarjetaSitef)(Sub(t)
+                                           t.Txt_monto.Text = FormatNumber(100, 2)
+                                           t.Btn_procesar.PerformClick()
+                                       End Sub)
+        Responder(Of Frm_PagoRapidoOM)(Sub(r)
+                                           r.Txt_Monto.Text = FormatNumber(10, 2)
+                                           r.Btn_Aceptar.PerformClick()
+                                       End Sub)
+        Responder(Of Frm_Vueltos)(Sub(v)
+                                      vuelto = CDec(v.txt_aPagar.Text)
+                                      v.Btn_Efectivo.PerformClick()
+                                      v.Btn_Agregar.PerformClick()
+                                      v.Btn_Aceptar.PerformClick()
+                                  End Sub)
+        Dim numero As String = Vender("S", Sub(f)
+                                                f.Btn_TarjetaDebito.PerformClick()
+                                                restan = CDec(f.Txt_Restan.Text)
+                                                f.Btn_PagoRapidoOM.PerformClick()
+                                                Tecla(f, Keys.F2)
+                                            End Sub)
+        Dim hdr As DataRow = Filas("FacturaHDR", "NumFactura", numero).Single()
+        Dim lineas As DataRow() = Filas("CobrosLINE", "NroCobro", hdr("NCobro"))
+        Assert.Equal({"Tarjeta débito", "Efectivo OM"}, lineas.Select(Function(l) CStr(l("TipoCobro"))))
+        Assert.Equal(100D, Math.Round(CDec(lineas(0)("Monto")), 2))
+        Assert.Equal("DOLARES", lineas(1)("ComentarioUSD"))
+        Assert.Equal(restan, Math.Round(CDec(lineas(1)("Monto")), 2))
+        ' 10 USD at 36,50 Bs less what was left to pay, to the cent of a dollar the program counts in.
+        Assert.InRange(vuelto, 365 - restan - 0.37D, 365 - restan + 0.37D)
+        Assert.Equal(vuelto, CDec(Filas("VueltosHDR", "NDocumento", numero).Single()("MontoVuelto")))
+        ' The card's reference is the one the gateway approved.
+        Assert.Contains($"""referencia"":""{lineas(0)("NTransaccion")}""", File.ReadAllText(OperacionesPasarela))
+        Assert.Single(Filas("TicketsSorteo", "NumFactura", numero))
+        Assert.NotEqual(numero, P.Lbl_NroFactura.Text)
+        Assert.Empty(Mensajes)
+    End Sub
+
+    ' A card the bank declines, a card entered by hand without its reference, a payment line removed
+    ' with F6, saving without printing (F9) short of the total, and cancelling: the program's own
+    ' messages, and nothing is saved.
+    <Fact>
+    Public Sub LosPagosIncompletosORechazadosNoSeGuardan()
+        Dim facturas As Integer = TablaServidor("FacturaHDR").Rows.Count
+        Dim lineas As New List(Of Integer)
+        Responder(Of Frm_SelectorTipoTarjetaNacional)(Sub(s) s.Btn_PasarelaPago.PerformClick())
+        Responder(Of Frm_TarjetaSitef)(Sub(t)
+                                           t.Txt_monto.Text = FormatNumber(CDec(MontoRechazado.Replace(".", ",")), 2)
+                                           t.Btn_procesar.PerformClick()
+                                           t.Close()
+                                       End Sub)
+        Responder(Of Frm_SelectorTipoTarjetaNacional)(Sub(s) s.Btn_Manual.PerformClick())
+        Responder(Of Frm_FormasPago)(Sub(t) CType(t.Controls.Find("FLPanel_FormaPago", True)(0).Controls(0), Object).PerformClick())
+        Responder(Of Frm_Bancos)(Sub(t) CType(t.Controls.Find("FLPanel_Bancos", True)(0).Controls(0), Object).PerformClick())
+        Vender("S", Sub(f)
+                        f.Btn_TarjetaDebito.PerformClick()
+                        lineas.Add(f.Cobros.Tables("LINE").Rows.Count)
+                        f.Btn_TarjetaDebito.PerformClick()
+                        f.Txt_Monto.Text = FormatNumber(50, 2)
+                        f.Txt_Lote.Text = "12"
+                        f.Btn_Agregar.PerformClick()
+                        lineas.Add(f.Cobros.Tables("LINE").Rows.Count)
+                        f.Txt_NroTransaccion.Text = "556677"
+                        f.Btn_Agregar.PerformClick()
+                        lineas.Add(f.Cobros.Tables("LINE").Rows.Count)
+                        EVSAZA.Globales.ConfigPOS.ManejaDocNoFiscal = True
+                        P.Chk_NotaEntrega.Checked = True
+                        Tecla(f, Keys.F9)
+                        f.Grd_Pagos.CurrentCell = f.Grd_Pagos.Rows(0).Cells("NroLinea")
+                        Tecla(f, Keys.F6)
+                        lineas.Add(f.Cobros.Tables("LINE").Rows.Count)
+                        Tecla(f, Keys.Escape)
+                    End Sub)
+        EnUi(Sub()
+                 EVSAZA.Globales.ConfigPOS.ManejaDocNoFiscal = False
+                 P.Chk_NotaEntrega.Checked = False
+             End Sub)
+        Assert.Equal({0, 0, 1, 0}, lineas)
+        Assert.Equal({"No se ha obtenido una respuesta satisfactoria de la API de Sitef." & vbCrLf & "Respuesta: TRANSACCION RECHAZADA - FONDOS INSUFICIENTES",
+                      "Debe colocar un número de transacción", "Debe Completar el pago"}, Mensajes)
+        Assert.Equal(facturas, TablaServidor("FacturaHDR").Rows.Count)
+    End Sub
+End Class
