@@ -180,9 +180,6 @@ Public Class Frm_FormasPago
                     Frm_Pago.Timer1.Start()
                     ' Must be set before Close, since FormClosing reads it during the Close call.
                     FPagoselected = True
-                    ' Close does not end this handler, so the checks below still run, reading
-                    ' TipoCobro from this closed form's field.
-                    Me.Close()
 
                     ' Ecommerce skips bank selection and mobile payment runs its own check
                     ' instead. Debit and credit cards skip it when NoRequerirBancoTarjeta is set.
@@ -219,7 +216,6 @@ Public Class Frm_FormasPago
                     ElseIf TipoCobro <> "Pagos Ecommerce" AndAlso Not ({"Tarjeta débito", "Tarjeta crédito"}.Contains(TipoCobro) AndAlso Globales.ConfigPOS.NoRequerirBancoTarjeta) Then
                         Frm_PagoCred.Btn_Banco.PerformClick()
                     End If
-                    Me.Close()
 
                 ' Unlike the other cases, no timer is started here, and bank selection always
                 ' opens whatever the type.
@@ -229,7 +225,6 @@ Public Class Frm_FormasPago
                     Frm_Vueltos.Lbl_FormaPago.Text = CType(DirectCast(sender, RJButton).Text, String)
                     Frm_Vueltos.Txt_NroTransaccion.Focus()
                     FPagoselected = True
-                    Me.Close()
                     Frm_Vueltos.Btn_Banco.PerformClick()
 
                 Case 4
@@ -241,7 +236,6 @@ Public Class Frm_FormasPago
                     Frm_CargarAnticipo.Timer1.Enabled = True
                     Frm_CargarAnticipo.Timer1.Start()
                     FPagoselected = True
-                    Me.Close()
 
                     ' There is no Ecommerce branch here, so that type opens bank selection in this
                     ' case.
@@ -266,7 +260,6 @@ Public Class Frm_FormasPago
                     Frm_Reintegro.Timer1.Enabled = True
                     Frm_Reintegro.Timer1.Start()
                     FPagoselected = True
-                    Me.Close()
                     ' Cases 5 and 6 always open bank selection, regardless of the type.
                     Frm_Reintegro.Btn_Banco.PerformClick()
 
@@ -279,9 +272,9 @@ Public Class Frm_FormasPago
                     Frm_CashBackFidelizacion.Timer1.Enabled = True
                     Frm_CashBackFidelizacion.Timer1.Start()
                     FPagoselected = True
-                    Me.Close()
                     Frm_CashBackFidelizacion.Btn_Banco.PerformClick()
             End Select
+            Me.Close()
         Catch ex As Exception
 
         End Try
