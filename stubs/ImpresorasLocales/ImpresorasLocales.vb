@@ -4,7 +4,8 @@
 ' network address (POST /cmdoJson on port 7038, the address the register's IpImpresoraFiscal names,
 ' ImpresionAEG). No printer is driven: every command that prints is appended to the printer log (a line:
 ' time, printer, command, data as JSON) and each printer answers from the state those commands built
-' (document open, counters of invoices, credit and debit notes, non-fiscal documents, X and Z reports).
+' (document open, counters of invoices, credit and debit notes, non-fiscal documents, X and Z reports,
+' each document's commands, which a reprint logs again as its "copia").
 ' At start the log's earlier lines are replayed, so counters survive a restart as a printer keeps them.
 ' PNP and BemaTech answer {"Success","mensaje"}; a command out of sequence (port closed, no document
 ' open, one already open, a number never issued) fails with the reason in mensaje. PNP "status/x"
@@ -28,14 +29,17 @@ Module ImpresorasLocales
     ' Queries and port handling print nothing and are not logged.
     Private ReadOnly Consultas As String() = {"health", "abrirPuerto", "cerrarPuerto", "status", "ultimo", "numeroReducciones", "numeroSerie", "StaInf"}
 
-    ' One printer. Doc: "" none, "F" invoice, "NC", "ND", "DNF" non-fiscal document.
+    ' One printer. Doc: "" none, "F" invoice, "NC", "ND", "DNF" non-fiscal document. Actual holds the
+    ' commands of the open document; Copias each document's, by kind and number, which a reprint copies.
     Private Class Impresora
-        Public Abierta As Boolean, Doc As String = "", Ultimo As String = ""
+        Public Abierta As Boolean, Doc As String = "", Ultimo As String = "", Copia As String
         Public ReadOnly Cuenta As New Dictionary(Of String, Integer) From {{"F", 0}, {"NC", 0}, {"ND", 0}, {"DNF", 0}, {"X", 0}, {"Z", 0}}
+        Public ReadOnly Actual As New List(Of String), Copias As New Dictionary(Of String, String)
 
         Public Sub Abrir(k As String)
             Exigir(Doc = "", "Hay un documento abierto")
             Doc = k
+            Actual.RemoveRange(0, Actual.Count - 1)
         End Sub
 
         ' Closes the open document, of one of the kinds given, and answers its number.
@@ -43,12 +47,14 @@ Module ImpresorasLocales
             Exigir(k.Contains(Doc), "No hay documento abierto")
             Cuenta(Doc) += 1
             Cerrar = Cuenta(Doc).ToString("D8")
+            Copias(Doc & Cuenta(Doc)) = String.Join(" | ", Actual)
             Doc = ""
         End Function
 
         Public Sub Reimprimir(k As String, numero As String)
             Dim n As Integer
             If Not Integer.TryParse(numero, n) OrElse n < 1 OrElse n > Cuenta(k) Then Throw New ArgumentException("Documento no encontrado: " & numero)
+            Copia = If(Copias.ContainsKey(k & n), Copias(k & n), "")
         End Sub
     End Class
 
@@ -133,6 +139,8 @@ Module ImpresorasLocales
     Private Function Ejecutar(nombre As String, a As String, d As JToken, Optional registrar As Boolean = True) As String
         Dim i = Impresoras(nombre)
         Dim r As String = "OK"
+        If Not Consultas.Contains(a) Then i.Actual.Add(a & " " & d.ToString(Formatting.None))
+        i.Copia = Nothing
         If nombre = "AEG" Then
             r = ComandoAeg(i, a, d)
         ElseIf a = "health" Then
@@ -144,9 +152,15 @@ Module ImpresorasLocales
             Exigir(i.Abierta, "Puerto cerrado")
             r = If(nombre = "PNP", ComandoPnp(i, a, d), ComandoBemaTech(i, a, d))
         End If
-        If registrar AndAlso Not Consultas.Contains(a) Then File.AppendAllText(Log, Now.ToString("yyyy-MM-dd HH:mm:ss") & vbTab & nombre & vbTab & a & vbTab & d.ToString(Formatting.None) & vbLf)
+        If registrar AndAlso Not Consultas.Contains(a) Then Anotar(nombre, a, d)
+        ' A reprint logs the copy of the document it reprinted.
+        If registrar AndAlso i.Copia IsNot Nothing Then Anotar(nombre, "copia", New JValue(i.Copia))
         Return r
     End Function
+
+    Private Sub Anotar(nombre As String, a As String, d As JToken)
+        File.AppendAllText(Log, Now.ToString("yyyy-MM-dd HH:mm:ss") & vbTab & nombre & vbTab & a & vbTab & d.ToString(Formatting.None) & vbLf)
+    End Sub
 
     Private Function ComandoPnp(i As Impresora, a As String, d As JToken) As String
         Select Case a
