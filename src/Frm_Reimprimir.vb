@@ -255,7 +255,7 @@ Public Class Frm_Reimprimir
             Grd_Documentos.Columns("Total").Visible = True
 
         End If
-        Grd_Documentos.Columns("Nomcaja").Visible = True
+        Grd_Documentos.Columns("NomCaja").Visible = True
         Grd_Documentos.Columns("Comentario").Visible = True
 
         ' The NF flag column only appears when the non-fiscal document module is on.
@@ -1211,8 +1211,8 @@ Public Class Frm_Reimprimir
     End Sub
 
     Private Sub Btn_Cancelar_Click(sender As Object, e As EventArgs) Handles Btn_Cancelar.Click
-        Me.Dispose()
         Me.Close()
+        Me.Dispose()
     End Sub
 
     ''' <summary>

@@ -2329,11 +2329,11 @@ Public Class ImpresionAEG
             ' Preparar contenido
             Dim content As New System.Net.Http.StringContent(jsonDatos, System.Text.Encoding.UTF8, "application/json")
 
-            ' Configurar timeout
-            Globales.ClientHttp.Timeout = TimeSpan.FromSeconds(TimeOutSeconds)
+            ' Configurar timeout (per request: the shared client's Timeout can't change once it has sent one)
+            Dim Plazo As New Threading.CancellationTokenSource(TimeSpan.FromSeconds(TimeOutSeconds))
 
             ' Ejecutar y leer respuesta directamente
-            Dim response As Net.Http.HttpResponseMessage = Globales.ClientHttp.PostAsync(ipImpresora, content).GetAwaiter().GetResult()
+            Dim response As Net.Http.HttpResponseMessage = Globales.ClientHttp.PostAsync(ipImpresora, content, Plazo.Token).GetAwaiter().GetResult()
 
             jsonRespNEW = response.Content.ReadAsStringAsync().GetAwaiter().GetResult()
 

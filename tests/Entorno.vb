@@ -164,4 +164,68 @@ Public Module Entorno
     Public Sub Invocar(objeto As Object, metodo As String, ParamArray args() As Object)
         objeto.GetType().GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(objeto, args)
     End Sub
+
+#Region "Impresoras (trabajos de impresión y reimpresión)"
+    ' This run's printer log (fiscal printer stand-ins, stubs/ImpresorasLocales) and report print file
+    ' (CrystalDecisions stand-in): the stand-ins read these settings once, so they are set as the
+    ' harness loads. Tickets go to the CUPS "PDF" printer (cups-pdf), whose files land in EVSAZA_PDF_DIR
+    ' (default ~/PDF).
+    Public ReadOnly Property RegistroImpresoras As String = Preparar("EVSAZA_PRINTER_LOG", "impresoras.log")
+    Public ReadOnly Property ArchivoReportes As String = Preparar("EVSAZA_PRINT_FILE", "reportes.txt")
+    Private Impresoras As Process
+
+    Private Function Preparar(variable As String, nombre As String) As String
+        Dim archivo = Path.Combine(Path.GetTempPath(), $"evsaza-tests-{Process.GetCurrentProcess().Id}-{nombre}")
+        Environment.SetEnvironmentVariable(variable, archivo)
+        File.Delete(archivo)
+        Return archivo
+    End Function
+
+    ' The printer helpers' stand-in (PNP 7035, BemaTech 7037, AEG 7038), started once for the run.
+    Public Sub IniciarImpresoras()
+        If Impresoras IsNot Nothing Then Exit Sub
+        If Sirve(7035) Then Throw New InvalidOperationException("Another printer stand-in already serves on port 7035: run the tests alone or in a network namespace of their own")
+        Impresoras = Process.Start(New ProcessStartInfo("sh", $"-c 'exec mono ""{Path.Combine(Raiz, "stubs", "ImpresorasLocales", "bin", "Debug", "net48", "ImpresorasLocales.exe")}"" > ""{RegistroImpresoras}.salida"" 2>&1'") With {.UseShellExecute = False})
+        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() If Not Impresoras.HasExited Then Impresoras.Kill()
+        Dim limite As Date = Now.AddSeconds(30)
+        Do Until Sirve(7038) OrElse Now > limite OrElse Impresoras.HasExited
+            Thread.Sleep(200)
+        Loop
+    End Sub
+
+    ' Runs an answer's work once the watcher's tick is over: a modal form it opens is then watched too
+    ' (Mono does not raise a timer's Tick again while its handler runs).
+    Public Sub Despues(f As Form, accion As Action)
+        f.BeginInvoke(accion)
+    End Sub
+
+    ' What a file got past a length read before (empty while it does not exist).
+    Public Function Largo(archivo As String) As Long
+        Return If(File.Exists(archivo), New FileInfo(archivo).Length, 0)
+    End Function
+
+    Public Function Desde(archivo As String, largoAntes As Long) As String
+        If Not File.Exists(archivo) Then Return ""
+        Dim b = File.ReadAllBytes(archivo)
+        Return Text.Encoding.UTF8.GetString(b, CInt(largoAntes), b.Length - CInt(largoAntes))
+    End Function
+
+    ' The text of the first PDF the ticket printer writes after a moment (it prints in the background).
+    Public Function PdfDesde(momento As Date) As String
+        Dim carpeta = If(Environment.GetEnvironmentVariable("EVSAZA_PDF_DIR"), Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF"))
+        Dim limite As Date = Now.AddSeconds(40)
+        Do
+            Dim pdf = If(Directory.Exists(carpeta), New DirectoryInfo(carpeta).GetFiles("*.pdf").Where(Function(f) f.LastWriteTime >= momento.AddSeconds(-1)).OrderBy(Function(f) f.LastWriteTime).FirstOrDefault(), Nothing)
+            If pdf IsNot Nothing Then
+                Thread.Sleep(500)
+                Dim p = Process.Start(New ProcessStartInfo("pdftotext", $"-layout ""{pdf.FullName}"" -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                Dim texto = p.StandardOutput.ReadToEnd()
+                p.WaitForExit()
+                Return texto
+            End If
+            If Now > limite Then Return ""
+            Thread.Sleep(500)
+        Loop
+    End Function
+#End Region
 End Module

@@ -18,11 +18,21 @@ Partial Public NotInheritable Class Operaciones
         Return If(r.Table.Columns.Contains(c), r(c), DBNull.Value)
     End Function
 
-    ' A part of a document, named as the caller reads it (the invoice's structure where the kind has
-    ' none). A column a row leaves unset reads as its default, as the database's defaults give it.
+    ' A part of a document, named as the caller reads it: the invoice's columns and the kind's own.
+    ' A column a row leaves unset reads as its default, as the database's defaults give it.
     Private Shared Function ParteDoc(TipoDoc As String, parte As String, NumDoc As String, Optional nombre As String = Nothing) As DataTable
         Dim k = Clase(TipoDoc), t = k(0) & parte
-        Dim p = If(Db.Tables.Contains(t), Tabla(If(nombre, parte), Filas(t, k(1), NumDoc), t), Tabla(If(nombre, parte), {}, "Factura" & parte))
+        Dim p = Tabla(If(nombre, parte), If(k(0) = "Factura", Filas(t, k(1), NumDoc), {}), "Factura" & parte)
+        If k(0) <> "Factura" AndAlso Db.Tables.Contains(t) Then
+            For Each c As DataColumn In Db.Tables(t).Columns
+                If Not p.Columns.Contains(c.ColumnName) Then p.Columns.Add(c.ColumnName, c.DataType)
+            Next
+            For Each r In Filas(t, k(1), NumDoc)
+                Dim n = p.NewRow()
+                Copiar(r, n)
+                p.Rows.Add(n)
+            Next
+        End If
         For Each r As DataRow In p.Rows
             For Each c As DataColumn In p.Columns
                 If IsDBNull(r(c)) AndAlso c.DataType IsNot GetType(Date) Then r(c) = If(c.DataType Is GetType(String), "", Convert.ChangeType(0, c.DataType))
@@ -74,16 +84,16 @@ Partial Public NotInheritable Class Operaciones
         Return Conjunto(ParteDoc(TipoDoc, "LINE", NDocumento))
     End Function
 
-    ' The document's tables as the reports and the ticket read them; a credit note also carries the
-    ' total of the invoice it returns.
+    ' The document's tables as the reports and the ticket read them; a credit or debit note also
+    ' carries the total of the invoice it affects.
     Public Shared Function GetTablasDocumentoByCodigoReimprimir(NDocumento As String, CodCaja As String, CodApertura As String, TipoDoc As String) As DataSet
         Dim ds = Conjunto({"HDR", "LINE", "SERIAL", "LOTES"}.Select(Function(p) ParteDoc(TipoDoc, p, NDocumento)).Append(ParteDoc(TipoDoc, "UBICACIONES", NDocumento, "Table4")).ToArray())
-        If UCase(TipoDoc) = "NC" Then
+        If UCase(TipoDoc) = "NC" OrElse UCase(TipoDoc) = "ND" Then
             Dim h = ds.Tables("HDR")
             h.Columns.Add("TotalFacturaOriginal", GetType(Decimal))
             For Each r As DataRow In h.Rows
                 Dim f = Fila("FacturaHDR", "NumFactura", Valor(r, "FacturaAfectada").ToString())
-                r("TotalFacturaOriginal") = If(f Is Nothing, 0D, CDec(f("Total")) + CDec(f("TotalRetenciones")))
+                r("TotalFacturaOriginal") = If(f Is Nothing, 0D, {"Total", "TotalRetenciones"}.Sum(Function(c) If(IsDBNull(f(c)), 0D, CDec(f(c)))))
             Next
         End If
         Return ds

@@ -1,0 +1,138 @@
+' Printing and reprinting (issues 12 and 17): the register's printer model (ConfigCaja) decides where a
+' document goes; the printer stand-ins' log, the ticket printer's PDF and the report print file show
+' what came out. The documents reprinted here are seeded in semillas/impresion.xml.
+Public Class ImpresionTests
+    Public Sub New()
+        Limpiar()
+        IniciarImpresoras()
+    End Sub
+
+    ' The register opened behind the licence check, once for the run (the start path runs Frm_Main's
+    ' setup, which can't run twice).
+    Private Shared Function Caja() As Frm_Main
+        Dim principal As Frm_Main = Nothing
+        EnUi(Sub() principal = EVSAZA.My.MyProject.Forms.Frm_Main)
+        Return If(principal.Visible, principal, IniciarCaja())
+    End Function
+
+    ' The register's printer model, switched as Frm_Main.Correlativo sets it; the fiscal printers
+    ' driven by a library open their port as a device file.
+    Private Shared Sub Modelo(nombre As String)
+        ConfigCaja.ModeloImpresora = nombre
+        ConfigCaja.PuertoImpresora = If(nombre = "VMAX", RegistroImpresoras & ".puerto", "COM1")
+        File.WriteAllText(RegistroImpresoras & ".puerto", "")
+    End Sub
+
+    ' Frm_Main's F7 (options), then the given key there, the supervisor authorising what asks for it;
+    ' the options close with Escape.
+    Private Shared Sub Opcion(principal As Frm_Main, tecla As Keys)
+        Responder(Of Frm_Autorizacion)(Sub(a)
+                                           a.Txt_con.Text = "9999"
+                                           a.Btn_Aceptar.PerformClick()
+                                       End Sub)
+        Responder(Of Frm_Opciones)(Sub(o) Despues(o, Sub()
+                                                        Invocar(o, "Frm_Opciones_KeyDown", o, New KeyEventArgs(tecla))
+                                                        Despues(o, Sub() Invocar(o, "Frm_Opciones_KeyDown", o, New KeyEventArgs(Keys.Escape)))
+                                                    End Sub))
+        EnUi(Sub() Invocar(principal, "Frm_Main_KeyDown", principal, New KeyEventArgs(Keys.F7)))
+    End Sub
+
+    ' Reprint (F7 in the options) of the document of a kind that the filter (number or RIF) finds.
+    Private Shared Sub Reimprimir(principal As Frm_Main, tipo As String, filtro As String)
+        Responder(Of Frm_Reimprimir)(Sub(r) Despues(r, Sub()
+                                                           r.Cbo_TipoDoc.SelectedValue = tipo
+                                                           r.Txt_Filtro.Text = filtro
+                                                           r.Btn_Reimprimir.PerformClick()
+                                                           If Not r.IsDisposed Then r.Btn_Cancelar.PerformClick()
+                                                       End Sub))
+        Opcion(principal, Keys.F7)
+    End Sub
+
+    ' The seeded documents reprinted on the ticket printer and the report printers show their own
+    ' lines and totals; on a fiscal printer, a number the printer never issued gives the program's
+    ' message for that printer.
+    <Fact>
+    Public Sub LosDocumentosSeReimprimenConSusLineasYTotales()
+        Dim principal = Caja()
+        ConfigPOS.Modulos.ReimprimeFactura = True
+        ConfigPOS.Modulos.ManejaNDebito = True
+        ConfigPOS.Modulos.ManejaOrdenDeEntrega = True
+        Try
+            Dim antes = Largo(ArchivoReportes), momento = Now
+            Modelo("Ticket")
+            Reimprimir(principal, "FACT", "00000090")
+            Dim ticket = PdfDesde(momento)
+            Modelo("PrinterX")
+            Reimprimir(principal, "FACT", "00000090")
+            Reimprimir(principal, "NC", "00000004")
+            Reimprimir(principal, "NE", "00000003")
+            Modelo("FormaLibre")
+            Reimprimir(principal, "ND", "00000002")
+            Dim reportes = Desde(ArchivoReportes, antes)
+            Assert.True(ticket.Contains("Harina de maíz") AndAlso Text.RegularExpressions.Regex.IsMatch(ticket, "TOTAL +Bs 249[.,]81"), String.Join("|", Mensajes) & vbLf & ticket)
+            For Each esperado In {"Factura.rpt", "Documento = COPIA", "Aceite vegetal 1 l", "249.81", "NotaCredito.rpt", "50.81",
+                                  "OrdenDeEntrega.rpt", "Arroz blanco 1 kg", "FormaLibre_NotaDebito", "Flete a domicilio", "11.60"}
+                Assert.True(reportes.Contains(esperado), esperado & " / " & String.Join("|", Mensajes) & vbLf & reportes)
+            Next
+
+            For Each caso In {({"Desarrollos PNP", "Error Remprimiendo documento fiscal"}), ({"VMAX", "Error Reimprimiendo factura fiscal"}),
+                              ({"AEG", "Error Reimprimiendo factura fiscal"}), ({"BemaTech", "Error imprimiendo copia Doc. fiscal. Error: Documento no encontrado"})}
+                Limpiar()
+                Modelo(caso(0))
+                Reimprimir(principal, "FACT", "00000090")
+                Assert.True(Mensajes.Any(Function(m) m.StartsWith(caso(1))), caso(0) & ": " & String.Join("|", Mensajes))
+            Next
+        Finally
+            ConfigPOS.Modulos.ReimprimeFactura = False
+            ConfigPOS.Modulos.ManejaNDebito = False
+            ConfigPOS.Modulos.ManejaOrdenDeEntrega = False
+            EnUi(Sub() principal.Correlativo())
+        End Try
+    End Sub
+
+    ' A collection receipt (Alt+E in the options) reprints its report with its own invoices.
+    <Fact>
+    Public Sub ElReciboDeCobroSeReimprime()
+        Dim principal = Caja()
+        ConfigPOS.Modulos.ManejaFacturacionACredito = True
+        Try
+            Dim antes = Largo(ArchivoReportes)
+            Responder(Of Frm_ReimprimirReciboCobro)(Sub(r) Despues(r, Sub()
+                                                                      r.txt_filtro.Text = "RC01-000003"
+                                                                      r.Btn_guardar.PerformClick()
+                                                                      If Not r.IsDisposed Then r.Btn_Cancelar.PerformClick()
+                                                                  End Sub))
+            Opcion(principal, Keys.Alt Or Keys.E)
+            Dim reporte = Desde(ArchivoReportes, antes)
+            Assert.True(reporte.Contains("ReciboCobro.rpt") AndAlso reporte.Contains("RC01-000003") AndAlso reporte.Contains("00000090"), String.Join("|", Mensajes) & vbLf & reporte)
+        Finally
+            ConfigPOS.Modulos.ManejaFacturacionACredito = False
+        End Try
+    End Sub
+
+    ' A dispatch order (Alt+C in the options) is reprinted once per location, each on its location's
+    ' printer, and its lines end up printed again.
+    <Fact>
+    Public Sub LaOrdenDeDespachoSeReimprimePorUbicacion()
+        Dim principal = Caja()
+        Dim emite = ConfigPOS.EmiteOrdenDespacho
+        ConfigPOS.EmiteOrdenDespacho = True
+        Try
+            Dim antes = Largo(ArchivoReportes)
+            Responder(Of Frm_Reimprimir_despacho)(Sub(d) Despues(d, Sub()
+                                                                    d.txt_filtro.Text = "A01-00000090"
+                                                                    d.Btn_guardar.PerformClick()
+                                                                    d.Btn_Cancelar.PerformClick()
+                                                                End Sub))
+            Opcion(principal, Keys.Alt Or Keys.C)
+            Dim hojas = Desde(ArchivoReportes, antes)
+            Assert.Contains(Mensajes, Function(m) m.Contains("ubicacion ALM1"))
+            Assert.Contains(Mensajes, Function(m) m.Contains("ubicacion ALM2"))
+            Assert.True(hojas.Contains("Impresora: DESPACHO-VIVERES") AndAlso hojas.Contains("Harina de maíz 1 kg") AndAlso
+                        hojas.Contains("Impresora: DESPACHO-ACEITES") AndAlso hojas.Contains("Aceite vegetal 1 l"), String.Join("|", Mensajes) & vbLf & hojas)
+            Assert.All(TablaServidor("FacturaLINE").Select("NumFactura = 'A01-00000090'"), Sub(l) Assert.True(CBool(l("ImpresoDespacho"))))
+        Finally
+            ConfigPOS.EmiteOrdenDespacho = emite
+        End Try
+    End Sub
+End Class
