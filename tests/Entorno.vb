@@ -198,12 +198,6 @@ Public Module Entorno
         Loop
     End Sub
 
-    ' Runs an answer's work once the watcher's tick is over: a modal form it opens is then watched too
-    ' (Mono does not raise a timer's Tick again while its handler runs).
-    Public Sub Despues(f As Form, accion As Action)
-        f.BeginInvoke(accion)
-    End Sub
-
     ' What a file got past a length read before (empty while it does not exist).
     Public Function Largo(archivo As String) As Long
         Return If(File.Exists(archivo), New FileInfo(archivo).Length, 0)

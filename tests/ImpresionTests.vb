@@ -30,21 +30,21 @@ Public Class ImpresionTests
                                            a.Txt_con.Text = "9999"
                                            a.Btn_Aceptar.PerformClick()
                                        End Sub)
-        Responder(Of Frm_Opciones)(Sub(o) Despues(o, Sub()
-                                                        Invocar(o, "Frm_Opciones_KeyDown", o, New KeyEventArgs(tecla))
-                                                        Despues(o, Sub() Invocar(o, "Frm_Opciones_KeyDown", o, New KeyEventArgs(Keys.Escape)))
-                                                    End Sub))
+        Responder(Of Frm_Opciones)(Sub(o)
+                                       Invocar(o, "Frm_Opciones_KeyDown", o, New KeyEventArgs(tecla))
+                                       Invocar(o, "Frm_Opciones_KeyDown", o, New KeyEventArgs(Keys.Escape))
+                                   End Sub)
         EnUi(Sub() Invocar(principal, "Frm_Main_KeyDown", principal, New KeyEventArgs(Keys.F7)))
     End Sub
 
     ' Reprint (F7 in the options) of the document of a kind that the filter (number or RIF) finds.
     Private Shared Sub Reimprimir(principal As Frm_Main, tipo As String, filtro As String)
-        Responder(Of Frm_Reimprimir)(Sub(r) Despues(r, Sub()
-                                                           r.Cbo_TipoDoc.SelectedValue = tipo
-                                                           r.Txt_Filtro.Text = filtro
-                                                           r.Btn_Reimprimir.PerformClick()
-                                                           If Not r.IsDisposed Then r.Btn_Cancelar.PerformClick()
-                                                       End Sub))
+        Responder(Of Frm_Reimprimir)(Sub(r)
+                                         r.Cbo_TipoDoc.SelectedValue = tipo
+                                         r.Txt_Filtro.Text = filtro
+                                         r.Btn_Reimprimir.PerformClick()
+                                         If Not r.IsDisposed Then r.Btn_Cancelar.PerformClick()
+                                     End Sub)
         Opcion(principal, Keys.F7)
     End Sub
 
@@ -97,14 +97,14 @@ Public Class ImpresionTests
         ConfigPOS.Modulos.ManejaFacturacionACredito = True
         Try
             Dim antes = Largo(ArchivoReportes)
-            Responder(Of Frm_ReimprimirReciboCobro)(Sub(r) Despues(r, Sub()
-                                                                      r.txt_filtro.Text = "RC01-000003"
-                                                                      r.Btn_guardar.PerformClick()
-                                                                      If Not r.IsDisposed Then r.Btn_Cancelar.PerformClick()
-                                                                  End Sub))
+            Responder(Of Frm_ReimprimirReciboCobro)(Sub(r)
+                                                        r.txt_filtro.Text = "RC01-000090"
+                                                        r.Btn_guardar.PerformClick()
+                                                        If Not r.IsDisposed Then r.Btn_Cancelar.PerformClick()
+                                                    End Sub)
             Opcion(principal, Keys.Alt Or Keys.E)
             Dim reporte = Desde(ArchivoReportes, antes)
-            Assert.True(reporte.Contains("ReciboCobro.rpt") AndAlso reporte.Contains("RC01-000003") AndAlso reporte.Contains("00000090"), String.Join("|", Mensajes) & vbLf & reporte)
+            Assert.True(reporte.Contains("ReciboCobro.rpt") AndAlso reporte.Contains("RC01-000090") AndAlso reporte.Contains("00000090"), String.Join("|", Mensajes) & vbLf & reporte)
         Finally
             ConfigPOS.Modulos.ManejaFacturacionACredito = False
         End Try
@@ -119,11 +119,11 @@ Public Class ImpresionTests
         ConfigPOS.EmiteOrdenDespacho = True
         Try
             Dim antes = Largo(ArchivoReportes)
-            Responder(Of Frm_Reimprimir_despacho)(Sub(d) Despues(d, Sub()
-                                                                    d.txt_filtro.Text = "A01-00000090"
-                                                                    d.Btn_guardar.PerformClick()
-                                                                    d.Btn_Cancelar.PerformClick()
-                                                                End Sub))
+            Responder(Of Frm_Reimprimir_despacho)(Sub(d)
+                                                      d.txt_filtro.Text = "A01-00000090"
+                                                      d.Btn_guardar.PerformClick()
+                                                      d.Btn_Cancelar.PerformClick()
+                                                  End Sub)
             Opcion(principal, Keys.Alt Or Keys.C)
             Dim hojas = Desde(ArchivoReportes, antes)
             Assert.Contains(Mensajes, Function(m) m.Contains("ubicacion ALM1"))

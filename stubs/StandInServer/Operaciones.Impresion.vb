@@ -84,10 +84,11 @@ Partial Public NotInheritable Class Operaciones
         Return Conjunto(ParteDoc(TipoDoc, "LINE", NDocumento))
     End Function
 
-    ' The document's tables as the reports and the ticket read them; a credit or debit note also
-    ' carries the total of the invoice it affects.
+    ' The document's tables as the reports and the ticket read them, with its payments (LINE_CBR); a
+    ' credit or debit note also carries the total of the invoice it affects.
     Public Shared Function GetTablasDocumentoByCodigoReimprimir(NDocumento As String, CodCaja As String, CodApertura As String, TipoDoc As String) As DataSet
         Dim ds = Conjunto({"HDR", "LINE", "SERIAL", "LOTES"}.Select(Function(p) ParteDoc(TipoDoc, p, NDocumento)).Append(ParteDoc(TipoDoc, "UBICACIONES", NDocumento, "Table4")).ToArray())
+        If Db.Tables.Contains("CobrosLINE") Then ds.Tables.Add(Tabla("LINE_CBR", Filas("CobrosLINE", "NFactura", NDocumento), "CobrosLINE"))
         If UCase(TipoDoc) = "NC" OrElse UCase(TipoDoc) = "ND" Then
             Dim h = ds.Tables("HDR")
             h.Columns.Add("TotalFacturaOriginal", GetType(Decimal))
@@ -101,17 +102,26 @@ Partial Public NotInheritable Class Operaciones
 #End Region
 
 #Region "Recibos de cobro"
+    ' The receipts (RecibosCobroHDR), each with its customer's phone and address, as the screen shows them.
     Public Shared Function GetReciboCobroReimpresion(CodCliente As String) As DataSet
-        Return Conjunto(Tabla("HDR", Filas("ReciboCobroHDR").Where(Function(r) CodCliente = "" OrElse r("CodCliente").Equals(CodCliente)).Reverse(), "ReciboCobroHDR"))
+        Dim t = Tabla("HDR", Filas("RecibosCobroHDR").Where(Function(r) CodCliente = "" OrElse r("CodCliente").Equals(CodCliente)).Reverse(), "RecibosCobroHDR")
+        For Each c In {"Telefono", "Direccion"}
+            If Not t.Columns.Contains(c) Then t.Columns.Add(c)
+        Next
+        For Each r As DataRow In t.Rows
+            Dim c = Fila("Clientes", "CodCliente", r("CodCliente"))
+            r("Telefono") = If(c?("Telefono"), "") : r("Direccion") = If(c?("Direccion"), "")
+        Next
+        Return Conjunto(t)
     End Function
 
     Public Shared Function GetReciboCobroDetalleReimpresion(NDocumento As String, CodCaja As String, CodApertura As String) As DataSet
-        Return Conjunto(Tabla("LINE", Filas("ReciboCobroLINE", "NroRecibo", NDocumento, "CodCaja", CodCaja), "ReciboCobroLINE"))
+        Return Conjunto(Tabla("LINE", Filas("RecibosCobroLINE", "NroRecibo", NDocumento, "CodCaja", CodCaja), "RecibosCobroLINE"))
     End Function
 
     Public Shared Function GetTablasReciboCobroByCodigoReimpresion(NDocumento As String, CodCaja As String, CodApertura As String) As DataSet
-        Return Conjunto(Tabla("HDR", Filas("ReciboCobroHDR", "NroRecibo", NDocumento, "CodCaja", CodCaja), "ReciboCobroHDR"),
-                        Tabla("LINE", Filas("ReciboCobroLINE", "NroRecibo", NDocumento, "CodCaja", CodCaja), "ReciboCobroLINE"))
+        Return Conjunto(Tabla("HDR", Filas("RecibosCobroHDR", "NroRecibo", NDocumento, "CodCaja", CodCaja), "RecibosCobroHDR"),
+                        Tabla("LINE", Filas("RecibosCobroLINE", "NroRecibo", NDocumento, "CodCaja", CodCaja), "RecibosCobroLINE"))
     End Function
 #End Region
 
