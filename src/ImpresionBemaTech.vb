@@ -145,7 +145,7 @@ Module ImpresionBemaTech
 
     ''' <summary>
     ''' Sends the whole document; on success the fiscal number returned is written to the HDR
-    ''' NumTicketFiscal, where the callers read it. Donation lines whose campaign is not included
+    ''' NumTicketFiscal, where the callers read it, and NumDocConsPOS, the number the reprints ask for. Donation lines whose campaign is not included
     ''' in the invoice are left out, as in the other printers.
     ''' </summary>
     Private Function DocumentoFiscal(tipo As String, Datos As DataSet, Cobros As DataSet) As Boolean
@@ -170,7 +170,7 @@ Module ImpresionBemaTech
                 .docPOS = If(tipo = "factura", Col("NumFactura"), Col("NumNotaCredito")), .facturaAfectada = Col("NumFactFiscalAfectada"),
                 .serialAfectada = Col("SerialImpresoraFiscalAfectada"), .fechaAfectada = Col("FechaFactura"), .baseIGTF = Col("BaseIGTF"),
                 .lineas = lineas, .pagos = pagos})
-            If res.Success Then hdr("NumTicketFiscal") = res.mensaje
+            If res.Success Then hdr("NumTicketFiscal") = res.mensaje : hdr("NumDocConsPOS") = res.mensaje
             Return res.Success
         Catch ex As Exception
             UltimoRetorno = ex.Message
