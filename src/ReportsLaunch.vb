@@ -1910,14 +1910,15 @@ Public Class ReportsLaunch
 
         Select Case Reporte
 
-            ' When auto-print is on, every report except the two till closings is disposed
-            ' together with the form right after printing, so no preview stays open. The till
-            ' closings never print automatically, so they are always left on screen.
+            ' When auto-print is on, every report except the two till closings is closed (and so
+            ' disposed) as soon as it is shown, so no preview stays open: disposing it here, inside
+            ' Load, would leave Show a disposed form. The till closings never print automatically,
+            ' so they are always left on screen.
             Case "CIERRE", "CIERRE_X"
             Case Else
                 If ConfigPOS.ImprimirDocAuto Then
                     CRDocument.Dispose()
-                    Me.Dispose()
+                    BeginInvoke(New MethodInvoker(AddressOf Close))
                 End If
 
         End Select
