@@ -135,4 +135,37 @@ Public Class ImpresionTests
             ConfigPOS.EmiteOrdenDespacho = emite
         End Try
     End Sub
+
+    ' The register's voucher printer (Cajas.ImpresoraVoucher, which only CargarConfig sets).
+    Private Shared Sub Voucher(tipo As String)
+        GetType(ConfiguracionCaja).GetProperty("TipoImpresoraVoucher").SetValue(ConfigCaja, tipo)
+    End Sub
+
+    ' A card voucher and a donation ticket go to the register's voucher printer: the fiscal printer of
+    ' each model (its non-fiscal document) or the ticket printer.
+    <Fact>
+    Public Sub ElVoucherYElTicketDeDonacionSeImprimenEnLaImpresoraDeVouchers()
+        Caja()
+        Dim anterior = ConfigCaja.TipoImpresoraVoucher
+        Try
+            Voucher("Fiscal")
+            For Each m In {"Desarrollos PNP", "VMAX", "AEG", "BemaTech"}
+                Dim antes = Largo(RegistroImpresoras)
+                Modelo(m)
+                EnUi(Sub()
+                         ImprimirVoucherSitef("APROBADA" & vbCrLf & "REF 123456")
+                         ImprimirTicketDonacion(5D)
+                     End Sub)
+                Dim log = Desde(RegistroImpresoras, antes)
+                Assert.True(log.Contains("SITEF") AndAlso log.Contains("REF 123456") AndAlso log.Contains("Monto Donacion"), m & ": " & String.Join("|", Mensajes) & vbLf & log)
+            Next
+            Voucher("Ticket")
+            Dim momento = Now
+            EnUi(Sub() ImprimirVoucherSitef("APROBADA" & vbCrLf & "REF 654321"))
+            Assert.Contains("REF 654321", PdfDesde(momento))
+        Finally
+            Voucher(anterior)
+            Modelo("FormaLibre")
+        End Try
+    End Sub
 End Class
