@@ -7,14 +7,6 @@ Public Class ImpresionTests
         IniciarImpresoras()
     End Sub
 
-    ' The register opened behind the licence check, once for the run (the start path runs Frm_Main's
-    ' setup, which can't run twice).
-    Private Shared Function Caja() As Frm_Main
-        Dim principal As Frm_Main = Nothing
-        EnUi(Sub() principal = EVSAZA.My.MyProject.Forms.Frm_Main)
-        Return If(principal.Visible, principal, IniciarCaja())
-    End Function
-
     ' The register's printer model, switched as Frm_Main.Correlativo sets it; the fiscal printers
     ' driven by a library open their port as a device file.
     Private Shared Sub Modelo(nombre As String)
@@ -53,7 +45,7 @@ Public Class ImpresionTests
     ' message for that printer.
     <Fact>
     Public Sub LosDocumentosSeReimprimenConSusLineasYTotales()
-        Dim principal = Caja()
+        Dim principal = IniciarCaja()
         ConfigPOS.Modulos.ReimprimeFactura = True
         ConfigPOS.Modulos.ManejaNDebito = True
         ConfigPOS.Modulos.ManejaOrdenDeEntrega = True
@@ -93,7 +85,7 @@ Public Class ImpresionTests
     ' A collection receipt (Alt+E in the options) reprints its report with its own invoices.
     <Fact>
     Public Sub ElReciboDeCobroSeReimprime()
-        Dim principal = Caja()
+        Dim principal = IniciarCaja()
         ConfigPOS.Modulos.ManejaFacturacionACredito = True
         Try
             Dim antes = Largo(ArchivoReportes)
@@ -114,7 +106,7 @@ Public Class ImpresionTests
     ' printer, and its lines end up printed again.
     <Fact>
     Public Sub LaOrdenDeDespachoSeReimprimePorUbicacion()
-        Dim principal = Caja()
+        Dim principal = IniciarCaja()
         Dim emite = ConfigPOS.EmiteOrdenDespacho
         ConfigPOS.EmiteOrdenDespacho = True
         Try
@@ -145,7 +137,7 @@ Public Class ImpresionTests
     ' each model (its non-fiscal document) or the ticket printer.
     <Fact>
     Public Sub ElVoucherYElTicketDeDonacionSeImprimenEnLaImpresoraDeVouchers()
-        Caja()
+        IniciarCaja()
         Dim anterior = ConfigCaja.TipoImpresoraVoucher
         Try
             Voucher("Fiscal")

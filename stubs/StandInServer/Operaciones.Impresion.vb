@@ -252,10 +252,6 @@ Partial Public NotInheritable Class Operaciones
     Public Shared Function GetDireccionesClienteByCodCliente(CodCliente As String) As DataSet
         Return Consulta("Clientes", "CodCliente", CodCliente)
     End Function
-
-    Public Shared Function GetClienteSelectRif(Rif As String) As DataSet
-        Return Consulta("Clientes", "Rif", Rif)
-    End Function
 #End Region
 
 #Region "Factura electrónica"
