@@ -44,7 +44,7 @@ Partial Public NotInheritable Class Operaciones
 
     ' The documents of a kind issued at a register (any register when CodCaja is empty), newest first;
     ' held sales are not documents.
-    Private Shared Function Documentos(TipoDoc As String, CodCaja As String) As IEnumerable(Of DataRow)
+    Private Shared Function Emitidos(TipoDoc As String, CodCaja As String) As IEnumerable(Of DataRow)
         Dim t = Clase(TipoDoc)(0) & "HDR"
         If Not Db.Tables.Contains(t) Then Return {}
         Return Filas(t).Where(Function(r) (CodCaja = "" OrElse String.Equals(Valor(r, "CodCaja").ToString(), CodCaja, StringComparison.OrdinalIgnoreCase)) AndAlso
@@ -69,15 +69,15 @@ Partial Public NotInheritable Class Operaciones
 
 #Region "Reimpresión de documentos"
     Public Shared Function GetDocumentoFiscalReimpresion(CodCaja As String, TipoDoc As String) As DataSet
-        Return Cabeceras(TipoDoc, Documentos(TipoDoc, CodCaja))
+        Return Cabeceras(TipoDoc, Emitidos(TipoDoc, CodCaja))
     End Function
 
     Public Shared Function GetDocumentoReimpresionBusqueda(Filtro As String, CodCaja As String, TipoDoc As String) As DataSet
-        Return Cabeceras(TipoDoc, Documentos(TipoDoc, CodCaja).Where(Function(r) {"NumTicketFiscal", "Rif", "CodCliente", "NomCliente"}.Any(Function(c) Valor(r, c).ToString().IndexOf(Filtro, StringComparison.OrdinalIgnoreCase) >= 0)))
+        Return Cabeceras(TipoDoc, Emitidos(TipoDoc, CodCaja).Where(Function(r) {"NumTicketFiscal", "Rif", "CodCliente", "NomCliente"}.Any(Function(c) Valor(r, c).ToString().IndexOf(Filtro, StringComparison.OrdinalIgnoreCase) >= 0)))
     End Function
 
     Public Shared Function GetDocmentoReimpresionByBuscadorEspecifico(NDocumento As String, Caja As String, CodApertura As String, TipoDoc As String) As DataSet
-        Return Cabeceras(TipoDoc, Documentos(TipoDoc, Caja).Where(Function(r) r(Clase(TipoDoc)(1)).Equals(NDocumento)))
+        Return Cabeceras(TipoDoc, Emitidos(TipoDoc, Caja).Where(Function(r) r(Clase(TipoDoc)(1)).Equals(NDocumento)))
     End Function
 
     Public Shared Function GetDocmentoReimpresionSeleccion(NDocumento As String, Caja As String, CodApertura As String, TipoDoc As String) As DataSet
@@ -134,7 +134,7 @@ Partial Public NotInheritable Class Operaciones
             t.Columns.Add(c, If(c = "Fecha", GetType(Date), If(c = "Total", GetType(Decimal), GetType(String))))
         Next
         For Each tipo In {"FA", "NC"}
-            For Each r In Documentos(tipo, CodCaja).Where(Function(d) LineasDespacho(tipo, d(Clase(tipo)(1))).Any())
+            For Each r In Emitidos(tipo, CodCaja).Where(Function(d) LineasDespacho(tipo, d(Clase(tipo)(1))).Any())
                 t.Rows.Add(r(Clase(tipo)(1)), r("NumTicketFiscal"), If(IsDBNull(Valor(r, "FechaFactura")), Valor(r, "Fecha"), r("FechaFactura")), Valor(r, "Rif"), r("NomCliente"), r("Total"), r("NomCaja"), r("CodCaja"), r("CodApertura"), tipo)
             Next
         Next
@@ -173,7 +173,7 @@ Partial Public NotInheritable Class Operaciones
         Dim h As New DataTable("HDR"), l As New DataTable("LINE")
         For Each c In "NumTicketFiscal CodCliente NomCliente NomCaja Fiscal FechaFactura".Split(" "c) : h.Columns.Add(c, If(c = "Fiscal", GetType(Boolean), If(c.StartsWith("Fecha"), GetType(Date), GetType(String)))) : Next
         For Each c In "NumFactura CodArticulo Descripcion Cantidad Nombre RutaImpresora NumLineas GrpArticulo CodCombo".Split(" "c) : l.Columns.Add(c, If(c = "Cantidad", GetType(Decimal), GetType(String))) : Next
-        Dim d = Documentos(TipoDoc, "").FirstOrDefault(Function(r) r(Clase(TipoDoc)(1)).Equals(NDocumento))
+        Dim d = Emitidos(TipoDoc, "").FirstOrDefault(Function(r) r(Clase(TipoDoc)(1)).Equals(NDocumento))
         If d IsNot Nothing Then
             h.Rows.Add(d("NumTicketFiscal"), d("CodCliente"), d("NomCliente"), d("NomCaja"), Not Valor(d, "NoFiscal").Equals(True), If(IsDBNull(Valor(d, "FechaFactura")), Valor(d, "Fecha"), d("FechaFactura")))
             For Each r In LineasDespacho(TipoDoc, NDocumento).Where(Function(x) Not x("ImpresoDespacho").Equals(True))
