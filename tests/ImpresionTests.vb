@@ -52,10 +52,10 @@ Public Class ImpresionTests
         Try
             Dim antes = Largo(ArchivoReportes), momento = Now
             Modelo("Ticket")
-            Reimprimir(principal, "FACT", "00000090")
+            Reimprimir(principal, "FACT", "09000090")
             Dim ticket = PdfDesde(momento)
             Modelo("PrinterX")
-            Reimprimir(principal, "FACT", "00000090")
+            Reimprimir(principal, "FACT", "09000090")
             Reimprimir(principal, "NC", "00000004")
             Reimprimir(principal, "NE", "00000003")
             Modelo("FormaLibre")
@@ -71,7 +71,7 @@ Public Class ImpresionTests
                               ({"AEG", "Error Reimprimiendo factura fiscal"}), ({"BemaTech", "Error imprimiendo copia Doc. fiscal. Error: Documento no encontrado"})}
                 Limpiar()
                 Modelo(caso(0))
-                Reimprimir(principal, "FACT", "00000090")
+                Reimprimir(principal, "FACT", "09000090")
                 Assert.True(Mensajes.Any(Function(m) m.StartsWith(caso(1))), caso(0) & ": " & String.Join("|", Mensajes))
             Next
         Finally
@@ -96,7 +96,7 @@ Public Class ImpresionTests
                                                     End Sub)
             Opcion(principal, Keys.Alt Or Keys.E)
             Dim reporte = Desde(ArchivoReportes, antes)
-            Assert.True(reporte.Contains("ReciboCobro.rpt") AndAlso reporte.Contains("RC01-000090") AndAlso reporte.Contains("00000090"), String.Join("|", Mensajes) & vbLf & reporte)
+            Assert.True(reporte.Contains("ReciboCobro.rpt") AndAlso reporte.Contains("RC01-000090") AndAlso reporte.Contains("09000090"), String.Join("|", Mensajes) & vbLf & reporte)
         Finally
             ConfigPOS.Modulos.ManejaFacturacionACredito = False
         End Try
