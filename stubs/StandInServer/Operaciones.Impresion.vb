@@ -249,9 +249,6 @@ Partial Public NotInheritable Class Operaciones
         Return "0"
     End Function
 
-    Public Shared Function GetDireccionesClienteByCodCliente(CodCliente As String) As DataSet
-        Return Consulta("Clientes", "CodCliente", CodCliente)
-    End Function
 #End Region
 
 #Region "Factura electrónica"
