@@ -386,9 +386,7 @@ Partial Public Class Frm_Busqueda
                 Grd_Busqueda.Columns("NumFactura").HeaderText = "N° Factura"
                 Grd_Busqueda.Columns("CodCliente").HeaderText = "Cédula"
                 Grd_Busqueda.Columns("NomCliente").HeaderText = "Nombre"
-                ' "total" and "Total" in this branch name the same column, because name lookups
-                ' ignore case.
-                Grd_Busqueda.Columns("total").HeaderText = "Total"
+                Grd_Busqueda.Columns("Total").HeaderText = "Total"
                 ' NumFactura and NumTicketFiscal are both titled "N° Factura". NumFactura is
                 ' hidden below, which leaves NumTicketFiscal as the visible number, moved to the
                 ' first position.
@@ -405,7 +403,7 @@ Partial Public Class Frm_Busqueda
                 Grd_Busqueda.Columns("NumFactura").AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
                 Grd_Busqueda.Columns("CodCliente").AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
                 Grd_Busqueda.Columns("NomCliente").AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
-                Grd_Busqueda.Columns("total").AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
+                Grd_Busqueda.Columns("Total").AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
                 Grd_Busqueda.Columns("NumTicketFiscal").AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
 
                 Grd_Busqueda.Columns("NumTicketFiscal").DisplayIndex = 0
@@ -517,7 +515,7 @@ Partial Public Class Frm_Busqueda
                 Grd_Busqueda.Columns("NumFactura").HeaderText = "N° Factura"
                 Grd_Busqueda.Columns("CodCliente").HeaderText = "Cédula"
                 Grd_Busqueda.Columns("NomCliente").HeaderText = "Nombre"
-                Grd_Busqueda.Columns("total").HeaderText = "Total"
+                Grd_Busqueda.Columns("Total").HeaderText = "Total"
                 Grd_Busqueda.Columns("NumTicketFiscal").HeaderText = "N° Factura"
 
                 Grd_Busqueda.Columns("CodCaja").Visible = False
@@ -532,7 +530,7 @@ Partial Public Class Frm_Busqueda
                 Grd_Busqueda.Columns("NumFactura").AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
                 Grd_Busqueda.Columns("CodCliente").AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
                 Grd_Busqueda.Columns("NomCliente").AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
-                Grd_Busqueda.Columns("total").AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
+                Grd_Busqueda.Columns("Total").AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
                 Grd_Busqueda.Columns("NumTicketFiscal").AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
 
                 Grd_Busqueda.Columns("NumTicketFiscal").DisplayIndex = 0

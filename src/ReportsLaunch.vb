@@ -1917,7 +1917,7 @@ Public Class ReportsLaunch
             Case Else
                 If ConfigPOS.ImprimirDocAuto Then
                     CRDocument.Dispose()
-                    Me.Dispose()
+                    Me.BeginInvoke(New MethodInvoker(AddressOf Me.Dispose))
                 End If
 
         End Select

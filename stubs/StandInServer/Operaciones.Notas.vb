@@ -1,0 +1,159 @@
+' Handlers of the credit and debit notes (Frm_NotaCredito, Frm_NotaDebito): the invoices of
+' FacturaHDR/LINE/... a note is made against, and the notes, kept in NotaCredito*/NotaDebito* with
+' the structure of the invoice tables. Saving a note takes its correlatives and, for a credit note,
+' returns the lines to the invoice and their stock to the warehouse and lowers the invoice's balance.
+Partial Public NotInheritable Class Operaciones
+    Private Shared ReadOnly PartesNota As String() = {"HDR", "LINE", "SERIAL", "LOTES", "UBICACIONES"}
+
+    ' The table of a kind of note (NotaCredito/NotaDebito), made from the invoice's on first use.
+    Private Shared Function TablaNota(tipo As String, parte As String) As DataTable
+        If Not Db.Tables.Contains(tipo & parte) Then
+            Dim t As DataTable = Db.Tables("Factura" & parte).Clone()
+            t.TableName = tipo & parte
+            Db.Tables.Add(t)
+        End If
+        Return Db.Tables(tipo & parte)
+    End Function
+
+    ' A note's tables as the program reads them; with no number, empty: the structure a note is built in.
+    Private Shared Function Nota(tipo As String, NDocumento As String, CodCaja As String) As DataSet
+        Return Conjunto(PartesNota.Select(Function(p) Tabla(p, Filas(TablaNota(tipo, p).TableName, "NumNota", NDocumento, "CodCaja", CodCaja), tipo & p)).ToArray())
+    End Function
+
+    ' An invoice's tables for a note. Values the sale left empty read as empty, zero or false; the
+    ' balance still to credit starts at the invoice's total.
+    Private Shared Function FacturaParaNota(NDocumento As String, CodCaja As String, CodApertura As String) As DataSet
+        Dim h As DataRow() = Filas("FacturaHDR", "NumFactura", NDocumento, "CodCaja", CodCaja).Where(Function(r) CodApertura = "" OrElse CodApertura.Equals(r("CodApertura"))).ToArray()
+        For Each r As DataRow In h
+            If IsDBNull(r("SaldoFinancieroDisponible")) Then Asignar(r, "SaldoFinancieroDisponible", r("Total"), "SaldoFinancieroDisponibleUsd", r("Total") / r("TasaUSD"))
+        Next
+        Dim ds As DataSet = Conjunto(PartesNota.Select(Function(p) Tabla(p, If(h.Length = 0, {}, Filas("Factura" & p, "NumFactura", NDocumento, "CodCaja", CodCaja)), "Factura" & p)).ToArray())
+        For Each t As DataTable In ds.Tables
+            For Each r As DataRow In t.Rows
+                For Each c As DataColumn In t.Columns
+                    If IsDBNull(r(c)) AndAlso c.DataType IsNot GetType(Date) Then r(c) = If(c.DataType Is GetType(String), "", Convert.ChangeType(0, c.DataType))
+                Next
+            Next
+            t.AcceptChanges()
+        Next
+        Return ds
+    End Function
+
+    ' The next number of a series: "A01-00000007" gives "A01-00000008".
+    Private Shared Function SiguienteNumero(numero As String) As String
+        Dim m = Text.RegularExpressions.Regex.Match(numero, "\d+$")
+        Return numero.Substring(0, m.Index) & (Long.Parse(m.Value) + 1).ToString(New String("0"c, m.Length))
+    End Function
+
+    ' Moves a register's correlative past the number a document was saved with.
+    Private Shared Sub AvanzarCorrelativo(CodCaja As String, columna As String, usado As String)
+        Dim r As DataRow = Fila("CajaCorrelativos", "CodCaja", CodCaja)
+        If r IsNot Nothing AndAlso String.Equals(Convert.ToString(r(columna)), usado, StringComparison.OrdinalIgnoreCase) Then r(columna) = SiguienteNumero(usado)
+    End Sub
+
+    ' Saves the note's rows; a number already saved is refused.
+    Private Shared Function GuardarNota(tipo As String, datos As DataSet) As String
+        Dim h As DataRow = datos.Tables("HDR").Rows(0)
+        If Fila(tipo & "HDR", "NumNota", h("NumNota"), "CodCaja", h("CodCaja")) IsNot Nothing Then Return "La nota " & h("NumNota") & " ya existe"
+        For Each p As String In PartesNota
+            For Each r As DataRow In If(datos.Tables.Contains(p), datos.Tables(p).Rows.Cast(Of DataRow)(), {})
+                Copiar(r, Agregar(TablaNota(tipo, p).TableName))
+            Next
+        Next
+        Return "0"
+    End Function
+
+#Region "Nota de crédito"
+    Public Shared Function GetTablasNCreditoByCodigo(NDocumento As String, CodCaja As String) As DataSet
+        Return Nota("NotaCredito", NDocumento, CodCaja)
+    End Function
+
+    Public Shared Function GetMotivosNotaCreditoActivo() As DataSet
+        Return Consulta("MotivosNotaCredito", "Activo", True)
+    End Function
+
+    ' The register's invoices with something left to return, whose number holds the text typed.
+    Public Shared Function GetListaFacturasByCodCajaNC(NFactura As String, CodCaja As String) As DataSet
+        Dim t As DataTable = Tabla("Table", Filas("FacturaHDR", "CodCaja", CodCaja).Where(Function(h)
+                Dim l = Filas("FacturaLINE", "NumFactura", h("NumFactura"), "CodCaja", CodCaja)
+                Return Not h("Anulado").Equals(True) AndAlso (h("NumFactura") & "|" & h("NumTicketFiscal")).ToString().ToUpper().Contains(NFactura.ToUpper()) AndAlso
+                    l.Any(Function(x) CDec(x("Cantidad")) > If(IsDBNull(x("CantidadPiezasDevueltas")), 0D, CDec(x("CantidadPiezasDevueltas"))))
+            End Function), "FacturaHDR").DefaultView.ToTable("Table", False, "NumFactura", "CodCliente", "NomCliente", "Total", "NumTicketFiscal", "FechaFactura", "CodCaja", "CodApertura")
+        ' The stand-in keeps no dispatch orders: every invoice counts as delivered.
+        t.Columns.Add("Entregado", GetType(Boolean), "true")
+        t.Columns.Add("SinSerializar", GetType(Boolean))
+        Return Conjunto(t)
+    End Function
+
+    Public Shared Function GetTablasFacturasByCodigoNC(NDocumento As String, CodCaja As String, CodApertura As String) As DataSet
+        Return FacturaParaNota(NDocumento, CodCaja, CodApertura)
+    End Function
+
+    ' The invoice's lines with what they sold and what was returned.
+    Public Shared Function GetFacturaLineExistencia(NDocumento As String, CodApertura As String, CodCaja As String) As DataSet
+        Return Conjunto(FacturaParaNota(NDocumento, CodCaja, CodApertura).Tables("LINE").DefaultView.ToTable("Table", False, "NumLineas", "CodArticulo", "Cantidad", "CantidadPiezasDevueltas"))
+    End Function
+
+    Public Shared Function GetFacturaLineExistenciaNC(NDocumento As String, CodApertura As String, CodCaja As String, CodArticulo As String, NumLinea As Integer) As DataSet
+        Dim t As DataTable = GetFacturaLineExistencia(NDocumento, CodApertura, CodCaja).Tables(0)
+        t.DefaultView.RowFilter = $"NumLineas = {NumLinea} AND CodArticulo = '{CodArticulo.Replace("'", "''")}'"
+        Return Conjunto(t.DefaultView.ToTable())
+    End Function
+
+    ' Saves a credit note: its lines go back to the invoice (pieces returned, serials and lots
+    ' returned), their stock back to the warehouse, the invoice's balance and pending amount go
+    ' down by the note, and the register's correlatives move on. A line returning more than the
+    ' invoice has left refuses the whole note.
+    Public Shared Function CreateUpdateNotaCreditoTrans(DatosNotaCredito As DataSet, DatosFactura As DataSet, DatosReintegro As DataSet, Denominacion As DataSet, DatosAnticipo As DataSet, NoFiscal As Boolean, Manual As Boolean, FormaLibre As Boolean, SaldoAFavorDelCliente As Boolean, CerrarFacturaPendiente As Boolean, ContabilizarFecha As Boolean) As String
+        Dim n As DataRow = DatosNotaCredito.Tables("HDR").Rows(0)
+        Dim f As DataRow = Fila("FacturaHDR", "NumFactura", n("FacturaAfectada"), "CodCaja", n("CodCajaFactAfectada"))
+        If f Is Nothing Then Return "La factura " & n("FacturaAfectada") & " no existe"
+        Dim lineas As New List(Of KeyValuePair(Of DataRow, DataRow))
+        For Each l As DataRow In DatosNotaCredito.Tables("LINE").Rows
+            Dim fl As DataRow = Fila("FacturaLINE", "NumFactura", f("NumFactura"), "CodCaja", f("CodCaja"), "NumLineas", l("NumLineaFacturaAfectada"))
+            Dim devuelto As Decimal = If(fl Is Nothing OrElse IsDBNull(fl("CantidadPiezasDevueltas")), 0D, fl("CantidadPiezasDevueltas"))
+            If Not CBool(n("Financiera")) AndAlso (fl Is Nothing OrElse CDec(fl("Cantidad")) - devuelto < CDec(l("Cantidad"))) Then Return $"La línea {l("NumLineaFacturaAfectada")} de la factura no tiene {l("Cantidad")} por devolver"
+            lineas.Add(New KeyValuePair(Of DataRow, DataRow)(l, fl))
+        Next
+        Dim r As String = GuardarNota("NotaCredito", DatosNotaCredito)
+        If r <> "0" Then Return r
+        For Each p In lineas.Where(Function(x) x.Value IsNot Nothing AndAlso Not CBool(n("Financiera")))
+            Dim l As DataRow = p.Key, fl As DataRow = p.Value
+            fl("CantidadPiezasDevueltas") = If(IsDBNull(fl("CantidadPiezasDevueltas")), 0D, fl("CantidadPiezasDevueltas")) + l("Cantidad")
+            fl("Devolucion") = CDec(fl("CantidadPiezasDevueltas")) >= CDec(fl("Cantidad"))
+            fl("NumNotaCredito") = n("NumNota")
+            Dim e As DataRow = Fila("Existencias", "CodArticulo", l("CodArticulo"), "CodigoAlmacen", l("CodigoAlmacen"))
+            If e IsNot Nothing AndAlso Not CBool(l("ArtServicio")) Then e("Existencia") += CDec(l("TotalCantidadXUndMed"))
+        Next
+        For Each s As DataRow In DatosNotaCredito.Tables("SERIAL").Rows.Cast(Of DataRow)().Concat(DatosNotaCredito.Tables("LOTES").Rows.Cast(Of DataRow)())
+            Dim parte As String = If(s.Table.TableName = "SERIAL", "FacturaSERIAL", "FacturaLOTES")
+            For Each fs As DataRow In Filas(parte, "NumFactura", f("NumFactura"), "CodCaja", f("CodCaja"), "CodArticulo", s("CodArticulo"), "NroLineaFactura", s("NroLineaDocBase")).
+                    Where(Function(x) If(parte = "FacturaSERIAL", x("Serial").Equals(s("Serial")), x("Lote").Equals(s("Lote"))))
+                If fs.Table.Columns.Contains("Devuelto") Then fs("Devuelto") = True
+            Next
+        Next
+        Dim total As Decimal = n("Total"), totalUsd As Decimal = n("TotalUSD")
+        If IsDBNull(f("SaldoFinancieroDisponible")) Then Asignar(f, "SaldoFinancieroDisponible", f("Total"), "SaldoFinancieroDisponibleUsd", f("Total") / f("TasaUSD"))
+        Asignar(f, "SaldoFinancieroDisponible", Math.Max(0D, f("SaldoFinancieroDisponible") - total), "SaldoFinancieroDisponibleUsd", Math.Max(0D, f("SaldoFinancieroDisponibleUsd") - totalUsd))
+        If Not IsDBNull(f("FacturaACredito")) AndAlso f("FacturaACredito") AndAlso Not IsDBNull(f("MontoSinAplicar")) Then
+            Asignar(f, "MontoSinAplicar", If(CerrarFacturaPendiente, 0D, Math.Max(0D, f("MontoSinAplicar") - total)),
+                    "MontoSinAplicarUSD", If(CerrarFacturaPendiente, 0D, Math.Max(0D, If(IsDBNull(f("MontoSinAplicarUSD")), 0D, f("MontoSinAplicarUSD")) - totalUsd)))
+        End If
+        If NoFiscal Then
+            AvanzarCorrelativo(n("CodCaja"), "NumNotaCreditoNF", n("NumTicketFiscal"))
+        ElseIf Not Manual Then
+            AvanzarCorrelativo(n("CodCaja"), "NumActualNC", n("NumTicketFiscal"))
+        End If
+        AvanzarCorrelativo(n("CodCaja"), "NumActualNCPOS", n("NumNota"))
+        Guardar()
+        Return "0"
+    End Function
+#End Region
+
+#Region "Artículos"
+    ' The article by code or barcode (its code first).
+    Public Shared Function GetArticuloConsultaPrecio(CodigoBarra As String) As DataSet
+        Return Conjunto(Tabla("Articulos", Filas("Articulos", "CodArticulo", CodigoBarra).Concat(Filas("Articulos", "CodBarra", CodigoBarra)).Distinct()))
+    End Function
+#End Region
+End Class
