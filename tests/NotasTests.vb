@@ -1,0 +1,152 @@
+' Credit and debit notes (issue 13): from Frm_Opciones (Frm_Main F7), against the register's invoices.
+Public Class NotasTests
+    Public Sub New()
+        Limpiar()
+        Static conFC As Boolean = AgregarFC()
+        Static vigia As Threading.Timer = New Threading.Timer(Sub()
+                                                                  Dim t = String.Join(vbLf, Application.OpenForms.Cast(Of Form)().Select(Function(f) f.GetType().Name & " " & f.Visible & " " & f.Modal & " [" & String.Join(";", f.Controls.Find("LblMensaje", True).Concat(f.Controls.Find("Etiqueta", True)).Select(Function(c) c.Text)) & "]"))
+                                                                  File.WriteAllText("/tmp/notas-diag.txt", t & vbLf & String.Join(vbLf, Mensajes) & vbLf & If(Fallo Is Nothing, "", Fallo.ToString()))
+                                                                  SyncLock FC
+                                                                      File.WriteAllText("/tmp/notas-fc.txt", String.Join(vbLf, FC))
+                                                                  End SyncLock
+                                                                  Environment.Exit(3)
+                                                              End Sub, Nothing, 60000, -1)
+    End Sub
+
+    Private Shared FC As New List(Of String)
+    Private Shared Function AgregarFC() As Boolean
+        AddHandler AppDomain.CurrentDomain.FirstChanceException, Sub(o, e)
+                                                                  SyncLock FC
+                                                                      If FC.Count < 400 Then FC.Add("---- " & e.Exception.GetType().Name & ": " & e.Exception.Message & vbLf & New Diagnostics.StackTrace(1, True).ToString())
+                                                                  End SyncLock
+                                                              End Sub
+        Return True
+    End Function
+
+    ' A key as the form or control receives it.
+    Private Shared Sub Tecla(c As Control, k As Keys)
+        Invocar(c, "OnKeyDown", New KeyEventArgs(k))
+    End Sub
+
+    ' An answer for the next modal form of type T, run once the watcher has let go of it, so the
+    ' dialogs it opens get their own answers. Its failure is kept for Comprobar.
+    Private Shared Fallo As Exception
+    Private Shared Sub Luego(Of T As Form)(accion As Action(Of T))
+        Responder(Of T)(Sub(f) f.BeginInvoke(New Action(Sub()
+                                                             Try
+                                                                 accion(f)
+                                                             Catch ex As Exception
+                                                                 If Fallo Is Nothing Then Fallo = ex
+                                                             End Try
+                                                         End Sub)))
+    End Sub
+
+    Private Shared Sub Comprobar()
+        Dim f As Exception = Fallo
+        Fallo = Nothing
+        If f IsNot Nothing Then Throw New Exception(f.Message & " | " & String.Join("|", Mensajes), f)
+    End Sub
+
+    ' Rows of a stand-in table, 0 while it doesn't exist.
+    Private Shared Function Cuenta(tabla As String) As Integer
+        Dim t As DataTable = TablaServidor(tabla)
+        Return If(t Is Nothing, 0, t.Rows.Count)
+    End Function
+
+    Private Shared Function Abierto(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T)().Last()
+    End Function
+
+    ' The invoice typed in the note's box, picked in Frm_Busqueda.
+    Private Shared Sub ElegirFactura(caja As TextBox, numero As String)
+        caja.Text = numero
+        Tecla(caja, Keys.Enter)
+        Dim b As Frm_Busqueda = Abierto(Of Frm_Busqueda)()
+        If b.Grd_Busqueda.RowCount > 0 Then b.Grd_Busqueda.CurrentCell = b.Grd_Busqueda.Rows(0).Cells("NomCliente")
+        b.Btn_Aceptar.PerformClick()
+        If b.Visible Then b.Close()
+    End Sub
+
+    Private Shared Sub Autorizar()
+        Responder(Of Frm_Autorizacion)(Sub(a)
+                                           a.Txt_con.Text = "9999"
+                                           a.Btn_Aceptar.PerformClick()
+                                       End Sub)
+    End Sub
+
+    ' A row of a stand-in table.
+    Private Shared Function Fila(tabla As String, filtro As String) As DataRow
+        Return TablaServidor(tabla).Select(filtro).FirstOrDefault()
+    End Function
+
+    Private Shared ReadOnly Impresos As String = If(Environment.GetEnvironmentVariable("EVSAZA_PRINT_FILE"), Path.Combine(Path.GetTempPath(), "evsaza_print.txt"))
+    Private Shared Function Largo(archivo As String) As Long
+        Return If(File.Exists(archivo), New FileInfo(archivo).Length, 0)
+    End Function
+    Private Shared Function Desde(archivo As String, inicio As Long) As String
+        Using f As New FileStream(archivo, FileMode.Open, FileAccess.Read, FileShare.ReadWrite), l As New StreamReader(f)
+            f.Seek(inicio, SeekOrigin.Begin)
+            Return l.ReadToEnd()
+        End Using
+    End Function
+
+    ' A partial credit note for two of the invoice's lines, one raised to two pieces (a quantity
+    ' above what is left is refused in Frm_Monto), the refund declined, printed on the report
+    ' printer: the note with its number, the pieces returned to the invoice, its balance, the stock
+    ' and the next number are in the stand-in.
+    <Fact>
+    Public Sub UnaNotaDeCreditoParcialDevuelveLasLineasAlInventario()
+        Dim principal As Frm_Main = IniciarCaja()
+        Dim numero As String = Fila("CajaCorrelativos", "CodCaja = '01'")("NumActualNCPOS")
+        Dim stock As Decimal() = {Fila("Existencias", "CodArticulo = 'A0001'")("Existencia"), Fila("Existencias", "CodArticulo = 'A0003'")("Existencia")}
+        Dim impreso As Long = Largo(Impresos)
+        Dim monto As String = ""
+        EnUi(Sub()
+                 Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.GetCultureInfo("es-VE")
+                 Globales.ConfigCaja.ModeloImpresora = "PrinterX"
+                 Luego(Of Frm_Opciones)(Sub(o)
+                                            Tecla(o, Keys.F3)
+                                            o.Close()
+                                        End Sub)
+                 Autorizar()
+                 Responder(Of FrmMensaje_AceptarCancelar)(Sub(m) m.Btn_Cancelar.PerformClick())
+                 Luego(Of Frm_NotaCredito)(Sub(nc)
+                                               nc.Cbo_TipoNotaCredito.SelectedIndex = 0
+                                               ElegirFactura(nc.txt_factura, "901")
+                                               For Each codigo In {"A0001", "A0003"}
+                                                   nc.txt_barra.Text = codigo
+                                                   Tecla(nc.txt_barra, Keys.Enter)
+                                               Next
+                                               Autorizar()
+                                               Luego(Of Frm_Monto)(Sub(m)
+                                                                       m.txt_filtro.Text = "5"
+                                                                       m.Btn_Aceptar.PerformClick()
+                                                                       monto = m.Etiqueta.Text
+                                                                       m.txt_filtro.Text = "2"
+                                                                       m.Btn_Aceptar.PerformClick()
+                                                                   End Sub)
+                                               nc.grd_articulos.CurrentCell = nc.grd_articulos.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.Cells("CodArticulo").Value = "A0001").Cells("Cantidad")
+                                               Tecla(nc.grd_articulos, Keys.Enter)
+                                               Tecla(nc, Keys.F2)
+                                           End Sub)
+                 Tecla(principal, Keys.F7)
+             End Sub)
+        Comprobar()
+        Assert.Equal("No puede devolver una cantidad mayor a la facturada", monto)
+        Dim nota As DataRow = Fila("NotaCreditoHDR", $"NumNota = '{numero}'")
+        Assert.True(nota IsNot Nothing, String.Join("|", Mensajes))
+        Assert.Equal("F01-00000901", nota("FacturaAfectada"))
+        Assert.Equal(Math.Round(2 * 43.8D * 1.16D + 127.75D * 1.16D, 2), Math.Round(CDec(nota("Total")), 2))
+        Assert.Equal(2D, CDec(Fila("NotaCreditoLINE", $"NumNota = '{numero}' AND CodArticulo = 'A0001'")("Cantidad")))
+        Assert.Equal(1D, CDec(Fila("NotaCreditoLINE", $"NumNota = '{numero}' AND CodArticulo = 'A0003'")("Cantidad")))
+        Assert.NotEqual(numero, Fila("CajaCorrelativos", "CodCaja = '01'")("NumActualNCPOS"))
+        Assert.Equal(stock(0) + 2, CDec(Fila("Existencias", "CodArticulo = 'A0001'")("Existencia")))
+        Assert.Equal(stock(1) + 1, CDec(Fila("Existencias", "CodArticulo = 'A0003'")("Existencia")))
+        Assert.Equal(2D, CDec(Fila("FacturaLINE", "NumFactura = 'F01-00000901' AND NumLineas = 1")("CantidadPiezasDevueltas")))
+        Dim factura As DataRow = Fila("FacturaHDR", "NumFactura = 'F01-00000901'")
+        Assert.Equal(CDec(factura("Total")) - CDec(nota("Total")), CDec(factura("SaldoFinancieroDisponible")))
+        Dim texto As String = Desde(Impresos, impreso)
+        Assert.Contains("NotaCredito.rpt", texto)
+        Assert.Contains(numero, texto)
+    End Sub
+End Class
