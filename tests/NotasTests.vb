@@ -28,17 +28,16 @@ Public Class NotasTests
         Invocar(c, "OnKeyDown", New KeyEventArgs(k))
     End Sub
 
-    ' An answer for the next modal form of type T, run once the watcher has let go of it, so the
-    ' dialogs it opens get their own answers. Its failure is kept for Comprobar.
+    ' An answer for the next modal form of type T; its failure is kept for Comprobar.
     Private Shared Fallo As Exception
     Private Shared Sub Luego(Of T As Form)(accion As Action(Of T))
-        Responder(Of T)(Sub(f) f.BeginInvoke(New Action(Sub()
-                                                             Try
-                                                                 accion(f)
-                                                             Catch ex As Exception
-                                                                 If Fallo Is Nothing Then Fallo = ex
-                                                             End Try
-                                                         End Sub)))
+        Responder(Of T)(Sub(f)
+                            Try
+                                accion(f)
+                            Catch ex As Exception
+                                If Fallo Is Nothing Then Fallo = ex
+                            End Try
+                        End Sub)
     End Sub
 
     Private Shared Sub Comprobar()
@@ -46,6 +45,13 @@ Public Class NotasTests
         Fallo = Nothing
         If f IsNot Nothing Then Throw New Exception(f.Message & " | " & String.Join("|", Mensajes), f)
     End Sub
+
+    ' The register open behind Frm_Main, as the start path leaves it: started once for the run.
+    Private Shared Function Caja() As Frm_Main
+        Dim p As Frm_Main = Nothing
+        EnUi(Sub() p = Application.OpenForms.OfType(Of Frm_Main)().FirstOrDefault(Function(f) f.Visible))
+        Return If(p, IniciarCaja())
+    End Function
 
     ' Rows of a stand-in table, 0 while it doesn't exist.
     Private Shared Function Cuenta(tabla As String) As Integer
@@ -74,6 +80,22 @@ Public Class NotasTests
                                        End Sub)
     End Sub
 
+    ' Frm_Opciones as Frm_Main's F7 opens it, given the key of a job; closed once the job is
+    ' done, and let go, so that the next F7 opens a new one.
+    Private Shared Abiertas As Frm_Opciones
+    Private Shared Sub Opciones(k As Keys)
+        Luego(Of Frm_Opciones)(Sub(o)
+                                   Abiertas = o
+                                   Tecla(o, k)
+                                   o.Close()
+                               End Sub)
+    End Sub
+
+    Private Shared Sub F7(principal As Frm_Main)
+        Tecla(principal, Keys.F7)
+        Abiertas?.Dispose()
+    End Sub
+
     ' A row of a stand-in table.
     Private Shared Function Fila(tabla As String, filtro As String) As DataRow
         Return TablaServidor(tabla).Select(filtro).FirstOrDefault()
@@ -96,7 +118,7 @@ Public Class NotasTests
     ' and the next number are in the stand-in.
     <Fact>
     Public Sub UnaNotaDeCreditoParcialDevuelveLasLineasAlInventario()
-        Dim principal As Frm_Main = IniciarCaja()
+        Dim principal As Frm_Main = Caja()
         Dim numero As String = Fila("CajaCorrelativos", "CodCaja = '01'")("NumActualNCPOS")
         Dim stock As Decimal() = {Fila("Existencias", "CodArticulo = 'A0001'")("Existencia"), Fila("Existencias", "CodArticulo = 'A0003'")("Existencia")}
         Dim impreso As Long = Largo(Impresos)
@@ -104,10 +126,7 @@ Public Class NotasTests
         EnUi(Sub()
                  Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.GetCultureInfo("es-VE")
                  Globales.ConfigCaja.ModeloImpresora = "PrinterX"
-                 Luego(Of Frm_Opciones)(Sub(o)
-                                            Tecla(o, Keys.F3)
-                                            o.Close()
-                                        End Sub)
+                 Opciones(Keys.F3)
                  Autorizar()
                  Responder(Of FrmMensaje_AceptarCancelar)(Sub(m) m.Btn_Cancelar.PerformClick())
                  Luego(Of Frm_NotaCredito)(Sub(nc)
@@ -129,7 +148,7 @@ Public Class NotasTests
                                                Tecla(nc.grd_articulos, Keys.Enter)
                                                Tecla(nc, Keys.F2)
                                            End Sub)
-                 Tecla(principal, Keys.F7)
+                 F7(principal)
              End Sub)
         Comprobar()
         Assert.Equal("No puede devolver una cantidad mayor a la facturada", monto)
@@ -148,5 +167,43 @@ Public Class NotasTests
         Dim texto As String = Desde(Impresos, impreso)
         Assert.Contains("NotaCredito.rpt", texto)
         Assert.Contains(numero, texto)
+    End Sub
+
+    ' A total credit note whose money is refunded in cash (VerificarReintegro, Frm_Reintegro),
+    ' printed on the register's VMAX fiscal printer: every line goes back, the refund is saved with
+    ' the note, and the printer's log holds the credit note.
+    <Fact>
+    Public Sub UnaNotaDeCreditoTotalReintegraElDineroYSeImprimeEnLaFiscal()
+        Dim principal As Frm_Main = Caja()
+        Dim numero As String = Fila("CajaCorrelativos", "CodCaja = '01'")("NumActualNCPOS")
+        Dim registro As String = If(Environment.GetEnvironmentVariable("EVSAZA_PRINTER_LOG"), Path.Combine(Path.GetTempPath(), "evsaza_printer.log"))
+        Dim impreso As Long = Largo(registro)
+        EnUi(Sub()
+                 Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.GetCultureInfo("es-VE")
+                 Globales.ConfigCaja.ModeloImpresora = "VMAX"
+                 Globales.ConfigCaja.PuertoImpresora = Path.GetTempFileName()
+                 Opciones(Keys.F3)
+                 Autorizar()
+                 Luego(Of Frm_Reintegro)(Sub(r)
+                                             r.Btn_Efectivo.PerformClick()
+                                             r.Btn_Agregar.PerformClick()
+                                             r.Btn_Aceptar.PerformClick()
+                                         End Sub)
+                 Luego(Of Frm_NotaCredito)(Sub(nc)
+                                               nc.Cbo_TipoNotaCredito.SelectedIndex = 1
+                                               ElegirFactura(nc.txt_factura, "902")
+                                               Tecla(nc, Keys.F2)
+                                           End Sub)
+                 F7(principal)
+             End Sub)
+        Comprobar()
+        Dim nota As DataRow = Fila("NotaCreditoHDR", $"NumNota = '{numero}'")
+        Assert.True(nota IsNot Nothing, String.Join("|", Mensajes))
+        Assert.Equal("TOTAL", nota("TipoNotaCredito"))
+        Assert.True(CBool(nota("Devuelto")))
+        Assert.Equal(2, TablaServidor("NotaCreditoLINE").Select($"NumNota = '{numero}'").Length)
+        Assert.Equal(0, TablaServidor("FacturaLINE").Select("NumFactura = 'F01-00000902' AND Devolucion = false").Length)
+        Assert.Equal(Math.Round(CDec(nota("Total")), 2), CDec(Fila("ReintegrosHDR", $"NumNotaCredito = '{numero}'")("Monto")))
+        Assert.Contains("VMAX", Desde(registro, impreso))
     End Sub
 End Class

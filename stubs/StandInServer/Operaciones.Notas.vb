@@ -63,6 +63,20 @@ Partial Public NotInheritable Class Operaciones
         Return "0"
     End Function
 
+    ' Rows of the program's tables into the stand-in's <prefijo><tabla>, made like the program's on first use.
+    Private Shared Sub GuardarTablas(prefijo As String, ds As DataSet)
+        For Each t As DataTable In If(ds?.Tables.Cast(Of DataTable)(), {})
+            If t.Rows.Count > 0 AndAlso Not Db.Tables.Contains(prefijo & t.TableName) Then
+                Dim c As DataTable = t.Clone()
+                c.TableName = prefijo & t.TableName
+                Db.Tables.Add(c)
+            End If
+            For Each r As DataRow In t.Rows
+                Copiar(r, Agregar(prefijo & t.TableName))
+            Next
+        Next
+    End Sub
+
 #Region "Nota de crédito"
     Public Shared Function GetTablasNCreditoByCodigo(NDocumento As String, CodCaja As String) As DataSet
         Return Nota("NotaCredito", NDocumento, CodCaja)
@@ -100,9 +114,9 @@ Partial Public NotInheritable Class Operaciones
         Return Conjunto(t.DefaultView.ToTable())
     End Function
 
-    ' Saves a credit note: its lines go back to the invoice (pieces returned, serials and lots
-    ' returned), their stock back to the warehouse, the invoice's balance and pending amount go
-    ' down by the note, and the register's correlatives move on. A line returning more than the
+    ' Saves a credit note with its refund: its lines go back to the invoice (pieces returned, serials
+    ' and lots returned), their stock back to the warehouse, the invoice's balance and pending amount
+    ' go down by the note, and the register's correlatives move on. A line returning more than the
     ' invoice has left refuses the whole note.
     Public Shared Function CreateUpdateNotaCreditoTrans(DatosNotaCredito As DataSet, DatosFactura As DataSet, DatosReintegro As DataSet, Denominacion As DataSet, DatosAnticipo As DataSet, NoFiscal As Boolean, Manual As Boolean, FormaLibre As Boolean, SaldoAFavorDelCliente As Boolean, CerrarFacturaPendiente As Boolean, ContabilizarFecha As Boolean) As String
         Dim n As DataRow = DatosNotaCredito.Tables("HDR").Rows(0)
@@ -139,6 +153,10 @@ Partial Public NotInheritable Class Operaciones
             Asignar(f, "MontoSinAplicar", If(CerrarFacturaPendiente, 0D, Math.Max(0D, f("MontoSinAplicar") - total)),
                     "MontoSinAplicarUSD", If(CerrarFacturaPendiente, 0D, Math.Max(0D, If(IsDBNull(f("MontoSinAplicarUSD")), 0D, f("MontoSinAplicarUSD")) - totalUsd)))
         End If
+        ' The money refunded, its foreign notes and the customer's advance.
+        GuardarTablas("Reintegros", DatosReintegro)
+        GuardarTablas("DenominacionesReintegro", Denominacion)
+        GuardarTablas("Anticipos", DatosAnticipo)
         If NoFiscal Then
             AvanzarCorrelativo(n("CodCaja"), "NumNotaCreditoNF", n("NumTicketFiscal"))
         ElseIf Not Manual Then
