@@ -96,6 +96,21 @@ Public Class NotasTests
         Abiertas?.Dispose()
     End Sub
 
+    ' Runs a job on the UI thread in the store's locale, with the register's printer model set to
+    ' the one given, and puts the model back afterwards.
+    Private Shared Sub EnCaja(modelo As String, accion As Action)
+        EnUi(Sub()
+                 Dim antes As String = Globales.ConfigCaja.ModeloImpresora
+                 Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.GetCultureInfo("es-VE")
+                 Globales.ConfigCaja.ModeloImpresora = modelo
+                 Try
+                     accion()
+                 Finally
+                     Globales.ConfigCaja.ModeloImpresora = antes
+                 End Try
+             End Sub)
+    End Sub
+
     ' A row of a stand-in table.
     Private Shared Function Fila(tabla As String, filtro As String) As DataRow
         Return TablaServidor(tabla).Select(filtro).FirstOrDefault()
@@ -123,9 +138,7 @@ Public Class NotasTests
         Dim stock As Decimal() = {Fila("Existencias", "CodArticulo = 'A0001'")("Existencia"), Fila("Existencias", "CodArticulo = 'A0003'")("Existencia")}
         Dim impreso As Long = Largo(Impresos)
         Dim monto As String = ""
-        EnUi(Sub()
-                 Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.GetCultureInfo("es-VE")
-                 Globales.ConfigCaja.ModeloImpresora = "PrinterX"
+        EnCaja("PrinterX", Sub()
                  Opciones(Keys.F3)
                  Autorizar()
                  Responder(Of FrmMensaje_AceptarCancelar)(Sub(m) m.Btn_Cancelar.PerformClick())
@@ -150,7 +163,6 @@ Public Class NotasTests
                                            End Sub)
                  F7(principal)
              End Sub)
-        Comprobar()
         Assert.Equal("No puede devolver una cantidad mayor a la facturada", monto)
         Dim nota As DataRow = Fila("NotaCreditoHDR", $"NumNota = '{numero}'")
         Assert.True(nota IsNot Nothing, String.Join("|", Mensajes))
@@ -178,9 +190,7 @@ Public Class NotasTests
         Dim numero As String = Fila("CajaCorrelativos", "CodCaja = '01'")("NumActualNCPOS")
         Dim registro As String = If(Environment.GetEnvironmentVariable("EVSAZA_PRINTER_LOG"), Path.Combine(Path.GetTempPath(), "evsaza_printer.log"))
         Dim impreso As Long = Largo(registro)
-        EnUi(Sub()
-                 Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.GetCultureInfo("es-VE")
-                 Globales.ConfigCaja.ModeloImpresora = "VMAX"
+        EnCaja("VMAX", Sub()
                  Globales.ConfigCaja.PuertoImpresora = Path.GetTempFileName()
                  Opciones(Keys.F3)
                  Autorizar()
@@ -196,7 +206,6 @@ Public Class NotasTests
                                            End Sub)
                  F7(principal)
              End Sub)
-        Comprobar()
         Dim nota As DataRow = Fila("NotaCreditoHDR", $"NumNota = '{numero}'")
         Assert.True(nota IsNot Nothing, String.Join("|", Mensajes))
         Assert.Equal("TOTAL", nota("TipoNotaCredito"))
@@ -205,5 +214,66 @@ Public Class NotasTests
         Assert.Equal(0, TablaServidor("FacturaLINE").Select("NumFactura = 'F01-00000902' AND Devolucion = false").Length)
         Assert.Equal(Math.Round(CDec(nota("Total")), 2), CDec(Fila("ReintegrosHDR", $"NumNotaCredito = '{numero}'")("Monto")))
         Assert.Contains("VMAX", Desde(registro, impreso))
+    End Sub
+
+    ' A manual credit note (Ctrl+M, F12): the supervisor authorises it in Frm_Autorizacion, its
+    ' number is typed in Frm_SelcNumCorrelativo, and it is saved unprinted under that number; the
+    ' printer's correlative stays as it was.
+    <Fact>
+    Public Sub UnaNotaDeCreditoManualSeGuardaConElNumeroEscrito()
+        Dim principal As Frm_Main = Caja()
+        Dim fiscal As String = Fila("CajaCorrelativos", "CodCaja = '01'")("NumActualNC")
+        EnCaja("FormaLibre", Sub()
+                 Opciones(Keys.F3)
+                 Autorizar()
+                 Luego(Of Frm_NotaCredito)(Sub(nc)
+                                               Tecla(nc, Keys.Control Or Keys.M)
+                                               nc.Cbo_TipoNotaCredito.SelectedIndex = 0
+                                               ElegirFactura(nc.txt_factura, "901")
+                                               nc.txt_barra.Text = "A0002"
+                                               Tecla(nc.txt_barra, Keys.Enter)
+                                               Autorizar()
+                                               Responder(Of FrmMensaje_AceptarCancelar)(Sub(m) m.Btn_Cancelar.PerformClick())
+                                               Tecla(nc, Keys.F12)
+                                               Dim numero As Frm_SelcNumCorrelativo = Abierto(Of Frm_SelcNumCorrelativo)()
+                                               numero.txt_filtro.Text = "00004321"
+                                               numero.Btn_Aceptar.PerformClick()
+                                           End Sub)
+                 F7(principal)
+             End Sub)
+        Dim nota As DataRow = Fila("NotaCreditoHDR", "NumTicketFiscal = '00004321'")
+        Assert.True(nota IsNot Nothing, String.Join("|", Mensajes))
+        Assert.Equal("PARCIAL MANUAL", nota("TipoNotaCredito"))
+        Assert.Equal(fiscal, Fila("CajaCorrelativos", "CodCaja = '01'")("NumActualNC"))
+    End Sub
+
+    ' A credit note on a delivery note (Ctrl+N, where the store handles non-fiscal documents),
+    ' saved with F9 under the non-fiscal series and printed on the register's report.
+    <Fact>
+    Public Sub UnaNotaDeCreditoDeNotaDeEntregaUsaLaSerieNoFiscal()
+        Dim principal As Frm_Main = Caja()
+        Dim numero As String = Fila("CajaCorrelativos", "CodCaja = '01'")("NumNotaCreditoNF")
+        Dim impreso As Long = Largo(Impresos)
+        EnCaja("FormaLibre", Sub()
+                 Globales.ConfigPOS.ManejaDocNoFiscal = True
+                 Opciones(Keys.F3)
+                 Autorizar()
+                 Luego(Of Frm_NotaCredito)(Sub(nc)
+                                               Tecla(nc, Keys.Control Or Keys.N)
+                                               nc.Cbo_TipoNotaCredito.SelectedIndex = 0
+                                               ElegirFactura(nc.txt_factura, "903")
+                                               nc.txt_barra.Text = "A0001"
+                                               Tecla(nc.txt_barra, Keys.Enter)
+                                               Responder(Of FrmMensaje_AceptarCancelar)(Sub(m) m.Btn_Cancelar.PerformClick())
+                                               Tecla(nc, Keys.F9)
+                                           End Sub)
+                 F7(principal)
+                 Globales.ConfigPOS.ManejaDocNoFiscal = False
+             End Sub)
+        Dim nota As DataRow = Fila("NotaCreditoHDR", $"NumTicketFiscal = '{numero}'")
+        Assert.True(nota IsNot Nothing, String.Join("|", Mensajes))
+        Assert.Equal("F01-00000903", nota("FacturaAfectada"))
+        Assert.NotEqual(numero, Fila("CajaCorrelativos", "CodCaja = '01'")("NumNotaCreditoNF"))
+        Assert.Contains(numero, Desde(Impresos, impreso))
     End Sub
 End Class
