@@ -2,26 +2,7 @@
 Public Class NotasTests
     Public Sub New()
         Limpiar()
-        Static conFC As Boolean = AgregarFC()
-        Static vigia As Threading.Timer = New Threading.Timer(Sub()
-                                                                  Dim t = String.Join(vbLf, Application.OpenForms.Cast(Of Form)().Select(Function(f) f.GetType().Name & " " & f.Visible & " " & f.Modal & " [" & String.Join(";", f.Controls.Find("LblMensaje", True).Concat(f.Controls.Find("Etiqueta", True)).Select(Function(c) c.Text)) & "]"))
-                                                                  File.WriteAllText("/tmp/notas-diag.txt", t & vbLf & String.Join(vbLf, Mensajes) & vbLf & If(Fallo Is Nothing, "", Fallo.ToString()))
-                                                                  SyncLock FC
-                                                                      File.WriteAllText("/tmp/notas-fc.txt", String.Join(vbLf, FC))
-                                                                  End SyncLock
-                                                                  Environment.Exit(3)
-                                                              End Sub, Nothing, 60000, -1)
     End Sub
-
-    Private Shared FC As New List(Of String)
-    Private Shared Function AgregarFC() As Boolean
-        AddHandler AppDomain.CurrentDomain.FirstChanceException, Sub(o, e)
-                                                                  SyncLock FC
-                                                                      If FC.Count < 400 Then FC.Add("---- " & e.Exception.GetType().Name & ": " & e.Exception.Message & vbLf & New Diagnostics.StackTrace(1, True).ToString())
-                                                                  End SyncLock
-                                                              End Sub
-        Return True
-    End Function
 
     ' A key as the form or control receives it.
     Private Shared Sub Tecla(c As Control, k As Keys)
@@ -71,6 +52,18 @@ Public Class NotasTests
         If b.Grd_Busqueda.RowCount > 0 Then b.Grd_Busqueda.CurrentCell = b.Grd_Busqueda.Rows(0).Cells("NomCliente")
         b.Btn_Aceptar.PerformClick()
         If b.Visible Then b.Close()
+    End Sub
+
+    ' The invoice typed in the debit note's box, picked in its Frm_Busqueda (modal), or none when
+    ' the search finds nothing.
+    Private Shared Sub ElegirFacturaND(nd As Frm_NotaDebito, numero As String)
+        Luego(Of Frm_Busqueda)(Sub(b)
+                                   If b.Grd_Busqueda.RowCount > 0 Then b.Grd_Busqueda.CurrentCell = b.Grd_Busqueda.Rows(0).Cells("NomCliente")
+                                   b.Btn_Aceptar.PerformClick()
+                                   If b.Visible Then b.Close()
+                               End Sub)
+        nd.txt_factura.Text = numero
+        Tecla(nd.txt_factura, Keys.Enter)
     End Sub
 
     Private Shared Sub Autorizar()
@@ -275,5 +268,115 @@ Public Class NotasTests
         Assert.Equal("F01-00000903", nota("FacturaAfectada"))
         Assert.NotEqual(numero, Fila("CajaCorrelativos", "CodCaja = '01'")("NumNotaCreditoNF"))
         Assert.Contains(numero, Desde(Impresos, impreso))
+    End Sub
+
+    ' A debit note for two articles charged on an invoice (Frm_Opciones Alt+H), printed on the free
+    ' form with its control number: the note with its number and lines, the stock taken out and the
+    ' next number are in the stand-in, and the report is printed.
+    <Fact>
+    Public Sub UnaNotaDeDebitoCargaArticulosALaFacturaYSeImprimeEnFormaLibre()
+        Dim principal As Frm_Main = Caja()
+        Dim numero As String = Fila("CajaCorrelativos", "CodCaja = '01'")("NumActualNotaDebitoPOS")
+        Dim stock As Decimal = Fila("Existencias", "CodArticulo = 'A0004'")("Existencia")
+        Dim impreso As Long = Largo(Impresos)
+        EnCaja("FormaLibre", Sub()
+                                 Globales.ConfigPOS.Modulos.ManejaNDebito = True
+                                 Opciones(Keys.Alt Or Keys.H)
+                                 Autorizar()
+                                 Luego(Of Frm_NotaDebito)(Sub(nd)
+                                                              nd.Cbo_TipoNotaDebito.SelectedIndex = 0
+                                                              ElegirFacturaND(nd, "901")
+                                                              nd.Cbo_MotivosNDebito.SelectedIndex = 0
+                                                              For Each codigo In {"A0004", "A0001"}
+                                                                  nd.txt_barra.Text = codigo
+                                                                  Tecla(nd.txt_barra, Keys.Enter)
+                                                              Next
+                                                              Luego(Of Frm_SelcNumCorrelativo)(Sub(c) c.Btn_Aceptar.PerformClick())
+                                                              Luego(Of Frm_SelectorMonedaFormaLibre)(Sub(m)
+                                                                                                         m.Cbo_Moneda.SelectedIndex = 1
+                                                                                                         m.Btn_Aceptar.PerformClick()
+                                                                                                     End Sub)
+                                                              Tecla(nd, Keys.F2)
+                                                          End Sub)
+                                 F7(principal)
+                             End Sub)
+        Dim nota As DataRow = Fila("NotaDebitoHDR", $"NumNota = '{numero}'")
+        Assert.True(nota IsNot Nothing, String.Join("|", Mensajes))
+        Assert.Equal("F01-00000901", nota("NumDocBase"))
+        Assert.Equal(2, TablaServidor("NotaDebitoLINE").Select($"NumNota = '{numero}'").Length)
+        Assert.Equal(stock - 1, CDec(Fila("Existencias", "CodArticulo = 'A0004'")("Existencia")))
+        Assert.NotEqual(numero, Fila("CajaCorrelativos", "CodCaja = '01'")("NumActualNotaDebitoPOS"))
+        Dim texto As String = Desde(Impresos, impreso)
+        Assert.Contains("FormaLibre_NotaDebito", texto)
+        Assert.Contains(numero, texto)
+    End Sub
+
+    ' A manual debit note (Ctrl+M, F12): authorised by the supervisor, numbered by hand and saved
+    ' unprinted under that number.
+    <Fact>
+    Public Sub UnaNotaDeDebitoManualSeGuardaConElNumeroEscrito()
+        Dim principal As Frm_Main = Caja()
+        EnCaja("FormaLibre", Sub()
+                                 Globales.ConfigPOS.Modulos.ManejaNDebito = True
+                                 Opciones(Keys.Alt Or Keys.H)
+                                 Autorizar()
+                                 Luego(Of Frm_NotaDebito)(Sub(nd)
+                                                              Tecla(nd, Keys.Control Or Keys.M)
+                                                              nd.Cbo_TipoNotaDebito.SelectedIndex = 0
+                                                              ElegirFacturaND(nd, "902")
+                                                              nd.Cbo_MotivosNDebito.SelectedIndex = 0
+                                                              nd.txt_barra.Text = "A0002"
+                                                              Tecla(nd.txt_barra, Keys.Enter)
+                                                              Autorizar()
+                                                              Tecla(nd, Keys.F12)
+                                                              Dim numero As Frm_SelcNumCorrelativo = Abierto(Of Frm_SelcNumCorrelativo)()
+                                                              numero.txt_filtro.Text = "00007654"
+                                                              numero.Btn_Aceptar.PerformClick()
+                                                          End Sub)
+                                 F7(principal)
+                             End Sub)
+        Dim nota As DataRow = Fila("NotaDebitoHDR", "NumTicketFiscal = '00007654'")
+        Assert.True(nota IsNot Nothing, String.Join("|", Mensajes))
+        Assert.Equal("MANUAL", nota("TipoNota"))
+        Assert.Equal("F01-00000902", nota("NumDocBase"))
+    End Sub
+
+    ' An invoice that doesn't exist leaves the notes without an invoice to add articles to, and a
+    ' debit note is refused on a printer model the code refuses (VMAX): the program's messages,
+    ' and nothing saved.
+    <Fact>
+    Public Sub SinFacturaOEnUnaImpresoraQueNoLasEmiteLasNotasNoSeGuardan()
+        Dim principal As Frm_Main = Caja()
+        Dim debito As Integer = Cuenta("NotaDebitoHDR")
+        EnCaja("VMAX", Sub()
+                           Opciones(Keys.F3)
+                           Autorizar()
+                           Luego(Of Frm_NotaCredito)(Sub(nc)
+                                                         nc.Cbo_TipoNotaCredito.SelectedIndex = 0
+                                                         ElegirFactura(nc.txt_factura, "999999")
+                                                         nc.txt_barra.Text = "A0001"
+                                                         Tecla(nc.txt_barra, Keys.Enter)
+                                                         nc.Close()
+                                                     End Sub)
+                           F7(principal)
+                           Globales.ConfigPOS.Modulos.ManejaNDebito = True
+                           Opciones(Keys.Alt Or Keys.H)
+                           Autorizar()
+                           Luego(Of Frm_NotaDebito)(Sub(nd)
+                                                        nd.Cbo_TipoNotaDebito.SelectedIndex = 0
+                                                        ElegirFacturaND(nd, "999999")
+                                                        nd.txt_barra.Text = "A0001"
+                                                        Tecla(nd.txt_barra, Keys.Enter)
+                                                        ElegirFacturaND(nd, "901")
+                                                        nd.Cbo_MotivosNDebito.SelectedIndex = 0
+                                                        nd.txt_barra.Text = "A0004"
+                                                        Tecla(nd.txt_barra, Keys.Enter)
+                                                        Tecla(nd, Keys.F2)
+                                                        nd.Close()
+                                                    End Sub)
+                           F7(principal)
+                       End Sub)
+        Assert.Equal({"Debe de seleccionar una factura", "Debe de seleccionar una factura", "Esta opción no se encuentra disponible para esta impresora"}, Mensajes.Where(Function(m) Not m.StartsWith("¿")))
+        Assert.Equal(debito, Cuenta("NotaDebitoHDR"))
     End Sub
 End Class

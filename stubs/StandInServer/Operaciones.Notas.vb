@@ -10,6 +10,8 @@ Partial Public NotInheritable Class Operaciones
         If Not Db.Tables.Contains(tipo & parte) Then
             Dim t As DataTable = Db.Tables("Factura" & parte).Clone()
             t.TableName = tipo & parte
+            ' A debit note's line carries the supplier's discount its grid shows.
+            If tipo & parte = "NotaDebitoLINE" Then t.Columns.Add("SupplierDiscount", GetType(Decimal))
             Db.Tables.Add(t)
         End If
         Return Db.Tables(tipo & parte)
@@ -31,7 +33,7 @@ Partial Public NotInheritable Class Operaciones
         For Each t As DataTable In ds.Tables
             For Each r As DataRow In t.Rows
                 For Each c As DataColumn In t.Columns
-                    If IsDBNull(r(c)) AndAlso c.DataType IsNot GetType(Date) Then r(c) = If(c.DataType Is GetType(String), "", Convert.ChangeType(0, c.DataType))
+                    If IsDBNull(r(c)) AndAlso (c.DataType.IsPrimitive OrElse c.DataType Is GetType(Decimal) OrElse c.DataType Is GetType(String)) Then r(c) = If(c.DataType Is GetType(String), "", Convert.ChangeType(0, c.DataType))
                 Next
             Next
             t.AcceptChanges()
@@ -51,13 +53,20 @@ Partial Public NotInheritable Class Operaciones
         If r IsNot Nothing AndAlso String.Equals(Convert.ToString(r(columna)), usado, StringComparison.OrdinalIgnoreCase) Then r(columna) = SiguienteNumero(usado)
     End Sub
 
+    ' Adds a copy of a row the program sent.
+    Private Shared Sub AgregarCopia(desde As DataRow, tabla As DataTable)
+        Dim r As DataRow = tabla.NewRow()
+        Copiar(desde, r)
+        tabla.Rows.Add(r)
+    End Sub
+
     ' Saves the note's rows; a number already saved is refused.
     Private Shared Function GuardarNota(tipo As String, datos As DataSet) As String
         Dim h As DataRow = datos.Tables("HDR").Rows(0)
         If Fila(tipo & "HDR", "NumNota", h("NumNota"), "CodCaja", h("CodCaja")) IsNot Nothing Then Return "La nota " & h("NumNota") & " ya existe"
         For Each p As String In PartesNota
             For Each r As DataRow In If(datos.Tables.Contains(p), datos.Tables(p).Rows.Cast(Of DataRow)(), {})
-                Copiar(r, Agregar(TablaNota(tipo, p).TableName))
+                AgregarCopia(r, TablaNota(tipo, p))
             Next
         Next
         Return "0"
@@ -72,7 +81,7 @@ Partial Public NotInheritable Class Operaciones
                 Db.Tables.Add(c)
             End If
             For Each r As DataRow In t.Rows
-                Copiar(r, Agregar(prefijo & t.TableName))
+                AgregarCopia(r, Db.Tables(prefijo & t.TableName))
             Next
         Next
     End Sub
@@ -86,13 +95,17 @@ Partial Public NotInheritable Class Operaciones
         Return Consulta("MotivosNotaCredito", "Activo", True)
     End Function
 
-    ' The register's invoices with something left to return, whose number holds the text typed.
+    ' The invoices not voided whose number holds the text typed and that the condition lets through.
+    Private Shared Function ListaFacturas(NFactura As String, facturas As IEnumerable(Of DataRow), condicion As Func(Of DataRow, Boolean)) As DataTable
+        Return Tabla("Table", facturas.Where(Function(h) Not h("Anulado").Equals(True) AndAlso condicion(h) AndAlso
+            (h("NumFactura") & "|" & h("NumTicketFiscal")).ToString().ToUpper().Contains(NFactura.ToUpper())), "FacturaHDR").
+            DefaultView.ToTable("Table", False, "NumFactura", "CodCliente", "NomCliente", "Total", "NumTicketFiscal", "FechaFactura", "CodCaja", "CodApertura")
+    End Function
+
+    ' The register's invoices with something left to return.
     Public Shared Function GetListaFacturasByCodCajaNC(NFactura As String, CodCaja As String) As DataSet
-        Dim t As DataTable = Tabla("Table", Filas("FacturaHDR", "CodCaja", CodCaja).Where(Function(h)
-                Dim l = Filas("FacturaLINE", "NumFactura", h("NumFactura"), "CodCaja", CodCaja)
-                Return Not h("Anulado").Equals(True) AndAlso (h("NumFactura") & "|" & h("NumTicketFiscal")).ToString().ToUpper().Contains(NFactura.ToUpper()) AndAlso
-                    l.Any(Function(x) CDec(x("Cantidad")) > If(IsDBNull(x("CantidadPiezasDevueltas")), 0D, CDec(x("CantidadPiezasDevueltas"))))
-            End Function), "FacturaHDR").DefaultView.ToTable("Table", False, "NumFactura", "CodCliente", "NomCliente", "Total", "NumTicketFiscal", "FechaFactura", "CodCaja", "CodApertura")
+        Dim t As DataTable = ListaFacturas(NFactura, Filas("FacturaHDR", "CodCaja", CodCaja), Function(h) Filas("FacturaLINE", "NumFactura", h("NumFactura"), "CodCaja", CodCaja).
+            Any(Function(x) CDec(x("Cantidad")) > If(IsDBNull(x("CantidadPiezasDevueltas")), 0D, CDec(x("CantidadPiezasDevueltas")))))
         ' The stand-in keeps no dispatch orders: every invoice counts as delivered.
         t.Columns.Add("Entregado", GetType(Boolean), "true")
         t.Columns.Add("SinSerializar", GetType(Boolean))
@@ -168,7 +181,46 @@ Partial Public NotInheritable Class Operaciones
     End Function
 #End Region
 
+#Region "Nota de débito"
+    Public Shared Function GetTablasNotaDebitoByCodigo(NDocumento As String, CodCaja As String) As DataSet
+        Return Nota("NotaDebito", NDocumento, CodCaja)
+    End Function
+
+    Public Shared Function GetMotivosNotaDebitoActivo() As DataSet
+        Return Consulta("MotivosNotaDebito", "Activo", True)
+    End Function
+
+    Public Shared Function GetFacturasNotaDebitoByFactura(NFactura As String) As DataSet
+        Return Conjunto(ListaFacturas(NFactura, Db.Tables("FacturaHDR").Rows.Cast(Of DataRow)(), Function(h) True))
+    End Function
+
+    Public Shared Function GetTablasFacturasByCodigoNotaDebito(NDocumento As String, CodCaja As String, CodApertura As String) As DataSet
+        Return FacturaParaNota(NDocumento, CodCaja, CodApertura)
+    End Function
+
+    ' Saves a debit note: the articles it charges leave the warehouse and the register's
+    ' correlatives move on (the printer's, unless the note is manual).
+    Public Shared Function CreateNotaDebitoTrans(DatosNotaDebito As DataSet, ContabilizarFecha As Boolean, Manual As Boolean, FormaLibre As Boolean) As String
+        Dim n As DataRow = DatosNotaDebito.Tables("HDR").Rows(0)
+        Dim r As String = GuardarNota("NotaDebito", DatosNotaDebito)
+        If r <> "0" Then Return r
+        For Each l As DataRow In DatosNotaDebito.Tables("LINE").Rows
+            Dim e As DataRow = Fila("Existencias", "CodArticulo", l("CodArticulo"), "CodigoAlmacen", l("CodigoAlmacen"))
+            If e IsNot Nothing AndAlso Not l("ArtServicio").Equals(True) Then e("Existencia") -= CDec(l("TotalCantidadXUndMed"))
+        Next
+        If Not Manual Then AvanzarCorrelativo(n("CodCaja"), "NumActualNotaDebito", n("NumTicketFiscal"))
+        AvanzarCorrelativo(n("CodCaja"), "NumActualNotaDebitoPOS", n("NumNota"))
+        Guardar()
+        Return "0"
+    End Function
+#End Region
+
 #Region "Artículos"
+    ' The articles whose sale needs a prescription or order (VentaControlada), where the articles carry the flag.
+    Public Shared Function GetArticulosVentaControlada() As DataSet
+        Return Conjunto(Tabla("Articulos", If(Db.Tables("Articulos").Columns.Contains("VentaControlada"), Filas("Articulos", "VentaControlada", True), {})))
+    End Function
+
     ' The article by code or barcode (its code first).
     Public Shared Function GetArticuloConsultaPrecio(CodigoBarra As String) As DataSet
         Return Conjunto(Tabla("Articulos", Filas("Articulos", "CodArticulo", CodigoBarra).Concat(Filas("Articulos", "CodBarra", CodigoBarra)).Distinct()))
