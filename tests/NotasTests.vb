@@ -175,8 +175,8 @@ Public Class NotasTests
     End Sub
 
     ' A total credit note whose money is refunded in cash (VerificarReintegro, Frm_Reintegro),
-    ' printed on the register's VMAX fiscal printer: every line goes back, the refund is saved with
-    ' the note, and the printer's log holds the credit note.
+    ' printed on the register's VMAX fiscal printer: every line goes back, with its lot, the refund
+    ' is saved with the note, and the printer's log holds the credit note.
     <Fact>
     Public Sub UnaNotaDeCreditoTotalReintegraElDineroYSeImprimeEnLaFiscal()
         Dim principal As Frm_Main = Caja()
@@ -203,8 +203,9 @@ Public Class NotasTests
         Assert.True(nota IsNot Nothing, String.Join("|", Mensajes))
         Assert.Equal("TOTAL", nota("TipoNotaCredito"))
         Assert.True(CBool(nota("Devuelto")))
-        Assert.Equal(2, TablaServidor("NotaCreditoLINE").Select($"NumNota = '{numero}'").Length)
+        Assert.Equal(3, TablaServidor("NotaCreditoLINE").Select($"NumNota = '{numero}'").Length)
         Assert.Equal(0, TablaServidor("FacturaLINE").Select("NumFactura = 'F01-00000902' AND Devolucion = false").Length)
+        Assert.True(CBool(Fila("FacturaLOTES", "NumFactura = 'F01-00000902' AND Lote = 'L-2612'")("Devuelto")))
         Assert.Equal(Math.Round(CDec(nota("Total")), 2), CDec(Fila("ReintegrosHDR", $"NumNotaCredito = '{numero}'")("Monto")))
         Assert.Contains("VMAX", Desde(registro, impreso))
     End Sub

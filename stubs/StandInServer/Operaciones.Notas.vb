@@ -19,7 +19,14 @@ Partial Public NotInheritable Class Operaciones
 
     ' A note's tables as the program reads them; with no number, empty: the structure a note is built in.
     Private Shared Function Nota(tipo As String, NDocumento As String, CodCaja As String) As DataSet
-        Return Conjunto(PartesNota.Select(Function(p) Tabla(p, Filas(TablaNota(tipo, p).TableName, "NumNota", NDocumento, "CodCaja", CodCaja), tipo & p)).ToArray())
+        Dim ds As DataSet = Conjunto(PartesNota.Select(Function(p) Tabla(p, Filas(TablaNota(tipo, p).TableName, "NumNota", NDocumento, "CodCaja", CodCaja), tipo & p)).ToArray())
+        ' A credit note's lots and locations name the note's line they belong to as Linea.
+        If tipo = "NotaCredito" Then
+            For Each p As String In {"LOTES", "UBICACIONES"}
+                ds.Tables(p).Columns.Add("Linea", GetType(Decimal), "Convert(NroLineaNotaCred, 'System.Decimal')")
+            Next
+        End If
+        Return ds
     End Function
 
     ' An invoice's tables for a note. Values the sale left empty read as empty, zero or false; the
@@ -117,6 +124,16 @@ Partial Public NotInheritable Class Operaciones
     End Function
 
     ' The invoice's lines with what they sold and what was returned.
+    ' The lots an invoice's line sold, with what is left to return of each.
+    Public Shared Function GetLotesByCodArticuloNC(CodArticulo As String, CodigoAlmacen As String, NumFactura As String, NroLineaFactura As Integer) As DataSet
+        Dim t As New DataTable("Table")
+        t.Columns.Add("CodArticulo") : t.Columns.Add("CodigoAlmacen") : t.Columns.Add("Lote") : t.Columns.Add("NroLineaFactura", GetType(Integer)) : t.Columns.Add("CantidadDisponible", GetType(Decimal))
+        For Each l As DataRow In Filas("FacturaLOTES", "NumFactura", NumFactura, "CodArticulo", CodArticulo, "NroLineaFactura", NroLineaFactura)
+            t.Rows.Add(CodArticulo, CodigoAlmacen, l("Lote"), NroLineaFactura, CDec(l("Cantidad")) - If(IsDBNull(l("CantidadDevuelta")), 0D, l("CantidadDevuelta")))
+        Next
+        Return Conjunto(t)
+    End Function
+
     Public Shared Function GetFacturaLineExistencia(NDocumento As String, CodApertura As String, CodCaja As String) As DataSet
         Return Conjunto(FacturaParaNota(NDocumento, CodCaja, CodApertura).Tables("LINE").DefaultView.ToTable("Table", False, "NumLineas", "CodArticulo", "Cantidad", "CantidadPiezasDevueltas"))
     End Function
@@ -152,11 +169,12 @@ Partial Public NotInheritable Class Operaciones
             Dim e As DataRow = Fila("Existencias", "CodArticulo", l("CodArticulo"), "CodigoAlmacen", l("CodigoAlmacen"))
             If e IsNot Nothing AndAlso Not CBool(l("ArtServicio")) Then e("Existencia") += CDec(l("TotalCantidadXUndMed"))
         Next
+        ' The serials go back whole; a lot, by the quantity the note returns of it.
         For Each s As DataRow In DatosNotaCredito.Tables("SERIAL").Rows.Cast(Of DataRow)().Concat(DatosNotaCredito.Tables("LOTES").Rows.Cast(Of DataRow)())
-            Dim parte As String = If(s.Table.TableName = "SERIAL", "FacturaSERIAL", "FacturaLOTES")
-            For Each fs As DataRow In Filas(parte, "NumFactura", f("NumFactura"), "CodCaja", f("CodCaja"), "CodArticulo", s("CodArticulo"), "NroLineaFactura", s("NroLineaDocBase")).
-                    Where(Function(x) If(parte = "FacturaSERIAL", x("Serial").Equals(s("Serial")), x("Lote").Equals(s("Lote"))))
-                If fs.Table.Columns.Contains("Devuelto") Then fs("Devuelto") = True
+            Dim lote As Boolean = s.Table.TableName = "LOTES"
+            For Each fs As DataRow In Filas(If(lote, "FacturaLOTES", "FacturaSERIAL"), "NumFactura", f("NumFactura"), "CodCaja", f("CodCaja"), "CodArticulo", s("CodArticulo"), "NroLineaFactura", s("NroLineaDocBase"), If(lote, "Lote", "Serial"), s(If(lote, "Lote", "Serial")))
+                If lote Then fs("CantidadDevuelta") = If(IsDBNull(fs("CantidadDevuelta")), 0D, fs("CantidadDevuelta")) + s("Cantidad")
+                fs("Devuelto") = Not lote OrElse CDec(fs("CantidadDevuelta")) >= CDec(fs("Cantidad"))
             Next
         Next
         Dim total As Decimal = n("Total"), totalUsd As Decimal = n("TotalUSD")
