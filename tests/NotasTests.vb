@@ -1,115 +1,120 @@
 ' Credit and debit notes (issue 13): from Frm_Opciones (Frm_Main F7), against the register's invoices.
 Public Class NotasTests
+    Private Shared Principal As Frm_Main
+    Private Shared Fallo As Exception
+    Private Shared Abiertas As Frm_Opciones
+    Private Shared ReadOnly Impresos As String = If(Environment.GetEnvironmentVariable("EVSAZA_PRINT_FILE"), Path.Combine(Path.GetTempPath(), "evsaza_print.txt"))
+
     Public Sub New()
         Limpiar()
     End Sub
 
-    ' A key as the form or control receives it.
+    ' The register open behind Frm_Main, as the start path leaves it: started once for the run.
+    Private Shared Sub Caja()
+        EnUi(Sub() Principal = Application.OpenForms.OfType(Of Frm_Main)().FirstOrDefault(Function(f) f.Visible))
+        If Principal Is Nothing Then Principal = IniciarCaja()
+    End Sub
+
+    ' A key as the form or control receives it; text typed and Enter.
     Private Shared Sub Tecla(c As Control, k As Keys)
         Invocar(c, "OnKeyDown", New KeyEventArgs(k))
     End Sub
-
-    ' An answer for the next modal form of type T; its failure is kept for Comprobar.
-    Private Shared Fallo As Exception
-    Private Shared Sub Luego(Of T As Form)(accion As Action(Of T))
-        Responder(Of T)(Sub(f)
-                            Try
-                                accion(f)
-                            Catch ex As Exception
-                                If Fallo Is Nothing Then Fallo = ex
-                            End Try
-                        End Sub)
+    Private Shared Sub Escribir(c As Control, texto As String)
+        c.Text = texto
+        Tecla(c, Keys.Enter)
     End Sub
 
-    Private Shared Sub Comprobar()
+    ' An answer for the next modal form of type T; its failure is kept for EnCaja.
+    Private Shared Sub Luego(Of T As Form)(accion As Action(Of T))
+        Responder(Of T)(Sub(f)
+            Try
+                accion(f)
+            Catch ex As Exception
+                If Fallo Is Nothing Then Fallo = ex
+            End Try
+        End Sub)
+    End Sub
+
+    Private Shared Sub Autorizar()
+        Responder(Of Frm_Autorizacion)(Sub(a)
+            a.Txt_con.Text = "9999"
+            a.Btn_Aceptar.PerformClick()
+        End Sub)
+    End Sub
+
+    ' A job of Frm_Opciones (its key), authorised by the supervisor, done on the note's form T.
+    ' Frm_Opciones is closed and let go after it, so that the next F7 opens a new one.
+    Private Shared Sub Abrir(Of T As Form)(k As Keys, accion As Action(Of T))
+        Luego(Of Frm_Opciones)(Sub(o)
+            Abiertas = o
+            Tecla(o, k)
+            o.Close()
+        End Sub)
+        Autorizar()
+        Luego(Of T)(accion)
+        Tecla(Principal, Keys.F7)
+        Abiertas?.Dispose()
+    End Sub
+
+    ' Runs jobs on the UI thread in the store's locale, with the register's printer model set to
+    ' the one given, and puts the model back afterwards.
+    Private Shared Sub EnCaja(modelo As String, accion As Action)
+        EnUi(Sub()
+            Dim antes As String = Globales.ConfigCaja.ModeloImpresora
+            Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.GetCultureInfo("es-VE")
+            Globales.ConfigCaja.ModeloImpresora = modelo
+            Try
+                accion()
+            Finally
+                Globales.ConfigCaja.ModeloImpresora = antes
+            End Try
+        End Sub)
         Dim f As Exception = Fallo
         Fallo = Nothing
         If f IsNot Nothing Then Throw New Exception(f.Message & " | " & String.Join("|", Mensajes), f)
     End Sub
 
-    ' The register open behind Frm_Main, as the start path leaves it: started once for the run.
-    Private Shared Function Caja() As Frm_Main
-        Dim p As Frm_Main = Nothing
-        EnUi(Sub() p = Application.OpenForms.OfType(Of Frm_Main)().FirstOrDefault(Function(f) f.Visible))
-        Return If(p, IniciarCaja())
-    End Function
-
-    ' Rows of a stand-in table, 0 while it doesn't exist.
-    Private Shared Function Cuenta(tabla As String) As Integer
-        Dim t As DataTable = TablaServidor(tabla)
-        Return If(t Is Nothing, 0, t.Rows.Count)
-    End Function
-
-    Private Shared Function Abierto(Of T As Form)() As T
-        Return Application.OpenForms.OfType(Of T)().Last()
-    End Function
-
-    ' The invoice typed in the note's box, picked in Frm_Busqueda.
+    ' The invoice typed in a credit note's box, picked in Frm_Busqueda (shown modeless), or none
+    ' when the search finds nothing.
     Private Shared Sub ElegirFactura(caja As TextBox, numero As String)
-        caja.Text = numero
-        Tecla(caja, Keys.Enter)
-        Dim b As Frm_Busqueda = Abierto(Of Frm_Busqueda)()
+        Escribir(caja, numero)
+        Elegir(Application.OpenForms.OfType(Of Frm_Busqueda)().Last())
+    End Sub
+    Private Shared Sub Elegir(b As Frm_Busqueda)
         If b.Grd_Busqueda.RowCount > 0 Then b.Grd_Busqueda.CurrentCell = b.Grd_Busqueda.Rows(0).Cells("NomCliente")
         b.Btn_Aceptar.PerformClick()
         If b.Visible Then b.Close()
     End Sub
 
-    ' The invoice typed in the debit note's box, picked in its Frm_Busqueda (modal), or none when
-    ' the search finds nothing.
+    ' The same for a debit note, whose Frm_Busqueda is modal.
     Private Shared Sub ElegirFacturaND(nd As Frm_NotaDebito, numero As String)
-        Luego(Of Frm_Busqueda)(Sub(b)
-                                   If b.Grd_Busqueda.RowCount > 0 Then b.Grd_Busqueda.CurrentCell = b.Grd_Busqueda.Rows(0).Cells("NomCliente")
-                                   b.Btn_Aceptar.PerformClick()
-                                   If b.Visible Then b.Close()
-                               End Sub)
-        nd.txt_factura.Text = numero
-        Tecla(nd.txt_factura, Keys.Enter)
+        Luego(Of Frm_Busqueda)(AddressOf Elegir)
+        Escribir(nd.txt_factura, numero)
     End Sub
 
-    Private Shared Sub Autorizar()
-        Responder(Of Frm_Autorizacion)(Sub(a)
-                                           a.Txt_con.Text = "9999"
-                                           a.Btn_Aceptar.PerformClick()
-                                       End Sub)
+    ' The number typed in Frm_SelcNumCorrelativo (shown modeless) for a manual note.
+    Private Shared Sub Numerar(numero As String)
+        Dim f As Frm_SelcNumCorrelativo = Application.OpenForms.OfType(Of Frm_SelcNumCorrelativo)().Last()
+        f.txt_filtro.Text = numero
+        f.Btn_Aceptar.PerformClick()
     End Sub
 
-    ' Frm_Opciones as Frm_Main's F7 opens it, given the key of a job; closed once the job is
-    ' done, and let go, so that the next F7 opens a new one.
-    Private Shared Abiertas As Frm_Opciones
-    Private Shared Sub Opciones(k As Keys)
-        Luego(Of Frm_Opciones)(Sub(o)
-                                   Abiertas = o
-                                   Tecla(o, k)
-                                   o.Close()
-                               End Sub)
-    End Sub
-
-    Private Shared Sub F7(principal As Frm_Main)
-        Tecla(principal, Keys.F7)
-        Abiertas?.Dispose()
-    End Sub
-
-    ' Runs a job on the UI thread in the store's locale, with the register's printer model set to
-    ' the one given, and puts the model back afterwards.
-    Private Shared Sub EnCaja(modelo As String, accion As Action)
-        EnUi(Sub()
-                 Dim antes As String = Globales.ConfigCaja.ModeloImpresora
-                 Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.GetCultureInfo("es-VE")
-                 Globales.ConfigCaja.ModeloImpresora = modelo
-                 Try
-                     accion()
-                 Finally
-                     Globales.ConfigCaja.ModeloImpresora = antes
-                 End Try
-             End Sub)
-    End Sub
-
-    ' A row of a stand-in table.
+    ' A row of a stand-in table, and how many a table holds (0 while it doesn't exist).
     Private Shared Function Fila(tabla As String, filtro As String) As DataRow
         Return TablaServidor(tabla).Select(filtro).FirstOrDefault()
     End Function
+    Private Shared Function Cuenta(tabla As String, filtro As String) As Integer
+        Dim t As DataTable = TablaServidor(tabla)
+        Return If(t Is Nothing, 0, t.Select(filtro).Length)
+    End Function
+    Private Shared Function Correlativo(columna As String) As String
+        Return Fila("CajaCorrelativos", "CodCaja = '01'")(columna)
+    End Function
+    Private Shared Function Stock(articulo As String) As Decimal
+        Return Fila("Existencias", $"CodArticulo = '{articulo}'")("Existencia")
+    End Function
 
-    Private Shared ReadOnly Impresos As String = If(Environment.GetEnvironmentVariable("EVSAZA_PRINT_FILE"), Path.Combine(Path.GetTempPath(), "evsaza_print.txt"))
+    ' What a device stand-in's file gets from a point on.
     Private Shared Function Largo(archivo As String) As Long
         Return If(File.Exists(archivo), New FileInfo(archivo).Length, 0)
     End Function
@@ -126,36 +131,31 @@ Public Class NotasTests
     ' and the next number are in the stand-in.
     <Fact>
     Public Sub UnaNotaDeCreditoParcialDevuelveLasLineasAlInventario()
-        Dim principal As Frm_Main = Caja()
-        Dim numero As String = Fila("CajaCorrelativos", "CodCaja = '01'")("NumActualNCPOS")
-        Dim stock As Decimal() = {Fila("Existencias", "CodArticulo = 'A0001'")("Existencia"), Fila("Existencias", "CodArticulo = 'A0003'")("Existencia")}
+        Caja()
+        Dim numero As String = Correlativo("NumActualNCPOS")
+        Dim antes As Decimal() = {Stock("A0001"), Stock("A0003")}
         Dim impreso As Long = Largo(Impresos)
         Dim monto As String = ""
         EnCaja("PrinterX", Sub()
-                 Opciones(Keys.F3)
-                 Autorizar()
-                 Responder(Of FrmMensaje_AceptarCancelar)(Sub(m) m.Btn_Cancelar.PerformClick())
-                 Luego(Of Frm_NotaCredito)(Sub(nc)
-                                               nc.Cbo_TipoNotaCredito.SelectedIndex = 0
-                                               ElegirFactura(nc.txt_factura, "901")
-                                               For Each codigo In {"A0001", "A0003"}
-                                                   nc.txt_barra.Text = codigo
-                                                   Tecla(nc.txt_barra, Keys.Enter)
-                                               Next
-                                               Autorizar()
-                                               Luego(Of Frm_Monto)(Sub(m)
-                                                                       m.txt_filtro.Text = "5"
-                                                                       m.Btn_Aceptar.PerformClick()
-                                                                       monto = m.Etiqueta.Text
-                                                                       m.txt_filtro.Text = "2"
-                                                                       m.Btn_Aceptar.PerformClick()
-                                                                   End Sub)
-                                               nc.grd_articulos.CurrentCell = nc.grd_articulos.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.Cells("CodArticulo").Value = "A0001").Cells("Cantidad")
-                                               Tecla(nc.grd_articulos, Keys.Enter)
-                                               Tecla(nc, Keys.F2)
-                                           End Sub)
-                 F7(principal)
-             End Sub)
+            Responder(Of FrmMensaje_AceptarCancelar)(Sub(m) m.Btn_Cancelar.PerformClick())
+            Abrir(Of Frm_NotaCredito)(Keys.F3, Sub(nc)
+                nc.Cbo_TipoNotaCredito.SelectedIndex = 0
+                ElegirFactura(nc.txt_factura, "901")
+                Escribir(nc.txt_barra, "A0001")
+                Escribir(nc.txt_barra, "A0003")
+                Autorizar()
+                Luego(Of Frm_Monto)(Sub(m)
+                    m.txt_filtro.Text = "5"
+                    m.Btn_Aceptar.PerformClick()
+                    monto = m.Etiqueta.Text
+                    m.txt_filtro.Text = "2"
+                    m.Btn_Aceptar.PerformClick()
+                End Sub)
+                nc.grd_articulos.CurrentCell = nc.grd_articulos.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.Cells("CodArticulo").Value = "A0001").Cells("Cantidad")
+                Tecla(nc.grd_articulos, Keys.Enter)
+                Tecla(nc, Keys.F2)
+            End Sub)
+        End Sub)
         Assert.Equal("No puede devolver una cantidad mayor a la facturada", monto)
         Dim nota As DataRow = Fila("NotaCreditoHDR", $"NumNota = '{numero}'")
         Assert.True(nota IsNot Nothing, String.Join("|", Mensajes))
@@ -163,9 +163,8 @@ Public Class NotasTests
         Assert.Equal(Math.Round(2 * 43.8D * 1.16D + 127.75D * 1.16D, 2), Math.Round(CDec(nota("Total")), 2))
         Assert.Equal(2D, CDec(Fila("NotaCreditoLINE", $"NumNota = '{numero}' AND CodArticulo = 'A0001'")("Cantidad")))
         Assert.Equal(1D, CDec(Fila("NotaCreditoLINE", $"NumNota = '{numero}' AND CodArticulo = 'A0003'")("Cantidad")))
-        Assert.NotEqual(numero, Fila("CajaCorrelativos", "CodCaja = '01'")("NumActualNCPOS"))
-        Assert.Equal(stock(0) + 2, CDec(Fila("Existencias", "CodArticulo = 'A0001'")("Existencia")))
-        Assert.Equal(stock(1) + 1, CDec(Fila("Existencias", "CodArticulo = 'A0003'")("Existencia")))
+        Assert.NotEqual(numero, Correlativo("NumActualNCPOS"))
+        Assert.Equal({antes(0) + 2, antes(1) + 1}, {Stock("A0001"), Stock("A0003")})
         Assert.Equal(2D, CDec(Fila("FacturaLINE", "NumFactura = 'F01-00000901' AND NumLineas = 1")("CantidadPiezasDevueltas")))
         Dim factura As DataRow = Fila("FacturaHDR", "NumFactura = 'F01-00000901'")
         Assert.Equal(CDec(factura("Total")) - CDec(nota("Total")), CDec(factura("SaldoFinancieroDisponible")))
@@ -179,32 +178,29 @@ Public Class NotasTests
     ' is saved with the note, and the printer's log holds the credit note.
     <Fact>
     Public Sub UnaNotaDeCreditoTotalReintegraElDineroYSeImprimeEnLaFiscal()
-        Dim principal As Frm_Main = Caja()
-        Dim numero As String = Fila("CajaCorrelativos", "CodCaja = '01'")("NumActualNCPOS")
+        Caja()
+        Dim numero As String = Correlativo("NumActualNCPOS")
         Dim registro As String = If(Environment.GetEnvironmentVariable("EVSAZA_PRINTER_LOG"), Path.Combine(Path.GetTempPath(), "evsaza_printer.log"))
         Dim impreso As Long = Largo(registro)
         EnCaja("VMAX", Sub()
-                 Globales.ConfigCaja.PuertoImpresora = Path.GetTempFileName()
-                 Opciones(Keys.F3)
-                 Autorizar()
-                 Luego(Of Frm_Reintegro)(Sub(r)
-                                             r.Btn_Efectivo.PerformClick()
-                                             r.Btn_Agregar.PerformClick()
-                                             r.Btn_Aceptar.PerformClick()
-                                         End Sub)
-                 Luego(Of Frm_NotaCredito)(Sub(nc)
-                                               nc.Cbo_TipoNotaCredito.SelectedIndex = 1
-                                               ElegirFactura(nc.txt_factura, "902")
-                                               Tecla(nc, Keys.F2)
-                                           End Sub)
-                 F7(principal)
-             End Sub)
+            Globales.ConfigCaja.PuertoImpresora = Path.GetTempFileName()
+            Luego(Of Frm_Reintegro)(Sub(r)
+                r.Btn_Efectivo.PerformClick()
+                r.Btn_Agregar.PerformClick()
+                r.Btn_Aceptar.PerformClick()
+            End Sub)
+            Abrir(Of Frm_NotaCredito)(Keys.F3, Sub(nc)
+                nc.Cbo_TipoNotaCredito.SelectedIndex = 1
+                ElegirFactura(nc.txt_factura, "902")
+                Tecla(nc, Keys.F2)
+            End Sub)
+        End Sub)
         Dim nota As DataRow = Fila("NotaCreditoHDR", $"NumNota = '{numero}'")
         Assert.True(nota IsNot Nothing, String.Join("|", Mensajes))
         Assert.Equal("TOTAL", nota("TipoNotaCredito"))
         Assert.True(CBool(nota("Devuelto")))
-        Assert.Equal(3, TablaServidor("NotaCreditoLINE").Select($"NumNota = '{numero}'").Length)
-        Assert.Equal(0, TablaServidor("FacturaLINE").Select("NumFactura = 'F01-00000902' AND Devolucion = false").Length)
+        Assert.Equal(3, Cuenta("NotaCreditoLINE", $"NumNota = '{numero}'"))
+        Assert.Equal(0, Cuenta("FacturaLINE", "NumFactura = 'F01-00000902' AND Devolucion = false"))
         Assert.True(CBool(Fila("FacturaLOTES", "NumFactura = 'F01-00000902' AND Lote = 'L-2612'")("Devuelto")))
         Assert.Equal(Math.Round(CDec(nota("Total")), 2), CDec(Fila("ReintegrosHDR", $"NumNotaCredito = '{numero}'")("Monto")))
         Assert.Contains("VMAX", Desde(registro, impreso))
@@ -215,59 +211,48 @@ Public Class NotasTests
     ' printer's correlative stays as it was.
     <Fact>
     Public Sub UnaNotaDeCreditoManualSeGuardaConElNumeroEscrito()
-        Dim principal As Frm_Main = Caja()
-        Dim fiscal As String = Fila("CajaCorrelativos", "CodCaja = '01'")("NumActualNC")
+        Caja()
+        Dim fiscal As String = Correlativo("NumActualNC")
         EnCaja("FormaLibre", Sub()
-                 Opciones(Keys.F3)
-                 Autorizar()
-                 Luego(Of Frm_NotaCredito)(Sub(nc)
-                                               Tecla(nc, Keys.Control Or Keys.M)
-                                               nc.Cbo_TipoNotaCredito.SelectedIndex = 0
-                                               ElegirFactura(nc.txt_factura, "901")
-                                               nc.txt_barra.Text = "A0002"
-                                               Tecla(nc.txt_barra, Keys.Enter)
-                                               Autorizar()
-                                               Responder(Of FrmMensaje_AceptarCancelar)(Sub(m) m.Btn_Cancelar.PerformClick())
-                                               Tecla(nc, Keys.F12)
-                                               Dim numero As Frm_SelcNumCorrelativo = Abierto(Of Frm_SelcNumCorrelativo)()
-                                               numero.txt_filtro.Text = "00004321"
-                                               numero.Btn_Aceptar.PerformClick()
-                                           End Sub)
-                 F7(principal)
-             End Sub)
+            Abrir(Of Frm_NotaCredito)(Keys.F3, Sub(nc)
+                Tecla(nc, Keys.Control Or Keys.M)
+                nc.Cbo_TipoNotaCredito.SelectedIndex = 0
+                ElegirFactura(nc.txt_factura, "901")
+                Escribir(nc.txt_barra, "A0002")
+                Autorizar()
+                Responder(Of FrmMensaje_AceptarCancelar)(Sub(m) m.Btn_Cancelar.PerformClick())
+                Tecla(nc, Keys.F12)
+                Numerar("00004321")
+            End Sub)
+        End Sub)
         Dim nota As DataRow = Fila("NotaCreditoHDR", "NumTicketFiscal = '00004321'")
         Assert.True(nota IsNot Nothing, String.Join("|", Mensajes))
         Assert.Equal("PARCIAL MANUAL", nota("TipoNotaCredito"))
-        Assert.Equal(fiscal, Fila("CajaCorrelativos", "CodCaja = '01'")("NumActualNC"))
+        Assert.Equal(fiscal, Correlativo("NumActualNC"))
     End Sub
 
     ' A credit note on a delivery note (Ctrl+N, where the store handles non-fiscal documents),
     ' saved with F9 under the non-fiscal series and printed on the register's report.
     <Fact>
     Public Sub UnaNotaDeCreditoDeNotaDeEntregaUsaLaSerieNoFiscal()
-        Dim principal As Frm_Main = Caja()
-        Dim numero As String = Fila("CajaCorrelativos", "CodCaja = '01'")("NumNotaCreditoNF")
+        Caja()
+        Dim numero As String = Correlativo("NumNotaCreditoNF")
         Dim impreso As Long = Largo(Impresos)
         EnCaja("FormaLibre", Sub()
-                 Globales.ConfigPOS.ManejaDocNoFiscal = True
-                 Opciones(Keys.F3)
-                 Autorizar()
-                 Luego(Of Frm_NotaCredito)(Sub(nc)
-                                               Tecla(nc, Keys.Control Or Keys.N)
-                                               nc.Cbo_TipoNotaCredito.SelectedIndex = 0
-                                               ElegirFactura(nc.txt_factura, "903")
-                                               nc.txt_barra.Text = "A0001"
-                                               Tecla(nc.txt_barra, Keys.Enter)
-                                               Responder(Of FrmMensaje_AceptarCancelar)(Sub(m) m.Btn_Cancelar.PerformClick())
-                                               Tecla(nc, Keys.F9)
-                                           End Sub)
-                 F7(principal)
-                 Globales.ConfigPOS.ManejaDocNoFiscal = False
-             End Sub)
+            Globales.ConfigPOS.ManejaDocNoFiscal = True
+            Abrir(Of Frm_NotaCredito)(Keys.F3, Sub(nc)
+                Tecla(nc, Keys.Control Or Keys.N)
+                nc.Cbo_TipoNotaCredito.SelectedIndex = 0
+                ElegirFactura(nc.txt_factura, "903")
+                Escribir(nc.txt_barra, "A0001")
+                Responder(Of FrmMensaje_AceptarCancelar)(Sub(m) m.Btn_Cancelar.PerformClick())
+                Tecla(nc, Keys.F9)
+            End Sub)
+        End Sub)
         Dim nota As DataRow = Fila("NotaCreditoHDR", $"NumTicketFiscal = '{numero}'")
         Assert.True(nota IsNot Nothing, String.Join("|", Mensajes))
         Assert.Equal("F01-00000903", nota("FacturaAfectada"))
-        Assert.NotEqual(numero, Fila("CajaCorrelativos", "CodCaja = '01'")("NumNotaCreditoNF"))
+        Assert.NotEqual(numero, Correlativo("NumNotaCreditoNF"))
         Assert.Contains(numero, Desde(Impresos, impreso))
     End Sub
 
@@ -276,37 +261,32 @@ Public Class NotasTests
     ' next number are in the stand-in, and the report is printed.
     <Fact>
     Public Sub UnaNotaDeDebitoCargaArticulosALaFacturaYSeImprimeEnFormaLibre()
-        Dim principal As Frm_Main = Caja()
-        Dim numero As String = Fila("CajaCorrelativos", "CodCaja = '01'")("NumActualNotaDebitoPOS")
-        Dim stock As Decimal = Fila("Existencias", "CodArticulo = 'A0004'")("Existencia")
+        Caja()
+        Dim numero As String = Correlativo("NumActualNotaDebitoPOS")
+        Dim antes As Decimal = Stock("A0004")
         Dim impreso As Long = Largo(Impresos)
         EnCaja("FormaLibre", Sub()
-                                 Globales.ConfigPOS.Modulos.ManejaNDebito = True
-                                 Opciones(Keys.Alt Or Keys.H)
-                                 Autorizar()
-                                 Luego(Of Frm_NotaDebito)(Sub(nd)
-                                                              nd.Cbo_TipoNotaDebito.SelectedIndex = 0
-                                                              ElegirFacturaND(nd, "901")
-                                                              nd.Cbo_MotivosNDebito.SelectedIndex = 0
-                                                              For Each codigo In {"A0004", "A0001"}
-                                                                  nd.txt_barra.Text = codigo
-                                                                  Tecla(nd.txt_barra, Keys.Enter)
-                                                              Next
-                                                              Luego(Of Frm_SelcNumCorrelativo)(Sub(c) c.Btn_Aceptar.PerformClick())
-                                                              Luego(Of Frm_SelectorMonedaFormaLibre)(Sub(m)
-                                                                                                         m.Cbo_Moneda.SelectedIndex = 1
-                                                                                                         m.Btn_Aceptar.PerformClick()
-                                                                                                     End Sub)
-                                                              Tecla(nd, Keys.F2)
-                                                          End Sub)
-                                 F7(principal)
-                             End Sub)
+            Globales.ConfigPOS.Modulos.ManejaNDebito = True
+            Abrir(Of Frm_NotaDebito)(Keys.Alt Or Keys.H, Sub(nd)
+                nd.Cbo_TipoNotaDebito.SelectedIndex = 0
+                ElegirFacturaND(nd, "901")
+                nd.Cbo_MotivosNDebito.SelectedIndex = 0
+                Escribir(nd.txt_barra, "A0004")
+                Escribir(nd.txt_barra, "A0001")
+                Luego(Of Frm_SelcNumCorrelativo)(Sub(c) c.Btn_Aceptar.PerformClick())
+                Luego(Of Frm_SelectorMonedaFormaLibre)(Sub(m)
+                    m.Cbo_Moneda.SelectedIndex = 1
+                    m.Btn_Aceptar.PerformClick()
+                End Sub)
+                Tecla(nd, Keys.F2)
+            End Sub)
+        End Sub)
         Dim nota As DataRow = Fila("NotaDebitoHDR", $"NumNota = '{numero}'")
         Assert.True(nota IsNot Nothing, String.Join("|", Mensajes))
         Assert.Equal("F01-00000901", nota("NumDocBase"))
-        Assert.Equal(2, TablaServidor("NotaDebitoLINE").Select($"NumNota = '{numero}'").Length)
-        Assert.Equal(stock - 1, CDec(Fila("Existencias", "CodArticulo = 'A0004'")("Existencia")))
-        Assert.NotEqual(numero, Fila("CajaCorrelativos", "CodCaja = '01'")("NumActualNotaDebitoPOS"))
+        Assert.Equal(2, Cuenta("NotaDebitoLINE", $"NumNota = '{numero}'"))
+        Assert.Equal(antes - 1, Stock("A0004"))
+        Assert.NotEqual(numero, Correlativo("NumActualNotaDebitoPOS"))
         Dim texto As String = Desde(Impresos, impreso)
         Assert.Contains("FormaLibre_NotaDebito", texto)
         Assert.Contains(numero, texto)
@@ -316,26 +296,20 @@ Public Class NotasTests
     ' unprinted under that number.
     <Fact>
     Public Sub UnaNotaDeDebitoManualSeGuardaConElNumeroEscrito()
-        Dim principal As Frm_Main = Caja()
+        Caja()
         EnCaja("FormaLibre", Sub()
-                                 Globales.ConfigPOS.Modulos.ManejaNDebito = True
-                                 Opciones(Keys.Alt Or Keys.H)
-                                 Autorizar()
-                                 Luego(Of Frm_NotaDebito)(Sub(nd)
-                                                              Tecla(nd, Keys.Control Or Keys.M)
-                                                              nd.Cbo_TipoNotaDebito.SelectedIndex = 0
-                                                              ElegirFacturaND(nd, "902")
-                                                              nd.Cbo_MotivosNDebito.SelectedIndex = 0
-                                                              nd.txt_barra.Text = "A0002"
-                                                              Tecla(nd.txt_barra, Keys.Enter)
-                                                              Autorizar()
-                                                              Tecla(nd, Keys.F12)
-                                                              Dim numero As Frm_SelcNumCorrelativo = Abierto(Of Frm_SelcNumCorrelativo)()
-                                                              numero.txt_filtro.Text = "00007654"
-                                                              numero.Btn_Aceptar.PerformClick()
-                                                          End Sub)
-                                 F7(principal)
-                             End Sub)
+            Globales.ConfigPOS.Modulos.ManejaNDebito = True
+            Abrir(Of Frm_NotaDebito)(Keys.Alt Or Keys.H, Sub(nd)
+                Tecla(nd, Keys.Control Or Keys.M)
+                nd.Cbo_TipoNotaDebito.SelectedIndex = 0
+                ElegirFacturaND(nd, "902")
+                nd.Cbo_MotivosNDebito.SelectedIndex = 0
+                Escribir(nd.txt_barra, "A0002")
+                Autorizar()
+                Tecla(nd, Keys.F12)
+                Numerar("00007654")
+            End Sub)
+        End Sub)
         Dim nota As DataRow = Fila("NotaDebitoHDR", "NumTicketFiscal = '00007654'")
         Assert.True(nota IsNot Nothing, String.Join("|", Mensajes))
         Assert.Equal("MANUAL", nota("TipoNota"))
@@ -347,37 +321,28 @@ Public Class NotasTests
     ' and nothing saved.
     <Fact>
     Public Sub SinFacturaOEnUnaImpresoraQueNoLasEmiteLasNotasNoSeGuardan()
-        Dim principal As Frm_Main = Caja()
-        Dim debito As Integer = Cuenta("NotaDebitoHDR")
+        Caja()
+        Dim debito As Integer = Cuenta("NotaDebitoHDR", "")
         EnCaja("VMAX", Sub()
-                           Opciones(Keys.F3)
-                           Autorizar()
-                           Luego(Of Frm_NotaCredito)(Sub(nc)
-                                                         nc.Cbo_TipoNotaCredito.SelectedIndex = 0
-                                                         ElegirFactura(nc.txt_factura, "999999")
-                                                         nc.txt_barra.Text = "A0001"
-                                                         Tecla(nc.txt_barra, Keys.Enter)
-                                                         nc.Close()
-                                                     End Sub)
-                           F7(principal)
-                           Globales.ConfigPOS.Modulos.ManejaNDebito = True
-                           Opciones(Keys.Alt Or Keys.H)
-                           Autorizar()
-                           Luego(Of Frm_NotaDebito)(Sub(nd)
-                                                        nd.Cbo_TipoNotaDebito.SelectedIndex = 0
-                                                        ElegirFacturaND(nd, "999999")
-                                                        nd.txt_barra.Text = "A0001"
-                                                        Tecla(nd.txt_barra, Keys.Enter)
-                                                        ElegirFacturaND(nd, "901")
-                                                        nd.Cbo_MotivosNDebito.SelectedIndex = 0
-                                                        nd.txt_barra.Text = "A0004"
-                                                        Tecla(nd.txt_barra, Keys.Enter)
-                                                        Tecla(nd, Keys.F2)
-                                                        nd.Close()
-                                                    End Sub)
-                           F7(principal)
-                       End Sub)
+            Abrir(Of Frm_NotaCredito)(Keys.F3, Sub(nc)
+                nc.Cbo_TipoNotaCredito.SelectedIndex = 0
+                ElegirFactura(nc.txt_factura, "999999")
+                Escribir(nc.txt_barra, "A0001")
+                nc.Close()
+            End Sub)
+            Globales.ConfigPOS.Modulos.ManejaNDebito = True
+            Abrir(Of Frm_NotaDebito)(Keys.Alt Or Keys.H, Sub(nd)
+                nd.Cbo_TipoNotaDebito.SelectedIndex = 0
+                ElegirFacturaND(nd, "999999")
+                Escribir(nd.txt_barra, "A0001")
+                ElegirFacturaND(nd, "901")
+                nd.Cbo_MotivosNDebito.SelectedIndex = 0
+                Escribir(nd.txt_barra, "A0004")
+                Tecla(nd, Keys.F2)
+                nd.Close()
+            End Sub)
+        End Sub)
         Assert.Equal({"Debe de seleccionar una factura", "Debe de seleccionar una factura", "Esta opción no se encuentra disponible para esta impresora"}, Mensajes.Where(Function(m) Not m.StartsWith("¿")))
-        Assert.Equal(debito, Cuenta("NotaDebitoHDR"))
+        Assert.Equal(debito, Cuenta("NotaDebitoHDR", ""))
     End Sub
 End Class

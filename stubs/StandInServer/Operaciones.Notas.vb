@@ -123,7 +123,6 @@ Partial Public NotInheritable Class Operaciones
         Return FacturaParaNota(NDocumento, CodCaja, CodApertura)
     End Function
 
-    ' The invoice's lines with what they sold and what was returned.
     ' The lots an invoice's line sold, with what is left to return of each.
     Public Shared Function GetLotesByCodArticuloNC(CodArticulo As String, CodigoAlmacen As String, NumFactura As String, NroLineaFactura As Integer) As DataSet
         Dim t As New DataTable("Table")
@@ -134,6 +133,7 @@ Partial Public NotInheritable Class Operaciones
         Return Conjunto(t)
     End Function
 
+    ' The invoice's lines with what they sold and what was returned.
     Public Shared Function GetFacturaLineExistencia(NDocumento As String, CodApertura As String, CodCaja As String) As DataSet
         Return Conjunto(FacturaParaNota(NDocumento, CodCaja, CodApertura).Tables("LINE").DefaultView.ToTable("Table", False, "NumLineas", "CodArticulo", "Cantidad", "CantidadPiezasDevueltas"))
     End Function
