@@ -9,10 +9,8 @@ Public Class NotasTests
         Limpiar()
     End Sub
 
-    ' The register open behind Frm_Main, as the start path leaves it: started once for the run.
     Private Shared Sub Caja()
-        EnUi(Sub() Principal = Application.OpenForms.OfType(Of Frm_Main)().FirstOrDefault(Function(f) f.Visible))
-        If Principal Is Nothing Then Principal = IniciarCaja()
+        Principal = IniciarCaja()
     End Sub
 
     ' A key as the form or control receives it; text typed and Enter.
@@ -43,7 +41,8 @@ Public Class NotasTests
     End Sub
 
     ' A job of Frm_Opciones (its key), authorised by the supervisor, done on the note's form T.
-    ' Frm_Opciones is closed and let go after it, so that the next F7 opens a new one.
+    ' Frm_Opciones is closed after it and let go: under Mono a closed dialog keeps its handle
+    ' (Created), and Frm_Main's next F7 would only bring it to the front.
     Private Shared Sub Abrir(Of T As Form)(k As Keys, accion As Action(Of T))
         Luego(Of Frm_Opciones)(Sub(o)
             Abiertas = o
