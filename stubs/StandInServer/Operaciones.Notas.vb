@@ -232,16 +232,4 @@ Partial Public NotInheritable Class Operaciones
         Return "0"
     End Function
 #End Region
-
-#Region "Artículos"
-    ' The articles whose sale needs a prescription or order (VentaControlada), where the articles carry the flag.
-    Public Shared Function GetArticulosVentaControlada() As DataSet
-        Return Conjunto(Tabla("Articulos", If(Db.Tables("Articulos").Columns.Contains("VentaControlada"), Filas("Articulos", "VentaControlada", True), {})))
-    End Function
-
-    ' The article by code or barcode (its code first).
-    Public Shared Function GetArticuloConsultaPrecio(CodigoBarra As String) As DataSet
-        Return Conjunto(Tabla("Articulos", Filas("Articulos", "CodArticulo", CodigoBarra).Concat(Filas("Articulos", "CodBarra", CodigoBarra)).Distinct()))
-    End Function
-#End Region
 End Class
