@@ -159,8 +159,8 @@ Public Class Frm_CargarCotizacion
     End Sub
 
     Private Sub Btn_Cancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Cancelar.Click
-        Me.Dispose()
         Me.Close()
+        Me.Dispose()
     End Sub
 
     Private Sub Grd_Facturas_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles Grd_Facturas.CellDoubleClick
@@ -413,12 +413,11 @@ Public Class Frm_CargarCotizacion
                 Catch
                 End Try
 
-                Me.Dispose()
                 Me.Close()
+                Me.Dispose()
 
                 ''// habilitar grid del main
                 Frm_Opciones.Close()
-                Frm_Opciones.Dispose()
 
                 Frm_Main.TimerFocoCodBarra.Start()
 

@@ -537,10 +537,9 @@ Public Class Frm_CargarNotaDeEntrega
             Frm_Main.Btn_Buscarproducto.Enabled = False
             Frm_Main.txt_barra.Enabled = False
             Frm_Main.Cmb_Alm.Enabled = False
-            Me.Dispose()
             Me.Close()
+            Me.Dispose()
             Frm_Opciones.Close()
-            Frm_Opciones.Dispose()
 
             Frm_Main.TimerFocoCodBarra.Start()
 
@@ -553,8 +552,8 @@ Public Class Frm_CargarNotaDeEntrega
     End Sub
 
     Private Sub Btn_Cancelar_Click(sender As Object, e As EventArgs) Handles Btn_Cancelar.Click
-        Me.Dispose()
         Me.Close()
+        Me.Dispose()
     End Sub
 
     Private Sub txt_filtro_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_filtro.KeyDown

@@ -31,12 +31,12 @@ Partial Public Class Frm_Main
     Private PuertotCOM_Balanza2 As System.IO.Ports.SerialPort
     Dim Value As String
     ''' <summary>
-    ''' Every DataSet and DataTable field here but DatosFactura and EPCDictionary starts as Nothing. Reading Tables from
+    ''' Every DataSet and DataTable field here but DatosCliente, DatosFactura, RespaldoFactura and EPCDictionary starts as Nothing. Reading Tables from
     ''' one before it is assigned throws NullReferenceException.
     ''' </summary>
-    Public DatosCliente As DataSet
+    Public DatosCliente As New DataSet
     Public DatosFactura As New DataSet
-    Public RespaldoFactura As DataSet
+    Public RespaldoFactura As New DataSet
     Public DatosCorrelativos As DataSet
     Public DatosArticulos As DataSet
     Public CajaAlmacen As DataSet

@@ -164,4 +164,24 @@ Public Module Entorno
     Public Sub Invocar(objeto As Object, metodo As String, ParamArray args() As Object)
         objeto.GetType().GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(objeto, args)
     End Sub
+
+    ' --- Documentos (issues 14 and 22) ---
+    ' Runs an action with a watcher of its own, for the modal forms it opens while the watcher that
+    ' called it is busy; the program's MessageBox / MsgBox boxes are read into Mensajes and accepted.
+    Public Sub Vigilado(accion As Action)
+        Using vigia As New Windows.Forms.Timer With {.Interval = 100}
+            AddHandler vigia.Tick, AddressOf Vigilar
+            vigia.Start()
+            accion()
+        End Using
+    End Sub
+
+    Public Sub AceptarCajas()
+        Respuestas.Add(Function(f)
+                           If f.GetType().Name <> "MessageBoxForm" Then Return False
+                           Mensajes.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                           f.DialogResult = DialogResult.OK
+                           Return True
+                       End Function)
+    End Sub
 End Module

@@ -2,8 +2,8 @@
 ' them, the withholding vouchers customers hand in, and the import from the ERP. The ERP's P2K8WS and
 ' P2K12WS services are stood in for here too: they serve the ERP's pending orders and quotes
 ' (ERPDocumentos, ERPLineas) and mark each as taken once the POS has parked it as a sale.
-' A kind of document keeps the invoice's tables and columns: NotaEntregaHDR ... NotaEntregaLOTES,
-' CotizacionHDR ..., FacturaEsperaHDR ... (parked sales).
+' A kind of document keeps the invoice's tables and columns: OrdenEntregaHDR ... OrdenEntregaLOTES,
+' CotizacionHDR ..., EsperaHDR ... (parked sales, as the sale put on hold keeps them).
 Partial Public NotInheritable Class Operaciones
     Private Shared ReadOnly Partes() As String = {"HDR", "LINE", "SERIAL", "UBICACIONES", "LOTES"}
 
@@ -19,7 +19,7 @@ Partial Public NotInheritable Class Operaciones
 
     ' A document's tables as the program reads them (HDR, LINE, ...), chosen by column/value pairs;
     ' with articulos, also the current prices of its articles (DatosArticulos, DatosArticulosCombo).
-    Private Shared Function Documento(tipo As String, articulos As Boolean, ParamArray filtro() As Object) As DataSet
+    Private Shared Function DocTablas(tipo As String, articulos As Boolean, ParamArray filtro() As Object) As DataSet
         Dim ds As DataSet = Conjunto(Piezas(tipo).Select(Function(p) Tabla(p, Filas(tipo & p, filtro), tipo & p)).ToArray())
         If Not articulos Then Return ds
         Dim a As New DataTable("DatosArticulos"), c As New DataTable("DatosArticulosCombo")
@@ -36,8 +36,13 @@ Partial Public NotInheritable Class Operaciones
         Return ds
     End Function
 
+    Private Shared Function Lineas(tipo As String, ParamArray filtro() As Object) As DataSet
+        Piezas(tipo)
+        Return Conjunto(Tabla("LINE", Filas(tipo & "LINE", filtro), tipo & "LINE"))
+    End Function
+
     ' Stores the tables the program sent in place of the document's earlier copy (column/value pairs).
-    Private Shared Sub Almacenar(tipo As String, ds As DataSet, ParamArray clave() As Object)
+    Private Shared Sub DocGuardar(tipo As String, ds As DataSet, ParamArray clave() As Object)
         For Each p As String In Piezas(tipo)
             For Each r As DataRow In Filas(tipo & p, clave)
                 Db.Tables(tipo & p).Rows.Remove(r)
@@ -66,36 +71,19 @@ Partial Public NotInheritable Class Operaciones
         Return If(IsDBNull(v), 0D, Convert.ToDecimal(v))
     End Function
 
-#Region "Números de control (formato libre)"
-    ' Whether a saved document of any kind (an ...HDR table with NroControl) bears the control number.
-    Public Shared Function GetVerificarNcontrolDocRegistrado(NroControl As String) As Boolean
-        Return Not String.IsNullOrEmpty(NroControl) AndAlso Db.Tables.Cast(Of DataTable)().Any(Function(t) t.TableName.EndsWith("HDR") AndAlso t.Columns.Contains("NroControl") AndAlso Filas(t.TableName, "NroControl", NroControl).Length > 0)
-    End Function
-
-    Public Shared Function GetNextNroControl(CodCaja As String) As String
-        Return Siguiente("NroControl", CodCaja)
-    End Function
-
-    Public Shared Function UpdateCorrelativoCajaNroControl(CodCaja As String, NumActualNroControl As String) As String
-        Consumir("NroControl", CodCaja, NumActualNroControl)
-        Guardar()
-        Return "0"
-    End Function
-#End Region
-
 #Region "Órdenes de entrega"
     Public Shared Function GetTablasNotaDeEntregaByCodigo(NDocumento As String, CodCaja As String, CodApertura As String) As DataSet
-        Return Documento("NotaEntrega", False, "NumFactura", NDocumento, "CodCaja", CodCaja, "CodApertura", CodApertura)
+        Return DocTablas("OrdenEntrega", False, "NumFactura", NDocumento, "CodCaja", CodCaja, "CodApertura", CodApertura)
     End Function
 
     ' Saves the order once: its number and fiscal number then move on in the register's correlatives,
     ' and on a free-form printer its control number is taken.
     Public Shared Function CreateUpdateNotaDeEntregaTrans(DatosNotaEntrega As DataSet, Manual As Boolean, FormaLibre As Boolean, DespacharSeriales As Boolean, DatosDocRecuperado As DataTable, ContabilizarFecha As Boolean) As String
         Dim h As DataRow = DatosNotaEntrega.Tables("HDR").Rows(0)
-        Piezas("NotaEntrega")
-        If Fila("NotaEntregaHDR", "NumFactura", h("NumFactura"), "CodCaja", h("CodCaja")) IsNot Nothing Then Return $"La orden de entrega {h("NumFactura")} ya existe"
+        Piezas("OrdenEntrega")
+        If Fila("OrdenEntregaHDR", "NumFactura", h("NumFactura"), "CodCaja", h("CodCaja")) IsNot Nothing Then Return $"La orden de entrega {h("NumFactura")} ya existe"
         If FormaLibre AndAlso GetVerificarNcontrolDocRegistrado(h("NroControl").ToString()) Then Return $"El número de control {h("NroControl")} ya fue registrado"
-        Almacenar("NotaEntrega", DatosNotaEntrega, "NumFactura", h("NumFactura"), "CodCaja", h("CodCaja"), "CodApertura", h("CodApertura"))
+        DocGuardar("OrdenEntrega", DatosNotaEntrega, "NumFactura", h("NumFactura"), "CodCaja", h("CodCaja"), "CodApertura", h("CodApertura"))
         Agregar("NotasEntrega", "NumNotaEntrega", h("NumFactura"), "CodCaja", h("CodCaja"), "CodCliente", h("CodCliente"), "Fecha", Now, "Total", h("Total"))
         Dim c As DataRow = Fila("CajaCorrelativos", "CodCaja", h("CodCaja"))
         If c IsNot Nothing Then Asignar(c, "NumActualNotaEntregaPOS", Mas1(h("NumFactura")), "NumActualNotaEntrega", Mas1(h("NumTicketFiscal")))
@@ -106,8 +94,8 @@ Partial Public NotInheritable Class Operaciones
 
     ' The register's orders of the opening not yet invoiced, each with its selection box (Checked).
     Public Shared Function GetNotaDeEntregaPorFacturar(CodCaja As String, CodApertura As String) As DataSet
-        Piezas("NotaEntrega")
-        Dim t As DataTable = Tabla("HDR", Filas("NotaEntregaHDR", "CodCaja", CodCaja, "CodApertura", CodApertura).Where(Function(h) Not Facturado("NE", h("NumFactura"))), "NotaEntregaHDR")
+        Piezas("OrdenEntrega")
+        Dim t As DataTable = Tabla("HDR", Filas("OrdenEntregaHDR", "CodCaja", CodCaja, "CodApertura", CodApertura).Where(Function(h) Not Facturado("NE", h("NumFactura"))), "OrdenEntregaHDR")
         t.Columns.Add("Checked", GetType(Boolean)).SetOrdinal(0)
         For Each r As DataRow In t.Rows
             r("Checked") = False
@@ -117,11 +105,11 @@ Partial Public NotInheritable Class Operaciones
     End Function
 
     Public Shared Function GetNotaDeEntregaPorFacturarDetalle(NDocumento As String, CodCaja As String, CodApertura As String) As DataSet
-        Return Conjunto(Documento("NotaEntrega", False, "NumFactura", NDocumento, "CodCaja", CodCaja, "CodApertura", CodApertura).Tables("LINE"))
+        Return Lineas("OrdenEntrega", "NumFactura", NDocumento, "CodCaja", CodCaja, "CodApertura", CodApertura)
     End Function
 
     Public Shared Function GetTablasNotaDeEntregaPorFacturar(NDocumento As String, CodCaja As String, CodApertura As String) As DataSet
-        Return Documento("NotaEntrega", True, "NumFactura", NDocumento, "CodCaja", CodCaja, "CodApertura", CodApertura)
+        Return DocTablas("OrdenEntrega", True, "NumFactura", NDocumento, "CodCaja", CodCaja, "CodApertura", CodApertura)
     End Function
 #End Region
 
@@ -131,7 +119,7 @@ Partial Public NotInheritable Class Operaciones
     End Function
 
     Public Shared Function GetCotizacionLineYHdrNumfactura(NumDoc As String, CodCaja As String, CodApertura As String) As DataSet
-        Return Documento("Cotizacion", False, "NumFactura", NumDoc, "CodCaja", CodCaja, "CodApertura", CodApertura)
+        Return DocTablas("Cotizacion", False, "NumFactura", NumDoc, "CodCaja", CodCaja, "CodApertura", CodApertura)
     End Function
 
     ' A new quote takes its number from the register's series; a reopened one replaces its earlier copy.
@@ -141,11 +129,11 @@ Partial Public NotInheritable Class Operaciones
         If NuevoDocumento Then
             If Fila("CotizacionHDR", "NumFactura", h("NumFactura"), "CodCaja", h("CodCaja")) IsNot Nothing Then Return $"La cotización {h("NumFactura")} ya existe"
             Consumir("Cotizacion", h("CodCaja"), h("NumFactura"))
-            Almacenar("Cotizacion", DatosCotizacion, "NumFactura", h("NumFactura"), "CodCaja", h("CodCaja"), "CodApertura", h("CodApertura"))
+            DocGuardar("Cotizacion", DatosCotizacion, "NumFactura", h("NumFactura"), "CodCaja", h("CodCaja"), "CodApertura", h("CodApertura"))
         ElseIf Fila("CotizacionHDR", "NumFactura", NumDocAnt, "CodCaja", CodCajaAnt, "CodApertura", CodAperturaAnt) Is Nothing Then
             Return $"No existe la cotización {NumDocAnt}"
         Else
-            Almacenar("Cotizacion", DatosCotizacion, "NumFactura", NumDocAnt, "CodCaja", CodCajaAnt, "CodApertura", CodAperturaAnt)
+            DocGuardar("Cotizacion", DatosCotizacion, "NumFactura", NumDocAnt, "CodCaja", CodCajaAnt, "CodApertura", CodAperturaAnt)
         End If
         Guardar()
         Return "0"
@@ -176,11 +164,11 @@ Partial Public NotInheritable Class Operaciones
     End Function
 
     Public Shared Function GetCotizacionLINEEnEsperaNew(NDocumento As String, CodCaja As String, CodApertura As String) As DataSet
-        Return Conjunto(Documento("Cotizacion", False, "NumFactura", NDocumento, "CodCaja", CodCaja, "CodApertura", CodApertura).Tables("LINE"))
+        Return Lineas("Cotizacion", "NumFactura", NDocumento, "CodCaja", CodCaja, "CodApertura", CodApertura)
     End Function
 
     Public Shared Function GetTablasCotizacionByCodigoEsperaNew(NDocumento As String, CodCaja As String, CodApertura As String) As DataSet
-        Return Documento("Cotizacion", True, "NumFactura", NDocumento, "CodCaja", CodCaja, "CodApertura", CodApertura)
+        Return DocTablas("Cotizacion", True, "NumFactura", NDocumento, "CodCaja", CodCaja, "CodApertura", CodApertura)
     End Function
 #End Region
 
@@ -276,22 +264,23 @@ Partial Public NotInheritable Class Operaciones
         Dim num As String = If(d("Tipo").ToString() = "COTIZACION", "CT", "PD") & d("Version").ToString() & "-" & d("NumFactura").ToString()
         Dim caja As DataRow = Fila("Cajas", "CodCaja", d("CodCaja")), apertura As String = GetApertura_VerifyCajaAbierta(d("CodCaja").ToString())
         Dim lineas() As DataRow = DsALL.Tables("Lineas").Rows.Cast(Of DataRow)().ToArray()
-        Piezas("FacturaEspera")
-        If Fila("FacturaEsperaHDR", "NumFactura", num) IsNot Nothing Then Return $"El documento {num} ya está en espera"
+        Piezas("Espera")
+        If Not Db.Tables("EsperaHDR").Columns.Contains("EsperaPermanente") Then Db.Tables("EsperaHDR").Columns.Add("EsperaPermanente", GetType(Boolean))
+        If Fila("EsperaHDR", "NumFactura", num) IsNot Nothing Then Return $"El documento {num} ya está en espera"
         If caja Is Nothing OrElse apertura = "" Then Return $"La caja {d("CodCaja")} no tiene una apertura abierta"
         Dim falta As DataRow = lineas.FirstOrDefault(Function(l) Fila("Articulos", "CodArticulo", l("CodArticulo")) Is Nothing)
         If falta IsNot Nothing Then Return $"El artículo {falta("CodArticulo")} no existe"
         Dim p As DataRow = Db.Tables("Principal").Rows(0), tasa As Decimal = Dec(p("TasaDolar"))
         Dim comunes() As Object = {"NumFactura", num, "CodCaja", caja("CodCaja"), "CodApertura", apertura, "FechaFactura", Today, "TasaUSD", tasa, "TasaEUR", p("TasaEuro"), "TasaCOP", p("TasaCOP")}
-        Dim hdr As DataRow = Agregar("FacturaEsperaHDR", comunes)
+        Dim hdr As DataRow = Agregar("EsperaHDR", comunes)
         Asignar(hdr, "FechaCreacion", Now, "CodCliente", d("CodCliente"), "NomCliente", d("NomCliente"), "Rif", d("Rif"), "Direccion", d("Direccion"), "Telefono", d("Telefono"),
-                "NomCaja", caja("NomCaja"), "SerieSAP", caja("SerieSAP"), "CodigoMoneda", p("CodMoneda"), "EnEspera", True, "DocumentoBase", If(num.StartsWith("CT"), "CT", "P"),
+                "NomCaja", caja("NomCaja"), "SerieSAP", caja("SerieSAP"), "CodigoMoneda", p("CodMoneda"), "EnEspera", True, "EsperaPermanente", False, "DocumentoBase", If(num.StartsWith("CT"), "CT", "P"),
                 "NCotizacion", d("NumFactura").ToString(), "Comentario", $"{d("Tipo")} {d("NumFactura")} del ERP ({d("Version")})")
         For i As Integer = 0 To lineas.Length - 1
             Dim a As DataRow = Fila("Articulos", "CodArticulo", lineas(i)("CodArticulo"))
             Dim usd As Decimal = Dec(lineas(i)("Precio")) / If(d("Moneda").ToString() = "USD", 1D, tasa)
             Dim iva As Decimal = Dec(a("PorcImpuesto")), q As Decimal = Dec(lineas(i)("Cantidad")), bs As Decimal = Math.Round(usd * tasa, 2), bruto As Decimal = usd * (1 + iva / 100)
-            Dim r As DataRow = Agregar("FacturaEsperaLINE", comunes)
+            Dim r As DataRow = Agregar("EsperaLINE", comunes)
             Asignar(r, "NumLineas", i + 1, "CodArticulo", a("CodArticulo"), "Descripcion", a("NomArticulo"), "CodBarra", a("CodBarra"), "Cantidad", q, "CodImpuesto", a("CodImpuesto"),
                     "PorcImpuesto", iva, "ArtUMVenta", a("UMVenta"), "ArtFactorUM", a("FactorUM"), "TotalCantidadXUndMed", q * Dec(a("FactorUM")), "ArtMedible", a("Pesable"),
                     "ArtServicio", Not CBool(a("ArtInv")), "CodigoAlmacen", Fila("CajaAlmacen", "CodCaja", caja("CodCaja"), "Predeterminado", True)?("CodigoAlmacen"),
@@ -302,7 +291,7 @@ Partial Public NotInheritable Class Operaciones
                 Asignar(r, n, bs * q, n & "Usd", usd * q)
             Next
         Next
-        Dim ls() As DataRow = Filas("FacturaEsperaLINE", "NumFactura", num)
+        Dim ls() As DataRow = Filas("EsperaLINE", "NumFactura", num)
         Dim subtotal As Decimal = ls.Sum(Function(x) CDec(x("TotalLinea"))), impuesto As Decimal = ls.Sum(Function(x) CDec(x("MontoImpuesto")))
         Asignar(hdr, "SubTotal", subtotal, "MontoImpuesto", impuesto, "Total", subtotal + impuesto, "Exento", ls.Sum(Function(x) CDec(x("Exento"))))
         Guardar()

@@ -1,0 +1,77 @@
+' Delivery orders, quotes, the invoices made from them and withholding vouchers (issue 14); the
+' import of the ERP's orders and quotes (issue 22).
+Public Class DocumentosTests
+    Public Sub New()
+        Limpiar()
+        AceptarCajas()
+    End Sub
+
+    Private Shared Sub Tecla(f As Form, manejador As String, k As Keys, Optional control As Control = Nothing)
+        Invocar(f, manejador, If(control, f), New KeyEventArgs(k))
+    End Sub
+
+    ' Frm_Opciones as Frm_Main's F7 opens it, with its key pressed; the form it opens is answered by accion.
+    Private Shared Sub Opcion(Of T As Form)(p As Frm_Main, k As Keys, accion As Action(Of T))
+        EnUi(Sub()
+                 Responder(Of Frm_Opciones)(Sub(o) Vigilado(Sub() Tecla(o, "Frm_Opciones_KeyDown", k)))
+                 Responder(Of T)(Sub(f) Vigilado(Sub() accion(f)))
+                 Tecla(p, "Frm_Main_KeyDown", Keys.F7)
+             End Sub)
+    End Sub
+
+    ' A document's customer and articles, typed as the cashier types them.
+    Private Shared Sub Llenar(f As Form, cedula As String, ParamArray codigos() As String)
+        Dim c As TextBox = f.Controls.Find("Txt_cedula", True)(0), b As TextBox = f.Controls.Find("txt_barra", True)(0)
+        c.Text = cedula
+        Tecla(f, "Txt_cedula_KeyDown", Keys.Enter, c)
+        For Each codigo As String In codigos
+            b.Text = codigo
+            Tecla(f, "txt_barra_KeyDown", Keys.Enter, b)
+        Next
+    End Sub
+
+    Private Shared Function Impreso(desde As Long) As String
+        Dim archivo As String = If(Environment.GetEnvironmentVariable("EVSAZA_PRINT_FILE"), Path.Combine(Path.GetTempPath(), "evsaza_print.txt"))
+        Return If(File.Exists(archivo), File.ReadAllText(archivo).Substring(CInt(desde)), "")
+    End Function
+
+    Private Shared Function Largo() As Long
+        Return Impreso(0).Length
+    End Function
+
+    ' A delivery order of two lines is saved with the control number the cashier confirms and printed
+    ' on the free-form printer; loaded back (Alt+L) it becomes the sale in Frm_Main.
+    <Fact>
+    Public Sub LaOrdenDeEntregaSeGuardaImprimeYCargaEnLaVenta()
+        Dim p As Frm_Main = IniciarCaja()
+        Dim impresion As Long = Largo(), numero As String = ""
+        Opcion(Of Frm_NotaDeEntrega)(p, Keys.Alt Or Keys.K, Sub(n)
+                                                                 numero = n.Lbl_NroEntrega.Text
+                                                                 Llenar(n, "12345678", "7591234500011", "7591234500028")
+                                                                 Responder(Of Frm_SelcNumCorrelativo)(Sub(s) s.Btn_Aceptar.PerformClick())
+                                                                 Tecla(n, "Frm_NotaDeEntrega_KeyDown", Keys.F2)
+                                                                 Tecla(n, "Frm_NotaDeEntrega_KeyDown", Keys.Escape)
+                                                             End Sub)
+        Assert.Contains("Orden de Entrega guardada con exito.", Mensajes)
+        Dim hdr As DataRow = TablaServidor("OrdenEntregaHDR").Select($"NumFactura = '{numero}'").Single()
+        Assert.Equal(2, TablaServidor("OrdenEntregaLINE").Select($"NumFactura = '{numero}'").Length)
+        Assert.False(String.IsNullOrEmpty(hdr("NroControl").ToString()))
+        Assert.Contains("FormaLibre_NotaEntrega", Impreso(impresion))
+        Assert.Contains(hdr("NroControl").ToString(), Impreso(impresion))
+        Limpiar()
+        AceptarCajas()
+        Opcion(Of Frm_CargarNotaDeEntrega)(p, Keys.Alt Or Keys.L, Sub(c)
+                                                                       Dim g As DataGridView = c.Controls.Find("Grd_Facturas", True)(0)
+                                                                       Dim fila As DataGridViewRow = g.Rows.Cast(Of DataGridViewRow)().Single(Function(r) r.Cells("NumFactura").Value = numero)
+                                                                       fila.Cells("Checked").Value = True
+                                                                       g.CurrentCell = fila.Cells("NumFactura")
+                                                                       Tecla(c, "Frm_CargarNotaDeEntrega_KeyDown", Keys.F2)
+                                                                       If Not c.IsDisposed Then c.Close()
+                                                                   End Sub)
+        Dim venta As DataSet = p.DatosFactura
+        Assert.True(venta.Tables.Contains("LINE") AndAlso venta.Tables("LINE").Rows.Count = 2, String.Join("|", Mensajes))
+        Assert.Equal("NE", venta.Tables("HDR").Rows(0)("DocumentoBase"))
+        Assert.Equal(numero, venta.Tables("HDR").Rows(0)("NumDocBase"))
+        EnUi(Sub() p.Reiniciar())
+    End Sub
+End Class
