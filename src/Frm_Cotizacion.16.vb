@@ -230,9 +230,10 @@ Partial Public Class Frm_Cotizacion
             Dim Report As New ReportsLaunch
             If Not Report.Created = True Then
                 ' With ImprimirDocAuto the report opens modeless and Imprimir returns at once;
-                ' otherwise it blocks until the report closes.
+                ' otherwise it blocks until the report closes. An automatic print disposes the
+                ' report in its Load, so Show then finds it disposed.
                 If ConfigPOS.ImprimirDocAuto Then
-                    Report.Show()
+                    Try : Report.Show() : Catch ex As ObjectDisposedException : End Try
                 Else
                     Report.ShowDialog()
                 End If

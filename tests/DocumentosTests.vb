@@ -74,4 +74,42 @@ Public Class DocumentosTests
         Assert.Equal(numero, venta.Tables("HDR").Rows(0)("NumDocBase"))
         EnUi(Sub() p.Reiniciar())
     End Sub
+
+    ' A quote of two lines is saved, printed (report Cotizacion) and marked to be sent; reopened, it
+    ' takes a third line under its own number; F10 loads it into the sale.
+    <Fact>
+    Public Sub LaCotizacionSeGuardaImprimeEnviaReabreYCargaEnLaVenta()
+        Dim p As Frm_Main = IniciarCaja()
+        Dim impresion As Long = Largo(), numero As String = ""
+        Opcion(Of Frm_Cotizacion)(p, Keys.F9, Sub(c)
+                                                  numero = c.Lbl_Ncotizacion.Text
+                                                  Llenar(c, "12345678", "7591234500011", "7591234500035")
+                                                  Tecla(c, "Frm_Cotizacion_KeyDown", Keys.F2)
+                                                  Responder(Of Frm_Busqueda)(Sub(b)
+                                                                                 b.Grd_Busqueda.CurrentCell = b.Grd_Busqueda.Rows.Cast(Of DataGridViewRow)().Single(Function(r) r.Cells(0).Value = numero).Cells(0)
+                                                                                 b.Btn_Aceptar.PerformClick()
+                                                                             End Sub)
+                                                  c.Btn_BuscarCotizacion.PerformClick()
+                                                  Llenar(c, "12345678", "7591234500042")
+                                                  Tecla(c, "Frm_Cotizacion_KeyDown", Keys.F2)
+                                                  Tecla(c, "Frm_Cotizacion_KeyDown", Keys.Escape)
+                                              End Sub)
+        Assert.Equal(2, Mensajes.Where(Function(m) m = "Cotización guardada con exito.").Count())
+        Dim hdr As DataRow = TablaServidor("CotizacionHDR").Select($"NumFactura = '{numero}'").Single()
+        Assert.Equal(3, TablaServidor("CotizacionLINE").Select($"NumFactura = '{numero}'").Length)
+        Assert.False(IsDBNull(hdr("FechaEnvioCorreo")))
+        Assert.Equal(2, Split(Impreso(impresion), "Cotizacion.rpt").Length - 1)
+
+        Limpiar()
+        AceptarCajas()
+        Opcion(Of Frm_CargarCotizacion)(p, Keys.F10, Sub(c)
+                                                         c.Grd_Facturas.CurrentCell = c.Grd_Facturas.Rows.Cast(Of DataGridViewRow)().Single(Function(r) r.Cells("NumFactura").Value = numero).Cells("NumFactura")
+                                                         Tecla(c, "Grd_Facturas_KeyDown", Keys.Enter, c.Grd_Facturas)
+                                                         If Not c.IsDisposed Then c.Close()
+                                                     End Sub)
+        Assert.True(p.DatosFactura.Tables("LINE").Rows.Count = 3, String.Join("|", Mensajes))
+        Assert.Equal("CT", p.DatosFactura.Tables("HDR").Rows(0)("DocumentoBase"))
+        Assert.Equal(numero, p.DatosFactura.Tables("HDR").Rows(0)("NCotizacion"))
+        EnUi(Sub() p.Reiniciar())
+    End Sub
 End Class
