@@ -13,6 +13,7 @@ Public Class DocumentosTests
     ' Frm_Opciones as Frm_Main's F7 opens it, with its key pressed; the form it opens is answered by accion.
     Private Shared Sub Opcion(Of T As Form)(p As Frm_Main, k As Keys, accion As Action(Of T))
         EnUi(Sub()
+                 Olvidar()
                  Responder(Of Frm_Opciones)(Sub(o) Vigilado(Sub() Tecla(o, "Frm_Opciones_KeyDown", k)))
                  Responder(Of T)(Sub(f) Vigilado(Sub() accion(f)))
                  Tecla(p, "Frm_Main_KeyDown", Keys.F7)
@@ -111,5 +112,60 @@ Public Class DocumentosTests
         Assert.Equal("CT", p.DatosFactura.Tables("HDR").Rows(0)("DocumentoBase"))
         Assert.Equal(numero, p.DatosFactura.Tables("HDR").Rows(0)("NCotizacion"))
         EnUi(Sub() p.Reiniciar())
+    End Sub
+
+    ' F7, F4 and the voucher's key (F1 IVA, F2 ISLR, F3 municipal): the invoice is chosen in the search,
+    ' the voucher's number typed and accepted; antes acts on the form first.
+    Private Shared Sub Comprobante(Of T As Form)(p As Frm_Main, k As Keys, numero As String, Optional antes As Action(Of T, Action(Of String, String)) = Nothing)
+        Opcion(Of Frm_OpcionesCompRetencion)(p, Keys.F4, Sub(o)
+                                                              Responder(Of T)(Sub(f) Vigilado(Sub()
+                                                                                                  Dim aceptar As Action(Of String, String) = Sub(n, m)
+                                                                                                                                                 f.Controls.Find("Txt_NroComprobante", True)(0).Text = n
+                                                                                                                                                 If m IsNot Nothing Then f.Controls.Find("Txt_MontoComprobante", True)(0).Text = m
+                                                                                                                                                 CType(f.Controls.Find("Btn_Aceptar", True)(0), Button).PerformClick()
+                                                                                                                                             End Sub
+                                                                                                  If antes IsNot Nothing Then antes(f, aceptar)
+                                                                                                  Responder(Of Frm_Busqueda)(Sub(b)
+                                                                                                                                 b.Grd_Busqueda.CurrentCell = b.Grd_Busqueda.Rows.Cast(Of DataGridViewRow)().Single(Function(r) r.Cells("NumTicketFiscal").Value = "00000815").Cells("NumTicketFiscal")
+                                                                                                                                 b.Btn_Aceptar.PerformClick()
+                                                                                                                             End Sub)
+                                                                                                  CType(f.Controls.Find("Btn_Busqueda", True)(0), Button).PerformClick()
+                                                                                                  If antes IsNot Nothing Then antes(f, Nothing)
+                                                                                                  aceptar(numero, Nothing)
+                                                                                                  If Not f.IsDisposed Then f.Close()
+                                                                                              End Sub))
+                                                              Tecla(o, "Frm_Opciones_KeyDown", k)
+                                                          End Sub)
+    End Sub
+
+    ' Vouchers of IVA, ISLR and municipal withholding are registered against a saved invoice, and it
+    ' is offered for each kind no more; the form's own checks refuse a missing invoice, number or a
+    ' wrong amount.
+    <Fact>
+    Public Sub LosComprobantesDeRetencionSeRegistranContraLaFactura()
+        Dim p As Frm_Main = IniciarCaja()
+        Comprobante(Of Frm_RegistroCompRetIVA)(p, Keys.F1, "20260100000123", Sub(f, aceptar)
+                                                                                  If aceptar IsNot Nothing Then aceptar("", Nothing) : Exit Sub
+                                                                                  Dim a As Action(Of String, String) = Sub(n, m)
+                                                                                                                           f.Txt_NroComprobante.Text = n
+                                                                                                                           If m IsNot Nothing Then f.Txt_MontoComprobante.Text = m
+                                                                                                                           f.Btn_Aceptar.PerformClick()
+                                                                                                                       End Sub
+                                                                                  a("", Nothing)
+                                                                                  a("2026010000", Nothing)
+                                                                                  Dim monto As String = f.Txt_MontoComprobante.Text
+                                                                                  a("20260100000123", "500,00")
+                                                                                  f.Txt_MontoComprobante.Text = monto
+                                                                              End Sub)
+        Assert.Equal({"Debe seleccionar la factura", "Debe ingresar el número de comprobante de retención", "El número de comprobante de retención debe contener 14 digitos",
+                      "El monto del comprobante de retención no es valido", "Comprobante de retención cargado satisfactoriamente"}, Mensajes.ToArray())
+        Comprobante(Of Frm_RegistroCompRetISLR)(p, Keys.F2, "20260100000124")
+        Comprobante(Of Frm_RegistroCompRRMM)(p, Keys.F3, "20260100000125")
+        Dim comprobantes As DataTable = TablaServidor("ComprobantesRetencion")
+        For Each c In {"IVA|20260100000123|120", "ISLR|20260100000124|20", "RRMM|20260100000125|10"}
+            Dim v() As String = c.Split("|"c)
+            Assert.Equal(CDec(v(2)), CDec(comprobantes.Select($"Tipo = '{v(0)}' AND NumDoc = 'F01-00000815' AND Comprobante = '{v(1)}'").Single()("Monto")))
+        Next
+        Assert.Equal("20260100000123", TablaServidor("FacturaHDR").Select("NumFactura = 'F01-00000815'").Single()("Comprobante"))
     End Sub
 End Class

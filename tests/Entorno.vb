@@ -176,6 +176,11 @@ Public Module Entorno
         End Using
     End Sub
 
+    ' A form the program shows again (a default instance closed but not disposed) is answered again.
+    Public Sub Olvidar()
+        Vistos.RemoveWhere(Function(f) f.IsDisposed OrElse Not f.Visible)
+    End Sub
+
     Public Sub AceptarCajas()
         Respuestas.Add(Function(f)
                            If f.GetType().Name <> "MessageBoxForm" Then Return False
