@@ -14,8 +14,8 @@ Public Class DocumentosTests
     Private Shared Sub Opcion(Of T As Form)(p As Frm_Main, k As Keys, accion As Action(Of T))
         EnUi(Sub()
                  Olvidar()
-                 Responder(Of Frm_Opciones)(Sub(o) Vigilado(Sub() Tecla(o, "Frm_Opciones_KeyDown", k)))
-                 Responder(Of T)(Sub(f) Vigilado(Sub() accion(f)))
+                 Responder(Of Frm_Opciones)(Sub(o) Tecla(o, "Frm_Opciones_KeyDown", k))
+                 Responder(Of T)(accion)
                  Tecla(p, "Frm_Main_KeyDown", Keys.F7)
              End Sub)
     End Sub
@@ -44,7 +44,7 @@ Public Class DocumentosTests
     ' on the free-form printer; loaded back (Alt+L) it becomes the sale in Frm_Main.
     <Fact>
     Public Sub LaOrdenDeEntregaSeGuardaImprimeYCargaEnLaVenta()
-        Dim p As Frm_Main = IniciarCaja()
+        Dim p As Frm_Main = CajaAbierta()
         Dim impresion As Long = Largo(), numero As String = ""
         Opcion(Of Frm_NotaDeEntrega)(p, Keys.Alt Or Keys.K, Sub(n)
                                                                  numero = n.Lbl_NroEntrega.Text
@@ -80,7 +80,7 @@ Public Class DocumentosTests
     ' takes a third line under its own number; F10 loads it into the sale.
     <Fact>
     Public Sub LaCotizacionSeGuardaImprimeEnviaReabreYCargaEnLaVenta()
-        Dim p As Frm_Main = IniciarCaja()
+        Dim p As Frm_Main = CajaAbierta()
         Dim impresion As Long = Largo(), numero As String = ""
         Opcion(Of Frm_Cotizacion)(p, Keys.F9, Sub(c)
                                                   numero = c.Lbl_Ncotizacion.Text
@@ -114,48 +114,40 @@ Public Class DocumentosTests
         EnUi(Sub() p.Reiniciar())
     End Sub
 
-    ' F7, F4 and the voucher's key (F1 IVA, F2 ISLR, F3 municipal): the invoice is chosen in the search,
-    ' the voucher's number typed and accepted; antes acts on the form first.
-    Private Shared Sub Comprobante(Of T As Form)(p As Frm_Main, k As Keys, numero As String, Optional antes As Action(Of T, Action(Of String, String)) = Nothing)
+    ' F7, F4 and the voucher's key (F1 IVA, F2 ISLR, F3 municipal): revisar (if given) acts on the empty
+    ' form, the invoice is chosen in the search, and the voucher's number is typed and accepted.
+    Private Shared Sub Comprobante(Of T As Form)(p As Frm_Main, k As Keys, numero As String, Optional revisar As Action(Of Form, Action(Of String, String)) = Nothing)
         Opcion(Of Frm_OpcionesCompRetencion)(p, Keys.F4, Sub(o)
-                                                              Responder(Of T)(Sub(f) Vigilado(Sub()
-                                                                                                  Dim aceptar As Action(Of String, String) = Sub(n, m)
-                                                                                                                                                 f.Controls.Find("Txt_NroComprobante", True)(0).Text = n
-                                                                                                                                                 If m IsNot Nothing Then f.Controls.Find("Txt_MontoComprobante", True)(0).Text = m
-                                                                                                                                                 CType(f.Controls.Find("Btn_Aceptar", True)(0), Button).PerformClick()
-                                                                                                                                             End Sub
-                                                                                                  If antes IsNot Nothing Then antes(f, aceptar)
-                                                                                                  Responder(Of Frm_Busqueda)(Sub(b)
-                                                                                                                                 b.Grd_Busqueda.CurrentCell = b.Grd_Busqueda.Rows.Cast(Of DataGridViewRow)().Single(Function(r) r.Cells("NumTicketFiscal").Value = "00000815").Cells("NumTicketFiscal")
-                                                                                                                                 b.Btn_Aceptar.PerformClick()
-                                                                                                                             End Sub)
-                                                                                                  CType(f.Controls.Find("Btn_Busqueda", True)(0), Button).PerformClick()
-                                                                                                  If antes IsNot Nothing Then antes(f, Nothing)
-                                                                                                  aceptar(numero, Nothing)
-                                                                                                  If Not f.IsDisposed Then f.Close()
-                                                                                              End Sub))
+                                                              Responder(Of T)(Sub(f)
+                                                                                  Dim aceptar As Action(Of String, String) = Sub(n, m)
+                                                                                                                                 f.Controls.Find("Txt_NroComprobante", True)(0).Text = n
+                                                                                                                                 If m IsNot Nothing Then f.Controls.Find("Txt_MontoComprobante", True)(0).Text = m
+                                                                                                                                 CType(f.Controls.Find("Btn_Aceptar", True)(0), Button).PerformClick()
+                                                                                                                             End Sub
+                                                                                  Responder(Of Frm_Busqueda)(Sub(b)
+                                                                                                                 b.Grd_Busqueda.CurrentCell = b.Grd_Busqueda.Rows.Cast(Of DataGridViewRow)().Single(Function(r) r.Cells("NumTicketFiscal").Value = "00000815").Cells("NumTicketFiscal")
+                                                                                                                 b.Btn_Aceptar.PerformClick()
+                                                                                                             End Sub)
+                                                                                  If revisar IsNot Nothing Then aceptar("", Nothing)
+                                                                                  CType(f.Controls.Find("Btn_Busqueda", True)(0), Button).PerformClick()
+                                                                                  If revisar IsNot Nothing Then revisar(f, aceptar)
+                                                                                  aceptar(numero, Nothing)
+                                                                              End Sub)
                                                               Tecla(o, "Frm_Opciones_KeyDown", k)
                                                           End Sub)
     End Sub
 
-    ' Vouchers of IVA, ISLR and municipal withholding are registered against a saved invoice, and it
-    ' is offered for each kind no more; the form's own checks refuse a missing invoice, number or a
-    ' wrong amount.
+    ' Vouchers of IVA, ISLR and municipal withholding are registered against a saved invoice; the
+    ' form's own checks refuse a missing invoice, a missing or short number and a wrong amount.
     <Fact>
     Public Sub LosComprobantesDeRetencionSeRegistranContraLaFactura()
-        Dim p As Frm_Main = IniciarCaja()
+        Dim p As Frm_Main = CajaAbierta()
         Comprobante(Of Frm_RegistroCompRetIVA)(p, Keys.F1, "20260100000123", Sub(f, aceptar)
-                                                                                  If aceptar IsNot Nothing Then aceptar("", Nothing) : Exit Sub
-                                                                                  Dim a As Action(Of String, String) = Sub(n, m)
-                                                                                                                           f.Txt_NroComprobante.Text = n
-                                                                                                                           If m IsNot Nothing Then f.Txt_MontoComprobante.Text = m
-                                                                                                                           f.Btn_Aceptar.PerformClick()
-                                                                                                                       End Sub
-                                                                                  a("", Nothing)
-                                                                                  a("2026010000", Nothing)
-                                                                                  Dim monto As String = f.Txt_MontoComprobante.Text
-                                                                                  a("20260100000123", "500,00")
-                                                                                  f.Txt_MontoComprobante.Text = monto
+                                                                                  Dim monto As String = f.Controls.Find("Txt_MontoComprobante", True)(0).Text
+                                                                                  aceptar("", Nothing)
+                                                                                  aceptar("2026010000", Nothing)
+                                                                                  aceptar("20260100000123", "500,00")
+                                                                                  f.Controls.Find("Txt_MontoComprobante", True)(0).Text = monto
                                                                               End Sub)
         Assert.Equal({"Debe seleccionar la factura", "Debe ingresar el número de comprobante de retención", "El número de comprobante de retención debe contener 14 digitos",
                       "El monto del comprobante de retención no es valido", "Comprobante de retención cargado satisfactoriamente"}, Mensajes.ToArray())

@@ -171,21 +171,20 @@ Public Module Entorno
     End Sub
 
     ' --- Documentos (issues 14 and 22) ---
-    ' Runs an action with a watcher of its own, for the modal forms it opens while the watcher that
-    ' called it is busy; the program's MessageBox / MsgBox boxes are read into Mensajes and accepted.
-    Public Sub Vigilado(accion As Action)
-        Using vigia As New Windows.Forms.Timer With {.Interval = 100}
-            AddHandler vigia.Tick, AddressOf Vigilar
-            vigia.Start()
-            accion()
-        End Using
-    End Sub
+    ' The register as an earlier test left it open (CargarTrasLicencia runs once per Frm_Main, as its
+    ' Load does), or the start path.
+    Public Function CajaAbierta() As Frm_Main
+        Dim p As Frm_Main = Nothing
+        EnUi(Sub() p = Application.OpenForms.OfType(Of Frm_Main)().FirstOrDefault(Function(f) f.Visible))
+        Return If(p, IniciarCaja())
+    End Function
 
     ' A form the program shows again (a default instance closed but not disposed) is answered again.
     Public Sub Olvidar()
         Vistos.RemoveWhere(Function(f) f.IsDisposed OrElse Not f.Visible)
     End Sub
 
+    ' The program's MessageBox / MsgBox boxes are read into Mensajes and accepted.
     Public Sub AceptarCajas()
         Respuestas.Add(Function(f)
                            If f.GetType().Name <> "MessageBoxForm" Then Return False
