@@ -486,9 +486,9 @@ Public Class Frm_CargarFacturaE
                 End Try
                 ' The form and Frm_Opciones are closed here, but the Finally block below still
                 ' runs afterwards.
-                Me.Dispose()
-
                 Me.Close()
+
+                Me.Dispose()
                 Frm_Opciones.Close()
                 Frm_Opciones.Dispose()
                 Frm_Main.TimerFocoCodBarra.Start()
@@ -1065,8 +1065,8 @@ Public Class Frm_CargarFacturaE
 
 
     Private Sub Btn_Cancelar_Click(sender As Object, e As EventArgs) Handles Btn_Cancelar.Click
-        Me.Dispose()
         Me.Close()
+        Me.Dispose()
     End Sub
 
 

@@ -160,4 +160,56 @@ Public Class DocumentosTests
         Next
         Assert.Equal("20260100000123", TablaServidor("FacturaHDR").Select("NumFactura = 'F01-00000815'").Single()("Comprobante"))
     End Sub
+
+    ' The ERP's pending orders and quotes are imported ("Sincronizar Profit" in F5's list) through
+    ' Profit 2K8 and 2K12 as parked sales of the register; one is recalled into the sale. A second
+    ' import brings nothing twice, and a document the POS can't price stays pending in the ERP.
+    <Fact>
+    Public Sub LosPedidosYCotizacionesDelERPQuedanEnEsperaYSeRecuperan()
+        Dim p As Frm_Main = CajaAbierta()
+        Dim listas As New List(Of String())
+        Dim erp = ConfigPOS
+        Dim antes = {erp.TipoERP, erp.SubTipoERP, erp.TipoDocSincFrontPROFIT, erp.ERP.UrlERP}
+        Try
+            For Each version In {"2K8", "2K12", "2K12"}
+                Limpiar()
+                AceptarCajas()
+                Asignar(version)
+                EnUi(Sub()
+                         Olvidar()
+                         Responder(Of Frm_CargarFacturaE)(Sub(f)
+                                                              f.RecuperarProfit.PerformClick()
+                                                              listas.Add(f.Grd_Facturas.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("NumFactura").Value)).ToArray())
+                                                              If version = "2K12" AndAlso listas.Count = 3 Then
+                                                                  f.Grd_Facturas.CurrentCell = f.Grd_Facturas.Rows.Cast(Of DataGridViewRow)().Single(Function(r) r.Cells("NumFactura").Value = "PD2K8-1001").Cells("NumFactura")
+                                                                  Tecla(f, "Grd_Facturas_KeyDown", Keys.Enter, f.Grd_Facturas)
+                                                              End If
+                                                              If Not f.IsDisposed Then f.Close()
+                                                          End Sub)
+                         Tecla(p, "Frm_Main_KeyDown", Keys.F5)
+                     End Sub)
+                Assert.Contains("Sincronización realizada con éxito.", Mensajes)
+            Next
+        Finally
+            erp.TipoERP = antes(0) : erp.SubTipoERP = antes(1) : erp.TipoDocSincFrontPROFIT = antes(2) : erp.ERP.UrlERP = antes(3)
+        End Try
+        Dim importados = {"PD2K8-1001", "PD2K8-1002", "CT2K8-2001", "PD2K12-3001", "PD2K12-3002", "CT2K12-4001"}
+        Assert.Equal(importados.Take(3), listas(0).Intersect(importados))
+        Assert.Equal(importados, listas(1).Intersect(importados))
+        Assert.Equal(listas(1), listas(2))
+        Dim erpDocs As DataTable = TablaServidor("ERPDocumentos")
+        Assert.Equal(6, erpDocs.Select("Enviado = true").Length)
+        Assert.Equal("1003", erpDocs.Select("Enviado = false").Single()("NumFactura").ToString())
+        Assert.Equal(2, p.DatosFactura.Tables("LINE").Rows.Count)
+        Assert.Equal("V-12345678", p.DatosFactura.Tables("HDR").Rows(0)("Rif"))
+        EnUi(Sub() p.Reiniciar())
+    End Sub
+
+    ' The store's ERP: Profit of the version, orders and quotes, its service on this machine.
+    Private Shared Sub Asignar(version As String)
+        ConfigPOS.TipoERP = "PROFIT"
+        ConfigPOS.SubTipoERP = version
+        ConfigPOS.TipoDocSincFrontPROFIT = "3"
+        ConfigPOS.ERP.UrlERP = $"http://localhost:1623/P{version}WS.asmx"
+    End Sub
 End Class
