@@ -114,6 +114,29 @@ Public Class DocumentosTests
         EnUi(Sub() p.Reiniciar())
     End Sub
 
+    ' A delivery order or a quote with no article, or with no customer, is refused with the program's
+    ' messages; a quote number that doesn't exist selects nothing to load.
+    <Fact>
+    Public Sub LosDocumentosRechazanLoIncompletoYLaCotizacionInexistente()
+        Dim p As Frm_Main = CajaAbierta()
+        Dim incompleto As Action(Of Form) = Sub(f)
+                                                Tecla(f, f.Name & "_KeyDown", Keys.F2)
+                                                Llenar(f, "", "7591234500011")
+                                                Tecla(f, f.Name & "_KeyDown", Keys.F2)
+                                                Tecla(f, f.Name & "_KeyDown", Keys.Escape)
+                                            End Sub
+        Opcion(Of Frm_NotaDeEntrega)(p, Keys.Alt Or Keys.K, incompleto)
+        Opcion(Of Frm_Cotizacion)(p, Keys.F9, incompleto)
+        Opcion(Of Frm_CargarCotizacion)(p, Keys.F10, Sub(c)
+                                                         c.txt_filtro.Text = "CT99-99999999"
+                                                         Tecla(c, "txt_filtro_KeyDown", Keys.Enter, c.txt_filtro)
+                                                         Tecla(c, "Frm_CargarCotizacion_KeyDown", Keys.Escape)
+                                                     End Sub)
+        Dim vacio As String = "El documento esta incompleto, debe agregar minimo 1 Articulo para continuar", cedula As String = "Debe ingresar una cedula"
+        Assert.Equal({vacio, cedula, vacio, cedula, "Seleccione una fila antes de continuar."}, Mensajes.ToArray())
+        Assert.Equal(0, p.DatosFactura.Tables("LINE").Rows.Count)
+    End Sub
+
     ' F7, F4 and the voucher's key (F1 IVA, F2 ISLR, F3 municipal): revisar (if given) acts on the empty
     ' form, the invoice is chosen in the search, and the voucher's number is typed and accepted.
     Private Shared Sub Comprobante(Of T As Form)(p As Frm_Main, k As Keys, numero As String, Optional revisar As Action(Of Form, Action(Of String, String)) = Nothing)
