@@ -31,8 +31,8 @@ Partial Public Class Frm_Main
     Private PuertotCOM_Balanza2 As System.IO.Ports.SerialPort
     Dim Value As String
     ''' <summary>
-    ''' Every DataSet and DataTable field here but DatosCliente, DatosFactura, RespaldoFactura and EPCDictionary starts as Nothing. Reading Tables from
-    ''' one before it is assigned throws NullReferenceException.
+    ''' Every DataSet and DataTable field here but DatosCliente, DatosFactura, RespaldoFactura and EPCDictionary starts as
+    ''' Nothing. Reading Tables from one before it is assigned throws NullReferenceException.
     ''' </summary>
     Public DatosCliente As New DataSet
     Public DatosFactura As New DataSet
