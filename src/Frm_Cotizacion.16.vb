@@ -230,10 +230,9 @@ Partial Public Class Frm_Cotizacion
             Dim Report As New ReportsLaunch
             If Not Report.Created = True Then
                 ' With ImprimirDocAuto the report opens modeless and Imprimir returns at once;
-                ' otherwise it blocks until the report closes. An automatic print disposes the
-                ' report in its Load, so Show then finds it disposed.
+                ' otherwise it blocks until the report closes.
                 If ConfigPOS.ImprimirDocAuto Then
-                    Try : Report.Show() : Catch ex As ObjectDisposedException : End Try
+                    Report.Show()
                 Else
                     Report.ShowDialog()
                 End If

@@ -10,10 +10,15 @@ Public Class DocumentosTests
         Invocar(f, manejador, If(control, f), New KeyEventArgs(k))
     End Sub
 
-    ' Frm_Opciones as Frm_Main's F7 opens it, with its key pressed; the form it opens is answered by accion.
+    ' Frm_Opciones as Frm_Main's F7 opens it, with its key pressed (the supervisor authorises it for a
+    ' user without the right); the form it opens is answered by accion.
     Private Shared Sub Opcion(Of T As Form)(p As Frm_Main, k As Keys, accion As Action(Of T))
         EnUi(Sub()
                  Olvidar()
+                 Responder(Of Frm_Autorizacion)(Sub(a)
+                                                    a.Txt_con.Text = "9999"
+                                                    a.Btn_Aceptar.PerformClick()
+                                                End Sub)
                  Responder(Of Frm_Opciones)(Sub(o) Tecla(o, "Frm_Opciones_KeyDown", k))
                  Responder(Of T)(accion)
                  Tecla(p, "Frm_Main_KeyDown", Keys.F7)
@@ -44,11 +49,11 @@ Public Class DocumentosTests
     ' on the free-form printer; loaded back (Alt+L) it becomes the sale in Frm_Main.
     <Fact>
     Public Sub LaOrdenDeEntregaSeGuardaImprimeYCargaEnLaVenta()
-        Dim p As Frm_Main = CajaAbierta()
+        Dim p As Frm_Main = IniciarCaja()
         Dim impresion As Long = Largo(), numero As String = ""
         Opcion(Of Frm_NotaDeEntrega)(p, Keys.Alt Or Keys.K, Sub(n)
                                                                  numero = n.Lbl_NroEntrega.Text
-                                                                 Llenar(n, "12345678", "7591234500011", "7591234500028")
+                                                                 Llenar(n, "20111222", "7591234500011", "7591234500028")
                                                                  Responder(Of Frm_SelcNumCorrelativo)(Sub(s) s.Btn_Aceptar.PerformClick())
                                                                  Tecla(n, "Frm_NotaDeEntrega_KeyDown", Keys.F2)
                                                                  Tecla(n, "Frm_NotaDeEntrega_KeyDown", Keys.Escape)
@@ -80,18 +85,18 @@ Public Class DocumentosTests
     ' takes a third line under its own number; F10 loads it into the sale.
     <Fact>
     Public Sub LaCotizacionSeGuardaImprimeEnviaReabreYCargaEnLaVenta()
-        Dim p As Frm_Main = CajaAbierta()
+        Dim p As Frm_Main = IniciarCaja()
         Dim impresion As Long = Largo(), numero As String = ""
         Opcion(Of Frm_Cotizacion)(p, Keys.F9, Sub(c)
                                                   numero = c.Lbl_Ncotizacion.Text
-                                                  Llenar(c, "12345678", "7591234500011", "7591234500035")
+                                                  Llenar(c, "20111222", "7591234500011", "7591234500035")
                                                   Tecla(c, "Frm_Cotizacion_KeyDown", Keys.F2)
                                                   Responder(Of Frm_Busqueda)(Sub(b)
                                                                                  b.Grd_Busqueda.CurrentCell = b.Grd_Busqueda.Rows.Cast(Of DataGridViewRow)().Single(Function(r) r.Cells(0).Value = numero).Cells(0)
                                                                                  b.Btn_Aceptar.PerformClick()
                                                                              End Sub)
                                                   c.Btn_BuscarCotizacion.PerformClick()
-                                                  Llenar(c, "12345678", "7591234500042")
+                                                  Llenar(c, "20111222", "7591234500042")
                                                   Tecla(c, "Frm_Cotizacion_KeyDown", Keys.F2)
                                                   Tecla(c, "Frm_Cotizacion_KeyDown", Keys.Escape)
                                               End Sub)
@@ -118,7 +123,7 @@ Public Class DocumentosTests
     ' messages; a quote number that doesn't exist selects nothing to load.
     <Fact>
     Public Sub LosDocumentosRechazanLoIncompletoYLaCotizacionInexistente()
-        Dim p As Frm_Main = CajaAbierta()
+        Dim p As Frm_Main = IniciarCaja()
         Dim incompleto As Action(Of Form) = Sub(f)
                                                 Tecla(f, f.Name & "_KeyDown", Keys.F2)
                                                 Llenar(f, "", "7591234500011")
@@ -164,7 +169,7 @@ Public Class DocumentosTests
     ' form's own checks refuse a missing invoice, a missing or short number and a wrong amount.
     <Fact>
     Public Sub LosComprobantesDeRetencionSeRegistranContraLaFactura()
-        Dim p As Frm_Main = CajaAbierta()
+        Dim p As Frm_Main = IniciarCaja()
         Comprobante(Of Frm_RegistroCompRetIVA)(p, Keys.F1, "20260100000123", Sub(f, aceptar)
                                                                                   Dim monto As String = f.Controls.Find("Txt_MontoComprobante", True)(0).Text
                                                                                   aceptar("", Nothing)
@@ -189,7 +194,7 @@ Public Class DocumentosTests
     ' import brings nothing twice, and a document the POS can't price stays pending in the ERP.
     <Fact>
     Public Sub LosPedidosYCotizacionesDelERPQuedanEnEsperaYSeRecuperan()
-        Dim p As Frm_Main = CajaAbierta()
+        Dim p As Frm_Main = IniciarCaja()
         Dim listas As New List(Of String())
         Dim erp = ConfigPOS
         Dim antes = {erp.TipoERP, erp.SubTipoERP, erp.TipoDocSincFrontPROFIT, erp.ERP.UrlERP}
@@ -224,7 +229,7 @@ Public Class DocumentosTests
         Assert.Equal(6, erpDocs.Select("Enviado = true").Length)
         Assert.Equal("1003", erpDocs.Select("Enviado = false").Single()("NumFactura").ToString())
         Assert.Equal(2, p.DatosFactura.Tables("LINE").Rows.Count)
-        Assert.Equal("V-12345678", p.DatosFactura.Tables("HDR").Rows(0)("Rif"))
+        Assert.Equal("V-20111222", p.DatosFactura.Tables("HDR").Rows(0)("Rif"))
         EnUi(Sub() p.Reiniciar())
     End Sub
 

@@ -178,17 +178,10 @@ Public Module Entorno
     End Sub
 
     ' --- Documentos (issues 14 and 22) ---
-    ' The register as an earlier test left it open (CargarTrasLicencia runs once per Frm_Main, as its
-    ' Load does), or the start path.
-    Public Function CajaAbierta() As Frm_Main
-        Dim p As Frm_Main = Nothing
-        EnUi(Sub() p = Application.OpenForms.OfType(Of Frm_Main)().FirstOrDefault(Function(f) f.Visible))
-        Return If(p, IniciarCaja())
-    End Function
-
-    ' A form the program shows again (a default instance closed but not disposed) is answered again.
+    ' A form closed since the last tick and shown again at once (a default instance not disposed) is
+    ' answered again.
     Public Sub Olvidar()
-        Vistos.RemoveWhere(Function(f) f.IsDisposed OrElse Not f.Visible)
+        Vistos.RemoveWhere(Function(f) Not f.Visible)
     End Sub
 
     ' The program's MessageBox / MsgBox boxes are read into Mensajes and accepted.
