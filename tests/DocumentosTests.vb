@@ -144,24 +144,27 @@ Public Class DocumentosTests
         Assert.Equal(0, p.DatosFactura.Tables("LINE").Rows.Count)
     End Sub
 
-    ' F7, F4 and the voucher's key (F1 IVA, F2 ISLR, F3 municipal): revisar (if given) acts on the empty
-    ' form, the invoice is chosen in the search, and the voucher's number is typed and accepted.
-    Private Shared Sub Comprobante(Of T As Form)(p As Frm_Main, k As Keys, numero As String, Optional revisar As Action(Of Form, Action(Of String, String)) = Nothing)
+    ' F7, F4 and the voucher's key (F1 IVA, F2 ISLR, F3 municipal): the invoice is chosen in the search,
+    ' the voucher's number typed and accepted; revisar first accepts the empty form, then an empty and a
+    ' short number and a wrong amount.
+    Private Shared Sub Comprobante(Of T As Form)(p As Frm_Main, k As Keys, numero As String, Optional revisar As Boolean = False)
         Opcion(Of Frm_OpcionesCompRetencion)(p, Keys.F4, Sub(o)
                                                               Responder(Of T)(Sub(f)
+                                                                                  Dim monto As Control = f.Controls.Find("Txt_MontoComprobante", True)(0), original As String = ""
                                                                                   Dim aceptar As Action(Of String, String) = Sub(n, m)
                                                                                                                                  f.Controls.Find("Txt_NroComprobante", True)(0).Text = n
-                                                                                                                                 If m IsNot Nothing Then f.Controls.Find("Txt_MontoComprobante", True)(0).Text = m
+                                                                                                                                 monto.Text = If(m, monto.Text)
                                                                                                                                  CType(f.Controls.Find("Btn_Aceptar", True)(0), Button).PerformClick()
                                                                                                                              End Sub
                                                                                   Responder(Of Frm_Busqueda)(Sub(b)
                                                                                                                  b.Grd_Busqueda.CurrentCell = b.Grd_Busqueda.Rows.Cast(Of DataGridViewRow)().Single(Function(r) r.Cells("NumTicketFiscal").Value = "00000815").Cells("NumTicketFiscal")
                                                                                                                  b.Btn_Aceptar.PerformClick()
                                                                                                              End Sub)
-                                                                                  If revisar IsNot Nothing Then aceptar("", Nothing)
+                                                                                  If revisar Then aceptar("", Nothing)
                                                                                   CType(f.Controls.Find("Btn_Busqueda", True)(0), Button).PerformClick()
-                                                                                  If revisar IsNot Nothing Then revisar(f, aceptar)
-                                                                                  aceptar(numero, Nothing)
+                                                                                  original = monto.Text
+                                                                                  If revisar Then aceptar("", Nothing) : aceptar("2026010000", Nothing) : aceptar(numero, "500,00")
+                                                                                  aceptar(numero, original)
                                                                               End Sub)
                                                               Tecla(o, "Frm_Opciones_KeyDown", k)
                                                           End Sub)
@@ -172,13 +175,7 @@ Public Class DocumentosTests
     <Fact>
     Public Sub LosComprobantesDeRetencionSeRegistranContraLaFactura()
         Dim p As Frm_Main = IniciarCaja()
-        Comprobante(Of Frm_RegistroCompRetIVA)(p, Keys.F1, "20260100000123", Sub(f, aceptar)
-                                                                                  Dim monto As String = f.Controls.Find("Txt_MontoComprobante", True)(0).Text
-                                                                                  aceptar("", Nothing)
-                                                                                  aceptar("2026010000", Nothing)
-                                                                                  aceptar("20260100000123", "500,00")
-                                                                                  f.Controls.Find("Txt_MontoComprobante", True)(0).Text = monto
-                                                                              End Sub)
+        Comprobante(Of Frm_RegistroCompRetIVA)(p, Keys.F1, "20260100000123", True)
         Assert.Equal({"Debe seleccionar la factura", "Debe ingresar el número de comprobante de retención", "El número de comprobante de retención debe contener 14 digitos",
                       "El monto del comprobante de retención no es valido", "Comprobante de retención cargado satisfactoriamente"}, Mensajes.ToArray())
         Comprobante(Of Frm_RegistroCompRetISLR)(p, Keys.F2, "20260100000124")
