@@ -67,6 +67,11 @@ Partial Public NotInheritable Class Operaciones
         Return numero.Substring(0, m.Index) & (If(m.Success, CLng(m.Value), 0) + 1).ToString().PadLeft(m.Length, "0"c)
     End Function
 
+    ' Whether a saved document of any kind (an ...HDR table with NroControl) bears the control number.
+    Private Shared Function NroControlRegistrado(nro As String) As Boolean
+        Return nro <> "" AndAlso Db.Tables.Cast(Of DataTable)().Any(Function(t) t.TableName.EndsWith("HDR") AndAlso t.Columns.Contains("NroControl") AndAlso Fila(t.TableName, "NroControl", nro) IsNot Nothing)
+    End Function
+
     Private Shared Function Dec(v As Object) As Decimal
         Return If(IsDBNull(v), 0D, Convert.ToDecimal(v))
     End Function
@@ -82,7 +87,7 @@ Partial Public NotInheritable Class Operaciones
         Dim h As DataRow = DatosNotaEntrega.Tables("HDR").Rows(0)
         Piezas("OrdenEntrega")
         If Fila("OrdenEntregaHDR", "NumFactura", h("NumFactura"), "CodCaja", h("CodCaja")) IsNot Nothing Then Return $"La orden de entrega {h("NumFactura")} ya existe"
-        If FormaLibre AndAlso GetVerificarNcontrolDocRegistrado(h("NroControl").ToString()) Then Return $"El número de control {h("NroControl")} ya fue registrado"
+        If FormaLibre AndAlso NroControlRegistrado(h("NroControl").ToString()) Then Return $"El número de control {h("NroControl")} ya fue registrado"
         DocGuardar("OrdenEntrega", DatosNotaEntrega, "NumFactura", h("NumFactura"), "CodCaja", h("CodCaja"), "CodApertura", h("CodApertura"))
         Agregar("NotasEntrega", "NumNotaEntrega", h("NumFactura"), "CodCaja", h("CodCaja"), "CodCliente", h("CodCliente"), "Fecha", Now, "Total", h("Total"))
         Dim c As DataRow = Fila("CajaCorrelativos", "CodCaja", h("CodCaja"))
