@@ -1064,8 +1064,8 @@ Public Class Frm_CargarFacturaE
 
 
     Private Sub Btn_Cancelar_Click(sender As Object, e As EventArgs) Handles Btn_Cancelar.Click
-        Me.Dispose()
         Me.Close()
+        Me.Dispose()
     End Sub
 
 

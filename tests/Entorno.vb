@@ -257,4 +257,21 @@ Public Module Entorno
         Loop
     End Function
 #End Region
+
+    ' --- Documentos (issues 14 and 22) ---
+    ' A form closed since the last tick and shown again at once (a default instance not disposed) is
+    ' answered again.
+    Public Sub Olvidar()
+        Vistos.RemoveWhere(Function(f) Not f.Visible)
+    End Sub
+
+    ' The program's MessageBox / MsgBox boxes are read into Mensajes and accepted.
+    Public Sub AceptarCajas()
+        Respuestas.Add(Function(f)
+                           If f.GetType().Name <> "MessageBoxForm" Then Return False
+                           Mensajes.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                           f.DialogResult = DialogResult.OK
+                           Return True
+                       End Function)
+    End Sub
 End Module

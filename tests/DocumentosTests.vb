@@ -1,0 +1,242 @@
+' Delivery orders, quotes, the invoices made from them and withholding vouchers (issue 14); the
+' import of the ERP's orders and quotes (issue 22).
+Public Class DocumentosTests
+    ' The program reads and writes amounts in the store's locale (es-VE), as start.sh runs it.
+    Public Sub New()
+        Limpiar()
+        AceptarCajas()
+        EnUi(Sub() Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-VE"))
+    End Sub
+
+    Private Shared Sub Tecla(f As Form, manejador As String, k As Keys, Optional control As Control = Nothing)
+        Invocar(f, manejador, If(control, f), New KeyEventArgs(k))
+    End Sub
+
+    ' Frm_Opciones as Frm_Main's F7 opens it, with its key pressed (the supervisor authorises it for a
+    ' user without the right); the form it opens is answered by accion.
+    Private Shared Sub Opcion(Of T As Form)(p As Frm_Main, k As Keys, accion As Action(Of T))
+        EnUi(Sub()
+                 Olvidar()
+                 Responder(Of Frm_Autorizacion)(Sub(a)
+                                                    a.Txt_con.Text = "9999"
+                                                    a.Btn_Aceptar.PerformClick()
+                                                End Sub)
+                 Responder(Of Frm_Opciones)(Sub(o) Tecla(o, "Frm_Opciones_KeyDown", k))
+                 Responder(Of T)(accion)
+                 Tecla(p, "Frm_Main_KeyDown", Keys.F7)
+             End Sub)
+    End Sub
+
+    ' A document's customer and articles, typed as the cashier types them.
+    Private Shared Sub Llenar(f As Form, cedula As String, ParamArray codigos() As String)
+        Dim c As TextBox = f.Controls.Find("Txt_cedula", True)(0), b As TextBox = f.Controls.Find("txt_barra", True)(0)
+        c.Text = cedula
+        Tecla(f, "Txt_cedula_KeyDown", Keys.Enter, c)
+        For Each codigo As String In codigos
+            b.Text = codigo
+            Tecla(f, "txt_barra_KeyDown", Keys.Enter, b)
+        Next
+    End Sub
+
+    Private Shared Function Impreso(desde As Long) As String
+        Dim archivo As String = If(Environment.GetEnvironmentVariable("EVSAZA_PRINT_FILE"), Path.Combine(Path.GetTempPath(), "evsaza_print.txt"))
+        Return If(File.Exists(archivo), File.ReadAllText(archivo).Substring(CInt(desde)), "")
+    End Function
+
+    Private Shared Function Largo() As Long
+        Return Impreso(0).Length
+    End Function
+
+    ' A delivery order of two lines is saved with the control number the cashier confirms and printed
+    ' on the free-form printer; loaded back (Alt+L) it becomes the sale in Frm_Main.
+    <Fact>
+    Public Sub LaOrdenDeEntregaSeGuardaImprimeYCargaEnLaVenta()
+        Dim p As Frm_Main = IniciarCaja()
+        Dim impresion As Long = Largo(), numero As String = ""
+        Opcion(Of Frm_NotaDeEntrega)(p, Keys.Alt Or Keys.K, Sub(n)
+                                                                 numero = n.Lbl_NroEntrega.Text
+                                                                 Llenar(n, "20111222", "7591234500011", "7591234500028")
+                                                                 Responder(Of Frm_SelcNumCorrelativo)(Sub(s) s.Btn_Aceptar.PerformClick())
+                                                                 Tecla(n, "Frm_NotaDeEntrega_KeyDown", Keys.F2)
+                                                                 Tecla(n, "Frm_NotaDeEntrega_KeyDown", Keys.Escape)
+                                                             End Sub)
+        Assert.Contains("Orden de Entrega guardada con exito.", Mensajes)
+        Dim hdr As DataRow = TablaServidor("OrdenEntregaHDR").Select($"NumFactura = '{numero}'").Single()
+        Assert.Equal(2, TablaServidor("OrdenEntregaLINE").Select($"NumFactura = '{numero}'").Length)
+        Assert.False(String.IsNullOrEmpty(hdr("NroControl").ToString()))
+        Assert.Contains("FormaLibre_NotaEntrega", Impreso(impresion))
+        Assert.Contains(hdr("NroControl").ToString(), Impreso(impresion))
+        Limpiar()
+        AceptarCajas()
+        Opcion(Of Frm_CargarNotaDeEntrega)(p, Keys.Alt Or Keys.L, Sub(c)
+                                                                       Dim g As DataGridView = c.Controls.Find("Grd_Facturas", True)(0)
+                                                                       Dim fila As DataGridViewRow = g.Rows.Cast(Of DataGridViewRow)().Single(Function(r) r.Cells("NumFactura").Value = numero)
+                                                                       fila.Cells("Checked").Value = True
+                                                                       g.CurrentCell = fila.Cells("NumFactura")
+                                                                       Tecla(c, "Frm_CargarNotaDeEntrega_KeyDown", Keys.F2)
+                                                                       If Not c.IsDisposed Then c.Close()
+                                                                   End Sub)
+        Dim venta As DataSet = p.DatosFactura
+        Assert.True(venta.Tables.Contains("LINE") AndAlso venta.Tables("LINE").Rows.Count = 2, String.Join("|", Mensajes))
+        Assert.Equal("NE", venta.Tables("HDR").Rows(0)("DocumentoBase"))
+        Assert.Equal(numero, venta.Tables("HDR").Rows(0)("NumDocBase"))
+        EnUi(Sub() p.Reiniciar())
+    End Sub
+
+    ' A quote of two lines is saved, printed (report Cotizacion) and marked to be sent; reopened, it
+    ' takes a third line under its own number; F10 loads it into the sale.
+    <Fact>
+    Public Sub LaCotizacionSeGuardaImprimeEnviaReabreYCargaEnLaVenta()
+        Dim p As Frm_Main = IniciarCaja()
+        Dim impresion As Long = Largo(), numero As String = ""
+        Opcion(Of Frm_Cotizacion)(p, Keys.F9, Sub(c)
+                                                  numero = c.Lbl_Ncotizacion.Text
+                                                  Llenar(c, "20111222", "7591234500011", "7591234500035")
+                                                  Tecla(c, "Frm_Cotizacion_KeyDown", Keys.F2)
+                                                  Responder(Of Frm_Busqueda)(Sub(b)
+                                                                                 b.Grd_Busqueda.CurrentCell = b.Grd_Busqueda.Rows.Cast(Of DataGridViewRow)().Single(Function(r) r.Cells(0).Value = numero).Cells(0)
+                                                                                 b.Btn_Aceptar.PerformClick()
+                                                                             End Sub)
+                                                  c.Btn_BuscarCotizacion.PerformClick()
+                                                  Llenar(c, "20111222", "7591234500042")
+                                                  Tecla(c, "Frm_Cotizacion_KeyDown", Keys.F2)
+                                                  Tecla(c, "Frm_Cotizacion_KeyDown", Keys.Escape)
+                                              End Sub)
+        Assert.Equal(2, Mensajes.Where(Function(m) m = "Cotización guardada con exito.").Count())
+        Dim hdr As DataRow = TablaServidor("CotizacionHDR").Select($"NumFactura = '{numero}'").Single()
+        Assert.Equal(3, TablaServidor("CotizacionLINE").Select($"NumFactura = '{numero}'").Length)
+        Assert.False(IsDBNull(hdr("FechaEnvioCorreo")))
+        Assert.Equal(2, Split(Impreso(impresion), "Cotizacion.rpt").Length - 1)
+
+        Limpiar()
+        AceptarCajas()
+        Opcion(Of Frm_CargarCotizacion)(p, Keys.F10, Sub(c)
+                                                         c.Grd_Facturas.CurrentCell = c.Grd_Facturas.Rows.Cast(Of DataGridViewRow)().Single(Function(r) r.Cells("NumFactura").Value = numero).Cells("NumFactura")
+                                                         Tecla(c, "Grd_Facturas_KeyDown", Keys.Enter, c.Grd_Facturas)
+                                                         If Not c.IsDisposed Then c.Close()
+                                                     End Sub)
+        Assert.True(p.DatosFactura.Tables("LINE").Rows.Count = 3, String.Join("|", Mensajes))
+        Assert.Equal("CT", p.DatosFactura.Tables("HDR").Rows(0)("DocumentoBase"))
+        Assert.Equal(numero, p.DatosFactura.Tables("HDR").Rows(0)("NCotizacion"))
+        EnUi(Sub() p.Reiniciar())
+    End Sub
+
+    ' A delivery order or a quote with no article, or with no customer, is refused with the program's
+    ' messages; a quote number that doesn't exist selects nothing to load.
+    <Fact>
+    Public Sub LosDocumentosRechazanLoIncompletoYLaCotizacionInexistente()
+        Dim p As Frm_Main = IniciarCaja()
+        Dim incompleto As Action(Of Form) = Sub(f)
+                                                Tecla(f, f.Name & "_KeyDown", Keys.F2)
+                                                Llenar(f, "", "7591234500011")
+                                                Tecla(f, f.Name & "_KeyDown", Keys.F2)
+                                                Tecla(f, f.Name & "_KeyDown", Keys.Escape)
+                                            End Sub
+        Opcion(Of Frm_NotaDeEntrega)(p, Keys.Alt Or Keys.K, incompleto)
+        Opcion(Of Frm_Cotizacion)(p, Keys.F9, incompleto)
+        Opcion(Of Frm_CargarCotizacion)(p, Keys.F10, Sub(c)
+                                                         c.txt_filtro.Text = "CT99-99999999"
+                                                         Tecla(c, "txt_filtro_KeyDown", Keys.Enter, c.txt_filtro)
+                                                         Tecla(c, "Frm_CargarCotizacion_KeyDown", Keys.Escape)
+                                                     End Sub)
+        Dim vacio As String = "El documento esta incompleto, debe agregar minimo 1 Articulo para continuar", cedula As String = "Debe ingresar una cedula"
+        Assert.Equal({vacio, cedula, vacio, cedula, "Seleccione una fila antes de continuar."}, Mensajes.ToArray())
+        Assert.Equal(0, p.DatosFactura.Tables("LINE").Rows.Count)
+    End Sub
+
+    ' F7, F4 and the voucher's key (F1 IVA, F2 ISLR, F3 municipal): the invoice is chosen in the search,
+    ' the voucher's number typed and accepted; revisar first accepts the empty form, then an empty and a
+    ' short number and a wrong amount.
+    Private Shared Sub Comprobante(Of T As Form)(p As Frm_Main, k As Keys, numero As String, Optional revisar As Boolean = False)
+        Opcion(Of Frm_OpcionesCompRetencion)(p, Keys.F4, Sub(o)
+                                                              Responder(Of T)(Sub(f)
+                                                                                  Dim monto As Control = f.Controls.Find("Txt_MontoComprobante", True)(0), original As String = ""
+                                                                                  Dim aceptar As Action(Of String, String) = Sub(n, m)
+                                                                                                                                 f.Controls.Find("Txt_NroComprobante", True)(0).Text = n
+                                                                                                                                 monto.Text = If(m, monto.Text)
+                                                                                                                                 CType(f.Controls.Find("Btn_Aceptar", True)(0), Button).PerformClick()
+                                                                                                                             End Sub
+                                                                                  Responder(Of Frm_Busqueda)(Sub(b)
+                                                                                                                 b.Grd_Busqueda.CurrentCell = b.Grd_Busqueda.Rows.Cast(Of DataGridViewRow)().Single(Function(r) r.Cells("NumTicketFiscal").Value = "00000815").Cells("NumTicketFiscal")
+                                                                                                                 b.Btn_Aceptar.PerformClick()
+                                                                                                             End Sub)
+                                                                                  If revisar Then aceptar("", Nothing)
+                                                                                  CType(f.Controls.Find("Btn_Busqueda", True)(0), Button).PerformClick()
+                                                                                  original = monto.Text
+                                                                                  If revisar Then aceptar("", Nothing) : aceptar("2026010000", Nothing) : aceptar(numero, "500,00")
+                                                                                  aceptar(numero, original)
+                                                                              End Sub)
+                                                              Tecla(o, "Frm_Opciones_KeyDown", k)
+                                                          End Sub)
+    End Sub
+
+    ' Vouchers of IVA, ISLR and municipal withholding are registered against a saved invoice; the
+    ' form's own checks refuse a missing invoice, a missing or short number and a wrong amount.
+    <Fact>
+    Public Sub LosComprobantesDeRetencionSeRegistranContraLaFactura()
+        Dim p As Frm_Main = IniciarCaja()
+        Comprobante(Of Frm_RegistroCompRetIVA)(p, Keys.F1, "20260100000123", True)
+        Assert.Equal({"Debe seleccionar la factura", "Debe ingresar el número de comprobante de retención", "El número de comprobante de retención debe contener 14 digitos",
+                      "El monto del comprobante de retención no es valido", "Comprobante de retención cargado satisfactoriamente"}, Mensajes.ToArray())
+        Comprobante(Of Frm_RegistroCompRetISLR)(p, Keys.F2, "20260100000124")
+        Comprobante(Of Frm_RegistroCompRRMM)(p, Keys.F3, "20260100000125")
+        Dim comprobantes As DataTable = TablaServidor("ComprobantesRetencion")
+        For Each c In {"IVA|20260100000123|120", "ISLR|20260100000124|20", "RRMM|20260100000125|10"}
+            Dim v() As String = c.Split("|"c)
+            Assert.Equal(CDec(v(2)), CDec(comprobantes.Select($"Tipo = '{v(0)}' AND NumDoc = 'F01-00000815' AND Comprobante = '{v(1)}'").Single()("Monto")))
+        Next
+        Assert.Equal("20260100000123", TablaServidor("FacturaHDR").Select("NumFactura = 'F01-00000815'").Single()("Comprobante"))
+    End Sub
+
+    ' The ERP's pending orders and quotes are imported ("Sincronizar Profit" in F5's list) through
+    ' Profit 2K8 and 2K12 as parked sales of the register; one is recalled into the sale. A second
+    ' import brings nothing twice, and a document the POS can't price stays pending in the ERP.
+    <Fact>
+    Public Sub LosPedidosYCotizacionesDelERPQuedanEnEsperaYSeRecuperan()
+        Dim p As Frm_Main = IniciarCaja()
+        Dim listas As New List(Of String())
+        Dim erp = ConfigPOS
+        Dim antes = {erp.TipoERP, erp.SubTipoERP, erp.TipoDocSincFrontPROFIT, erp.ERP.UrlERP}
+        Try
+            For Each version In {"2K8", "2K12", "2K12"}
+                Limpiar()
+                AceptarCajas()
+                Asignar(version)
+                EnUi(Sub()
+                         Olvidar()
+                         Responder(Of Frm_CargarFacturaE)(Sub(f)
+                                                              f.RecuperarProfit.PerformClick()
+                                                              listas.Add(f.Grd_Facturas.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("NumFactura").Value)).ToArray())
+                                                              If version = "2K12" AndAlso listas.Count = 3 Then
+                                                                  f.Grd_Facturas.CurrentCell = f.Grd_Facturas.Rows.Cast(Of DataGridViewRow)().Single(Function(r) r.Cells("NumFactura").Value = "PD2K8-1001").Cells("NumFactura")
+                                                                  Tecla(f, "Grd_Facturas_KeyDown", Keys.Enter, f.Grd_Facturas)
+                                                              End If
+                                                              If Not f.IsDisposed Then f.Close()
+                                                          End Sub)
+                         Tecla(p, "Frm_Main_KeyDown", Keys.F5)
+                     End Sub)
+                Assert.Contains("Sincronización realizada con éxito.", Mensajes)
+            Next
+        Finally
+            erp.TipoERP = antes(0) : erp.SubTipoERP = antes(1) : erp.TipoDocSincFrontPROFIT = antes(2) : erp.ERP.UrlERP = antes(3)
+        End Try
+        Dim importados = {"PD2K8-1001", "PD2K8-1002", "CT2K8-2001", "PD2K12-3001", "PD2K12-3002", "CT2K12-4001"}
+        Assert.Equal(importados.Take(3), listas(0).Intersect(importados))
+        Assert.Equal(importados, listas(1).Intersect(importados))
+        Assert.Equal(listas(1), listas(2))
+        Dim erpDocs As DataTable = TablaServidor("ERPDocumentos")
+        Assert.Equal(6, erpDocs.Select("Enviado = true").Length)
+        Assert.Equal("1003", erpDocs.Select("Enviado = false").Single()("NumFactura").ToString())
+        Assert.Equal(2, p.DatosFactura.Tables("LINE").Rows.Count)
+        Assert.Equal("V-20111222", p.DatosFactura.Tables("HDR").Rows(0)("Rif"))
+        EnUi(Sub() p.Reiniciar())
+    End Sub
+
+    ' The store's ERP: Profit of the version, orders and quotes, its service on this machine.
+    Private Shared Sub Asignar(version As String)
+        ConfigPOS.TipoERP = "PROFIT"
+        ConfigPOS.SubTipoERP = version
+        ConfigPOS.TipoDocSincFrontPROFIT = "3"
+        ConfigPOS.ERP.UrlERP = $"http://localhost:1623/P{version}WS.asmx"
+    End Sub
+End Class
