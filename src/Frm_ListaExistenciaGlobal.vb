@@ -26,6 +26,7 @@ Public Class Frm_ListaExistenciaGlobal
 
         'Cargamos la direccion URL de la consulta 
         Ws_Consolidado.Url = ConfigPOS.UrlConsolidado
+        Ws_Consolidado.AutorizationTokenValue = AuthorizationToken
 
         'Iniciamos el timer
         Timer1.Start()

@@ -1,0 +1,95 @@
+' Queries and the customer display (issue 18); loyalty, cash-back, donations and raffles (issue 19).
+Public Class ConsultasTests
+    Private Principal As Frm_Main
+
+    ' The register is opened once for the whole run (Frm_Main's setup can't run twice).
+    Public Sub New()
+        Limpiar()
+        EnUi(Sub() Principal = EVSAZA.My.MyProject.Forms.Frm_Main)
+        If Not Principal.Visible Then Principal = IniciarCaja()
+        Limpiar()
+    End Sub
+
+    ' Frm_Main's F7 opens Frm_Opciones, where the key given opens the job's form; the answer acts on it.
+    Private Sub Opcion(Of T As Form)(tecla As Keys, accion As Action(Of T))
+        Responder(Of T)(accion)
+        Responder(Of Frm_Opciones)(Sub(o)
+                                       Invocar(o, "Frm_Opciones_KeyDown", o, New KeyEventArgs(tecla))
+                                       If Not o.IsDisposed Then Invocar(o, "Frm_Opciones_KeyDown", o, New KeyEventArgs(Keys.Escape))
+                                   End Sub)
+        EnUi(Sub() Invocar(Principal, "Frm_Main_KeyDown", Principal, New KeyEventArgs(Keys.F7)))
+    End Sub
+
+    Private Shared Sub Esperar(hecho As Func(Of Boolean))
+        Dim limite As Date = Now.AddSeconds(20)
+        Do Until hecho() OrElse Now > limite
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+    End Sub
+
+    ' Ctrl+E asks the consolidated service (ConfigPOS.UrlConsolidado, a second address of the stand-in)
+    ' for the units of every article matching the text in every branch.
+    <Fact>
+    Public Sub LaExistenciaGlobalMuestraLasUnidadesDeCadaSucursal()
+        Dim filas As New Dictionary(Of String, String)
+        Opcion(Of Frm_ListaExistenciaGlobal)(Keys.Control Or Keys.E, Sub(f)
+                                                                         f.Txt_Filtro.Text = "A000"
+                                                                         f.Btn_Aceptar.PerformClick()
+                                                                         Esperar(Function() f.Data_Auditoria.Rows.Count > 0)
+                                                                         For Each r As DataGridViewRow In f.Data_Auditoria.Rows
+                                                                             filas(r.Cells("CodArticulo").Value) = String.Join(";", r.Cells.Cast(Of DataGridViewCell).Skip(2).Select(Function(c) CDec(c.Value).ToString("0.##", Globalization.CultureInfo.InvariantCulture)))
+                                                                         Next
+                                                                         f.Close()
+                                                                     End Sub)
+        Assert.EndsWith(":7036/FRONTWS.asmx", ConfigPOS.UrlConsolidado)
+        Assert.Equal("120;35;0", filas("A0001"))
+        Assert.Equal("80;12.5;44", filas("A0002"))
+        Assert.Equal("45;0;7", filas("A0003"))
+    End Sub
+
+    ' Alt+I and Alt+J: a typed gift card or wallet shows its balance; an unknown, expired or not yet
+    ' active one gets the form's own notice.
+    <Fact>
+    Public Sub GiftCardsYWalletsMuestranSuSaldoOElAvisoDelPrograma()
+        Dim vistos As New List(Of String)
+        Opcion(Of Frm_ConsultaGiftCards)(Keys.Alt Or Keys.I, Sub(g)
+                                                                 For Each codigo In {"GC-1001", "GC-1002", "GC-9999", "GC-1003"}
+                                                                     g.Txt_Codigo_Tarjeta.Text = codigo
+                                                                     Invocar(g, "Txt_Codigo_Tarjeta_KeyDown", g.Txt_Codigo_Tarjeta, New KeyEventArgs(Keys.Enter))
+                                                                     vistos.Add(If(g.Txt_Codigo_Tarjeta.Text = "", g.Etiqueta.Text, g.Txt_Saldo.Text & " " & g.Txt_SaldoDisponible.Text))
+                                                                 Next
+                                                                 g.Btn_Cancelar.PerformClick()
+                                                             End Sub)
+        Opcion(Of Frm_ConsultaWallets)(Keys.Alt Or Keys.J, Sub(w)
+                                                               For Each codigo In {"W-2001", "W-2002", "W-9999"}
+                                                                   w.Txt_Codigo_Wallet.Text = codigo
+                                                                   Invocar(w, "Txt_Codigo_Tarjeta_KeyDown", w.Txt_Codigo_Wallet, New KeyEventArgs(Keys.Enter))
+                                                                   vistos.Add(If(w.Txt_Codigo_Wallet.Text = "", w.Etiqueta.Text, w.Txt_Moneda.Text & " " & w.Txt_SaldoDisponible.Text))
+                                                               Next
+                                                               w.Btn_Cancelar.PerformClick()
+                                                           End Sub)
+        Assert.Equal({"$100.00 $75.50", "$50.00 $50.00", "Tarjeta No encontrada", "La Giftcard seleccionada a expirado",
+                      "USD $40.00", "VES " & 1500D.ToString("C2", VenezuelaFormat), "Wallet No encontrada"}, vistos)
+    End Sub
+
+    ' The register's count lists the float the cashier opened with (Frm_ArqueoCaja_X's link to Frm_ListaMov).
+    <Fact>
+    Public Sub ElArqueoListaElFondoDeCaja()
+        Dim filas As New List(Of String)
+        EnUi(Sub()
+                 Responder(Of Frm_ListaMov)(Sub(l)
+                                                For Each r As DataGridViewRow In l.Data_Auditoria.Rows
+                                                    filas.Add(r.Cells("DescripcionMoneda").Value & " " & CDec(r.Cells("Monto").Value).ToString("0.00", Globalization.CultureInfo.InvariantCulture))
+                                                Next
+                                                filas.Add(l.txt_totalOM.Text)
+                                                l.Close()
+                                            End Sub)
+                 Invocar(New Frm_ArqueoCaja_X, "Lnk_MontoApertura_LinkClicked", Nothing, Nothing)
+             End Sub)
+        Dim fondo = TablaServidor("FondoCajaLINE").Select($"CodApertura = '{CodApertura}' AND CodVendedorPOS = '{CodigoVendedorPOS}'")
+        Assert.NotEmpty(fondo)
+        Assert.Equal(fondo.Select(Function(r) If(r("TipoMoneda") = "USD", "Dólares", "Bolívares") & " " & CDec(r("Monto")).ToString("0.00", Globalization.CultureInfo.InvariantCulture)).
+                     Concat({FormatNumber(fondo.Sum(Function(r) CDec(r("MontoUSD"))), 2)}), filas)
+    End Sub
+End Class
