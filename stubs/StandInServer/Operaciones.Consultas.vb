@@ -1,13 +1,9 @@
-' Handlers of the queries (issue 18) and of loyalty, cash-back and donations (issue 19): price lists,
-' stock in every branch (the consolidated service the program reaches at ConfigPOS.UrlConsolidado),
-' gift card and wallet balances, the customer display's settings, the float listed in the register's
-' count, loyalty plans, cash-back tickets and donation campaigns.
+' Handlers of the queries (issue 18) and of loyalty, cash-back and donations (issue 19): stock in
+' every branch (the consolidated service the program reaches at ConfigPOS.UrlConsolidado), gift card
+' and wallet balances, the customer display's settings, the float listed in the register's count,
+' loyalty plans, cash-back tickets and donation campaigns.
 Partial Public NotInheritable Class Operaciones
 #Region "Consultas"
-    Public Shared Function GetListasDePrecioVenta() As DataSet
-        Return Tablas("ListasPrecio")
-    End Function
-
     ' The articles whose code, barcode or name holds the text, with a column of units per branch.
     Public Shared Function GetUnidadesDisponiblesPorSucursal(Rango As String) As DataSet
         Dim t As New DataTable("Existencias")
