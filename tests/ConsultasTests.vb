@@ -72,24 +72,4 @@ Public Class ConsultasTests
         Assert.Equal({"$100.00 $75.50", "$50.00 $50.00", "Tarjeta No encontrada", "La Giftcard seleccionada a expirado",
                       "USD $40.00", "VES " & 1500D.ToString("C2", VenezuelaFormat), "Wallet No encontrada"}, vistos)
     End Sub
-
-    ' The register's count lists the float the cashier opened with (Frm_ArqueoCaja_X's link to Frm_ListaMov).
-    <Fact>
-    Public Sub ElArqueoListaElFondoDeCaja()
-        Dim filas As New List(Of String)
-        EnUi(Sub()
-                 Responder(Of Frm_ListaMov)(Sub(l)
-                                                For Each r As DataGridViewRow In l.Data_Auditoria.Rows
-                                                    filas.Add(r.Cells("DescripcionMoneda").Value & " " & CDec(r.Cells("Monto").Value).ToString("0.00", Globalization.CultureInfo.InvariantCulture))
-                                                Next
-                                                filas.Add(l.txt_totalOM.Text)
-                                                l.Close()
-                                            End Sub)
-                 Invocar(New Frm_ArqueoCaja_X, "Lnk_MontoApertura_LinkClicked", Nothing, Nothing)
-             End Sub)
-        Dim fondo = TablaServidor("FondoCajaLINE").Select($"CodApertura = '{CodApertura}' AND CodVendedorPOS = '{CodigoVendedorPOS}'")
-        Assert.NotEmpty(fondo)
-        Assert.Equal(fondo.Select(Function(r) If(r("TipoMoneda") = "USD", "Dólares", "Bolívares") & " " & CDec(r("Monto")).ToString("0.00", Globalization.CultureInfo.InvariantCulture)).
-                     Concat({FormatNumber(fondo.Sum(Function(r) CDec(r("MontoUSD"))), 2)}), filas)
-    End Sub
 End Class

@@ -1,7 +1,7 @@
 ' Handlers of the queries (issue 18) and of loyalty, cash-back and donations (issue 19): stock in
 ' every branch (the consolidated service the program reaches at ConfigPOS.UrlConsolidado), gift card
-' and wallet balances, the customer display's settings, the float listed in the register's count,
-' loyalty plans, cash-back tickets and donation campaigns.
+' and wallet balances, the customer display's settings, loyalty plans, cash-back tickets and donation
+' campaigns.
 Partial Public NotInheritable Class Operaciones
 #Region "Consultas"
     ' The articles whose code, barcode or name holds the text, with a column of units per branch.
@@ -33,32 +33,6 @@ Partial Public NotInheritable Class Operaciones
 
     Public Shared Function GetConfiguracionVisorPresiosSelectAll() As DataSet
         Return Tablas("ConfigVisor")
-    End Function
-
-    ' The float of the opening (Z) or of the cashier's turn in it (X), a line per currency.
-    Public Shared Function GetArqueoCaja_FondoDeCaja(CodApertura As String, CodigoVendedorPOS As String, NroTurno As Integer, TipoReporte As String) As DataSet
-        Dim t As DataTable = Tabla("FondoDeCaja", Filas("FondoCajaLINE", "CodApertura", CodApertura).Where(
-            Function(l) TipoReporte = "Z" OrElse Fila("FondoCajaHDR", "NroFDC", l("NroFDC"), "CodVendedorPOS", CodigoVendedorPOS, "NroTurno", NroTurno) IsNot Nothing), "FondoCajaLINE")
-        t.Columns.Add("DescripcionMoneda")
-        t.Columns("MontoUSD").ColumnName = "MontoUsd"
-        For Each r As DataRow In t.Rows
-            r("DescripcionMoneda") = If(Fila("Monedas", "CodigoMoneda", r("TipoMoneda"))?("DescripcionMoneda"), r("TipoMoneda"))
-        Next
-        Return Conjunto(t)
-    End Function
-
-    ' The payments of one kind taken in the opening (Z) or in the cashier's turn (X).
-    Public Shared Function GetArqueoCaja_Movimientos(CodApertura As String, CodigoVendedorPOS As String, NroTurno As Integer, TipoCobro As String, TipoReporte As String, TipoMoneda As String) As DataSet
-        Dim t As New DataTable("Movimientos")
-        For Each c As String In {"NFactura", "FormadePago", "NTransaccion", "TarjetaCredito", "Monto", "MontoUsd", "Tasa", "ComentarioUSD"}
-            t.Columns.Add(c, If(c.StartsWith("Monto") OrElse c = "Tasa", GetType(Decimal), GetType(String)))
-        Next
-        For Each l As DataRow In If(Db.Tables.Contains("CobrosLINE"), Filas("CobrosLINE", "CodApertura", CodApertura, "TipoCobro", TipoCobro), {})
-            If TipoReporte <> "Z" AndAlso Not CodigoVendedorPOS.Equals(l("CodigoVendedorPOS")) Then Continue For
-            If TipoMoneda <> "" AndAlso Not TipoMoneda.Equals(Convert.ToString(l("ComentarioUSD"))) Then Continue For
-            t.Rows.Add(t.Columns.Cast(Of DataColumn)().Select(Function(c) If(IsDBNull(l(c.ColumnName)), If(c.DataType Is GetType(Decimal), CObj(0D), ""), l(c.ColumnName))).ToArray())
-        Next
-        Return Conjunto(t)
     End Function
 #End Region
 
