@@ -72,4 +72,57 @@ Public Class ConsultasTests
         Assert.Equal({"$100.00 $75.50", "$50.00 $50.00", "Tarjeta No encontrada", "La Giftcard seleccionada a expirado",
                       "USD $40.00", "VES " & 1500D.ToString("C2", VenezuelaFormat), "Wallet No encontrada"}, vistos)
     End Sub
+    ' F1 (with AutConsultaPrecios, for a cashier holding FRONT_ConsultarPrecio): an article by code or
+    ' barcode in the chosen price list, and a weighed label the scale's port hands in.
+    <Fact>
+    Public Sub LaConsultaDePrecioMuestraArticulosListasYLaEtiquetaDeLaBalanza()
+        Dim vistos As New List(Of String)
+        ConfigPOS.AutConsultaPrecios = True
+        EnUi(Sub()
+                 Responder(Of Frm_VisorPrecio)(Sub(v)
+                                                   Dim ver = Sub() vistos.Add(v.lblproducto.Text & " " & v.Lbl_Usd.Text)
+                                                   For Each codigo In {"A0001", "7591234500028"}
+                                                       v.txt_busca.Text = codigo
+                                                       Invocar(v, "txt_busca_KeyDown", v.txt_busca, New KeyEventArgs(Keys.Enter))
+                                                       ver()
+                                                   Next
+                                                   v.Cmb_ListaPrecio.SelectedValue = "2"
+                                                   ver()
+                                                   v.Cmb_ListaPrecio.SelectedValue = "1"
+                                                   ' Xvfb has no window manager to activate the dialog, which binds the scale's port to it.
+                                                   Invocar(v, "Frm_VisorPrecio_Activated", v, EventArgs.Empty)
+                                                   SerialPortManagerDataLogic.GetInstance().ActiveProcessFunction.Invoke("20A0005012500")
+                                                   ver()
+                                                   v.Close()
+                                               End Sub)
+                 Invocar(Principal, "Frm_Main_KeyDown", Principal, New KeyEventArgs(Keys.F1))
+             End Sub)
+        ConfigPOS.AutConsultaPrecios = False
+        Assert.Equal({"Harina de maíz 1 kg USD " & FormatNumber(1.2 * 1.16, 2), "Arroz blanco 1 kg USD " & FormatNumber(1.1, 2),
+                      "Arroz blanco 1 kg USD " & FormatNumber(1, 2), "Queso blanco duro (kg) USD " & FormatNumber(5 * 1.16 * 1.25, 2)}, vistos)
+    End Sub
+
+    ' Ctrl+D opens the customer display, which follows the sale as each article is added.
+    <Fact>
+    Public Sub ElVisorDelClienteSigueLaVentaLineaALinea()
+        Dim vistos As New List(Of String), esperados As New List(Of String)
+        Responder(Of Frm_Opciones)(Sub(o)
+                                       Invocar(o, "Frm_Opciones_KeyDown", o, New KeyEventArgs(Keys.Control Or Keys.D))
+                                       Invocar(o, "Frm_Opciones_KeyDown", o, New KeyEventArgs(Keys.Escape))
+                                   End Sub)
+        EnUi(Sub()
+                 Invocar(Principal, "Frm_Main_KeyDown", Principal, New KeyEventArgs(Keys.F7))
+                 Dim visor As Frm_Visor = EVSAZA.My.MyProject.Forms.Frm_Visor
+                 For Each codigo In {"A0001", "A0003", "A0001"}
+                     Principal.txt_barra.Text = codigo
+                     Principal.Txt_barra_KeyDown(Principal.txt_barra, New KeyEventArgs(Keys.Enter))
+                     vistos.Add(visor.grd_articulos.Rows.Count & " " & visor.Txt_Producto.Text & " " & visor.Lbl_TotalUsd.Text)
+                     esperados.Add(Principal.DatosFactura.Tables("LINE").Rows.Count & " " & Principal.lbl_articulo.Text & " " & FormatNumber(RemCurSymbol(Principal.Txt_TotalUSD.Text), 2))
+                 Next
+                 visor.Close()
+                 Invocar(Principal, "Frm_Main_KeyDown", Principal, New KeyEventArgs(Keys.F3))
+             End Sub)
+        Assert.Equal(esperados, vistos)
+        Assert.StartsWith("2 Aceite", vistos(1))
+    End Sub
 End Class
