@@ -1,12 +1,10 @@
 ' Queries and the customer display (issue 18); loyalty, cash-back, donations and raffles (issue 19).
 Public Class ConsultasTests
-    Private Principal As Frm_Main
+    Private ReadOnly Principal As Frm_Main
 
-    ' The register is opened once for the whole run (Frm_Main's setup can't run twice).
     Public Sub New()
         Limpiar()
-        EnUi(Sub() Principal = EVSAZA.My.MyProject.Forms.Frm_Main)
-        If Not Principal.Visible Then Principal = IniciarCaja()
+        Principal = IniciarCaja()
         Limpiar()
     End Sub
 
