@@ -2,9 +2,12 @@
 Public Class ConsultasTests
     Private ReadOnly Principal As Frm_Main
 
+    ' The program reads and writes amounts in the store's locale (es-VE), as the start script sets it.
     Public Sub New()
         Limpiar()
         Principal = IniciarCaja()
+        Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.GetCultureInfo("es-VE")
+        EnUi(Sub() Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.GetCultureInfo("es-VE"))
         Limpiar()
     End Sub
 
@@ -122,5 +125,45 @@ Public Class ConsultasTests
              End Sub)
         Assert.Equal(esperados, vistos)
         Assert.StartsWith("2 Aceite", vistos(1))
+    End Sub
+    ' Alt+D opens the loyalty options, where the key given picks the job.
+    Private Sub Fidelizacion(tecla As Keys)
+        Opcion(Of Frm_OpcionesFidelizacion)(Keys.Alt Or Keys.D, Sub(f)
+                                                                    Invocar(f, "Frm_OpcionesFidelizacion_KeyDown", f, New KeyEventArgs(tecla))
+                                                                    If Not f.IsDisposed Then f.Close()
+                                                                End Sub)
+    End Sub
+
+    Private Sub Cliente(cedula As String)
+        Principal.txt_cedula.Text = cedula
+        Invocar(Principal, "Txt_cedula_KeyDown", Principal.txt_cedula, New KeyEventArgs(Keys.Enter))
+    End Sub
+
+    ' Alt+D, F2: a customer with no points gets the program's notice; one with 500 points (plan F01:
+    ' 2% base, 1% more for every 10 points) spends 100 of them on 10% more, on every line of the sale.
+    <Fact>
+    Public Sub ElDescuentoDeFidelidadCanjeaPuntosDelClienteQueLosTiene()
+        EnUi(Sub() Cliente("20333444"))
+        Fidelizacion(Keys.F2)
+        Assert.Contains("El cliente No posee puntos acumulados", Mensajes)
+
+        EnUi(Sub()
+                 Cliente("20111222")
+                 Principal.txt_barra.Text = "A0003"
+                 Principal.Txt_barra_KeyDown(Principal.txt_barra, New KeyEventArgs(Keys.Enter))
+             End Sub)
+        Dim total As Decimal = CDec(RemCurSymbol(Principal.Txt_TotalUSD.Text))
+        Responder(Of Frm_DescuentoFidelizacion)(Sub(d)
+                                                    d.Txt_PtosAGastar.Focus()
+                                                    d.Txt_PtosAGastar.Text = "100"
+                                                    d.btn_aplicar.PerformClick()
+                                                End Sub)
+        Fidelizacion(Keys.F2)
+        Dim linea As DataRow = Principal.DatosFactura.Tables("LINE").Rows(0)
+        Dim base As Decimal = linea("TotalLineaDespDescUsd")
+        Dim vistos = {Principal.PorcDescAdicionalFidelizacion, Principal.PuntosGastados, linea("PorcDescFidel"), linea("MontoDescuentoFidelUsd"), CDec(RemCurSymbol(Principal.Txt_TotalUSD.Text))}
+        EnUi(Sub() Invocar(Principal, "Frm_Main_KeyDown", Principal, New KeyEventArgs(Keys.F3)))
+        Assert.Equal({10D, 100D, 12D, base * 0.12D, Math.Round(base * 0.88D * (1 + linea("PorcImpuesto") / 100), 2)}, vistos)
+        Assert.True(vistos(4) < total)
     End Sub
 End Class
