@@ -168,8 +168,8 @@ Public Class Frm_VueltoTransferenciaOM
                     Frm_CashBackFidelizacion.Txt_MontoBs.Text = FormatNumber(CDec(Me.Txt_Montous.Text) * ConfigPOS.TasaCambio.TasaUsd, 2)
                     ' Only Caso "6" passes the transaction number on. Cases "3" and "5" check that
                     ' it is filled in but never copy it.
-                    Frm_CargarAnticipo.Txt_NroTransaccion.Text = Me.Txt_NtransaccionUSD.Text
-                    Frm_CargarAnticipo.Lbl_Banco.Text = Me.Cmb_bancos.Text
+                    Frm_CashBackFidelizacion.Txt_NroTransaccion.Text = Me.Txt_NtransaccionUSD.Text
+                    Frm_CashBackFidelizacion.Lbl_Banco.Text = Me.Cmb_bancos.Text
                     Frm_CashBackFidelizacion.Lbl_FormaPago.Text = Me.Cmb_bancos.Text
                     Frm_CashBackFidelizacion.Posicion = CInt(Cmb_bancos.SelectedValue)
                     Frm_CashBackFidelizacion.Txt_MontoBs.Focus()

@@ -166,4 +166,48 @@ Public Class ConsultasTests
         Assert.Equal({10D, 100D, 12D, base * 0.12D, Math.Round(base * 0.88D * (1 + linea("PorcImpuesto") / 100), 2)}, vistos)
         Assert.True(vistos(4) < total)
     End Sub
+    ' Alt+D, F3: the customer (by cédula) with 500 points is worth 25 USD of cash-back; 10 USD in foreign
+    ' cash (notes counted in Frm_CashBackFidelEfectivoOM) and 5 USD by Zelle transfer are paid out and
+    ' saved with the supervisor's authorisation: the ticket, its notes and the 300 points spent on the
+    ' stand-in, and its receipt on the register's printer.
+    <Fact>
+    Public Sub ElCashBackSePagaEnDosFormasYDescuentaLosPuntos()
+        Dim puntos As Decimal = TablaServidor("Clientes").Select("CodCliente = 'V20111222'")(0)("PtosAcumulados")
+        Dim impresos As Integer = If(File.Exists(ArchivoImpresion), File.ReadAllText(ArchivoImpresion).Length, 0)
+        Dim saldo As String = Nothing
+        Responder(Of Frm_ClienteCashBackFidelizacion)(Sub(c)
+                                                          c.Txt_cedula.Text = "20111222"
+                                                          Invocar(c, "Txt_cedula_KeyDown", c.Txt_cedula, New KeyEventArgs(Keys.Enter))
+                                                      End Sub)
+        Responder(Of Frm_CashBackFidelizacion)(Sub(cb)
+                                                   saldo = cb.Txt_SaldoUSD.Text
+                                                   cb.Btn_EfectivoOM.PerformClick()
+                                                   cb.Btn_TransferenciaOM.PerformClick()
+                                                   cb.Btn_Guardar.PerformClick()
+                                               End Sub)
+        Responder(Of Frm_CashBackFidelEfectivoOM)(Sub(om)
+                                                      om.Btn_d10.PerformClick()
+                                                      om.Btn_Aceptar.PerformClick()
+                                                  End Sub)
+        Responder(Of Frm_VueltoTransferenciaOM)(Sub(t)
+                                                    t.Txt_Montous.Text = FormatNumber(5, 2)
+                                                    t.Txt_NtransaccionUSD.Text = "ZL-778"
+                                                    t.Btn_Aceptar.PerformClick()
+                                                End Sub)
+        Responder(Of Frm_Autorizacion)(Sub(a)
+                                           a.Txt_con.Text = "9999"
+                                           a.Btn_Aceptar.PerformClick()
+                                       End Sub)
+        Fidelizacion(Keys.F3)
+
+        Dim ticket As DataRow = TablaServidor("CashBackHDR").Select("CodCliente = 'V20111222'").Last()
+        Dim lineas = TablaServidor("CashBackLINE").Select($"NroDoc = '{ticket("NroDoc")}'").Select(Function(l) $"{l("TipoCobro")} {l("CodMoneda")} {l("MontoUsd"):0.00} {l("NroTransaccion")} {l("NombreBanco")}")
+        Assert.Equal(FormatNumber(25, 2), saldo)
+        Assert.Equal({"Efectivo OM USD 10,00  -", "Transferencia OM USD 5,00 ZL-778 Zelle"}, lineas)
+        Assert.Equal({15D, 300D, puntos - 300}, {ticket("MontoUSD"), ticket("PuntosFidelizacionGastados"), TablaServidor("Clientes").Select("CodCliente = 'V20111222'")(0)("PtosAcumulados")})
+        Assert.Single(TablaServidor("DenominacionLINE").Select($"NCobro = '{ticket("NroDoc")}' AND Denominacion = 10"))
+        Assert.Contains("ReciboCashBackFidelizacion", File.ReadAllText(ArchivoImpresion).Substring(impresos))
+    End Sub
+
+    Private Shared ReadOnly Property ArchivoImpresion As String = If(Environment.GetEnvironmentVariable("EVSAZA_PRINT_FILE"), Path.Combine(Path.GetTempPath(), "evsaza_print.txt"))
 End Class
