@@ -5,9 +5,9 @@ Public Class ConsultasTests
     ' The program reads and writes amounts in the store's locale (es-VE), as the start script sets it.
     Public Sub New()
         Limpiar()
-        Principal = IniciarCaja()
         Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.GetCultureInfo("es-VE")
         EnUi(Sub() Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.GetCultureInfo("es-VE"))
+        Principal = IniciarCaja()
         Limpiar()
     End Sub
 
@@ -207,6 +207,58 @@ Public Class ConsultasTests
         Assert.Equal({15D, 300D, puntos - 300}, {ticket("MontoUSD"), ticket("PuntosFidelizacionGastados"), TablaServidor("Clientes").Select("CodCliente = 'V20111222'")(0)("PtosAcumulados")})
         Assert.Single(TablaServidor("DenominacionLINE").Select($"NCobro = '{ticket("NroDoc")}' AND Denominacion = 10"))
         Assert.Contains("ReciboCashBackFidelizacion", File.ReadAllText(ArchivoImpresion).Substring(impresos))
+    End Sub
+
+    ' F6 offers a donation (active campaign D01): 36,50 Bs are added to the sale as a donation line.
+    ' At the save (Frm_Pago) the program prints its ticket and draws the raffle S02, a ticket per
+    ' 10 USD: routines called here as the save calls them, on the register's voucher printer.
+    <Fact>
+    Public Sub ElDonativoSeAgregaYSeImprimeYElSorteoDaSusBoletos()
+        Dim registro As String = If(Environment.GetEnvironmentVariable("EVSAZA_PRINTER_LOG"), Path.Combine(Path.GetTempPath(), "evsaza_printer.log"))
+        Dim antes As Integer = If(File.Exists(registro), File.ReadAllText(registro).Length, 0)
+        Dim boletos As Integer = TablaServidor("TicketsSorteo").Select("CodSorteo = 'S02'").Length
+        Dim impresora() As String = {ConfigCaja.TipoImpresoraVoucher, ConfigCaja.ModeloImpresora, ConfigCaja.PuertoImpresora}
+        Dim donativo As DataRow = Nothing, monto As Decimal, total As Decimal
+        EnUi(Sub()
+                 Cliente("20111222")
+                 For i = 1 To 4
+                     Principal.txt_barra.Text = "A0004"
+                     Principal.Txt_barra_KeyDown(Principal.txt_barra, New KeyEventArgs(Keys.Enter))
+                 Next
+             End Sub)
+        Responder(Of Frm_Donaciones)(Sub(d)
+                                         d.Txt_Monto.Text = FormatNumber(36.5, 2)
+                                         d.Btn_Confirmar.PerformClick()
+                                     End Sub)
+        Responder(Of Frm_Pago)(Sub(p)
+                                   donativo = Principal.DatosFactura.Tables("LINE").Select("Donativo").Single()
+                                   monto = DT_ComentariosImpresora.Rows(0)("MontoDonativo")
+                                   total = CDec(RemCurSymbol(Principal.Txt_TotalUSD.Text))
+                                   Voucher("Fiscal")
+                                   ConfigCaja.ModeloImpresora = "Factory HKA"
+                                   ConfigCaja.PuertoImpresora = Path.Combine(Path.GetTempPath(), "evsaza-hka")
+                                   If Not File.Exists(ConfigCaja.PuertoImpresora) Then File.WriteAllText(ConfigCaja.PuertoImpresora, "")
+                                   ImprimirTicketDonacion(monto)
+                                   Call New Sorteos().BuscarSorteosAplicar(Principal.DatosFactura, p.Cobros, total, p, p)
+                                   p.Close()
+                               End Sub)
+        EnUi(Sub()
+                 Invocar(Principal, "Frm_Main_KeyDown", Principal, New KeyEventArgs(Keys.F6))
+                 Voucher(impresora(0)) : ConfigCaja.ModeloImpresora = impresora(1) : ConfigCaja.PuertoImpresora = impresora(2)
+                 Invocar(Principal, "Frm_Main_KeyDown", Principal, New KeyEventArgs(Keys.F3))
+             End Sub)
+        Assert.Contains("¿Desea realizar un donativo?", Mensajes)
+        Assert.Equal({"SRV-DON", "D01", 36.5D, 36.5D}, {donativo("CodArticulo"), donativo("CodDonativo"), donativo("Precio"), monto})
+        Dim impreso As String = File.ReadAllText(registro).Substring(antes)
+        Assert.Contains("800Monto Donacion: " & FormatNumber(36.5, 2), impreso)
+        Dim nuevos = TablaServidor("TicketsSorteo").Select("CodSorteo = 'S02'").Skip(boletos).Select(Function(t) "800NroTicket: " & t("NroTicket")).ToArray()
+        Assert.Equal(Math.Truncate(total / 10), nuevos.Length)
+        Assert.All(nuevos, Sub(t) Assert.Contains(t, impreso))
+    End Sub
+
+    ' The register's voucher printer (Cajas.ImpresoraVoucher, read once at the start).
+    Private Shared Sub Voucher(tipo As String)
+        ConfigCaja.GetType().GetProperty("TipoImpresoraVoucher").SetValue(ConfigCaja, tipo)
     End Sub
 
     Private Shared ReadOnly Property ArchivoImpresion As String = If(Environment.GetEnvironmentVariable("EVSAZA_PRINT_FILE"), Path.Combine(Path.GetTempPath(), "evsaza_print.txt"))
