@@ -11,10 +11,22 @@ Public Class ConsultasTests
         Limpiar()
     End Sub
 
+    ' An answer for the next form of type T that closes the form whatever happens in it, so a step that
+    ' fails can't leave a modal form open.
+    Private Shared Sub Contestar(Of T As Form)(accion As Action(Of T))
+        Responder(Of T)(Sub(f)
+                            Try
+                                accion(f)
+                            Finally
+                                If Not f.IsDisposed AndAlso f.Visible Then f.Close()
+                            End Try
+                        End Sub)
+    End Sub
+
     ' Frm_Main's F7 opens Frm_Opciones, where the key given opens the job's form; the answer acts on it.
     Private Sub Opcion(Of T As Form)(tecla As Keys, accion As Action(Of T))
-        Responder(Of T)(accion)
-        Responder(Of Frm_Opciones)(Sub(o)
+        Contestar(Of T)(accion)
+        Contestar(Of Frm_Opciones)(Sub(o)
                                        Invocar(o, "Frm_Opciones_KeyDown", o, New KeyEventArgs(tecla))
                                        If Not o.IsDisposed Then Invocar(o, "Frm_Opciones_KeyDown", o, New KeyEventArgs(Keys.Escape))
                                    End Sub)
@@ -41,7 +53,6 @@ Public Class ConsultasTests
                                                                          For Each r As DataGridViewRow In f.Data_Auditoria.Rows
                                                                              filas(r.Cells("CodArticulo").Value) = String.Join(";", r.Cells.Cast(Of DataGridViewCell).Skip(2).Select(Function(c) CDec(c.Value).ToString("0.##", Globalization.CultureInfo.InvariantCulture)))
                                                                          Next
-                                                                         f.Close()
                                                                      End Sub)
         Assert.EndsWith(":7036/FRONTWS.asmx", ConfigPOS.UrlConsolidado)
         Assert.Equal("120;35;0", filas("A0001"))
@@ -80,7 +91,7 @@ Public Class ConsultasTests
         Dim vistos As New List(Of String)
         ConfigPOS.AutConsultaPrecios = True
         EnUi(Sub()
-                 Responder(Of Frm_VisorPrecio)(Sub(v)
+                 Contestar(Of Frm_VisorPrecio)(Sub(v)
                                                    Dim ver = Sub() vistos.Add(v.lblproducto.Text & " " & v.Lbl_Usd.Text)
                                                    For Each codigo In {"A0001", "7591234500028"}
                                                        v.txt_busca.Text = codigo
@@ -94,7 +105,6 @@ Public Class ConsultasTests
                                                    Invocar(v, "Frm_VisorPrecio_Activated", v, EventArgs.Empty)
                                                    SerialPortManagerDataLogic.GetInstance().ActiveProcessFunction.Invoke("20A0005012500")
                                                    ver()
-                                                   v.Close()
                                                End Sub)
                  Invocar(Principal, "Frm_Main_KeyDown", Principal, New KeyEventArgs(Keys.F1))
              End Sub)
@@ -107,7 +117,7 @@ Public Class ConsultasTests
     <Fact>
     Public Sub ElVisorDelClienteSigueLaVentaLineaALinea()
         Dim vistos As New List(Of String), esperados As New List(Of String)
-        Responder(Of Frm_Opciones)(Sub(o)
+        Contestar(Of Frm_Opciones)(Sub(o)
                                        Invocar(o, "Frm_Opciones_KeyDown", o, New KeyEventArgs(Keys.Control Or Keys.D))
                                        Invocar(o, "Frm_Opciones_KeyDown", o, New KeyEventArgs(Keys.Escape))
                                    End Sub)
@@ -130,7 +140,6 @@ Public Class ConsultasTests
     Private Sub Fidelizacion(tecla As Keys)
         Opcion(Of Frm_OpcionesFidelizacion)(Keys.Alt Or Keys.D, Sub(f)
                                                                     Invocar(f, "Frm_OpcionesFidelizacion_KeyDown", f, New KeyEventArgs(tecla))
-                                                                    If Not f.IsDisposed Then f.Close()
                                                                 End Sub)
     End Sub
 
@@ -153,7 +162,7 @@ Public Class ConsultasTests
                  Principal.Txt_barra_KeyDown(Principal.txt_barra, New KeyEventArgs(Keys.Enter))
              End Sub)
         Dim total As Decimal = CDec(RemCurSymbol(Principal.Txt_TotalUSD.Text))
-        Responder(Of Frm_DescuentoFidelizacion)(Sub(d)
+        Contestar(Of Frm_DescuentoFidelizacion)(Sub(d)
                                                     d.Txt_PtosAGastar.Focus()
                                                     d.Txt_PtosAGastar.Text = "100"
                                                     d.btn_aplicar.PerformClick()
@@ -175,26 +184,26 @@ Public Class ConsultasTests
         Dim puntos As Decimal = TablaServidor("Clientes").Select("CodCliente = 'V20111222'")(0)("PtosAcumulados")
         Dim impresos As Integer = If(File.Exists(ArchivoImpresion), File.ReadAllText(ArchivoImpresion).Length, 0)
         Dim saldo As String = Nothing
-        Responder(Of Frm_ClienteCashBackFidelizacion)(Sub(c)
+        Contestar(Of Frm_ClienteCashBackFidelizacion)(Sub(c)
                                                           c.Txt_cedula.Text = "20111222"
                                                           Invocar(c, "Txt_cedula_KeyDown", c.Txt_cedula, New KeyEventArgs(Keys.Enter))
                                                       End Sub)
-        Responder(Of Frm_CashBackFidelizacion)(Sub(cb)
+        Contestar(Of Frm_CashBackFidelizacion)(Sub(cb)
                                                    saldo = cb.Txt_SaldoUSD.Text
                                                    cb.Btn_EfectivoOM.PerformClick()
                                                    cb.Btn_TransferenciaOM.PerformClick()
                                                    cb.Btn_Guardar.PerformClick()
                                                End Sub)
-        Responder(Of Frm_CashBackFidelEfectivoOM)(Sub(om)
+        Contestar(Of Frm_CashBackFidelEfectivoOM)(Sub(om)
                                                       om.Btn_d10.PerformClick()
                                                       om.Btn_Aceptar.PerformClick()
                                                   End Sub)
-        Responder(Of Frm_VueltoTransferenciaOM)(Sub(t)
+        Contestar(Of Frm_VueltoTransferenciaOM)(Sub(t)
                                                     t.Txt_Montous.Text = FormatNumber(5, 2)
                                                     t.Txt_NtransaccionUSD.Text = "ZL-778"
                                                     t.Btn_Aceptar.PerformClick()
                                                 End Sub)
-        Responder(Of Frm_Autorizacion)(Sub(a)
+        Contestar(Of Frm_Autorizacion)(Sub(a)
                                            a.Txt_con.Text = "9999"
                                            a.Btn_Aceptar.PerformClick()
                                        End Sub)
@@ -226,11 +235,11 @@ Public Class ConsultasTests
                      Principal.Txt_barra_KeyDown(Principal.txt_barra, New KeyEventArgs(Keys.Enter))
                  Next
              End Sub)
-        Responder(Of Frm_Donaciones)(Sub(d)
+        Contestar(Of Frm_Donaciones)(Sub(d)
                                          d.Txt_Monto.Text = FormatNumber(36.5, 2)
                                          d.Btn_Confirmar.PerformClick()
                                      End Sub)
-        Responder(Of Frm_Pago)(Sub(p)
+        Contestar(Of Frm_Pago)(Sub(p)
                                    donativo = Principal.DatosFactura.Tables("LINE").Select("Donativo").Single()
                                    monto = DT_ComentariosImpresora.Rows(0)("MontoDonativo")
                                    total = CDec(RemCurSymbol(Principal.Txt_TotalUSD.Text))
@@ -240,7 +249,6 @@ Public Class ConsultasTests
                                    If Not File.Exists(ConfigCaja.PuertoImpresora) Then File.WriteAllText(ConfigCaja.PuertoImpresora, "")
                                    ImprimirTicketDonacion(monto)
                                    Call New Sorteos().BuscarSorteosAplicar(Principal.DatosFactura, p.Cobros, total, p, p)
-                                   p.Close()
                                End Sub)
         EnUi(Sub()
                  Invocar(Principal, "Frm_Main_KeyDown", Principal, New KeyEventArgs(Keys.F6))
