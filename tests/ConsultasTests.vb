@@ -152,12 +152,12 @@ Public Class ConsultasTests
     ' 2% base, 1% more for every 10 points) spends 100 of them on 10% more, on every line of the sale.
     <Fact>
     Public Sub ElDescuentoDeFidelidadCanjeaPuntosDelClienteQueLosTiene()
-        EnUi(Sub() Cliente("20333444"))
+        EnUi(Sub() Cliente("26202020"))
         Fidelizacion(Keys.F2)
         Assert.Contains("El cliente No posee puntos acumulados", Mensajes)
 
         EnUi(Sub()
-                 Cliente("20111222")
+                 Cliente("26101010")
                  Principal.txt_barra.Text = "A0003"
                  Principal.Txt_barra_KeyDown(Principal.txt_barra, New KeyEventArgs(Keys.Enter))
              End Sub)
@@ -181,11 +181,11 @@ Public Class ConsultasTests
     ' stand-in, and its receipt on the register's printer.
     <Fact>
     Public Sub ElCashBackSePagaEnDosFormasYDescuentaLosPuntos()
-        Dim puntos As Decimal = TablaServidor("Clientes").Select("CodCliente = 'V20111222'")(0)("PtosAcumulados")
+        Dim puntos As Decimal = TablaServidor("Clientes").Select("CodCliente = 'V26101010'")(0)("PtosAcumulados")
         Dim impresos As Integer = If(File.Exists(ArchivoImpresion), File.ReadAllText(ArchivoImpresion).Length, 0)
         Dim saldo As String = Nothing
         Contestar(Of Frm_ClienteCashBackFidelizacion)(Sub(c)
-                                                          c.Txt_cedula.Text = "20111222"
+                                                          c.Txt_cedula.Text = "26101010"
                                                           Invocar(c, "Txt_cedula_KeyDown", c.Txt_cedula, New KeyEventArgs(Keys.Enter))
                                                       End Sub)
         Contestar(Of Frm_CashBackFidelizacion)(Sub(cb)
@@ -209,11 +209,11 @@ Public Class ConsultasTests
                                        End Sub)
         Fidelizacion(Keys.F3)
 
-        Dim ticket As DataRow = TablaServidor("CashBackHDR").Select("CodCliente = 'V20111222'").Last()
+        Dim ticket As DataRow = TablaServidor("CashBackHDR").Select("CodCliente = 'V26101010'").Last()
         Dim lineas = TablaServidor("CashBackLINE").Select($"NroDoc = '{ticket("NroDoc")}'").Select(Function(l) $"{l("TipoCobro")} {l("CodMoneda")} {l("MontoUsd"):0.00} {l("NroTransaccion")} {l("NombreBanco")}")
         Assert.Equal(FormatNumber(25, 2), saldo)
         Assert.Equal({"Efectivo OM USD 10,00  -", "Transferencia OM USD 5,00 ZL-778 Zelle"}, lineas)
-        Assert.Equal({15D, 300D, puntos - 300}, {ticket("MontoUSD"), ticket("PuntosFidelizacionGastados"), TablaServidor("Clientes").Select("CodCliente = 'V20111222'")(0)("PtosAcumulados")})
+        Assert.Equal({15D, 300D, puntos - 300}, {ticket("MontoUSD"), ticket("PuntosFidelizacionGastados"), TablaServidor("Clientes").Select("CodCliente = 'V26101010'")(0)("PtosAcumulados")})
         Assert.Single(TablaServidor("DenominacionLINE").Select($"NCobro = '{ticket("NroDoc")}' AND Denominacion = 10"))
         Assert.Contains("ReciboCashBackFidelizacion", File.ReadAllText(ArchivoImpresion).Substring(impresos))
     End Sub
@@ -229,7 +229,7 @@ Public Class ConsultasTests
         Dim impresora() As String = {ConfigCaja.TipoImpresoraVoucher, ConfigCaja.ModeloImpresora, ConfigCaja.PuertoImpresora}
         Dim donativo As DataRow = Nothing, monto As Decimal, total As Decimal
         EnUi(Sub()
-                 Cliente("20111222")
+                 Cliente("26101010")
                  For i = 1 To 4
                      Principal.txt_barra.Text = "A0004"
                      Principal.Txt_barra_KeyDown(Principal.txt_barra, New KeyEventArgs(Keys.Enter))
@@ -244,8 +244,8 @@ Public Class ConsultasTests
                                    monto = DT_ComentariosImpresora.Rows(0)("MontoDonativo")
                                    total = CDec(RemCurSymbol(Principal.Txt_TotalUSD.Text))
                                    Voucher("Fiscal")
-                                   ConfigCaja.ModeloImpresora = "Factory HKA"
-                                   ConfigCaja.PuertoImpresora = Path.Combine(Path.GetTempPath(), "evsaza-hka")
+                                   ConfigCaja.ModeloImpresora = "VMAX"
+                                   ConfigCaja.PuertoImpresora = Path.Combine(Path.GetTempPath(), "evsaza-vmax")
                                    If Not File.Exists(ConfigCaja.PuertoImpresora) Then File.WriteAllText(ConfigCaja.PuertoImpresora, "")
                                    ImprimirTicketDonacion(monto)
                                    Call New Sorteos().BuscarSorteosAplicar(Principal.DatosFactura, p.Cobros, total, p, p)
@@ -258,8 +258,8 @@ Public Class ConsultasTests
         Assert.Contains("¿Desea realizar un donativo?", Mensajes)
         Assert.Equal({"SRV-DON", "D01", 36.5D, 36.5D}, {donativo("CodArticulo"), donativo("CodDonativo"), donativo("Precio"), monto})
         Dim impreso As String = File.ReadAllText(registro).Substring(antes)
-        Assert.Contains("800Monto Donacion: " & FormatNumber(36.5, 2), impreso)
-        Dim nuevos = TablaServidor("TicketsSorteo").Select("CodSorteo = 'S02'").Skip(boletos).Select(Function(t) "800NroTicket: " & t("NroTicket")).ToArray()
+        Assert.Contains("TextoNoFiscal" & vbTab & "Monto Donacion: " & FormatNumber(36.5, 2), impreso)
+        Dim nuevos = TablaServidor("TicketsSorteo").Select("CodSorteo = 'S02'").Skip(boletos).Select(Function(t) "TextoNoFiscal" & vbTab & "NroTicket: " & t("NroTicket")).ToArray()
         Assert.Equal(Math.Truncate(total / 10), nuevos.Length)
         Assert.All(nuevos, Sub(t) Assert.Contains(t, impreso))
     End Sub
