@@ -229,10 +229,6 @@ Partial Public NotInheritable Class Operaciones
 #End Region
 
 #Region "Impresión"
-    Public Shared Function GetCampaniaDonacionSelectByCodigo(Codigo As String) As DataSet
-        Return Conjunto(Tabla("HDR", Filas("CampaniasDonacion", "Codigo", Codigo), "CampaniasDonacion"))
-    End Function
-
     ' Control numbers of free-form documents: the next of the register's series; a number some
     ' document already carries is registered.
     Public Shared Function GetNextNroControl(CodCaja As String) As String
