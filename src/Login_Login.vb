@@ -749,7 +749,9 @@ SinAperturaAun:
 
                 Btn_Aceptar.Enabled = True
 
-                Me.Hide()
+                ' The locked register's login is modal: it ends by Close, since under Mono a dialog
+                ' ended by Hide leaves the forms under it disabled.
+                If Modal Then Close() Else Me.Hide()
             Else
                 Try
                     CerrarSplashRobusto()

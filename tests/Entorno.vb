@@ -58,7 +58,16 @@ Public Module Entorno
                              hecho.Set()
                          End Try
                      End Sub)
-            hecho.Wait()
+            ' A form left waiting for an answer no test gives fails the test instead of holding the run:
+            ' the open modal forms are closed, innermost first, until the action returns.
+            If Not hecho.Wait(TimeSpan.FromMinutes(2)) Then
+                Dim abiertos = String.Join(", ", Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).Select(Function(f) f.GetType().Name))
+                Do Until hecho.Wait(1000)
+                    Dim f = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x.Modal)
+                    If f IsNot Nothing Then f.BeginInvoke(New Action(AddressOf f.Close))
+                Loop
+                fallo = New TimeoutException("Sin respuesta: " & abiertos)
+            End If
         End Using
         If fallo IsNot Nothing Then Throw New Exception("En el hilo de la interfaz: " & fallo.Message, fallo)
     End Sub

@@ -23,7 +23,7 @@ Public Class SesionTests
         Assert.Contains("Contraseña incorrecta", Mensajes)
         Assert.True(bloqueada)
         Assert.False(abierta)
-        Assert.True(principal.Visible)
+        Assert.True(principal.Visible AndAlso principal.Enabled)
     End Sub
 
     ' The N.sql files beside the program run once each, in the order of their numbers, through the
