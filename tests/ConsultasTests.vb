@@ -223,6 +223,7 @@ Public Class ConsultasTests
     ' 10 USD: routines called here as the save calls them, on the register's voucher printer.
     <Fact>
     Public Sub ElDonativoSeAgregaYSeImprimeYElSorteoDaSusBoletos()
+        Donar = True
         Dim registro As String = If(Environment.GetEnvironmentVariable("EVSAZA_PRINTER_LOG"), Path.Combine(Path.GetTempPath(), "evsaza_printer.log"))
         Dim antes As Integer = If(File.Exists(registro), File.ReadAllText(registro).Length, 0)
         Dim boletos As Integer = TablaServidor("TicketsSorteo").Select("CodSorteo = 'S02'").Length

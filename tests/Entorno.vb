@@ -26,6 +26,7 @@ Public Module Entorno
     Public Sub Limpiar()
         Mensajes.Clear()
         Respuestas.Clear()
+        Donar = False
     End Sub
 
     ' Runs the action on the UI thread, with the dialog watcher going, and hands back its exception.
@@ -66,7 +67,7 @@ Public Module Entorno
                     Dim f = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x.Modal)
                     If f IsNot Nothing Then f.BeginInvoke(New Action(AddressOf f.Close))
                 Loop
-                fallo = New TimeoutException("Sin respuesta: " & abiertos)
+                fallo = New TimeoutException("Sin respuesta: " & abiertos & " | " & String.Join(" | ", Mensajes))
             End If
         End Using
         If fallo IsNot Nothing Then Throw New Exception("En el hilo de la interfaz: " & fallo.Message, fallo)
@@ -89,8 +90,13 @@ Public Module Entorno
         Dim texto As Control = f.Controls.Find("LblMensaje", True).FirstOrDefault()
         Mensajes.Add(If(texto IsNot Nothing, texto.Text, f.GetType().Name))
         Dim boton As Control = f.Controls.Find("Btn_Aceptar", True).Concat(f.Controls.Find("Btn1", True)).FirstOrDefault()
+        If Not Donar AndAlso texto IsNot Nothing AndAlso texto.Text = "¿Desea realizar un donativo?" Then boton = f.Controls.Find("Btn_Cancelar", True).FirstOrDefault()
         If boton IsNot Nothing Then CType(boton, Object).PerformClick() Else f.Close()
     End Sub
+
+    ' The cashier declines the donation the processing of a sale offers while a campaign is active,
+    ' unless the test is the donation's own.
+    Public Property Donar As Boolean
 
     ' An answer for the first modal form of type T: the action fills it in and closes it.
     Public Sub Responder(Of T As Form)(accion As Action(Of T))
