@@ -93,7 +93,7 @@ Public Module Datos
                 r(c) = ""
             ElseIf c.DataType Is GetType(Boolean) Then
                 r(c) = False
-            ElseIf c.DataType IsNot GetType(DateTime) Then
+            ElseIf c.DataType IsNot GetType(DateTime) AndAlso c.DataType IsNot GetType(TimeSpan) Then
                 r(c) = Convert.ChangeType(0, c.DataType)
             End If
         Next

@@ -8,7 +8,7 @@ Partial Public NotInheritable Class Operaciones
         For Each r As DataRow In t.Rows
             For Each c As DataColumn In t.Columns
                 Dim i As Integer = Array.IndexOf(omisiones, c.ColumnName)
-                If IsDBNull(r(c)) AndAlso (i >= 0 OrElse c.DataType IsNot GetType(Date)) Then r(c) = If(i >= 0, omisiones(i + 1), If(c.DataType Is GetType(String), "", Convert.ChangeType(0, c.DataType)))
+                If IsDBNull(r(c)) AndAlso (i >= 0 OrElse (c.DataType IsNot GetType(Date) AndAlso c.DataType IsNot GetType(TimeSpan))) Then r(c) = If(i >= 0, omisiones(i + 1), If(c.DataType Is GetType(String), "", Convert.ChangeType(0, c.DataType)))
             Next
         Next
         Return t
@@ -308,6 +308,20 @@ Partial Public NotInheritable Class Operaciones
 
     Public Shared Function GetFacturaLineEnEsperaNew(NDocumento As String, CodCaja As String, CodApertura As String) As DataSet
         Return Conjunto(Tabla("EsperaLINE", Filas(Espera("LINE").TableName, "NumFactura", NDocumento, "CodCaja", CodCaja)))
+    End Function
+
+    ' Frm_Main's counters and its Z check: the seller's invoices of the opening, the register's sales
+    ' on hold, their total, and whether the opening waits for its closing (RequiereCierre).
+    Public Shared Function GetTotalFacturadoPorCaja(CodApertura As String, CodigoVendedorPOS As String, Orden As Integer) As DataSet
+        Dim facturas = Filas("FacturaHDR", "CodApertura", CodApertura).Where(Function(h) Not h.Table.Columns.Contains("CodigoVendedorPOS") OrElse CodigoVendedorPOS.Equals(h("CodigoVendedorPOS"))).ToArray()
+        Dim valores() As Decimal = {facturas.Length, Filas(Espera("HDR").TableName, "CodApertura", CodApertura).Count(),
+            facturas.Sum(Function(h) If(IsDBNull(h("Total")), 0D, CDec(h("Total")))), Filas("AperturaCaja", "CodApertura", CodApertura).Count(Function(a) True.Equals(a("RequiereCierre")))}
+        Dim ds As New DataSet()
+        For Each v In valores
+            ds.Tables.Add().Columns.Add("Column1", GetType(Decimal))
+            ds.Tables(ds.Tables.Count - 1).Rows.Add(v)
+        Next
+        Return ds
     End Function
 
     ' A sale on hold, with the articles of its lines as they stand now in their price lists.
