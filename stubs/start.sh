@@ -27,6 +27,19 @@ if ! (exec 3<>/dev/tcp/127.0.0.1/1623) 2>/dev/null; then
   for _ in $(seq 60); do (exec 3<>/dev/tcp/127.0.0.1/1623) 2>/dev/null && break; sleep 0.5; done
 fi
 
+# The payment gateways (stubs/Pasarelas, port 5000) and the printers' helpers (stubs/ImpresorasLocales,
+# ports 7035, 7037, 7038), unless they serve already; they stop with the program too.
+for stub in Pasarelas:5000 ImpresorasLocales:7035; do
+  name="${stub%%:*}"; exe="$root/stubs/$name/bin/Debug/net48/$name.exe"
+  [ -f "$exe" ] || dotnet build "$root/stubs/$name/$name.vbproj" -v q -nologo
+  if ! (exec 3<>/dev/tcp/127.0.0.1/"${stub##*:}") 2>/dev/null; then
+    mkdir -p "$STANDIN_DATA"
+    mono "$exe" >"$STANDIN_DATA/$name.log" 2>&1 &
+    pids="${pids:-} $!"
+    trap 'kill ${pid:-} $pids 2>/dev/null' EXIT
+  fi
+done
+
 cd "$app"
 [ -f config_file.xml ] || cat >config_file.xml <<'EOF'
 <?xml version="1.0" standalone="yes"?>
