@@ -8,6 +8,7 @@ Public Class ConsultasTests
         Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.GetCultureInfo("es-VE")
         EnUi(Sub() Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.GetCultureInfo("es-VE"))
         Principal = IniciarCaja()
+        EnUi(Sub() Principal.Reiniciar())
         Limpiar()
     End Sub
 
