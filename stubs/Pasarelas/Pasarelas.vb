@@ -8,6 +8,9 @@
 ' as a bank declines it. Every approved operation is appended to PASARELAS_DATOS (one JSON object a
 ' line, default <temp>/evsaza_pasarelas.jsonl): a transfer or mobile payment whose reference is
 ' already there answers as verified before, and a Cashea order is followed there from its creation.
+' The terminals' administration answers from that file too: voids, vouchers, reports and batch
+' closes. A batch ("lote") is a group's operations since its last close: MegaSoft's cards, Sitef's
+' cards, and Sitef's electronic payments of each bank (acquirer).
 Imports System.Globalization
 Imports System.Net
 Imports Newtonsoft.Json
@@ -68,10 +71,12 @@ Module Pasarelas
     End Function
 
     ' Records an approved operation with its number, reference (by default the number) and batch.
-    Private Function Registrar(pasarela As String, operacion As String, monto As Decimal, q As JObject, Optional referencia As String = Nothing) As JObject
+    Private Function Registrar(pasarela As String, operacion As String, monto As Decimal, q As JObject, Optional referencia As String = Nothing, Optional grupo As String = Nothing) As JObject
         Dim n As Integer = Operaciones().Count() + 1
         Dim r As New JObject From {{"pasarela", pasarela}, {"operacion", operacion}, {"numero", n}, {"referencia", If(referencia, n.ToString("D8"))},
-            {"lote", Today.ToString("yyMMdd")}, {"monto", monto}, {"fecha", Now}, {"solicitud", q}}
+            {"monto", monto}, {"fecha", Now}, {"solicitud", q}}
+        If grupo IsNot Nothing Then r("grupo") = grupo
+        r("lote") = Lote(GrupoDe(r))
         File.AppendAllText(Archivo, r.ToString(Formatting.None) & vbLf)
         Return r
     End Function
@@ -92,20 +97,108 @@ Module Pasarelas
     End Function
 
     Private Function Comprobante(titulo As String, r As JObject) As String
-        Return String.Join(vbLf, titulo, CStr(r("operacion")).ToUpper(), "FECHA: " & Now.ToString("dd/MM/yyyy HH:mm"), $"REF: {r("referencia")}  LOTE: {r("lote")}",
-                           "MONTO: " & CDec(r("monto")).ToString("N2", Inv), "APROBADA")
+        If r("solicitud")("comprobante") IsNot Nothing Then Return CStr(r("solicitud")("comprobante"))
+        Return String.Join(vbLf, titulo, CStr(r("operacion")).ToUpper(), "FECHA: " & CDate(r("fecha")).ToString("dd/MM/yyyy HH:mm"), $"REF: {r("referencia")}  LOTE: {r("lote")}",
+                           "MONTO: " & CDec(r("monto")).ToString("N2", Inv), If(CStr(r("operacion")) = "rechazo", "RECHAZADA", "APROBADA"))
+    End Function
+
+    ' Payments a batch counts, and the Sitef web API's among them.
+    Private ReadOnly Ventas As String() = {"tarjeta", "ventaTransaccion", "MercantilPanama", "Biopago", "getTrfSitef", "getZelleSitef", "getBusquedaSitef", "setVueltoSitef", "setTrfSitef"}
+    Private ReadOnly Web As String() = Ventas.Skip(4).ToArray()
+
+    ' The batch group of an operation: its gateway, and for Sitef's electronic payments their bank too.
+    Private Function GrupoDe(o As JObject) As String
+        If o("grupo") IsNot Nothing Then Return CStr(o("grupo"))
+        Return CStr(o("pasarela")) & If(Web.Contains(CStr(o("operacion"))), "-" & Banco(o), "")
+    End Function
+
+    ' The store's bank in an electronic payment, as the acquirer's number (0102 -> 102).
+    Private Function Banco(o As JObject) As Integer
+        Dim s As JToken = o("solicitud")
+        Return CInt(Val(If(s("receivingbank"), If(s("issuingbank"), s("destinationbank")))?.ToString()))
+    End Function
+
+    ' The group's open batch: one more than its closes.
+    Private Function Lote(grupo As String) As Integer
+        Return Operaciones().Count(Function(o) CStr(o("operacion")) = "cierre" AndAlso GrupoDe(o) = grupo) + 1
+    End Function
+
+    Private Function Anulada(o As JObject) As Boolean
+        Return Operaciones().Any(Function(a) CStr(a("operacion")) = "anulacion" AndAlso a("pasarela").Equals(o("pasarela")) AndAlso a("referencia").Equals(o("referencia")))
+    End Function
+
+    ' The payments of the group's open batch that were not voided.
+    Private Function Abiertas(grupo As String) As List(Of JObject)
+        Dim n As Integer = Lote(grupo)
+        Return Operaciones().Where(Function(o) Ventas.Contains(CStr(o("operacion"))) AndAlso GrupoDe(o) = grupo AndAlso CInt(o("lote")) = n AndAlso Not Anulada(o)).ToList()
+    End Function
+
+    ' A batch's report, pre-close or close: its payments (each one where detailed), count and total.
+    Private Function Resumen(titulo As String, encabezado As String, grupo As String, ventas As List(Of JObject), detalle As Boolean) As String
+        Dim l As New List(Of String) From {titulo, encabezado, "FECHA: " & Now.ToString("dd/MM/yyyy HH:mm"), "LOTE: " & Lote(grupo)}
+        If detalle Then l.AddRange(ventas.Select(Function(v) $"REF: {v("referencia")}  MONTO: {CDec(v("monto")).ToString("N2", Inv)}"))
+        l.Add("TRANSACCIONES: " & ventas.Count)
+        l.Add("TOTAL: " & ventas.Sum(Function(v) CDec(v("monto"))).ToString("N2", Inv))
+        Return String.Join(vbLf, l)
     End Function
 #End Region
 
 #Region "Sitef"
-    ' The local card service: card sales (debit/credit, international) and BioPago.
-    Private Function SitefLocal(op As String, q As JObject) As JObject
+    ' The local card service: card sales (debit/credit, international) and BioPago, the terminal's
+    ' menu and a closed batch's report.
+    Private Function SitefLocal(op As String, q As JObject) As Object
+        If op = "menuTransaccion" Then Return MenuSitef(q, q.Value(Of String)("opmenu"), If(q.Value(Of String)("doc"), ""))
+        If op = "generar_reporte" Then Return LoteSitef(CInt(Val(q.Value(Of String)("lote"))))
         If Not {"ventaTransaccion", "MercantilPanama", "Biopago"}.Contains(op) Then Return New JObject From {{"codigo", "404"}, {"descripcion", "Operación no disponible: " & op}}
         Dim m As Decimal = Monto(q, If(q("monto") IsNot Nothing, "monto", "value"))
         If Rechazada(m) Then Return New JObject From {{"codigo", "51"}, {"descripcion", "TRANSACCION RECHAZADA - FONDOS INSUFICIENTES"}}
         Dim r As JObject = Registrar("sitef", op, m, q)
         Return New JObject From {{"resultado", "Transaccion aprobada"}, {"NrOperac", r("referencia")}, {"Lote", r("lote")}, {"BancoAdquiriente", If(op = "MercantilPanama", "0105", "0102")},
             {"TipoTrx", If(q.Value(Of String)("tarjeta") = "2", "CREDITO", "DEBITO")}, {"Ticket", Comprobante("SITEF", r)}}
+    End Function
+
+    Private Function Aprobada(r As JObject) As JObject
+        Return New JObject From {{"resultado", "Transaccion aprobada"}, {"NrOperac", r("referencia")}, {"Lote", r("lote")}, {"Ticket", Comprobante("SITEF", r)}}
+    End Function
+
+    Private Function ErrorLocal(descripcion As String) As JObject
+        Return New JObject From {{"codigo", "25"}, {"descripcion", descripcion}}
+    End Function
+
+    ' The terminal's menu: 2 last voucher, 16 the last three (as text), 3 void a card payment of the
+    ' open batch by its reference, amount and card type, 5/6 close the batch (Platco/Consorcio; an
+    ' empty batch only when forced), 11/12 the batch's total or detailed report.
+    Private Function MenuSitef(q As JObject, menu As String, doc As String) As Object
+        Dim tickets = Operaciones().Where(Function(o) GrupoDe(o) = "sitef" AndAlso o("operacion").ToString() <> "getQrSitef").ToList()
+        Dim ventas As List(Of JObject) = Abiertas("sitef"), red As String = If(menu = "6" OrElse menu = "12", "SITEF CONSORCIO", "SITEF PLATCO")
+        Select Case menu
+            Case "2"
+                If tickets.Count = 0 Then Return ErrorLocal("NO EXISTEN COMPROBANTES")
+                Return Aprobada(tickets.Last())
+            Case "16"
+                Return String.Join(vbLf & vbLf, tickets.Skip(Math.Max(0, tickets.Count - 3)).Select(Function(t) Comprobante("SITEF", t)))
+            Case "3"
+                Dim venta As JObject = ventas.LastOrDefault(Function(o) CStr(o("referencia")) = doc AndAlso CDec(o("monto")) = Monto(q, "monto") AndAlso If(o("solicitud").Value(Of String)("tarjeta"), "1") = q.Value(Of String)("tarjeta"))
+                If venta Is Nothing Then Return ErrorLocal("TRANSACCION NO ENCONTRADA EN EL LOTE ABIERTO")
+                Return Aprobada(Registrar("sitef", "anulacion", CDec(venta("monto")), q, doc))
+            Case "5", "6"
+                If ventas.Count = 0 AndAlso doc <> "FORZADO" Then Return ErrorLocal("NO HAY TRANSACCIONES PENDIENTES POR CERRAR")
+                q("comprobante") = Resumen(red, If(doc = "FORZADO", "CIERRE FORZADO", "CIERRE DE LOTE"), "sitef", ventas, True)
+                Return Aprobada(Registrar("sitef", "cierre", ventas.Sum(Function(v) CDec(v("monto"))), q, Nothing, "sitef"))
+            Case "11", "12"
+                Return New JObject From {{"resultado", "Transaccion aprobada"}, {"NrOperac", 0}, {"Ticket", Resumen(red, "REPORTE " & doc.ToUpper(), "sitef", ventas, doc = "detallado")}}
+        End Select
+        Return ErrorLocal("Opción de menú no disponible: " & menu)
+    End Function
+
+    ' A batch's card payments, closed or open, as the terminal reports them.
+    Private Function LoteSitef(n As Integer) As JObject
+        Dim filas = Operaciones().Where(Function(o) GrupoDe(o) = "sitef" AndAlso Ventas.Contains(CStr(o("operacion"))) AndAlso CInt(o("lote")) = n).Select(Function(o) New JObject From {
+            {"codlojasitef", "00000001"}, {"idt_terminal", "SE000001"}, {"nlote", n}, {"desc_estadotrn", If(Anulada(o), "ANULADA", "APROBADA")}, {"descr_sit", o("operacion")},
+            {"data_trn", CDate(o("fecha")).ToString("yyyyMMdd")}, {"hora_trn", CDate(o("fecha")).ToString("HHmmss")}, {"documento", "501878******1234"},
+            {"valor_trn", CInt(CDec(o("monto")) * 100)}, {"cod_autoriz", o("referencia")}}).ToList()
+        If filas.Count = 0 Then Return New JObject From {{"status", "error"}, {"resultado", $"LOTE {n} SIN TRANSACCIONES"}}
+        Return New JObject From {{"status", "success"}, {"resultado", New JArray(filas)}}
     End Function
 
     Private Function Datos(contenido As JObject) As JObject
@@ -145,6 +238,29 @@ Module Pasarelas
                 Dim r As JObject = Registrar("sitef", op, m, q)
                 Return New JObject From {{"data", New JObject From {{"transaction_c2p_response", New JObject From {{"trx_status", "approved"}, {"payment_reference", r("referencia")},
                     {"amount", m.ToString("0.00", Inv)}, {"payment_method", If(op = "setVueltoSitef", "C2P", "TRF")}, {"setVueltoSitef", q("destinationid")}}}}}}
+            Case "getHistoryByStallSitef", "getHistZelleSitef"
+                Dim zelle As Boolean = op = "getHistZelleSitef", desde As Date = CDate(If(q("trxdate"), q("trxDateIni"))), hasta As Date = CDate(If(q("trxdate"), q("trxDateEnd")))
+                Dim filas = Operaciones().Where(Function(o) If(zelle, CStr(o("operacion")) = "getZelleSitef", Web.Contains(CStr(o("operacion")))) AndAlso CDate(o("fecha")).Date >= desde AndAlso CDate(o("fecha")).Date <= hasta AndAlso
+                    (q.Value(Of String)("acquirer") Is Nothing OrElse Banco(o) = q.Value(Of Integer)("acquirer"))).Select(Function(o) If(zelle, New JObject From {
+                    {"trx_date", o("fecha")}, {"payment_reference", o("referencia")}, {"sequential_number", o("solicitud")("sequentialnumber")}, {"sender_name", ""},
+                    {"destination_bank", Banco(o)}, {"amount", CDbl(o("monto"))}}, New JObject From {
+                    {"id", o("numero")}, {"dateTransaction", o("fecha")}, {"invoiceNumber", If(o("solicitud")("invoiceNumber"), "")}, {"nameTransaction", If(CStr(o("operacion")).StartsWith("set"), "vuelto", "consulta")},
+                    {"paymentReference", o("referencia")}, {"lote", o("lote")}, {"amount", CDbl(o("monto"))}, {"destinationId", If(o("solicitud")("destinationid"), "")},
+                    {"destinationMobile", If(o("solicitud")("destinationmobilenumber"), "")}, {"destinationBank", Banco(o)}, {"adquiriente", Banco(o)},
+                    {"telefonoDebito", If(o("solicitud")("debitphone"), "")}, {"transCode", "00"}, {"transMsg", "APROBADA"}}))
+                Return Datos(New JObject From {{If(zelle, "transaction_list", "Historico"), New JArray(filas)}})
+            Case "getCloseByStallSitef"
+                ' The bank's electronic payments since its last close, closed in one batch.
+                Dim g As String = "sitef-" & q.Value(Of Integer)("acquirer"), ventas As List(Of JObject) = Abiertas(g), n As Integer = Lote(g)
+                If ventas.Count = 0 Then Return Datos(New JObject)
+                Registrar("sitef", "cierre", ventas.Sum(Function(v) CDec(v("monto"))), q, Nothing, g)
+                Dim cantidad As New JObject From {{"Total", ventas.Count}}, totales As New JObject
+                For Each t In {"Vueltos:set", "Consultas:get", "Transferencia:getTrf", "Clavepago:getBusqueda"}.Select(Function(x) x.Split(":"c))
+                    Dim d = ventas.Where(Function(v) CStr(v("operacion")).StartsWith(t(1))).ToList()
+                    cantidad(t(0)) = d.Count
+                    totales(If(t(0) = "Clavepago", "ClavePago", t(0)) & " Bs") = d.Sum(Function(v) CDec(v("monto")))
+                Next
+                Return Datos(New JObject From {{q.Value(Of String)("acquirer").PadLeft(4, "0"c), New JObject From {{"lote", n}, {"Cantidad", cantidad}, {"Totales", totales}}}})
             Case "procesar-completo" : Return CasheaSitef(q, m)
             Case "scan-qr" : Return Datos(New JObject From {{"uuid", q("uuid")}})
         End Select
@@ -176,7 +292,11 @@ Module Pasarelas
 #End Region
 
 #Region "MegaSoft"
-    ' The merchant service: a card payment (accion "tarjeta") and Cashea orders, in cents.
+    ' The merchant service: a card payment (accion "tarjeta") and Cashea orders, in cents; the
+    ' terminal's options: the void of the open batch's last payment (its keypad would ask which),
+    ' the last approved and last processed vouchers, pre-close, close and the last close; and the
+    ' prepaid cards: a card's PIN set, and its balance once it has one (nothing tops cards up here).
+    ' A voucher is a file whose name the reply gives.
     Private Function MegaSoft(op As String, q As JObject) As Object
         If op = "ping" Then Return "pong"
         If op = "terminate" Then Return "terminado"
@@ -184,7 +304,7 @@ Module Pasarelas
         Select Case accion
             Case "tarjeta", "creacionCashea"
                 Dim m As Decimal = Monto(q, "montoTransaccion", True)
-                If Rechazada(m) Then Return Merchant("51", "FONDOS INSUFICIENTES", q, Nothing)
+                If Rechazada(m) Then Registrar("megasoft", "rechazo", m, q) : Return Merchant("51", "FONDOS INSUFICIENTES", q, Nothing)
                 Dim r As JObject = Registrar("megasoft", accion, m, q)
                 Dim res As JObject = Merchant("00", "APROBADA", q, r)
                 If accion = "creacionCashea" Then
@@ -200,13 +320,39 @@ Module Pasarelas
                     (CStr(o("referencia")) = q.Value(Of String)("idOrden") OrElse CStr(o("numero")) = q.Value(Of String)("numSeqOrden")))
                 If orden Is Nothing Then Return Merchant("14", "ORDEN NO ENCONTRADA", q, Nothing)
                 Return Merchant("00", "APROBADA", q, Registrar("megasoft", accion, CDec(orden("monto")), q, CStr(orden("referencia"))))
+            Case "anulacion"
+                Dim venta As JObject = Abiertas("megasoft").LastOrDefault()
+                If venta Is Nothing Then Return Merchant("14", "NO HAY TRANSACCIONES POR ANULAR", q, Nothing)
+                Dim r As JObject = Registrar("megasoft", accion, CDec(venta("monto")), q, CStr(venta("referencia")))
+                Return Merchant("00", "ANULACION APROBADA", q, r, Comprobante("MEGASOFT", r))
+            Case "imprimeUltimoVoucher", "imprimeUltimoVoucherP"
+                Dim tipos As String() = If(accion.EndsWith("P"), {"tarjeta", "rechazo", "anulacion"}, {"tarjeta"})
+                Dim r As JObject = Operaciones().LastOrDefault(Function(o) CStr(o("pasarela")) = "megasoft" AndAlso tipos.Contains(CStr(o("operacion"))))
+                If r Is Nothing Then Return Merchant("14", "NO EXISTE VOUCHER", q, Nothing)
+                Return Merchant("00", "VOUCHER IMPRESO", q, r, "COPIA" & vbLf & Comprobante("MEGASOFT", r))
+            Case "precierre", "cierre"
+                Dim ventas As List(Of JObject) = Abiertas("megasoft")
+                q("comprobante") = Resumen("MEGASOFT", If(accion = "cierre", "CIERRE DE LOTE", "PRECIERRE"), "megasoft", ventas, True)
+                Dim r As JObject = If(accion = "cierre", Registrar("megasoft", accion, ventas.Sum(Function(v) CDec(v("monto"))), q, Nothing, "megasoft"), Nothing)
+                Return Merchant("00", If(r Is Nothing, "PRECIERRE", "CIERRE") & " APROBADO", q, r, CStr(q("comprobante")))
+            Case "ultimoCierre"
+                Dim r As JObject = Operaciones().LastOrDefault(Function(o) GrupoDe(o) = "megasoft" AndAlso CStr(o("operacion")) = "cierre")
+                If r Is Nothing Then Return Merchant("14", "NO EXISTE CIERRE PREVIO", q, Nothing)
+                Return Merchant("00", "ULTIMO CIERRE", q, r, Comprobante("MEGASOFT", r))
+            Case "mantenimientoPINTVirtual"
+                Return Merchant("00", "PIN ASIGNADO", q, Registrar("megasoft", "pin", 0, q, q.Value(Of String)("numeroTarjeta")))
+            Case "consultaDeCardsPrepago"
+                If Buscar("megasoft", "pin", q.Value(Of String)("numeroTarjeta")) Is Nothing Then Return Merchant("55", "TARJETA SIN PIN ASIGNADO", q, Nothing)
+                Return Merchant("00", "SALDO DISPONIBLE: 0.00", q, Nothing)
         End Select
         Return Merchant("12", "TRANSACCION INVALIDA", q, Nothing)
     End Function
 
-    Private Function Merchant(codigo As String, mensaje As String, q As JObject, r As JObject) As JObject
+    Private Function Merchant(codigo As String, mensaje As String, q As JObject, r As JObject, Optional voucher As String = Nothing) As JObject
         Dim ref As String = If(r Is Nothing, "0", CStr(r("referencia")))
-        Return New JObject From {{"codRespuesta", codigo}, {"mensajeRespuesta", mensaje}, {"nombreVoucher", ""}, {"existeCopiaVoucher", False},
+        Dim nombre As String = If(voucher Is Nothing, "", Path.Combine(Path.GetDirectoryName(Path.GetFullPath(Archivo)), $"voucher_{Guid.NewGuid():N}.txt"))
+        If voucher IsNot Nothing Then File.WriteAllText(nombre, voucher.Replace(vbLf, vbCrLf))
+        Return New JObject From {{"codRespuesta", codigo}, {"mensajeRespuesta", mensaje}, {"nombreVoucher", nombre}, {"existeCopiaVoucher", voucher IsNot Nothing},
             {"numSeq", If(r?("numero"), 0).ToString()}, {"numeroTarjeta", "501878******1234"}, {"cedula", If(q.Value(Of String)("cedula"), "")},
             {"montoTransaccion", If(q.Value(Of String)("montoTransaccion"), "0")}, {"tipoCuenta", "Corriente"}, {"tipoTarjeta", "D"},
             {"fechaTransaccion", Today.ToString("yyyyMMdd")}, {"horaTransaccion", Now.ToString("HHmmss")}, {"terminalVirtual", "00000001"},
