@@ -26,13 +26,13 @@ Public Class Frm_ExportarSitef
 
     Private Sub btn_salir_Click(sender As Object, e As EventArgs) Handles Btn_Excel.Click
         IdBoton = 2
-        ' Disposing the instance that Show opened ends its ShowDialog, after IdBoton is set.
-        nuevoMessageBox.Dispose()
+        ' Closing the instance that Show opened ends its ShowDialog, after IdBoton is set.
+        nuevoMessageBox.Close() : nuevoMessageBox.Dispose()
     End Sub
 
     Private Sub btn_procesar_Click(sender As Object, e As EventArgs) Handles Btn_Pdf.Click
         IdBoton = 1
-        nuevoMessageBox.Dispose()
+        nuevoMessageBox.Close() : nuevoMessageBox.Dispose()
     End Sub
 
     Private Sub Frm_ExportarSitef_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown

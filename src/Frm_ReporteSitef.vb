@@ -478,8 +478,8 @@ Public Class Frm_ReporteSitef
     End Function
 
     Private Sub Btn_Cancelar_Click(sender As Object, e As EventArgs) Handles Btn_Cancelar.Click
-        Me.Dispose()
         Me.Close()
+        Me.Dispose()
     End Sub
 
 End Class

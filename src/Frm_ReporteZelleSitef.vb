@@ -200,8 +200,8 @@ Public Class Frm_ReporteZelleSitef
 
 #Region "Botones"
     Private Sub Btn_Cancelar_Click(sender As Object, e As EventArgs) Handles Btn_Cancelar.Click
-        Me.Dispose()
         Me.Close()
+        Me.Dispose()
     End Sub
 #End Region
 End Class

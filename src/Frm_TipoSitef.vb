@@ -22,13 +22,13 @@ Public Class Frm_TipoSitef
 
     Private Sub Btn_Consorcio_Click(sender As Object, e As EventArgs) Handles Btn_Consorcio.Click
         IdBoton = 2
-        ' Disposing the shown instance ends ShowDialog, so Show then returns 2.
-        nuevoMessageBox.Dispose()
+        ' Closing the shown instance ends ShowDialog, so Show then returns 2.
+        nuevoMessageBox.Close() : nuevoMessageBox.Dispose()
     End Sub
 
     Private Sub Btn_Platco_Click(sender As Object, e As EventArgs) Handles Btn_Platco.Click
         IdBoton = 1
-        nuevoMessageBox.Dispose()
+        nuevoMessageBox.Close() : nuevoMessageBox.Dispose()
     End Sub
 
     ''' <summary>
