@@ -15,6 +15,7 @@ Public Class TerminalTests
         Limpiar()
         P = IniciarCaja()
         IniciarPasarelas()
+        EnUi(Sub() Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-VE"))
         Antes = {ConfigCaja.ModeloImpresora, ConfigCaja.PuertoImpresora, ConfigCaja.TipoImpresoraVoucher}
         ConfigCaja.ModeloImpresora = "VMAX"
         ConfigCaja.PuertoImpresora = Path.Combine(Path.GetTempPath(), "evsaza-vmax")
@@ -132,5 +133,67 @@ Public Class TerminalTests
         Assert.Contains("ANULACION", texto)
         Assert.Contains("MONTO: 50.00" & vbLf & "APROBADA", texto)
         Assert.Equal(2, texto.Split({"TRANSACCIONES: 1" & vbLf & "TOTAL: 123.45"}, StringSplitOptions.None).Length - 1)
+    End Sub
+    ' A card payment on Sitef's card service as Frm_TarjetaSitef makes it; hands back its reply.
+    Private Shared Function Venta(monto As String) As Newtonsoft.Json.Linq.JObject
+        Return stf.MetodoTarjeta("ventaTransaccion", JsonConvert.SerializeObject(New Dictionary(Of String, Object) From {{"monto", monto}, {"tarjeta", "1"}, {"cedula", "12345678"}, {"tipo", "1"}}))
+    End Function
+
+    ' Sitef's options: whatever the card batch held is closed (F7, forced); two card payments, a transfer
+    ' and a Zelle payment; the second card payment voided (F1, Frm_AnularTransaccionSitef, with the
+    ' supervisor); the detailed report (F6) and the close (F8) count the first; the last voucher and last
+    ' three (F2, F3); the closed batch's report (F9) in PDF; the electronic payments (F4, Frm_ReporteSitef)
+    ' in PDF and their bank's close in Excel; the Zelle history (F10) in PDF.
+    <Fact>
+    Public Sub SitefAnulaReportaYCierraSusLotes()
+        Dim desde As Integer = Lineas(), clave As String = Now.ToString("HHmmssfff"), lote As String = "", anulada As String = ""
+        Dim vouchers As String = Path.Combine(Carpeta, "Reportes", "vouchers")
+        If Directory.Exists(vouchers) Then Directory.Delete(vouchers, True)
+        EnUi(Sub()
+                 Pasarela("S")
+                 Platco()
+                 Terminal(Of Frm_OpcionesSitef)(Keys.F7)
+                 lote = Venta("80.00")("Lote").ToString()
+                 anulada = Venta("30.00")("NrOperac").ToString()
+                 stf.MetodoPagoElectronico("Auth/getTrfSitef", JsonConvert.SerializeObject(New Dictionary(Of String, Object) From {{"amount", "40.00"}, {"paymentreference", "T" & clave}, {"receivingbank", 105}}))
+                 stf.MetodoPagoElectronico("Auth/getZelleSitef", JsonConvert.SerializeObject(New Dictionary(Of String, Object) From {{"amount", "15.00"}, {"authorizationcode", "Z" & clave}, {"destinationbank", "0105"}, {"sequentialnumber", "1-01-" & clave}}))
+                 Autorizar()
+                 Atender(Of Frm_AnularTransaccionSitef)(Sub(a)
+                                                              a.Txt_Referencia.Text = anulada
+                                                              a.Txt_monto.Text = "30"
+                                                              a.Btn_procesar.PerformClick()
+                                                          End Sub)
+                 Terminal(Of Frm_OpcionesSitef)(Keys.F1)
+                 For Each k In {Keys.F6, Keys.F8, Keys.F2, Keys.F3}
+                     If k = Keys.F6 OrElse k = Keys.F8 Then Platco()
+                     Terminal(Of Frm_OpcionesSitef)(k)
+                 Next
+                 Atender(Of Frm_ExportarSitef)(Sub(x) x.Btn_Pdf.PerformClick())
+                 Atender(Of Frm_ConsultaLoteSitef)(Sub(c)
+                                                         c.Txt_Lote.Text = lote
+                                                         c.Btn_Aceptar.PerformClick()
+                                                     End Sub)
+                 Terminal(Of Frm_OpcionesSitef)(Keys.F9)
+                 Atender(Of Frm_ExportarSitef)(Sub(x) x.Btn_Excel.PerformClick())
+                 Atender(Of Frm_ReporteSitef)(Sub(r)
+                                                  Invocar(r, "Frm_ReporteSitef_KeyDown", r, New KeyEventArgs(Keys.F3))
+                                                  r.Cbo_Banco.SelectedValue = "0105"
+                                                  Invocar(r, "Frm_ReporteSitef_KeyDown", r, New KeyEventArgs(Keys.F5))
+                                              End Sub)
+                 Terminal(Of Frm_OpcionesSitef)(Keys.F4)
+                 Atender(Of Frm_ReporteZelleSitef)(Sub(z) Invocar(z, "Frm_ReporteZelleSitef_KeyDown", z, New KeyEventArgs(Keys.F3)))
+                 Terminal(Of Frm_OpcionesSitef)(Keys.F10)
+             End Sub)
+        Dim texto As String = String.Join(vbLf, Impreso(desde)), hoy As String = Today.ToString("yyyyMMdd")
+        Assert.False(Mensajes.Any(Function(m) Not m.StartsWith("¿Seguro") AndAlso m <> "Reporte generado satisfactoriamente" AndAlso m <> "Cierre ejecutado satisfactoriamente"), String.Join("|", Mensajes))
+        Assert.Contains("ANULACION" & vbLf, texto)
+        Assert.Contains("REPORTE DETALLADO", texto)
+        Assert.Contains("CIERRE DE LOTE", texto)
+        Assert.Contains("TRANSACCIONES: 1" & vbLf & "TOTAL: 80.00", texto)
+        Assert.Matches($"\tANULADA\t.*\t30\t{anulada}", Exportado($"Lote_{lote}_{hoy}.pdf"))
+        Assert.Contains("T" & clave, Exportado($"MovimientosSitef {hoy}.pdf"))
+        Assert.Matches("\n0105\t\d+\t[1-9]", Exportado($"CierreSitef {hoy}.xls"))
+        Assert.Contains("Z" & clave, Exportado($"MovimientosZelleSitef {hoy}.pdf"))
+        Assert.Equal(4, Mensajes.Where(Function(m) m = "Reporte generado satisfactoriamente").Count())
     End Sub
 End Class

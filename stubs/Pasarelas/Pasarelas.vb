@@ -242,9 +242,9 @@ Module Pasarelas
                 Dim zelle As Boolean = op = "getHistZelleSitef", desde As Date = CDate(If(q("trxdate"), q("trxDateIni"))), hasta As Date = CDate(If(q("trxdate"), q("trxDateEnd")))
                 Dim filas = Operaciones().Where(Function(o) If(zelle, CStr(o("operacion")) = "getZelleSitef", Web.Contains(CStr(o("operacion")))) AndAlso CDate(o("fecha")).Date >= desde AndAlso CDate(o("fecha")).Date <= hasta AndAlso
                     (q.Value(Of String)("acquirer") Is Nothing OrElse Banco(o) = q.Value(Of Integer)("acquirer"))).Select(Function(o) If(zelle, New JObject From {
-                    {"trx_date", o("fecha")}, {"payment_reference", o("referencia")}, {"sequential_number", o("solicitud")("sequentialnumber")}, {"sender_name", ""},
+                    {"trx_date", CDate(o("fecha")).ToString("yyyy-MM-dd HH:mm:ss")}, {"payment_reference", o("referencia")}, {"sequential_number", o("solicitud")("sequentialnumber")}, {"sender_name", ""},
                     {"destination_bank", Banco(o)}, {"amount", CDbl(o("monto"))}}, New JObject From {
-                    {"id", o("numero")}, {"dateTransaction", o("fecha")}, {"invoiceNumber", If(o("solicitud")("invoiceNumber"), "")}, {"nameTransaction", If(CStr(o("operacion")).StartsWith("set"), "vuelto", "consulta")},
+                    {"id", o("numero")}, {"dateTransaction", CDate(o("fecha")).ToString("yyyy-MM-dd HH:mm:ss")}, {"invoiceNumber", If(o("solicitud")("invoiceNumber"), "")}, {"nameTransaction", If(CStr(o("operacion")).StartsWith("set"), "vuelto", "consulta")},
                     {"paymentReference", o("referencia")}, {"lote", o("lote")}, {"amount", CDbl(o("monto"))}, {"destinationId", If(o("solicitud")("destinationid"), "")},
                     {"destinationMobile", If(o("solicitud")("destinationmobilenumber"), "")}, {"destinationBank", Banco(o)}, {"adquiriente", Banco(o)},
                     {"telefonoDebito", If(o("solicitud")("debitphone"), "")}, {"transCode", "00"}, {"transMsg", "APROBADA"}}))
