@@ -188,12 +188,51 @@ Public Class TerminalTests
         Assert.False(Mensajes.Any(Function(m) Not m.StartsWith("¿Seguro") AndAlso m <> "Reporte generado satisfactoriamente" AndAlso m <> "Cierre ejecutado satisfactoriamente"), String.Join("|", Mensajes))
         Assert.Contains("ANULACION" & vbLf, texto)
         Assert.Contains("REPORTE DETALLADO", texto)
-        Assert.Contains("CIERRE DE LOTE", texto)
+        ' The close (F8), and again as the last voucher (F2) and among the last three (F3).
+        Assert.Equal(3, texto.Split({"CIERRE DE LOTE"}, StringSplitOptions.None).Length - 1)
         Assert.Contains("TRANSACCIONES: 1" & vbLf & "TOTAL: 80.00", texto)
         Assert.Matches($"\tANULADA\t.*\t30\t{anulada}", Exportado($"Lote_{lote}_{hoy}.pdf"))
         Assert.Contains("T" & clave, Exportado($"MovimientosSitef {hoy}.pdf"))
         Assert.Matches("\n0105\t\d+\t[1-9]", Exportado($"CierreSitef {hoy}.xls"))
         Assert.Contains("Z" & clave, Exportado($"MovimientosZelleSitef {hoy}.pdf"))
         Assert.Equal(4, Mensajes.Where(Function(m) m = "Reporte generado satisfactoriamente").Count())
+    End Sub
+
+    ' The gateways' refusals, in the program's own messages: MegaSoft's void with its batch just closed;
+    ' Sitef's close of an empty batch (after a forced one), a void without its reference and of a
+    ' reference the open batch doesn't hold, a batch query with no number and of a batch that holds
+    ' nothing, and the electronic payments' close with no bank chosen.
+    <Fact>
+    Public Sub LasPasarelasRechazanConLosMensajesDelPrograma()
+        EnUi(Sub()
+                 Pasarela("M")
+                 Autorizar()
+                 Terminal(Of Frm_OpcionesMerchant)(Keys.F5, Keys.F1)
+                 Pasarela("S")
+                 Platco()
+                 Terminal(Of Frm_OpcionesSitef)(Keys.F7)
+                 Platco()
+                 Terminal(Of Frm_OpcionesSitef)(Keys.F8)
+                 Autorizar()
+                 Atender(Of Frm_AnularTransaccionSitef)(Sub(a)
+                                                              a.Txt_monto.Text = "30"
+                                                              a.Btn_procesar.PerformClick()
+                                                              a.Txt_Referencia.Text = "99999999"
+                                                              a.Btn_procesar.PerformClick()
+                                                          End Sub)
+                 Terminal(Of Frm_OpcionesSitef)(Keys.F1)
+                 Atender(Of Frm_ConsultaLoteSitef)(Sub(c)
+                                                         c.Btn_Aceptar.PerformClick()
+                                                         c.Txt_Lote.Text = "9999"
+                                                         c.Btn_Aceptar.PerformClick()
+                                                     End Sub)
+                 Terminal(Of Frm_OpcionesSitef)(Keys.F9)
+                 Atender(Of Frm_ReporteSitef)(Sub(r) Invocar(r, "Frm_ReporteSitef_KeyDown", r, New KeyEventArgs(Keys.F5)))
+                 Terminal(Of Frm_OpcionesSitef)(Keys.F4)
+             End Sub)
+        Dim sitef As String = "No se ha obtenido una respuesta satisfactoria de la API de Sitef." & vbCrLf & "Respuesta: "
+        Assert.Equal({"Respuesta del merchant: ""CIERRE APROBADO""", "Respuesta del merchant: ""NO HAY TRANSACCIONES POR ANULAR""",
+                      sitef & "NO HAY TRANSACCIONES PENDIENTES POR CERRAR", "Debe ingresar el número de referencia", sitef & "TRANSACCION NO ENCONTRADA EN EL LOTE ABIERTO",
+                      "Debe ingresar un número de lote para realizar la consulta.", sitef & "LOTE 9999 SIN TRANSACCIONES", "Debe seleccionar un Banco para ejecutar el cierre"}, Mensajes)
     End Sub
 End Class
