@@ -57,15 +57,24 @@ Public Class TerminalTests
                         End Sub)
     End Sub
 
-    ' Frm_Opciones as Frm_Main opens it, Alt+B, and the gateway's options form (T) answered by the keys.
-    Private Sub Terminal(Of T As Form)(ParamArray teclas() As Keys)
-        Atender(Of T)(Sub(f)
-                          For Each k In teclas
-                              If f.Visible Then Invocar(f, "Frm_Opciones_KeyDown", f, New KeyEventArgs(k))
-                          Next
-                      End Sub)
-        Atender(Of Frm_Opciones)(Sub(o) Invocar(o, "Frm_Opciones_KeyDown", o, New KeyEventArgs(Keys.Alt Or Keys.B)))
+    ' Frm_Opciones as Frm_Main opens it, Alt+B, and the gateway's options form (T) answered by the action.
+    Private Sub Terminal(Of T As Form)(accion As Action(Of T))
+        Atender(accion)
+        Atender(Of Frm_Opciones)(Sub(o) Tecla(o, Keys.Alt Or Keys.B))
         P.btn_opciones.PerformClick()
+    End Sub
+
+    ' ... by the keys pressed on it, while it stays open.
+    Private Sub Terminal(Of T As Form)(ParamArray teclas() As Keys)
+        Terminal(Of T)(Sub(f)
+                           For Each k In teclas.TakeWhile(Function(x) f.Visible)
+                               Tecla(f, k)
+                           Next
+                       End Sub)
+    End Sub
+
+    Private Shared Sub Tecla(f As Form, k As Keys)
+        Invocar(f, "Frm_Opciones_KeyDown", f, New KeyEventArgs(k))
     End Sub
 
     Private Shared Sub Autorizar()
@@ -104,25 +113,21 @@ Public Class TerminalTests
         EnUi(Sub()
                  Pasarela("M")
                  Autorizar()
-                 Atender(Of Frm_OpcionesMerchant)(Sub(f)
-                                                        Invocar(f, "Frm_Opciones_KeyDown", f, New KeyEventArgs(Keys.F5))
-                                                        For Each m In {"12345", "5000"}
-                                                            ms.metodo(New Dictionary(Of String, Object) From {{"accion", "tarjeta"}, {"montoTransaccion", m}, {"cedula", "12345678"}})
-                                                        Next
-                                                        For Each k In {Keys.F4, Keys.F1, Keys.F2, Keys.F3, Keys.F5, Keys.F6}
-                                                            Invocar(f, "Frm_Opciones_KeyDown", f, New KeyEventArgs(k))
-                                                        Next
-                                                    End Sub)
-                 Atender(Of Frm_Opciones)(Sub(o) Invocar(o, "Frm_Opciones_KeyDown", o, New KeyEventArgs(Keys.Alt Or Keys.B)))
-                 P.btn_opciones.PerformClick()
+                 Terminal(Of Frm_OpcionesMerchant)(Sub(f)
+                                                         Tecla(f, Keys.F5)
+                                                         For Each m In {"12345", "5000"}
+                                                             ms.metodo(New Dictionary(Of String, Object) From {{"accion", "tarjeta"}, {"montoTransaccion", m}, {"cedula", "12345678"}})
+                                                         Next
+                                                         For Each k In {Keys.F4, Keys.F1, Keys.F2, Keys.F3, Keys.F5, Keys.F6}
+                                                             Tecla(f, k)
+                                                         Next
+                                                     End Sub)
                  Atender(Of Frm_Cards)(Sub(c)
                                            Invocar(c, "Frm_Cards_KeyDown", c, New KeyEventArgs(Keys.F2))
                                            Invocar(c, "Frm_Cards_KeyDown", c, New KeyEventArgs(Keys.F1))
                                        End Sub)
                  ' F7's button is hidden (its designer's Visible = False, and nothing shows it): its handler is run.
-                 Atender(Of Frm_OpcionesMerchant)(Sub(f) Invocar(f, "Btn_OpcionesCards_Click", f, EventArgs.Empty))
-                 Atender(Of Frm_Opciones)(Sub(o) Invocar(o, "Frm_Opciones_KeyDown", o, New KeyEventArgs(Keys.Alt Or Keys.B)))
-                 P.btn_opciones.PerformClick()
+                 Terminal(Of Frm_OpcionesMerchant)(Sub(f) Invocar(f, "Btn_OpcionesCards_Click", f, EventArgs.Empty))
              End Sub)
         Assert.Equal({"CIERRE APROBADO", "PRECIERRE APROBADO", "ANULACION APROBADA", "VOUCHER IMPRESO", "VOUCHER IMPRESO", "CIERRE APROBADO", "ULTIMO CIERRE"}.Select(Function(m) $"Respuesta del merchant: ""{m}""").
                      Concat({"Respuesta del merchant:  ""PIN ASIGNADO""", "Respuesta del merchant: ""SALDO DISPONIBLE: 0.00"""}), Mensajes)
@@ -130,10 +135,10 @@ Public Class TerminalTests
         ' The pre-close counts both payments; the void takes the last (50,00) off; the close counts the
         ' other, and its reprint is the same.
         Assert.Contains("TRANSACCIONES: 2" & vbLf & "TOTAL: 173.45", texto)
-        Assert.Contains("ANULACION", texto)
-        Assert.Contains("MONTO: 50.00" & vbLf & "APROBADA", texto)
+        Assert.Matches("ANULACION\n.*\n.*\nMONTO: 50.00", texto)
         Assert.Equal(2, texto.Split({"TRANSACCIONES: 1" & vbLf & "TOTAL: 123.45"}, StringSplitOptions.None).Length - 1)
     End Sub
+
     ' A card payment on Sitef's card service as Frm_TarjetaSitef makes it; hands back its reply.
     Private Shared Function Venta(monto As String) As Newtonsoft.Json.Linq.JObject
         Return stf.MetodoTarjeta("ventaTransaccion", JsonConvert.SerializeObject(New Dictionary(Of String, Object) From {{"monto", monto}, {"tarjeta", "1"}, {"cedula", "12345678"}, {"tipo", "1"}}))

@@ -5,8 +5,9 @@
 ' - InstaPago's point-of-sale terminal (ConfigInstaPago.UrlPuntoVentaInstaPagos, http://localhost:5000/instapago).
 ' All are served on loopback port PASARELAS_PUERTO (5000). A payment is approved with a new
 ' reference unless its amount is listed in PASARELAS_RECHAZAR (e.g. "66.60;120"), which is declined
-' as a bank declines it. Every approved operation is appended to PASARELAS_DATOS (one JSON object a
-' line, default <temp>/evsaza_pasarelas.jsonl): a transfer or mobile payment whose reference is
+' as a bank declines it. Every approved operation (and a declined MegaSoft card payment, its last
+' processed voucher) is appended to PASARELAS_DATOS (one JSON object a line, default
+' <temp>/evsaza_pasarelas.jsonl): a transfer or mobile payment whose reference is
 ' already there answers as verified before, and a Cashea order is followed there from its creation.
 ' The terminals' administration answers from that file too: voids, vouchers, reports and batch
 ' closes. A batch ("lote") is a group's operations since its last close: MegaSoft's cards, Sitef's
