@@ -148,7 +148,7 @@ Public Class TerminalTests
     ' and a Zelle payment; the second card payment voided (F1, Frm_AnularTransaccionSitef, with the
     ' supervisor); the detailed report (F6) and the close (F8) count the first; the last voucher and last
     ' three (F2, F3); the closed batch's report (F9) in PDF; the electronic payments (F4, Frm_ReporteSitef)
-    ' in PDF and their bank's close in Excel; the Zelle history (F10) in PDF.
+    ' in PDF and their bank's close in Excel; the Zelle history (F10) in PDF; each report left with Esc.
     <Fact>
     Public Sub SitefAnulaReportaYCierraSusLotes()
         Dim desde As Integer = Lineas(), clave As String = Now.ToString("HHmmssfff"), lote As String = "", anulada As String = ""
@@ -184,9 +184,13 @@ Public Class TerminalTests
                                                   Invocar(r, "Frm_ReporteSitef_KeyDown", r, New KeyEventArgs(Keys.F3))
                                                   r.Cbo_Banco.SelectedValue = "0105"
                                                   Invocar(r, "Frm_ReporteSitef_KeyDown", r, New KeyEventArgs(Keys.F5))
+                                                  Invocar(r, "Frm_ReporteSitef_KeyDown", r, New KeyEventArgs(Keys.Escape))
                                               End Sub)
                  Terminal(Of Frm_OpcionesSitef)(Keys.F4)
-                 Atender(Of Frm_ReporteZelleSitef)(Sub(z) Invocar(z, "Frm_ReporteZelleSitef_KeyDown", z, New KeyEventArgs(Keys.F3)))
+                 Atender(Of Frm_ReporteZelleSitef)(Sub(z)
+                                                         Invocar(z, "Frm_ReporteZelleSitef_KeyDown", z, New KeyEventArgs(Keys.F3))
+                                                         Invocar(z, "Frm_ReporteZelleSitef_KeyDown", z, New KeyEventArgs(Keys.Escape))
+                                                     End Sub)
                  Terminal(Of Frm_OpcionesSitef)(Keys.F10)
              End Sub)
         Dim texto As String = String.Join(vbLf, Impreso(desde)), hoy As String = Today.ToString("yyyyMMdd")
