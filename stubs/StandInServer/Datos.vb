@@ -85,6 +85,15 @@ Public Module Datos
     End Function
 
     ' Adds a row from column/value pairs; the other columns get an empty value of their type.
+    ' A kind of document's table made from the invoice's (Factura<parte>): where a seed made it first
+    ' with fewer columns, it gets the rest.
+    Public Function ColumnasDeFactura(t As DataTable, parte As String) As DataTable
+        For Each c As DataColumn In Db.Tables("Factura" & parte).Columns
+            If Not t.Columns.Contains(c.ColumnName) Then t.Columns.Add(c.ColumnName, c.DataType)
+        Next
+        Return t
+    End Function
+
     Public Function Agregar(tabla As String, ParamArray pares() As Object) As DataRow
         Dim t As DataTable = Db.Tables(tabla)
         Dim r As DataRow = t.NewRow()

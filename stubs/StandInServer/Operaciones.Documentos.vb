@@ -14,6 +14,9 @@ Partial Public NotInheritable Class Operaciones
             t.TableName = tipo & p
             Db.Tables.Add(t)
         Next
+        For Each p As String In Partes
+            ColumnasDeFactura(Db.Tables(tipo & p), p)
+        Next
         Return Partes
     End Function
 

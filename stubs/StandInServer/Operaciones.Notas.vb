@@ -14,7 +14,7 @@ Partial Public NotInheritable Class Operaciones
             If tipo & parte = "NotaDebitoLINE" Then t.Columns.Add("SupplierDiscount", GetType(Decimal))
             Db.Tables.Add(t)
         End If
-        Return Db.Tables(tipo & parte)
+        Return ColumnasDeFactura(Db.Tables(tipo & parte), parte)
     End Function
 
     ' A note's tables as the program reads them; with no number, empty: the structure a note is built in.

@@ -269,7 +269,7 @@ Partial Public NotInheritable Class Operaciones
             If parte = "HDR" Then t.Columns.Add("EsperaPermanente", GetType(Boolean))
             Db.Tables.Add(t)
         End If
-        Return Db.Tables("Espera" & parte)
+        Return ColumnasDeFactura(Db.Tables("Espera" & parte), parte)
     End Function
 
     Private Shared Sub BorrarEspera(NumFactura As String)
