@@ -203,8 +203,8 @@ Partial Public Class Frm_ArqueoCaja_X
                             Autorizado = False
                             Arqueo_o_Cierre = 1
                             Me.Hide()
-                            Me.Close()
                             Frm_ArqueoCaja.ShowDialog()
+                            Me.Close()
                         Else
                             PreguntarCorteZ()
                         End If

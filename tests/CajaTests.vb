@@ -23,7 +23,7 @@ Public Class CajaTests
     End Sub
 
     ' The answer to the next modal form of type T; a failure is told in Mensajes and closes the form.
-    Private Shared Sub Atender(Of T As Form)(accion As Action(Of T))
+    Friend Shared Sub Atender(Of T As Form)(accion As Action(Of T))
         Responder(Of T)(Sub(f)
                             Try
                                 accion(f)
@@ -35,7 +35,7 @@ Public Class CajaTests
     End Sub
 
     ' Frm_Opciones as Frm_Main opens it (F7), a key pressed there, then closed.
-    Private Shared Sub EnOpciones(principal As Frm_Main, tecla As Keys)
+    Friend Shared Sub EnOpciones(principal As Frm_Main, tecla As Keys)
         Atender(Of Frm_Opciones)(Sub(o)
                                        Invocar(o, "Frm_Opciones_KeyDown", o, New KeyEventArgs(tecla))
                                        If o.Visible Then o.btn_cancelar.PerformClick() Else o.Dispose()
@@ -64,13 +64,13 @@ Public Class CajaTests
     End Sub
 
     ' The register's printer: its model as ConfigCaja holds it, on a port this machine has.
-    Private Shared Sub ImpresoraFiscal()
+    Friend Shared Sub ImpresoraFiscal()
         ConfigCaja.ModeloImpresora = "VMAX"
         ConfigCaja.PuertoImpresora = Path.Combine(Path.GetTempPath(), "evsaza-vmax")
         If Not File.Exists(ConfigCaja.PuertoImpresora) Then File.WriteAllText(ConfigCaja.PuertoImpresora, "")
     End Sub
 
-    Private Shared Function Comandos() As String()
+    Friend Shared Function Comandos() As String()
         Return If(File.Exists(Log), File.ReadAllLines(Log).Where(Function(l) l.Contains(vbTab & "VMAX" & vbTab)).Select(Function(l) l.Split(vbTab(0))(2)).ToArray(), {})
     End Function
 
@@ -247,7 +247,7 @@ Public Class CajaTests
     End Sub
 
     ' The X of the open turn (F11), its Z question declined.
-    Private Shared Sub ArqueoX(principal As Frm_Main)
+    Friend Shared Sub ArqueoX(principal As Frm_Main)
         EnUi(Sub()
                  QuitarCargaDe(EVSAZA.My.MyProject.Forms.Frm_ArqueoCaja_X)
                  Autorizar()
@@ -261,7 +261,7 @@ Public Class CajaTests
     End Sub
 
     ' The register's Z (F12, then F2 or the given key in Frm_ArqueoCaja), on the register's printer.
-    Private Shared Sub CierreZ(principal As Frm_Main, tecla As Keys)
+    Friend Shared Sub CierreZ(principal As Frm_Main, tecla As Keys)
         EnUi(Sub()
                  QuitarCargaDe(EVSAZA.My.MyProject.Forms.Frm_ArqueoCaja)
                  Autorizar()
@@ -277,7 +277,7 @@ Public Class CajaTests
 
     ' The program closed, to start again: a fresh Frm_Main (the old one, hidden and its timers
     ' stopped, is let go without its Dispose, which ends the program) and the globals a start sets.
-    Private Shared Sub Reiniciar()
+    Friend Shared Sub Reiniciar()
         EnUi(Sub()
                  Dim viejo As Frm_Main = EVSAZA.My.MyProject.Forms.m_Frm_Main
                  If viejo Is Nothing Then Exit Sub
