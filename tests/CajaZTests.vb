@@ -30,10 +30,9 @@ Public Class CajaZTests
         ConfigPOS.ManejaDocNoFiscal = True
         ConfigCaja.TipoDocNoFiscal = "F"
         File.Delete(alterna)
-        For i = 1 To 2
-            CajaTests.CierreZ(principal, Keys.Control Or Keys.N)
-            File.WriteAllText(alterna, "")
-        Next
+        CajaTests.CierreZ(principal, Keys.Control Or Keys.N)
+        File.WriteAllText(alterna, "")
+        CajaTests.CierreZ(principal, Keys.Control Or Keys.N)
         File.Delete(alterna)
         Assert.Equal({"¿Desea imprimir el Corte Z?", "Error abriendo puerto: COM8 por favor verifique", "¿Desea imprimir el Corte Z?", "Reporte Z impreso correctamente"}, Mensajes)
         Assert.Equal({"ReporteZ"}, CajaTests.Comandos().Skip(antes))
@@ -53,23 +52,27 @@ Public Class CajaZTests
         principal = IniciarCaja()
         codigo = CodApertura : antes = CajaTests.Comandos().Length
         Limpiar()
+        ' The program ends (End) after its message: the Z runs on a thread of its own, left waiting there.
+        Dim fin As New ManualResetEventSlim()
         Respuestas.Add(Function(f)
                            If TypeOf f IsNot FrmMensaje_SoloAceptar OrElse CType(f, FrmMensaje_SoloAceptar).LblMensaje.Text <> "Reporte Z impreso correctamente" Then Return False
-                           Mensajes.Add("Fin")
-                           Thread.CurrentThread.Abort()
+                           fin.Set()
+                           Thread.Sleep(Timeout.Infinite)
                            Return True
                        End Function)
+        CajaTests.ImpresoraFiscal()
+        ConfigPOS.CierreCajaBackoffice = True
+        Dim cierre As New Thread(Sub() Invocar(New Frm_Opciones, "Btn_Cortez_Click", Nothing, EventArgs.Empty)) With {.IsBackground = True}
+        cierre.SetApartmentState(ApartmentState.STA)
+        cierre.Start()
         EnUi(Sub()
-                 Try
-                     CajaTests.ImpresoraFiscal()
-                     ConfigPOS.CierreCajaBackoffice = True
-                     CajaTests.EnOpciones(principal, Keys.F12)
-                 Catch ex As ThreadAbortException
-                     Thread.ResetAbort()
-                 End Try
-                 ConfigPOS.CierreCajaBackoffice = False
+                 Dim limite As Date = Now.AddSeconds(30)
+                 Do Until fin.Wait(50) OrElse Now > limite
+                     Application.DoEvents()
+                 Loop
              End Sub)
-        Assert.Contains("Fin", Mensajes)
+        ConfigPOS.CierreCajaBackoffice = False
+        Assert.True(fin.IsSet, String.Join("|", Mensajes))
         Assert.Equal({"ReporteZ"}, CajaTests.Comandos().Skip(antes))
         Assert.Equal({True, False}, {CBool(Apertura(codigo)("RequiereCierre")), CBool(Apertura(codigo)("Cerrada"))})
         Assert.True(TablaServidor("AperturaCajaUser").Select($"CodApertura = '{codigo}'").All(Function(u) CBool(u("RequiereCierre"))))
