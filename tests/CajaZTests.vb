@@ -78,7 +78,7 @@ Public Class CajaZTests
         Assert.True(TablaServidor("AperturaCajaUser").Select($"CodApertura = '{codigo}'").All(Function(u) CBool(u("RequiereCierre"))))
     End Sub
 
-    ' Register 02 was left open on an earlier day (semillas/cajaz.xml): its cashier's login tells so and
+    ' Register 02 was left open on an earlier day (semillas/zcierre.xml): its cashier's login tells so and
     ' forces the close: the X (F3), then the Z (F2) on the register's printer.
     <Fact>
     Public Sub ElIngresoCierraLaCajaAbiertaDeUnDiaAnterior()
