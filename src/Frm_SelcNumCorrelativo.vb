@@ -423,8 +423,8 @@ Public Class Frm_SelcNumCorrelativo
                 My.Forms.Frm_Main.txt_barra.Text = ""
                 My.Forms.Frm_Main.txt_barra.Focus()
         End Select
-        Me.Dispose()
         Me.Close()
+        Me.Dispose()
     End Sub
 
     Private Sub Monto_Load(sender As Object, e As EventArgs) Handles MyBase.Load
