@@ -21,8 +21,8 @@ Public Class CajaZTests
     ' Ctrl+N in Frm_ArqueoCaja prints the Z on the alternate non-fiscal printer (its port, COM8, refused
     ' while missing) and leaves the register open, back on its own port; after the X, the emergency close
     ' (Ctrl+Alt+K) closes it with the supervisor's authorisation and no Z report; in back-office mode F12
-    ' prints the Z and leaves the closing to the back office, then the program ends (End): the test's UI
-    ' action is stopped at the message before it.
+    ' prints the Z and leaves the closing to the back office, then the program ends (End): that Z runs on a
+    ' thread of its own, left waiting at the message before the end.
     <Fact>
     Public Sub LosCortesZAlternoDeEmergenciaYDelBackOffice()
         Dim principal As Frm_Main = IniciarCaja()
@@ -52,7 +52,6 @@ Public Class CajaZTests
         principal = IniciarCaja()
         codigo = CodApertura : antes = CajaTests.Comandos().Length
         Limpiar()
-        ' The program ends (End) after its message: the Z runs on a thread of its own, left waiting there.
         Dim fin As New ManualResetEventSlim()
         Respuestas.Add(Function(f)
                            If TypeOf f IsNot FrmMensaje_SoloAceptar OrElse CType(f, FrmMensaje_SoloAceptar).LblMensaje.Text <> "Reporte Z impreso correctamente" Then Return False
