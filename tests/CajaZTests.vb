@@ -22,7 +22,7 @@ Public Class CajaZTests
     ' while missing) and leaves the register open, back on its own port; after the X, the emergency close
     ' (Ctrl+Alt+K) closes it with the supervisor's authorisation and no Z report; in back-office mode F12
     ' prints the Z and leaves the closing to the back office, then the program ends (End): that Z runs on a
-    ' thread of its own, left waiting at the message before the end.
+    ' thread of its own, held at the message before the end and stopped there.
     <Fact>
     Public Sub LosCortesZAlternoDeEmergenciaYDelBackOffice()
         Dim principal As Frm_Main = IniciarCaja()
@@ -71,6 +71,9 @@ Public Class CajaZTests
                  Loop
              End Sub)
         ConfigPOS.CierreCajaBackoffice = False
+        cierre.Abort()
+        Assert.True(cierre.Join(10000))
+        EnUi(Sub() Application.OpenForms.OfType(Of FrmMensaje_SoloAceptar)().ToList().ForEach(Sub(f) f.Dispose()))
         Assert.True(fin.IsSet, String.Join("|", Mensajes))
         Assert.Equal({"ReporteZ"}, CajaTests.Comandos().Skip(antes))
         Assert.Equal({True, False}, {CBool(Apertura(codigo)("RequiereCierre")), CBool(Apertura(codigo)("Cerrada"))})
