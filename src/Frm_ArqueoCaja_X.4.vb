@@ -144,8 +144,8 @@ Partial Public Class Frm_ArqueoCaja_X
                             Autorizado = False
                             Arqueo_o_Cierre = 1
                             Me.Hide()
-                            Me.Close()
                             Frm_ArqueoCaja.ShowDialog()
+                            Me.Close()
                         Else
                             ' The Z closing is offered only when the previous day is not being
                             ' closed.
@@ -175,8 +175,8 @@ Partial Public Class Frm_ArqueoCaja_X
                             Autorizado = False
                             Arqueo_o_Cierre = 1
                             Me.Hide()
-                            Me.Close()
                             Frm_ArqueoCaja.ShowDialog()
+                            Me.Close()
                         Else
                             PreguntarCorteZ()
                         End If
@@ -232,8 +232,8 @@ Partial Public Class Frm_ArqueoCaja_X
                             Autorizado = False
                             Arqueo_o_Cierre = 1
                             Me.Hide()
-                            Me.Close()
                             Frm_ArqueoCaja.ShowDialog()
+                            Me.Close()
                         Else
                             PreguntarCorteZ()
                         End If
@@ -261,8 +261,8 @@ Partial Public Class Frm_ArqueoCaja_X
                             Autorizado = False
                             Arqueo_o_Cierre = 1
                             Me.Hide()
-                            Me.Close()
                             Frm_ArqueoCaja.ShowDialog()
+                            Me.Close()
                         Else
                             PreguntarCorteZ()
                         End If
@@ -290,8 +290,8 @@ Partial Public Class Frm_ArqueoCaja_X
                             Autorizado = False
                             Arqueo_o_Cierre = 1
                             Me.Hide()
-                            Me.Close()
                             Frm_ArqueoCaja.ShowDialog()
+                            Me.Close()
                         Else
                             PreguntarCorteZ()
                         End If
@@ -319,8 +319,8 @@ Partial Public Class Frm_ArqueoCaja_X
                             Autorizado = False
                             Arqueo_o_Cierre = 1
                             Me.Hide()
-                            Me.Close()
                             Frm_ArqueoCaja.ShowDialog()
+                            Me.Close()
                         Else
                             PreguntarCorteZ()
                         End If
@@ -348,8 +348,8 @@ Partial Public Class Frm_ArqueoCaja_X
                             Autorizado = False
                             Arqueo_o_Cierre = 1
                             Me.Hide()
-                            Me.Close()
                             Frm_ArqueoCaja.ShowDialog()
+                            Me.Close()
                         Else
                             PreguntarCorteZ()
                         End If
@@ -377,8 +377,8 @@ Partial Public Class Frm_ArqueoCaja_X
                             Autorizado = False
                             Arqueo_o_Cierre = 1
                             Me.Hide()
-                            Me.Close()
                             Frm_ArqueoCaja.ShowDialog()
+                            Me.Close()
                         Else
                             PreguntarCorteZ()
                         End If
@@ -407,8 +407,8 @@ Partial Public Class Frm_ArqueoCaja_X
                             Autorizado = False
                             Arqueo_o_Cierre = 1
                             Me.Hide()
-                            Me.Close()
                             Frm_ArqueoCaja.ShowDialog()
+                            Me.Close()
                         Else
                             PreguntarCorteZ()
                         End If

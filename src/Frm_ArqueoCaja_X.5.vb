@@ -245,11 +245,12 @@ requestagain:
             ' Autorizado is reset so the next close needs a fresh authorization.
             Autorizado = False
             Arqueo_o_Cierre = 1
-            ' This form is hidden and closed before the close form opens modally.
+            ' This form is hidden while the close form is open and closed after it (under Mono a dialog
+            ' opened after its opener closed returns at once).
             Me.Hide()
-            Me.Close()
             Frm_ArqueoCaja.CerrarDiaAnterior = True
             Frm_ArqueoCaja.ShowDialog()
+            Me.Close()
         Else
             Me.Close()
         End If
