@@ -88,9 +88,12 @@ Public Module Entorno
     Private Sub Atender(f As Form)
         If Respuestas.Any(Function(r) r(f)) OrElse Not f.GetType().Name.StartsWith("FrmMensaje") Then Exit Sub
         Dim texto As Control = f.Controls.Find("LblMensaje", True).FirstOrDefault()
+        If Not Donar AndAlso texto IsNot Nothing AndAlso texto.Text = "¿Desea realizar un donativo?" Then
+            CType(f.Controls.Find("Btn_Cancelar", True)(0), Object).PerformClick()
+            Exit Sub
+        End If
         Mensajes.Add(If(texto IsNot Nothing, texto.Text, f.GetType().Name))
         Dim boton As Control = f.Controls.Find("Btn_Aceptar", True).Concat(f.Controls.Find("Btn1", True)).FirstOrDefault()
-        If Not Donar AndAlso texto IsNot Nothing AndAlso texto.Text = "¿Desea realizar un donativo?" Then boton = f.Controls.Find("Btn_Cancelar", True).FirstOrDefault()
         If boton IsNot Nothing Then CType(boton, Object).PerformClick() Else f.Close()
     End Sub
 
@@ -216,19 +219,16 @@ Public Module Entorno
 #End Region
 
 #Region "Impresoras (trabajos de impresión y reimpresión)"
-    ' This run's printer log (fiscal printer stand-ins, stubs/ImpresorasLocales) and report print file
-    ' (CrystalDecisions stand-in): the stand-ins read these settings once, so they are set as the
-    ' harness loads. Tickets go to the CUPS "PDF" printer (cups-pdf), whose files land in EVSAZA_PDF_DIR
+    ' The printer log (fiscal printer stand-ins, stubs/ImpresorasLocales) and report print file
+    ' (CrystalDecisions stand-in), which the stand-ins read once. Tickets go to the CUPS "PDF" printer (cups-pdf), whose files land in EVSAZA_PDF_DIR
     ' (default ~/PDF).
-    Public ReadOnly Property RegistroImpresoras As String = Preparar("EVSAZA_PRINTER_LOG", "impresoras.log")
-    Public ReadOnly Property ArchivoReportes As String = Preparar("EVSAZA_PRINT_FILE", "reportes.txt")
+    Public ReadOnly Property RegistroImpresoras As String = Preparar("EVSAZA_PRINTER_LOG", "evsaza_printer.log")
+    Public ReadOnly Property ArchivoReportes As String = Preparar("EVSAZA_PRINT_FILE", "evsaza_print.txt")
     Private Impresoras As Process
 
+    ' Where the stand-ins write: the setting's file, or theirs by default.
     Private Function Preparar(variable As String, nombre As String) As String
-        Dim archivo = Path.Combine(Path.GetTempPath(), $"evsaza-tests-{Process.GetCurrentProcess().Id}-{nombre}")
-        Environment.SetEnvironmentVariable(variable, archivo)
-        File.Delete(archivo)
-        Return archivo
+        Return If(Environment.GetEnvironmentVariable(variable), Path.Combine(Path.GetTempPath(), nombre))
     End Function
 
     ' The printer helpers' stand-in (PNP 7035, BemaTech 7037, AEG 7038), started once for the run.
