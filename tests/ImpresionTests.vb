@@ -60,11 +60,11 @@ Public Class ImpresionTests
             Reimprimir(principal, "NE", "00000003")
             Modelo("FormaLibre")
             Reimprimir(principal, "ND", "00000002")
-            Dim reportes = Desde(ArchivoReportes, antes)
+            Dim reportes = Desde(ArchivoReportes, antes) ' amounts in the locale the earlier tests set (es-VE or invariant)
             Assert.True(ticket.Contains("Harina de maíz") AndAlso Text.RegularExpressions.Regex.IsMatch(ticket, "TOTAL +Bs 249[.,]81"), String.Join("|", Mensajes) & vbLf & ticket)
             For Each esperado In {"Factura.rpt", "Documento = COPIA", "Aceite vegetal 1 l", "249.81", "NotaCredito.rpt", "50.81",
                                   "OrdenDeEntrega.rpt", "Arroz blanco 1 kg", "FormaLibre_NotaDebito", "Flete a domicilio", "11.60"}
-                Assert.True(reportes.Contains(esperado), esperado & " / " & String.Join("|", Mensajes) & vbLf & reportes)
+                Assert.True(reportes.Replace(",", ".").Contains(esperado), esperado & " / " & String.Join("|", Mensajes) & vbLf & reportes)
             Next
 
             For Each caso In {({"Desarrollos PNP", "Error Remprimiendo documento fiscal"}), ({"VMAX", "Error Reimprimiendo factura fiscal"}),
