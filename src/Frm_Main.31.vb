@@ -17,8 +17,8 @@ Partial Public Class Frm_Main
         Dim Existespaldo As Boolean
 
         ' The Finally block runs on every exit, including the early Return False paths before any
-        ' watermark is shown. So cleanup, re-enabling the barcode input and closing the splash
-        ' happen even when no backup exists.
+        ' watermark is shown. So cleanup, re-enabling the barcode input (unless the delivery notes
+        ' of earlier periods block selling) and closing the splash happen even when no backup exists.
         Try
             Existespaldo = File.Exists(Globales.TempFactura)
 
@@ -283,9 +283,9 @@ Partial Public Class Frm_Main
             Me.PerformLayout()
             Me.Invalidate(True)
             Me.Update()
-            Me.txt_barra.Enabled = True
-            Me.Btn_Buscarproducto.Enabled = True
-            Me.Btn_RFID.Enabled = True
+            Me.txt_barra.Enabled = Not (EvaluarBloquearEmisionPorNotaEntregaPeriodosAnt AndAlso BloquearEmisionPorNotaEntregaPeriodosAnt)
+            Me.Btn_Buscarproducto.Enabled = Me.txt_barra.Enabled
+            Me.Btn_RFID.Enabled = Me.txt_barra.Enabled
             Me.txt_barra.Focus()
             ' A failure while closing the splash is swallowed so it cannot escape the Finally and
             ' replace the result.

@@ -176,4 +176,39 @@ Public Module Entorno
     Public Sub Invocar(objeto As Object, metodo As String, ParamArray args() As Object)
         objeto.GetType().GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(objeto, args)
     End Sub
+    ' --- Sesión (issue 21) ---
+    Private Correo As Process
+
+    ' The stand-in stopped, its saved tables changed as given and started again on them, as a store's
+    ' data moves on between two starts of the program.
+    Public Sub CambiarServidor(cambio As Action(Of DataSet))
+        IniciarServidor()
+        Servidor.Kill()
+        Servidor.WaitForExit()
+        Dim ds As New DataSet, archivo As String = Path.Combine(DatosServidor, "datos.xml")
+        ds.ReadXml(archivo, XmlReadMode.ReadSchema)
+        cambio(ds)
+        ds.WriteXml(archivo, XmlWriteMode.WriteSchema)
+        Servidor = Process.Start(Servidor.StartInfo)
+        Dim limite As Date = Now.AddSeconds(60)
+        Do Until Sirve(1623) OrElse Now > limite
+            Thread.Sleep(300)
+        Loop
+    End Sub
+
+    ' The mail server the parameters name (Debian's python3-aiosmtpd on loopback): it takes the login
+    ' and password of the store's notification account and keeps each message in a maildir, whose
+    ' folder of new messages it hands back.
+    Public Function IniciarCorreo() As String
+        Dim buzon As String = Path.Combine(DatosServidor, "correo")
+        If Correo Is Nothing Then
+            Correo = Process.Start(New ProcessStartInfo("/usr/bin/python3", $"-c ""import sys,threading;from aiosmtpd.controller import Controller;from aiosmtpd.handlers import Mailbox;from aiosmtpd.smtp import AuthResult;Controller(Mailbox(sys.argv[1]),hostname=sys.argv[2],port=int(sys.argv[3]),auth_require_tls=False,authenticator=lambda *a:AuthResult(success=(a[4].login,a[4].password)==(sys.argv[4].encode(),sys.argv[5].encode()))).start();threading.Event().wait()"" ""{buzon}"" {Globales.ConfigPOS.Email.SMTP} {Globales.ConfigPOS.Email.Puerto} {Globales.ConfigPOS.Email.EmailNotificacion} {Globales.ConfigPOS.Email.PasswordEmailNotificacion}") With {.UseShellExecute = False})
+            AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() If Not Correo.HasExited Then Correo.Kill()
+            Dim limite As Date = Now.AddSeconds(30)
+            Do Until Sirve(CInt(Globales.ConfigPOS.Email.Puerto)) OrElse Now > limite OrElse Correo.HasExited
+                Thread.Sleep(300)
+            Loop
+        End If
+        Return Path.Combine(buzon, "new")
+    End Function
 End Module

@@ -72,4 +72,53 @@ Public Class SesionTests
         Assert.True(aviso.StartsWith("No se pudo activar la licencia") OrElse aviso.StartsWith("Error:"), aviso)
         Assert.False(LicenseValidator.IsLicenseValid)
     End Sub
+    ' Delivery notes of an earlier month not invoiced: at Frm_Main's start the warning answered No
+    ' blocks selling; answered Yes, their report goes by mail to the tax office through the mail server
+    ' the parameters name, and they are marked reported.
+    <Fact>
+    Public Sub LasNotasDeEntregaSinFacturarSeAvisanPorCorreo()
+        Dim principal As Frm_Main = IniciarCaja()
+        Dim buzon As String = IniciarCorreo(), nota As String = "NE" & Now.Ticks
+        CambiarServidor(Sub(ds) ds.Tables("NotasEntrega").Rows.Add(nota, "01", "", Today.AddMonths(-1), 10D, False, False))
+        Try
+            Assert.Contains("Ordenes de Entrega No Facturadas", Arrancar(principal, DialogResult.No))
+            Assert.False(principal.txt_barra.Enabled)
+            Assert.True(Globales.BloquearEmisionPorNotaEntregaPeriodosAnt)
+            Dim antes As Integer = Directory.GetFiles(buzon).Length
+            Arrancar(principal, DialogResult.Yes)
+            EnUi(Sub()
+                     Dim limite As Date = Now.AddSeconds(30)
+                     Do While Directory.GetFiles(buzon).Length = antes AndAlso Now < limite
+                         Application.DoEvents()
+                         Threading.Thread.Sleep(50)
+                     Loop
+                 End Sub)
+            Dim correo = MimeKit.MimeMessage.Load(Directory.GetFiles(buzon).OrderBy(Function(f) File.GetLastWriteTime(f)).Last())
+            Assert.Contains("controlfacturacion@seniat.gob.ve", correo.To.Mailboxes.Select(Function(m) m.Address))
+            Dim reporte As New MemoryStream
+            CType(correo.Attachments.Single(), MimeKit.MimePart).Content.DecodeTo(reporte)
+            Assert.Contains(nota, Text.Encoding.UTF8.GetString(reporte.ToArray()))
+            Assert.True(CBool(TablaServidor("NotasEntrega").Select($"NumNotaEntrega = '{nota}'")(0)("Enviado")))
+            Assert.False(Globales.BloquearEmisionPorNotaEntregaPeriodosAnt)
+        Finally
+            CambiarServidor(Sub(ds) ds.Tables("NotasEntrega").Select($"NumNotaEntrega = '{nota}'")(0)("Facturada") = True)
+            EnUi(Sub() principal.Reiniciar())
+        End Try
+    End Sub
+
+    ' Frm_Main's start (its Shown) run again, its MsgBox answered as given; hands back the box's text.
+    Private Shared Function Arrancar(principal As Frm_Main, respuesta As DialogResult) As String
+        Dim texto As String = Nothing
+        EnUi(Sub()
+                 Respuestas.Clear()
+                 Respuestas.Add(Function(f)
+                                    If f.GetType().Name <> "MessageBoxForm" Then Return False
+                                    texto = CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
+                                    f.DialogResult = respuesta
+                                    Return True
+                                End Function)
+                 Invocar(principal, "Frm_Main_Shown", principal, EventArgs.Empty)
+             End Sub)
+        Return texto
+    End Function
 End Class
