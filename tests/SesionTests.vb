@@ -72,6 +72,38 @@ Public Class SesionTests
         Assert.True(aviso.StartsWith("No se pudo activar la licencia") OrElse aviso.StartsWith("Error:"), aviso)
         Assert.False(LicenseValidator.IsLicenseValid)
     End Sub
+    ' Leaving: Esc in Frm_Main asks first and Cancel keeps it open; accepted, the closing stops the
+    ' programs opened beside it (here a calculator) before the program ends (its End, on disposing, is
+    ' left out: it would end the tests). The login at the start, cancelled (Esc), closes.
+    <Fact>
+    Public Sub SalirPreguntaYCierraLoQueAbrio()
+        Dim principal As Frm_Main = IniciarCaja()
+        Dim calc As String = Path.Combine(DatosServidor, "calc"), pregunta As String = Nothing
+        File.Copy("/bin/sleep", calc, True)
+        Dim calculadora As Process = Process.Start(calc, "60")
+        Dim cierre As New FormClosingEventArgs(CloseReason.UserClosing, False)
+        EnUi(Sub()
+                 Responder(Of FrmMensaje_AceptarCancelar)(Sub(m)
+                                                              pregunta = m.LblMensaje.Text
+                                                              m.Btn_Cancelar.PerformClick()
+                                                          End Sub)
+                 Invocar(principal, "Frm_Main_KeyDown", principal, New KeyEventArgs(Keys.Escape))
+                 Responder(Of FrmMensaje_AceptarCancelar)(Sub(m) m.Btn_Aceptar.PerformClick())
+                 Invocar(principal, "Frm_Main_FormClosing", principal, cierre)
+             End Sub)
+        Assert.StartsWith("Cerrar NORVALOR POS detendrá", pregunta)
+        Assert.True(principal.Visible)
+        Assert.False(cierre.Cancel)
+        Assert.True(calculadora.WaitForExit(5000))
+        Dim login As Login_Login = Nothing
+        EnUi(Sub()
+                 login = New Login_Login
+                 login.Show()
+                 Invocar(login, "Login_Login_KeyDown", login, New KeyEventArgs(Keys.Escape))
+             End Sub)
+        Assert.True(login.IsDisposed)
+    End Sub
+
     ' Delivery notes of an earlier month not invoiced: at Frm_Main's start the warning answered No
     ' blocks selling; answered Yes, their report goes by mail to the tax office through the mail server
     ' the parameters name, and they are marked reported.
