@@ -84,8 +84,8 @@ Partial Public Class Frm_Main
                 ' wins, because OrderByDescending is stable.
                 CodLPrecioDoc = listadoPrecios _
                 .AsEnumerable() _
-                .Where(Function(row) row("Codigo").ToString() <> "##") _
-                 .GroupBy(Function(row) row("CodListaPrecio").ToString()) _
+                .Where(Function(row) row("CodArticulo").ToString() <> "##") _
+                 .GroupBy(Function(row) row("CodigoListaPrecio").ToString()) _
                 .OrderByDescending(Function(g) g.Count()) _
                 .Select(Function(g) g.Key) _
                 .FirstOrDefault()

@@ -196,6 +196,22 @@ Public Module Entorno
         Loop
     End Sub
 
+    ' The program closed and started again, as after a crash: a fresh Frm_Main (the old one, hidden and its
+    ' timers stopped, is let go without its Dispose, which ends the program) and the globals a start sets.
+    Public Sub NuevoInicio()
+        EnUi(Sub()
+                 Dim viejo As Frm_Main = EVSAZA.My.MyProject.Forms.m_Frm_Main
+                 If viejo Is Nothing Then Exit Sub
+                 viejo.Hide()
+                 For Each t In CType(GetType(Frm_Main).GetField("components", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(viejo), ComponentModel.IContainer).Components.OfType(Of Windows.Forms.Timer)()
+                     t.Stop()
+                 Next
+                 EVSAZA.My.MyProject.Forms.m_Frm_Main = Nothing
+                 Globales.cargandoFormulario = True
+                 Globales.G_SysClose = False
+             End Sub)
+    End Sub
+
     ' The mail server the parameters name (Debian's python3-aiosmtpd on loopback): it takes the login
     ' and password of the store's notification account and keeps each message in a maildir, whose
     ' folder of new messages it hands back.

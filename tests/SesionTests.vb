@@ -104,6 +104,45 @@ Public Class SesionTests
         Assert.True(login.IsDisposed)
     End Sub
 
+    ' A sale cut short by a crash: the sale is saved line by line to a file beside the program, and at
+    ' the next start Frm_Main (its Shown, after its setup) takes it back, customer and lines. Pending,
+    ' it keeps the program from being left (Esc).
+    <Fact>
+    Public Sub LaVentaInterrumpidaSeRecuperaAlIniciar()
+        Dim principal As Frm_Main = IniciarCaja()
+        EnUi(Sub()
+                 Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-VE")
+                 principal.Reiniciar()
+                 principal.Cmb_Prefijo.Text = "V"
+                 principal.txt_cedula.Text = "12345678"
+                 Invocar(principal, "Txt_cedula_KeyDown", principal.txt_cedula, New KeyEventArgs(Keys.Enter))
+                 principal.txt_barra.Text = "A0001"
+                 Invocar(principal, "Txt_barra_KeyDown", principal.txt_barra, New KeyEventArgs(Keys.Enter))
+             End Sub)
+        Assert.True(File.Exists(Globales.TempFactura))
+        ' The harness runs Frm_Main's setup once it is shown, so the file waits aside until then.
+        File.Move(Globales.TempFactura, Globales.TempFactura & ".aparte")
+        NuevoInicio()
+        principal = IniciarCaja()
+        File.Move(Globales.TempFactura & ".aparte", Globales.TempFactura)
+        Dim recuperada As Task(Of Boolean) = Nothing
+        EnUi(Sub()
+                 recuperada = GetType(Frm_Main).GetMethod("RecuperarRespaldo", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(principal, Nothing)
+                 Do Until recuperada.IsCompleted
+                     Application.DoEvents()
+                     Threading.Thread.Sleep(50)
+                 Loop
+                 Invocar(principal, "Frm_Main_KeyDown", principal, New KeyEventArgs(Keys.Escape))
+             End Sub)
+        Assert.True(recuperada.Result, String.Join("|", Mensajes))
+        Assert.Equal({"A0001"}, principal.DatosFactura.Tables("LINE").Rows.Cast(Of DataRow).Select(Function(l) CStr(l("CodArticulo"))))
+        Assert.Equal("Pedro González", principal.txt_nombre.Text)
+        Assert.Equal(1, principal.grd_articulos.Rows.Count)
+        Assert.Contains("Tiene una venta pendiente por procesar, debe procesar o cancelar la venta para poder cerrar sesión", Mensajes)
+        Assert.True(principal.Visible)
+        EnUi(Sub() principal.Reiniciar())
+    End Sub
+
     ' Delivery notes of an earlier month not invoiced: at Frm_Main's start the warning answered No
     ' blocks selling; answered Yes, their report goes by mail to the tax office through the mail server
     ' the parameters name, and they are marked reported.
