@@ -72,6 +72,7 @@ Public Class SesionTests
         Assert.True(aviso.StartsWith("No se pudo activar la licencia") OrElse aviso.StartsWith("Error:"), aviso)
         Assert.False(LicenseValidator.IsLicenseValid)
     End Sub
+
     ' Leaving: Esc in Frm_Main asks first and Cancel keeps it open; accepted, the closing stops the
     ' programs opened beside it (here a calculator) before the program ends (its End, on disposing, is
     ' left out: it would end the tests). The login at the start, cancelled (Esc), closes.
@@ -91,7 +92,7 @@ Public Class SesionTests
                  Responder(Of FrmMensaje_AceptarCancelar)(Sub(m) m.Btn_Aceptar.PerformClick())
                  Invocar(principal, "Frm_Main_FormClosing", principal, cierre)
              End Sub)
-        Assert.StartsWith("Cerrar NORVALOR POS detendrá", pregunta)
+        Assert.Contains("detendrá todos los procesos en ejecución", pregunta)
         Assert.True(principal.Visible)
         Assert.False(cierre.Cancel)
         Assert.True(calculadora.WaitForExit(5000))
