@@ -78,7 +78,7 @@ Public Class SesionTests
     ' left out: it would end the tests). The login at the start, cancelled (Esc), closes.
     <Fact>
     Public Sub SalirPreguntaYCierraLoQueAbrio()
-        Dim principal As Frm_Main = IniciarCaja()
+        Dim principal As Frm_Main = VentaVacia()
         Dim calc As String = Path.Combine(DatosServidor, "calc"), pregunta As String = Nothing
         File.Copy("/bin/sleep", calc, True)
         Dim calculadora As Process = Process.Start(calc, "60")
@@ -110,10 +110,8 @@ Public Class SesionTests
     ' it keeps the program from being left (Esc).
     <Fact>
     Public Sub LaVentaInterrumpidaSeRecuperaAlIniciar()
-        Dim principal As Frm_Main = IniciarCaja()
+        Dim principal As Frm_Main = VentaVacia()
         EnUi(Sub()
-                 Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-VE")
-                 principal.Reiniciar()
                  principal.Cmb_Prefijo.Text = "V"
                  principal.txt_cedula.Text = "12345678"
                  Invocar(principal, "Txt_cedula_KeyDown", principal.txt_cedula, New KeyEventArgs(Keys.Enter))
@@ -149,7 +147,7 @@ Public Class SesionTests
     ' the parameters name, and they are marked reported.
     <Fact>
     Public Sub LasNotasDeEntregaSinFacturarSeAvisanPorCorreo()
-        Dim principal As Frm_Main = IniciarCaja()
+        Dim principal As Frm_Main = VentaVacia()
         Dim buzon As String = IniciarCorreo(), nota As String = "NE" & Now.Ticks
         CambiarServidor(Sub(ds) ds.Tables("NotasEntrega").Rows.Add(nota, "01", "", Today.AddMonths(-1), 10D, False, False))
         Try
@@ -177,6 +175,16 @@ Public Class SesionTests
             EnUi(Sub() principal.Reiniciar())
         End Try
     End Sub
+
+    ' The open register's Frm_Main with no sale in it (whatever the test before left), in the store's locale.
+    Private Shared Function VentaVacia() As Frm_Main
+        Dim principal As Frm_Main = IniciarCaja()
+        EnUi(Sub()
+                 Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-VE")
+                 principal.Reiniciar()
+             End Sub)
+        Return principal
+    End Function
 
     ' Frm_Main's start (its Shown) run again, its MsgBox answered as given; hands back the box's text.
     Private Shared Function Arrancar(principal As Frm_Main, respuesta As DialogResult) As String
