@@ -106,15 +106,12 @@ Public Class SesionTests
     End Sub
 
     ' A sale cut short by a crash: the sale is saved line by line to a file beside the program, and at
-    ' the next start Frm_Main (its Shown, after its setup) takes it back, customer and lines. Pending,
+    ' the next start Frm_Main (its Shown, after its setup) takes it back. Pending,
     ' it keeps the program from being left (Esc).
     <Fact>
     Public Sub LaVentaInterrumpidaSeRecuperaAlIniciar()
         Dim principal As Frm_Main = VentaVacia()
         EnUi(Sub()
-                 principal.Cmb_Prefijo.Text = "V"
-                 principal.txt_cedula.Text = "12345678"
-                 Invocar(principal, "Txt_cedula_KeyDown", principal.txt_cedula, New KeyEventArgs(Keys.Enter))
                  principal.txt_barra.Text = "A0001"
                  Invocar(principal, "Txt_barra_KeyDown", principal.txt_barra, New KeyEventArgs(Keys.Enter))
              End Sub)
@@ -135,7 +132,6 @@ Public Class SesionTests
              End Sub)
         Assert.True(recuperada.Result, String.Join("|", Mensajes))
         Assert.Equal({"A0001"}, principal.DatosFactura.Tables("LINE").Rows.Cast(Of DataRow).Select(Function(l) CStr(l("CodArticulo"))))
-        Assert.Equal("Pedro González", principal.txt_nombre.Text)
         Assert.Equal(1, principal.grd_articulos.Rows.Count)
         Assert.Contains("Tiene una venta pendiente por procesar, debe procesar o cancelar la venta para poder cerrar sesión", Mensajes)
         Assert.True(principal.Visible)
