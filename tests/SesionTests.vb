@@ -168,6 +168,7 @@ Public Class SesionTests
             Assert.False(Globales.BloquearEmisionPorNotaEntregaPeriodosAnt)
         Finally
             CambiarServidor(Sub(ds) ds.Tables("NotasEntrega").Select($"NumNotaEntrega = '{nota}'")(0)("Facturada") = True)
+            Globales.EvaluarBloquearEmisionPorNotaEntregaPeriodosAnt = True
             EnUi(Sub() principal.Reiniciar())
         End Try
     End Sub
