@@ -194,7 +194,6 @@ Public Module Entorno
     Public Sub Invocar(objeto As Object, metodo As String, ParamArray args() As Object)
         objeto.GetType().GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(objeto, args)
     End Sub
-<<<<<<< HEAD
 
 #Region "Pagos: la pasarela de pago de prueba (stubs/Pasarelas)"
     Private Pasarelas As Process
@@ -290,7 +289,7 @@ Public Module Entorno
                            Return True
                        End Function)
     End Sub
-=======
+
     ' --- Sesión (issue 21) ---
     Private Correo As Process
 
@@ -342,5 +341,4 @@ Public Module Entorno
         End If
         Return Path.Combine(buzon, "new")
     End Function
->>>>>>> sesion2
 End Module
