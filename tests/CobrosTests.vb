@@ -1,7 +1,7 @@
 ' Collecting credit invoices and customers' advances, from Frm_Opciones (Frm_Main F7) (issue 15).
 Public Class CobrosTests
     Private Const Ana As String = "V-20111222", Luis As String = "V-20333444", Carla As String = "V-20555666"
-    Private ReadOnly Impresion As String = Path.Combine(Path.GetTempPath(), "evsaza-cobros-" & Process.GetCurrentProcess().Id & ".txt")
+    Private ReadOnly Antes As Long = Largo(ArchivoReportes)
     Private ReadOnly Principal As Frm_Main
 
     ' The program reads and writes amounts in the store's locale (es-VE); the store works with credit
@@ -18,8 +18,6 @@ Public Class CobrosTests
         Limpiar()
         EVSAZA.Globales.ConfigPOS.Modulos.ManejaFacturacionACredito = True
         EVSAZA.Globales.ConfigPOS.Modulos.ManejaSaldoAfavor = True
-        Environment.SetEnvironmentVariable("EVSAZA_PRINT_FILE", Impresion)
-        File.Delete(Impresion)
     End Sub
 
     ' Frm_Main F7 opens the options, and the key opens the job.
@@ -82,7 +80,7 @@ Public Class CobrosTests
         Assert.Equal(120D, lineas.Sum(Function(l) CDec(l("MontoUsd"))))
         Assert.Equal(0D, Saldo("FC00000101"))
         Assert.Equal(30D, Saldo("FC00000102"))
-        Assert.Contains("ReciboCobro.rpt", File.ReadAllText(Impresion))
+        Assert.Contains("ReciboCobro.rpt", Desde(ArchivoReportes, Antes))
     End Sub
 
     ' Luis owes nothing: collecting asks for an invoice; more than Ana's balance is refused.
@@ -136,7 +134,7 @@ Public Class CobrosTests
         Assert.Equal(TablaServidor("AnticiposHIST").Select($"CodCliente = '{Luis}'").Length - 1, movimientos)
         Assert.Equal(antes, SaldoAFavor(Luis))
         Assert.Empty(TablaServidor("AnticiposHDR").Select($"CodCliente = '{Luis}' AND Anulado = 'N'"))
-        Assert.Contains("ReciboAnticipo.rpt", File.ReadAllText(Impresion))
+        Assert.Contains("ReciboAnticipo.rpt", Desde(ArchivoReportes, Antes))
     End Sub
 
     ' Carla leaves 60 USD in advance and later pays her 40 USD invoice with it (Frm_PagoCred's
