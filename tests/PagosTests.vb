@@ -99,7 +99,7 @@ Public Class PagosTests
         Assert.Equal(vuelto, CDec(Filas("VueltosHDR", "NDocumento", numero).Single()("MontoVuelto")))
         ' The card's reference is the one the gateway approved.
         Assert.Contains($"""referencia"":""{lineas(0)("NTransaccion")}""", File.ReadAllText(OperacionesPasarela))
-        Assert.Single(Filas("TicketsSorteo", "NumFactura", numero))
+        Assert.NotEmpty(Filas("TicketsSorteo", "NumFactura", numero)) ' one a raffle in force (S01; S02 gives one per 10 USD)
         Assert.NotEqual(numero, P.Lbl_NroFactura.Text)
         Assert.Empty(Mensajes)
     End Sub
