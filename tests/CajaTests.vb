@@ -4,8 +4,8 @@ Imports EVSAZA.Globales
 
 Public Class CajaTests
     Implements IDisposable
-    Private Shared ReadOnly Log As String = If(Environment.GetEnvironmentVariable("EVSAZA_PRINTER_LOG"), Path.Combine(Path.GetTempPath(), "evsaza_printer.log"))
-    Private Shared ReadOnly Impresos As String = If(Environment.GetEnvironmentVariable("EVSAZA_PRINT_FILE"), Path.Combine(Path.GetTempPath(), "evsaza_print.txt"))
+    Private Shared ReadOnly Log As String = RegistroImpresoras
+    Private Shared ReadOnly Impresos As String = ArchivoReportes
 
     Private ReadOnly Impresora() As String = {ConfigCaja.ModeloImpresora, ConfigCaja.PuertoImpresora}
 

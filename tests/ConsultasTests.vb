@@ -225,7 +225,7 @@ Public Class ConsultasTests
     <Fact>
     Public Sub ElDonativoSeAgregaYSeImprimeYElSorteoDaSusBoletos()
         Donar = True
-        Dim registro As String = If(Environment.GetEnvironmentVariable("EVSAZA_PRINTER_LOG"), Path.Combine(Path.GetTempPath(), "evsaza_printer.log"))
+        Dim registro As String = RegistroImpresoras
         Dim antes As Integer = If(File.Exists(registro), File.ReadAllText(registro).Length, 0)
         Dim boletos As Integer = TablaServidor("TicketsSorteo").Select("CodSorteo = 'S02'").Length
         Dim impresora() As String = {ConfigCaja.TipoImpresoraVoucher, ConfigCaja.ModeloImpresora, ConfigCaja.PuertoImpresora}
@@ -271,5 +271,5 @@ Public Class ConsultasTests
         ConfigCaja.GetType().GetProperty("TipoImpresoraVoucher").SetValue(ConfigCaja, tipo)
     End Sub
 
-    Private Shared ReadOnly Property ArchivoImpresion As String = If(Environment.GetEnvironmentVariable("EVSAZA_PRINT_FILE"), Path.Combine(Path.GetTempPath(), "evsaza_print.txt"))
+    Private Shared ReadOnly Property ArchivoImpresion As String = ArchivoReportes
 End Class

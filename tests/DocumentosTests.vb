@@ -39,7 +39,7 @@ Public Class DocumentosTests
     End Sub
 
     Private Shared Function Impreso(desde As Long) As String
-        Dim archivo As String = If(Environment.GetEnvironmentVariable("EVSAZA_PRINT_FILE"), Path.Combine(Path.GetTempPath(), "evsaza_print.txt"))
+        Dim archivo As String = ArchivoReportes
         Return If(File.Exists(archivo), File.ReadAllText(archivo).Substring(CInt(desde)), "")
     End Function
 

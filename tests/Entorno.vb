@@ -226,9 +226,11 @@ Public Module Entorno
     Public ReadOnly Property ArchivoReportes As String = Preparar("EVSAZA_PRINT_FILE", "evsaza_print.txt")
     Private Impresoras As Process
 
-    ' Where the stand-ins write: the setting's file, or theirs by default.
+    ' This run's file, unless the setting names one; set before any stand-in reads it (the test classes
+    ' read these properties, so the harness loads first).
     Private Function Preparar(variable As String, nombre As String) As String
-        Return If(Environment.GetEnvironmentVariable(variable), Path.Combine(Path.GetTempPath(), nombre))
+        If Environment.GetEnvironmentVariable(variable) Is Nothing Then Environment.SetEnvironmentVariable(variable, Path.Combine(Path.GetTempPath(), $"evsaza-tests-{Process.GetCurrentProcess().Id}-{nombre}"))
+        Return Environment.GetEnvironmentVariable(variable)
     End Function
 
     ' The printer helpers' stand-in (PNP 7035, BemaTech 7037, AEG 7038), started once for the run.

@@ -3,7 +3,7 @@ Public Class NotasTests
     Private Shared Principal As Frm_Main
     Private Shared Fallo As Exception
     Private Shared Abiertas As Frm_Opciones
-    Private Shared ReadOnly Impresos As String = If(Environment.GetEnvironmentVariable("EVSAZA_PRINT_FILE"), Path.Combine(Path.GetTempPath(), "evsaza_print.txt"))
+    Private Shared ReadOnly Impresos As String = ArchivoReportes
 
     Public Sub New()
         Limpiar()
@@ -179,7 +179,7 @@ Public Class NotasTests
     Public Sub UnaNotaDeCreditoTotalReintegraElDineroYSeImprimeEnLaFiscal()
         Caja()
         Dim numero As String = Correlativo("NumActualNCPOS")
-        Dim registro As String = If(Environment.GetEnvironmentVariable("EVSAZA_PRINTER_LOG"), Path.Combine(Path.GetTempPath(), "evsaza_printer.log"))
+        Dim registro As String = RegistroImpresoras
         Dim impreso As Long = Largo(registro)
         EnCaja("VMAX", Sub()
             Globales.ConfigCaja.PuertoImpresora = Path.GetTempFileName()

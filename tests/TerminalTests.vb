@@ -7,7 +7,7 @@ Imports Newtonsoft.Json
 
 Public Class TerminalTests
     Implements IDisposable
-    Private Shared ReadOnly Log As String = If(Environment.GetEnvironmentVariable("EVSAZA_PRINTER_LOG"), Path.Combine(Path.GetTempPath(), "evsaza_printer.log"))
+    Private Shared ReadOnly Log As String = RegistroImpresoras
     Private ReadOnly P As Frm_Main
     Private ReadOnly Antes() As String
 
