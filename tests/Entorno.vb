@@ -267,7 +267,9 @@ Public Module Entorno
                 Dim p = Process.Start(New ProcessStartInfo("pdftotext", $"-layout ""{pdf.FullName}"" -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
                 Dim texto = p.StandardOutput.ReadToEnd()
                 p.WaitForExit()
-                Return texto
+                ' And how many pictures it holds (a barcode is one).
+                Dim l = Process.Start(New ProcessStartInfo("pdfimages", $"-list ""{pdf.FullName}""") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                Return texto & vbLf & "[imágenes: " & (l.StandardOutput.ReadToEnd().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Length - 2) & "]"
             End If
             If Now > limite Then Return ""
             Thread.Sleep(500)

@@ -52,8 +52,12 @@ Public Class ImpresionTests
         Try
             Dim antes = Largo(ArchivoReportes), momento = Now
             Modelo("Ticket")
+            ConfigTickera.ImprimirCodigoBarra = True
+            ConfigTickera.ContenidoCodigoBarra = "{0}"
             Reimprimir(principal, "FACT", "09000090")
             Dim ticket = PdfDesde(momento)
+            ConfigTickera.ImprimirCodigoBarra = False
+            Assert.Contains("[imágenes: 1]", ticket)
             Modelo("PrinterX")
             Reimprimir(principal, "FACT", "09000090")
             Reimprimir(principal, "NC", "00000004")
