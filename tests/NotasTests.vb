@@ -3,7 +3,6 @@ Public Class NotasTests
     Private Shared Principal As Frm_Main
     Private Shared Fallo As Exception
     Private Shared Abiertas As Frm_Opciones
-    Private Shared ReadOnly Impresos As String = If(Environment.GetEnvironmentVariable("EVSAZA_PRINT_FILE"), Path.Combine(Path.GetTempPath(), "evsaza_print.txt"))
 
     Public Sub New()
         Limpiar()
@@ -113,17 +112,6 @@ Public Class NotasTests
         Return Fila("Existencias", $"CodArticulo = '{articulo}'")("Existencia")
     End Function
 
-    ' What a device stand-in's file gets from a point on.
-    Private Shared Function Largo(archivo As String) As Long
-        Return If(File.Exists(archivo), New FileInfo(archivo).Length, 0)
-    End Function
-    Private Shared Function Desde(archivo As String, inicio As Long) As String
-        Using f As New FileStream(archivo, FileMode.Open, FileAccess.Read, FileShare.ReadWrite), l As New StreamReader(f)
-            f.Seek(inicio, SeekOrigin.Begin)
-            Return l.ReadToEnd()
-        End Using
-    End Function
-
     ' A partial credit note for two of the invoice's lines, one raised to two pieces (a quantity
     ' above what is left is refused in Frm_Monto), the refund declined, printed on the report
     ' printer: the note with its number, the pieces returned to the invoice, its balance, the stock
@@ -133,7 +121,7 @@ Public Class NotasTests
         Caja()
         Dim numero As String = Correlativo("NumActualNCPOS")
         Dim antes As Decimal() = {Stock("A0001"), Stock("A0003")}
-        Dim impreso As Long = Largo(Impresos)
+        Dim impreso As Long = Largo(ArchivoReportes)
         Dim monto As String = ""
         EnCaja("PrinterX", Sub()
             Responder(Of FrmMensaje_AceptarCancelar)(Sub(m) m.Btn_Cancelar.PerformClick())
@@ -167,7 +155,7 @@ Public Class NotasTests
         Assert.Equal(2D, CDec(Fila("FacturaLINE", "NumFactura = 'F01-00000901' AND NumLineas = 1")("CantidadPiezasDevueltas")))
         Dim factura As DataRow = Fila("FacturaHDR", "NumFactura = 'F01-00000901'")
         Assert.Equal(CDec(factura("Total")) - CDec(nota("Total")), CDec(factura("SaldoFinancieroDisponible")))
-        Dim texto As String = Desde(Impresos, impreso)
+        Dim texto As String = Desde(ArchivoReportes, impreso)
         Assert.Contains("NotaCredito.rpt", texto)
         Assert.Contains(numero, texto)
     End Sub
@@ -179,8 +167,7 @@ Public Class NotasTests
     Public Sub UnaNotaDeCreditoTotalReintegraElDineroYSeImprimeEnLaFiscal()
         Caja()
         Dim numero As String = Correlativo("NumActualNCPOS")
-        Dim registro As String = If(Environment.GetEnvironmentVariable("EVSAZA_PRINTER_LOG"), Path.Combine(Path.GetTempPath(), "evsaza_printer.log"))
-        Dim impreso As Long = Largo(registro)
+        Dim impreso As Long = Largo(RegistroImpresoras)
         EnCaja("VMAX", Sub()
             Globales.ConfigCaja.PuertoImpresora = Path.GetTempFileName()
             Luego(Of Frm_Reintegro)(Sub(r)
@@ -202,7 +189,7 @@ Public Class NotasTests
         Assert.Equal(0, Cuenta("FacturaLINE", "NumFactura = 'F01-00000902' AND Devolucion = false"))
         Assert.True(CBool(Fila("FacturaLOTES", "NumFactura = 'F01-00000902' AND Lote = 'L-2612'")("Devuelto")))
         Assert.Equal(Math.Round(CDec(nota("Total")), 2), CDec(Fila("ReintegrosHDR", $"NumNotaCredito = '{numero}'")("Monto")))
-        Assert.Contains("VMAX", Desde(registro, impreso))
+        Assert.Contains("VMAX", Desde(RegistroImpresoras, impreso))
     End Sub
 
     ' A manual credit note (Ctrl+M, F12): the supervisor authorises it in Frm_Autorizacion, its
@@ -236,7 +223,7 @@ Public Class NotasTests
     Public Sub UnaNotaDeCreditoDeNotaDeEntregaUsaLaSerieNoFiscal()
         Caja()
         Dim numero As String = Correlativo("NumNotaCreditoNF")
-        Dim impreso As Long = Largo(Impresos)
+        Dim impreso As Long = Largo(ArchivoReportes)
         EnCaja("FormaLibre", Sub()
             Globales.ConfigPOS.ManejaDocNoFiscal = True
             Abrir(Of Frm_NotaCredito)(Keys.F3, Sub(nc)
@@ -252,7 +239,7 @@ Public Class NotasTests
         Assert.True(nota IsNot Nothing, String.Join("|", Mensajes))
         Assert.Equal("F01-00000903", nota("FacturaAfectada"))
         Assert.NotEqual(numero, Correlativo("NumNotaCreditoNF"))
-        Assert.Contains(numero, Desde(Impresos, impreso))
+        Assert.Contains(numero, Desde(ArchivoReportes, impreso))
     End Sub
 
     ' A debit note for two articles charged on an invoice (Frm_Opciones Alt+H), printed on the free
@@ -263,7 +250,7 @@ Public Class NotasTests
         Caja()
         Dim numero As String = Correlativo("NumActualNotaDebitoPOS")
         Dim antes As Decimal = Stock("A0004")
-        Dim impreso As Long = Largo(Impresos)
+        Dim impreso As Long = Largo(ArchivoReportes)
         EnCaja("FormaLibre", Sub()
             Globales.ConfigPOS.Modulos.ManejaNDebito = True
             Abrir(Of Frm_NotaDebito)(Keys.Alt Or Keys.H, Sub(nd)
@@ -286,7 +273,7 @@ Public Class NotasTests
         Assert.Equal(2, Cuenta("NotaDebitoLINE", $"NumNota = '{numero}'"))
         Assert.Equal(antes - 1, Stock("A0004"))
         Assert.NotEqual(numero, Correlativo("NumActualNotaDebitoPOS"))
-        Dim texto As String = Desde(Impresos, impreso)
+        Dim texto As String = Desde(ArchivoReportes, impreso)
         Assert.Contains("FormaLibre_NotaDebito", texto)
         Assert.Contains(numero, texto)
     End Sub

@@ -10,11 +10,12 @@ Partial Public NotInheritable Class Operaciones
         If Not Db.Tables.Contains(tipo & parte) Then
             Dim t As DataTable = Db.Tables("Factura" & parte).Clone()
             t.TableName = tipo & parte
-            ' A debit note's line carries the supplier's discount its grid shows.
-            If tipo & parte = "NotaDebitoLINE" Then t.Columns.Add("SupplierDiscount", GetType(Decimal))
             Db.Tables.Add(t)
         End If
-        Return ColumnasDeFactura(Db.Tables(tipo & parte), parte)
+        ' A debit note's line carries the supplier's discount its grid shows (also where a seed made the table).
+        Dim n As DataTable = ColumnasDeFactura(Db.Tables(tipo & parte), parte)
+        If n.TableName = "NotaDebitoLINE" AndAlso Not n.Columns.Contains("SupplierDiscount") Then n.Columns.Add("SupplierDiscount", GetType(Decimal))
+        Return n
     End Function
 
     ' A note's tables as the program reads them; with no number, empty: the structure a note is built in.
