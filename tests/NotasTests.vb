@@ -10,6 +10,7 @@ Public Class NotasTests
 
     Private Shared Sub Caja()
         Principal = IniciarCaja()
+        EnUi(Sub() Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.GetCultureInfo("es-VE"))
     End Sub
 
     ' A key as the form or control receives it; text typed and Enter.
@@ -54,12 +55,11 @@ Public Class NotasTests
         Abiertas?.Dispose()
     End Sub
 
-    ' Runs jobs on the UI thread in the store's locale, with the register's printer model set to
+    ' Runs jobs on the UI thread, with the register's printer model set to
     ' the one given, and puts the model back afterwards.
     Private Shared Sub EnCaja(modelo As String, accion As Action)
         EnUi(Sub()
             Dim antes As String = Globales.ConfigCaja.ModeloImpresora
-            Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.GetCultureInfo("es-VE")
             Globales.ConfigCaja.ModeloImpresora = modelo
             Try
                 accion()
@@ -192,18 +192,48 @@ Public Class NotasTests
         Assert.Contains("VMAX", Desde(RegistroImpresoras, impreso))
     End Sub
 
-    ' A manual credit note (Ctrl+M, F12): the supervisor authorises it in Frm_Autorizacion, its
-    ' number is typed in Frm_SelcNumCorrelativo, and it is saved unprinted under that number; the
-    ' printer's correlative stays as it was.
+    ' A sale of two articles paid in cash through Frm_Pago (Frm_Main F6, F2) and printed on the free
+    ' form, saved as the payments job saves it: its invoice number.
+    Private Shared Function Vender() As String
+        Dim numero As String = ""
+        EnUi(AddressOf Principal.Reiniciar)
+        EnCaja("FormaLibre", Sub()
+            Dim auto As Boolean = Globales.ConfigPOS.ImprimirDocAuto
+            Globales.ConfigPOS.ImprimirDocAuto = False
+            Escribir(Principal.txt_cedula, "12345678")
+            Escribir(Principal.txt_barra, "A0002")
+            Escribir(Principal.txt_barra, "A0001")
+            numero = Principal.Lbl_NroFactura.Text
+            Responder(Of ReportsLaunch)(Sub(r) r.Close())
+            Luego(Of Frm_SelcNumCorrelativo)(Sub(c) c.Btn_Aceptar.PerformClick())
+            Luego(Of Frm_SelectorMonedaFormaLibre)(Sub(m)
+                m.Cbo_Moneda.SelectedIndex = 1
+                m.Btn_Aceptar.PerformClick()
+            End Sub)
+            Luego(Of Frm_Pago)(Sub(f)
+                f.Btn_Efectivo.PerformClick()
+                f.Btn_Agregar.PerformClick()
+                Tecla(f, Keys.F2)
+            End Sub)
+            Tecla(Principal, Keys.F6)
+            Globales.ConfigPOS.ImprimirDocAuto = auto
+        End Sub)
+        Return numero
+    End Function
+
+    ' A manual credit note (Ctrl+M, F12) on an invoice the payments path saved: the supervisor
+    ' authorises it in Frm_Autorizacion, its number is typed in Frm_SelcNumCorrelativo, and it is
+    ' saved unprinted under that number; the printer's correlative stays as it was.
     <Fact>
     Public Sub UnaNotaDeCreditoManualSeGuardaConElNumeroEscrito()
         Caja()
         Dim fiscal As String = Correlativo("NumActualNC")
+        Dim factura As String = Vender()
         EnCaja("FormaLibre", Sub()
             Abrir(Of Frm_NotaCredito)(Keys.F3, Sub(nc)
                 Tecla(nc, Keys.Control Or Keys.M)
                 nc.Cbo_TipoNotaCredito.SelectedIndex = 0
-                ElegirFactura(nc.txt_factura, "901")
+                ElegirFactura(nc.txt_factura, factura)
                 Escribir(nc.txt_barra, "A0002")
                 Autorizar()
                 Responder(Of FrmMensaje_AceptarCancelar)(Sub(m) m.Btn_Cancelar.PerformClick())
@@ -214,6 +244,7 @@ Public Class NotasTests
         Dim nota As DataRow = Fila("NotaCreditoHDR", "NumTicketFiscal = '00004321'")
         Assert.True(nota IsNot Nothing, String.Join("|", Mensajes))
         Assert.Equal("PARCIAL MANUAL", nota("TipoNotaCredito"))
+        Assert.Equal(factura, nota("FacturaAfectada"))
         Assert.Equal(fiscal, Correlativo("NumActualNC"))
     End Sub
 
