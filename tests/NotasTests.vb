@@ -10,7 +10,6 @@ Public Class NotasTests
 
     Private Shared Sub Caja()
         Principal = IniciarCaja()
-        EnUi(Sub() Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.GetCultureInfo("es-VE"))
     End Sub
 
     ' A key as the form or control receives it; text typed and Enter.
@@ -55,18 +54,28 @@ Public Class NotasTests
         Abiertas?.Dispose()
     End Sub
 
-    ' Runs jobs on the UI thread, with the register's printer model set to
-    ' the one given, and puts the model back afterwards.
+    ' Runs jobs on the UI thread in the store's locale (set before, as the forms' answers keep the
+    ' locale they start in), with the register's printer model set to the one given, and puts the
+    ' model and locale back afterwards.
     Private Shared Sub EnCaja(modelo As String, accion As Action)
+        Dim cultura As Globalization.CultureInfo = Nothing
         EnUi(Sub()
-            Dim antes As String = Globales.ConfigCaja.ModeloImpresora
-            Globales.ConfigCaja.ModeloImpresora = modelo
-            Try
-                accion()
-            Finally
-                Globales.ConfigCaja.ModeloImpresora = antes
-            End Try
+            cultura = Threading.Thread.CurrentThread.CurrentCulture
+            Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.GetCultureInfo("es-VE")
         End Sub)
+        Try
+            EnUi(Sub()
+                Dim antes As String = Globales.ConfigCaja.ModeloImpresora
+                Globales.ConfigCaja.ModeloImpresora = modelo
+                Try
+                    accion()
+                Finally
+                    Globales.ConfigCaja.ModeloImpresora = antes
+                End Try
+            End Sub)
+        Finally
+            EnUi(Sub() Threading.Thread.CurrentThread.CurrentCulture = cultura)
+        End Try
         Dim f As Exception = Fallo
         Fallo = Nothing
         If f IsNot Nothing Then Throw New Exception(f.Message & " | " & String.Join("|", Mensajes), f)
