@@ -88,9 +88,12 @@ Public Module Entorno
     Private Sub Atender(f As Form)
         If Respuestas.Any(Function(r) r(f)) OrElse Not f.GetType().Name.StartsWith("FrmMensaje") Then Exit Sub
         Dim texto As Control = f.Controls.Find("LblMensaje", True).FirstOrDefault()
+        If Not Donar AndAlso texto IsNot Nothing AndAlso texto.Text = "¿Desea realizar un donativo?" Then
+            CType(f.Controls.Find("Btn_Cancelar", True)(0), Object).PerformClick()
+            Exit Sub
+        End If
         Mensajes.Add(If(texto IsNot Nothing, texto.Text, f.GetType().Name))
         Dim boton As Control = f.Controls.Find("Btn_Aceptar", True).Concat(f.Controls.Find("Btn1", True)).FirstOrDefault()
-        If Not Donar AndAlso texto IsNot Nothing AndAlso texto.Text = "¿Desea realizar un donativo?" Then boton = f.Controls.Find("Btn_Cancelar", True).FirstOrDefault()
         If boton IsNot Nothing Then CType(boton, Object).PerformClick() Else f.Close()
     End Sub
 
@@ -216,19 +219,16 @@ Public Module Entorno
 #End Region
 
 #Region "Impresoras (trabajos de impresión y reimpresión)"
-    ' This run's printer log (fiscal printer stand-ins, stubs/ImpresorasLocales) and report print file
-    ' (CrystalDecisions stand-in): the stand-ins read these settings once, so they are set as the
-    ' harness loads. Tickets go to the CUPS "PDF" printer (cups-pdf), whose files land in EVSAZA_PDF_DIR
+    ' The printer log (fiscal printer stand-ins, stubs/ImpresorasLocales) and report print file
+    ' (CrystalDecisions stand-in), which the stand-ins read once. Tickets go to the CUPS "PDF" printer (cups-pdf), whose files land in EVSAZA_PDF_DIR
     ' (default ~/PDF).
-    Public ReadOnly Property RegistroImpresoras As String = Preparar("EVSAZA_PRINTER_LOG", "impresoras.log")
-    Public ReadOnly Property ArchivoReportes As String = Preparar("EVSAZA_PRINT_FILE", "reportes.txt")
+    Public ReadOnly Property RegistroImpresoras As String = Preparar("EVSAZA_PRINTER_LOG", "evsaza_printer.log")
+    Public ReadOnly Property ArchivoReportes As String = Preparar("EVSAZA_PRINT_FILE", "evsaza_print.txt")
     Private Impresoras As Process
 
+    ' Where the stand-ins write: the setting's file, or theirs by default.
     Private Function Preparar(variable As String, nombre As String) As String
-        Dim archivo = Path.Combine(Path.GetTempPath(), $"evsaza-tests-{Process.GetCurrentProcess().Id}-{nombre}")
-        Environment.SetEnvironmentVariable(variable, archivo)
-        File.Delete(archivo)
-        Return archivo
+        Return If(Environment.GetEnvironmentVariable(variable), Path.Combine(Path.GetTempPath(), nombre))
     End Function
 
     ' The printer helpers' stand-in (PNP 7035, BemaTech 7037, AEG 7038), started once for the run.
@@ -289,4 +289,56 @@ Public Module Entorno
                            Return True
                        End Function)
     End Sub
+
+    ' --- Sesión (issue 21) ---
+    Private Correo As Process
+
+    ' The stand-in stopped, its saved tables changed as given and started again on them, as a store's
+    ' data moves on between two starts of the program.
+    Public Sub CambiarServidor(cambio As Action(Of DataSet))
+        IniciarServidor()
+        Servidor.Kill()
+        Servidor.WaitForExit()
+        Dim ds As New DataSet, archivo As String = Path.Combine(DatosServidor, "datos.xml")
+        ds.ReadXml(archivo, XmlReadMode.ReadSchema)
+        cambio(ds)
+        ds.WriteXml(archivo, XmlWriteMode.WriteSchema)
+        Servidor = Process.Start(Servidor.StartInfo)
+        Dim limite As Date = Now.AddSeconds(60)
+        Do Until Sirve(1623) OrElse Now > limite
+            Thread.Sleep(300)
+        Loop
+    End Sub
+
+    ' The program closed and started again, as after a crash: a fresh Frm_Main (the old one, hidden and its
+    ' timers stopped, is let go without its Dispose, which ends the program) and the globals a start sets.
+    Public Sub NuevoInicio()
+        EnUi(Sub()
+                 Dim viejo As Frm_Main = EVSAZA.My.MyProject.Forms.m_Frm_Main
+                 If viejo Is Nothing Then Exit Sub
+                 viejo.Hide()
+                 For Each t In CType(GetType(Frm_Main).GetField("components", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(viejo), ComponentModel.IContainer).Components.OfType(Of Windows.Forms.Timer)()
+                     t.Stop()
+                 Next
+                 EVSAZA.My.MyProject.Forms.m_Frm_Main = Nothing
+                 Globales.cargandoFormulario = True
+                 Globales.G_SysClose = False
+             End Sub)
+    End Sub
+
+    ' The mail server the parameters name (Debian's python3-aiosmtpd on loopback): it takes the login
+    ' and password of the store's notification account and keeps each message in a maildir, whose
+    ' folder of new messages it hands back.
+    Public Function IniciarCorreo() As String
+        Dim buzon As String = Path.Combine(DatosServidor, "correo")
+        If Correo Is Nothing Then
+            Correo = Process.Start(New ProcessStartInfo("/usr/bin/python3", $"-c ""import sys,threading;from aiosmtpd.controller import Controller;from aiosmtpd.handlers import Mailbox;from aiosmtpd.smtp import AuthResult;Controller(Mailbox(sys.argv[1]),hostname=sys.argv[2],port=int(sys.argv[3]),auth_require_tls=False,authenticator=lambda *a:AuthResult(success=(a[4].login,a[4].password)==(sys.argv[4].encode(),sys.argv[5].encode()))).start();threading.Event().wait()"" ""{buzon}"" {Globales.ConfigPOS.Email.SMTP} {Globales.ConfigPOS.Email.Puerto} {Globales.ConfigPOS.Email.EmailNotificacion} {Globales.ConfigPOS.Email.PasswordEmailNotificacion}") With {.UseShellExecute = False})
+            AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() If Not Correo.HasExited Then Correo.Kill()
+            Dim limite As Date = Now.AddSeconds(30)
+            Do Until Sirve(CInt(Globales.ConfigPOS.Email.Puerto)) OrElse Now > limite OrElse Correo.HasExited
+                Thread.Sleep(300)
+            Loop
+        End If
+        Return Path.Combine(buzon, "new")
+    End Function
 End Module
