@@ -3,7 +3,6 @@ Public Class NotasTests
     Private Shared Principal As Frm_Main
     Private Shared Fallo As Exception
     Private Shared Abiertas As Frm_Opciones
-    Private Shared ReadOnly Impresos As String = ArchivoReportes
 
     Public Sub New()
         Limpiar()
@@ -55,19 +54,28 @@ Public Class NotasTests
         Abiertas?.Dispose()
     End Sub
 
-    ' Runs jobs on the UI thread in the store's locale, with the register's printer model set to
-    ' the one given, and puts the model back afterwards.
+    ' Runs jobs on the UI thread in the store's locale (set before, as the forms' answers keep the
+    ' locale they start in), with the register's printer model set to the one given, and puts the
+    ' model and locale back afterwards.
     Private Shared Sub EnCaja(modelo As String, accion As Action)
+        Dim cultura As Globalization.CultureInfo = Nothing
         EnUi(Sub()
-            Dim antes As String = Globales.ConfigCaja.ModeloImpresora
+            cultura = Threading.Thread.CurrentThread.CurrentCulture
             Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.GetCultureInfo("es-VE")
-            Globales.ConfigCaja.ModeloImpresora = modelo
-            Try
-                accion()
-            Finally
-                Globales.ConfigCaja.ModeloImpresora = antes
-            End Try
         End Sub)
+        Try
+            EnUi(Sub()
+                Dim antes As String = Globales.ConfigCaja.ModeloImpresora
+                Globales.ConfigCaja.ModeloImpresora = modelo
+                Try
+                    accion()
+                Finally
+                    Globales.ConfigCaja.ModeloImpresora = antes
+                End Try
+            End Sub)
+        Finally
+            EnUi(Sub() Threading.Thread.CurrentThread.CurrentCulture = cultura)
+        End Try
         Dim f As Exception = Fallo
         Fallo = Nothing
         If f IsNot Nothing Then Throw New Exception(f.Message & " | " & String.Join("|", Mensajes), f)
@@ -113,17 +121,6 @@ Public Class NotasTests
         Return Fila("Existencias", $"CodArticulo = '{articulo}'")("Existencia")
     End Function
 
-    ' What a device stand-in's file gets from a point on.
-    Private Shared Function Largo(archivo As String) As Long
-        Return If(File.Exists(archivo), New FileInfo(archivo).Length, 0)
-    End Function
-    Private Shared Function Desde(archivo As String, inicio As Long) As String
-        Using f As New FileStream(archivo, FileMode.Open, FileAccess.Read, FileShare.ReadWrite), l As New StreamReader(f)
-            f.Seek(inicio, SeekOrigin.Begin)
-            Return l.ReadToEnd()
-        End Using
-    End Function
-
     ' A partial credit note for two of the invoice's lines, one raised to two pieces (a quantity
     ' above what is left is refused in Frm_Monto), the refund declined, printed on the report
     ' printer: the note with its number, the pieces returned to the invoice, its balance, the stock
@@ -133,7 +130,7 @@ Public Class NotasTests
         Caja()
         Dim numero As String = Correlativo("NumActualNCPOS")
         Dim antes As Decimal() = {Stock("A0001"), Stock("A0003")}
-        Dim impreso As Long = Largo(Impresos)
+        Dim impreso As Long = Largo(ArchivoReportes)
         Dim monto As String = ""
         EnCaja("PrinterX", Sub()
             Responder(Of FrmMensaje_AceptarCancelar)(Sub(m) m.Btn_Cancelar.PerformClick())
@@ -167,7 +164,7 @@ Public Class NotasTests
         Assert.Equal(2D, CDec(Fila("FacturaLINE", "NumFactura = 'F01-00000901' AND NumLineas = 1")("CantidadPiezasDevueltas")))
         Dim factura As DataRow = Fila("FacturaHDR", "NumFactura = 'F01-00000901'")
         Assert.Equal(CDec(factura("Total")) - CDec(nota("Total")), CDec(factura("SaldoFinancieroDisponible")))
-        Dim texto As String = Desde(Impresos, impreso)
+        Dim texto As String = Desde(ArchivoReportes, impreso)
         Assert.Contains("NotaCredito.rpt", texto)
         Assert.Contains(numero, texto)
     End Sub
@@ -179,8 +176,7 @@ Public Class NotasTests
     Public Sub UnaNotaDeCreditoTotalReintegraElDineroYSeImprimeEnLaFiscal()
         Caja()
         Dim numero As String = Correlativo("NumActualNCPOS")
-        Dim registro As String = RegistroImpresoras
-        Dim impreso As Long = Largo(registro)
+        Dim impreso As Long = Largo(RegistroImpresoras)
         EnCaja("VMAX", Sub()
             Globales.ConfigCaja.PuertoImpresora = Path.GetTempFileName()
             Luego(Of Frm_Reintegro)(Sub(r)
@@ -202,21 +198,51 @@ Public Class NotasTests
         Assert.Equal(0, Cuenta("FacturaLINE", "NumFactura = 'F01-00000902' AND Devolucion = false"))
         Assert.True(CBool(Fila("FacturaLOTES", "NumFactura = 'F01-00000902' AND Lote = 'L-2612'")("Devuelto")))
         Assert.Equal(Math.Round(CDec(nota("Total")), 2), CDec(Fila("ReintegrosHDR", $"NumNotaCredito = '{numero}'")("Monto")))
-        Assert.Contains("VMAX", Desde(registro, impreso))
+        Assert.Contains("VMAX", Desde(RegistroImpresoras, impreso))
     End Sub
 
-    ' A manual credit note (Ctrl+M, F12): the supervisor authorises it in Frm_Autorizacion, its
-    ' number is typed in Frm_SelcNumCorrelativo, and it is saved unprinted under that number; the
-    ' printer's correlative stays as it was.
+    ' A sale of two articles paid in cash through Frm_Pago (Frm_Main F6, F2) and printed on the free
+    ' form, saved as the payments job saves it: its invoice number.
+    Private Shared Function Vender() As String
+        Dim numero As String = ""
+        EnUi(AddressOf Principal.Reiniciar)
+        EnCaja("FormaLibre", Sub()
+            Dim auto As Boolean = Globales.ConfigPOS.ImprimirDocAuto
+            Globales.ConfigPOS.ImprimirDocAuto = False
+            Escribir(Principal.txt_cedula, "12345678")
+            Escribir(Principal.txt_barra, "A0002")
+            Escribir(Principal.txt_barra, "A0001")
+            numero = Principal.Lbl_NroFactura.Text
+            Responder(Of ReportsLaunch)(Sub(r) r.Close())
+            Luego(Of Frm_SelcNumCorrelativo)(Sub(c) c.Btn_Aceptar.PerformClick())
+            Luego(Of Frm_SelectorMonedaFormaLibre)(Sub(m)
+                m.Cbo_Moneda.SelectedIndex = 1
+                m.Btn_Aceptar.PerformClick()
+            End Sub)
+            Luego(Of Frm_Pago)(Sub(f)
+                f.Btn_Efectivo.PerformClick()
+                f.Btn_Agregar.PerformClick()
+                Tecla(f, Keys.F2)
+            End Sub)
+            Tecla(Principal, Keys.F6)
+            Globales.ConfigPOS.ImprimirDocAuto = auto
+        End Sub)
+        Return numero
+    End Function
+
+    ' A manual credit note (Ctrl+M, F12) on an invoice the payments path saved: the supervisor
+    ' authorises it in Frm_Autorizacion, its number is typed in Frm_SelcNumCorrelativo, and it is
+    ' saved unprinted under that number; the printer's correlative stays as it was.
     <Fact>
     Public Sub UnaNotaDeCreditoManualSeGuardaConElNumeroEscrito()
         Caja()
         Dim fiscal As String = Correlativo("NumActualNC")
+        Dim factura As String = Vender()
         EnCaja("FormaLibre", Sub()
             Abrir(Of Frm_NotaCredito)(Keys.F3, Sub(nc)
                 Tecla(nc, Keys.Control Or Keys.M)
                 nc.Cbo_TipoNotaCredito.SelectedIndex = 0
-                ElegirFactura(nc.txt_factura, "901")
+                ElegirFactura(nc.txt_factura, factura)
                 Escribir(nc.txt_barra, "A0002")
                 Autorizar()
                 Responder(Of FrmMensaje_AceptarCancelar)(Sub(m) m.Btn_Cancelar.PerformClick())
@@ -227,6 +253,7 @@ Public Class NotasTests
         Dim nota As DataRow = Fila("NotaCreditoHDR", "NumTicketFiscal = '00004321'")
         Assert.True(nota IsNot Nothing, String.Join("|", Mensajes))
         Assert.Equal("PARCIAL MANUAL", nota("TipoNotaCredito"))
+        Assert.Equal(factura, nota("FacturaAfectada"))
         Assert.Equal(fiscal, Correlativo("NumActualNC"))
     End Sub
 
@@ -236,7 +263,7 @@ Public Class NotasTests
     Public Sub UnaNotaDeCreditoDeNotaDeEntregaUsaLaSerieNoFiscal()
         Caja()
         Dim numero As String = Correlativo("NumNotaCreditoNF")
-        Dim impreso As Long = Largo(Impresos)
+        Dim impreso As Long = Largo(ArchivoReportes)
         EnCaja("FormaLibre", Sub()
             Globales.ConfigPOS.ManejaDocNoFiscal = True
             Abrir(Of Frm_NotaCredito)(Keys.F3, Sub(nc)
@@ -252,7 +279,7 @@ Public Class NotasTests
         Assert.True(nota IsNot Nothing, String.Join("|", Mensajes))
         Assert.Equal("F01-00000903", nota("FacturaAfectada"))
         Assert.NotEqual(numero, Correlativo("NumNotaCreditoNF"))
-        Assert.Contains(numero, Desde(Impresos, impreso))
+        Assert.Contains(numero, Desde(ArchivoReportes, impreso))
     End Sub
 
     ' A debit note for two articles charged on an invoice (Frm_Opciones Alt+H), printed on the free
@@ -263,7 +290,7 @@ Public Class NotasTests
         Caja()
         Dim numero As String = Correlativo("NumActualNotaDebitoPOS")
         Dim antes As Decimal = Stock("A0004")
-        Dim impreso As Long = Largo(Impresos)
+        Dim impreso As Long = Largo(ArchivoReportes)
         EnCaja("FormaLibre", Sub()
             Globales.ConfigPOS.Modulos.ManejaNDebito = True
             Abrir(Of Frm_NotaDebito)(Keys.Alt Or Keys.H, Sub(nd)
@@ -286,7 +313,7 @@ Public Class NotasTests
         Assert.Equal(2, Cuenta("NotaDebitoLINE", $"NumNota = '{numero}'"))
         Assert.Equal(antes - 1, Stock("A0004"))
         Assert.NotEqual(numero, Correlativo("NumActualNotaDebitoPOS"))
-        Dim texto As String = Desde(Impresos, impreso)
+        Dim texto As String = Desde(ArchivoReportes, impreso)
         Assert.Contains("FormaLibre_NotaDebito", texto)
         Assert.Contains(numero, texto)
     End Sub
