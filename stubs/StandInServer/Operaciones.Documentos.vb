@@ -7,12 +7,16 @@
 Partial Public NotInheritable Class Operaciones
     Private Shared ReadOnly Partes() As String = {"HDR", "LINE", "SERIAL", "UBICACIONES", "LOTES"}
 
-    ' The tables of a kind of document, made on first use with the columns of the invoice's.
+    ' The tables of a kind of document, with the columns of the invoice's (added to a table another
+    ' job's seed made with fewer).
     Private Shared Function Piezas(tipo As String) As String()
-        For Each p As String In Partes.Where(Function(x) Not Db.Tables.Contains(tipo & x))
-            Dim t As DataTable = Db.Tables("Factura" & p).Clone()
-            t.TableName = tipo & p
-            Db.Tables.Add(t)
+        For Each p As String In Partes
+            Dim t As DataTable = If(Db.Tables(tipo & p), Db.Tables.Add(tipo & p))
+            For Each c As DataColumn In Db.Tables("Factura" & p).Columns.Cast(Of DataColumn)().Where(Function(x) Not t.Columns.Contains(x.ColumnName)).ToArray()
+                t.Columns.Add(c.ColumnName, c.DataType)
+            Next
+            ' The forms' totals read a line's quantity from its sixth column (Cells(5)).
+            If p = "LINE" Then t.Columns("Cantidad").SetOrdinal(5)
         Next
         Return Partes
     End Function
