@@ -47,8 +47,32 @@ Public Class DocumentosTests
         Return Impreso(0).Length
     End Function
 
+    ' The sale paid in cash (F6) and saved, the register printing on "PrinterX" (its branch shows the
+    ' invoice report); hands back the saved invoice.
+    Private Shared Function Pagar(p As Frm_Main) As DataRow
+        Dim numero As String = p.Lbl_NroFactura.Text, modelo As String = ConfigCaja.ModeloImpresora, auto As Boolean = ConfigPOS.ImprimirDocAuto
+        EnUi(Sub()
+                 ConfigCaja.ModeloImpresora = "PrinterX"
+                 ConfigPOS.ImprimirDocAuto = False
+                 Responder(Of ReportsLaunch)(Sub(r) r.Close())
+                 Responder(Of Frm_Pago)(Sub(f)
+                                            f.Btn_Efectivo.PerformClick()
+                                            f.Btn_Agregar.PerformClick()
+                                            f.Btn_guardar.PerformClick()
+                                            If f.Visible Then f.Close()
+                                        End Sub)
+                 Tecla(p, "Frm_Main_KeyDown", Keys.F6)
+                 ConfigCaja.ModeloImpresora = modelo
+                 ConfigPOS.ImprimirDocAuto = auto
+             End Sub)
+        Dim h() As DataRow = TablaServidor("FacturaHDR").Select($"NumFactura = '{numero}'")
+        Assert.True(h.Length = 1, String.Join("|", Mensajes))
+        Return h(0)
+    End Function
+
     ' A delivery order of two lines is saved with the control number the cashier confirms and printed
-    ' on the free-form printer; loaded back (Alt+L) it becomes the sale in Frm_Main.
+    ' on the free-form printer; loaded back (Alt+L) it becomes the sale in Frm_Main, which is paid and
+    ' saved as an invoice made from it.
     <Fact>
     Public Sub LaOrdenDeEntregaSeGuardaImprimeYCargaEnLaVenta()
         Dim p As Frm_Main = IniciarCaja()
@@ -80,7 +104,10 @@ Public Class DocumentosTests
         Assert.True(venta.Tables.Contains("LINE") AndAlso venta.Tables("LINE").Rows.Count = 2, String.Join("|", Mensajes))
         Assert.Equal("NE", venta.Tables("HDR").Rows(0)("DocumentoBase"))
         Assert.Equal(numero, venta.Tables("HDR").Rows(0)("NumDocBase"))
-        EnUi(Sub() p.Reiniciar())
+        Dim factura As DataRow = Pagar(p)
+        Assert.Equal({"NE", numero}, {factura("DocumentoBase"), factura("NumDocBase")})
+        Assert.Equal(2, TablaServidor("FacturaLINE").Select($"NumFactura = '{factura("NumFactura")}'").Length)
+        Assert.True(TablaServidor("NotasEntrega").Select($"NumNotaEntrega = '{numero}'").Single()("Facturada"))
     End Sub
 
     ' A quote of two lines is saved, printed (report Cotizacion) and marked to be sent; reopened, it
@@ -189,7 +216,8 @@ Public Class DocumentosTests
     End Sub
 
     ' The ERP's pending orders and quotes are imported ("Sincronizar Profit" in F5's list) through
-    ' Profit 2K8 and 2K12 as parked sales of the register; one is recalled into the sale. A second
+    ' Profit 2K8 and 2K12 as parked sales of the register; one is recalled into the sale, paid and
+    ' saved, and leaves the parked list. A second
     ' import brings nothing twice, and a document the POS can't price stays pending in the ERP.
     <Fact>
     Public Sub LosPedidosYCotizacionesDelERPQuedanEnEsperaYSeRecuperan()
@@ -229,7 +257,10 @@ Public Class DocumentosTests
         Assert.Equal("1003", erpDocs.Select("Enviado = false").Single()("NumFactura").ToString())
         Assert.Equal(2, p.DatosFactura.Tables("LINE").Rows.Count)
         Assert.Equal("V-20111222", p.DatosFactura.Tables("HDR").Rows(0)("Rif"))
-        EnUi(Sub() p.Reiniciar())
+        Dim factura As DataRow = Pagar(p)
+        Assert.Equal("V-20111222", factura("Rif"))
+        Assert.Equal(2, TablaServidor("FacturaLINE").Select($"NumFactura = '{factura("NumFactura")}'").Length)
+        Assert.Empty(TablaServidor("EsperaHDR").Select("NumFactura = 'PD2K8-1001'"))
     End Sub
 
     ' The store's ERP: Profit of the version, orders and quotes, its service on this machine.

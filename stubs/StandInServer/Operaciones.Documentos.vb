@@ -45,7 +45,8 @@ Partial Public NotInheritable Class Operaciones
         Return Conjunto(Tabla("LINE", Filas(tipo & "LINE", filtro), tipo & "LINE"))
     End Function
 
-    ' Stores the tables the program sent in place of the document's earlier copy (column/value pairs).
+    ' Stores the tables the program sent in place of the document's earlier copy (column/value pairs);
+    ' a value the program left empty takes the empty value of its type, as the database's defaults do.
     Private Shared Sub DocGuardar(tipo As String, ds As DataSet, ParamArray clave() As Object)
         For Each p As String In Piezas(tipo)
             For Each r As DataRow In Filas(tipo & p, clave)
@@ -53,7 +54,10 @@ Partial Public NotInheritable Class Operaciones
             Next
             If ds.Tables.Contains(p) Then
                 For Each r As DataRow In ds.Tables(p).Rows.Cast(Of DataRow)().Where(Function(x) x.RowState <> DataRowState.Deleted)
-                    Copiar(r, Agregar(tipo & p))
+                    Dim n As DataRow = Agregar(tipo & p)
+                    For Each c As DataColumn In r.Table.Columns.Cast(Of DataColumn)().Where(Function(x) Not IsDBNull(r(x)) AndAlso n.Table.Columns.Contains(x.ColumnName))
+                        n(c.ColumnName) = r(c)
+                    Next
                 Next
             End If
         Next

@@ -90,8 +90,10 @@ Partial Public NotInheritable Class Operaciones
         Almacenar("Anticipos", DatosAnticipo)
         Almacenar("Reintegros", DatosReintegro)
         Almacenar("Denominacion", DenominacionEfectivoReintegroOM)
-        ' A delivery note or quote the invoice was made from is marked as invoiced.
+        ' A delivery note or quote the invoice was made from is marked as invoiced; a recalled parked
+        ' sale (FA) leaves the parked list.
         For Each d As DataRow In If(DatosDocRecuperado?.Rows.Cast(Of DataRow)(), {})
+            If "FA".Equals(d("TipoDoc")) Then BorrarEspera(d("NumDoc"))
             If d.Table.Columns.Contains("NumDoc") AndAlso Db.Tables.Contains("NotasEntrega") Then
                 For Each n As DataRow In Filas("NotasEntrega", "NumNotaEntrega", d("NumDoc"))
                     n("Facturada") = True
