@@ -88,14 +88,15 @@ Public Module Entorno
     Private Sub Atender(f As Form)
         If Respuestas.Any(Function(r) r(f)) OrElse Not f.GetType().Name.StartsWith("FrmMensaje") Then Exit Sub
         Dim texto As Control = f.Controls.Find("LblMensaje", True).FirstOrDefault()
-        Mensajes.Add(If(texto IsNot Nothing, texto.Text, f.GetType().Name))
+        Dim declinar As Boolean = Not Donar AndAlso texto IsNot Nothing AndAlso texto.Text = "¿Desea realizar un donativo?"
+        If Not declinar Then Mensajes.Add(If(texto IsNot Nothing, texto.Text, f.GetType().Name))
         Dim boton As Control = f.Controls.Find("Btn_Aceptar", True).Concat(f.Controls.Find("Btn1", True)).FirstOrDefault()
-        If Not Donar AndAlso texto IsNot Nothing AndAlso texto.Text = "¿Desea realizar un donativo?" Then boton = f.Controls.Find("Btn_Cancelar", True).FirstOrDefault()
+        If declinar Then boton = f.Controls.Find("Btn_Cancelar", True).FirstOrDefault()
         If boton IsNot Nothing Then CType(boton, Object).PerformClick() Else f.Close()
     End Sub
 
     ' The cashier declines the donation the processing of a sale offers while a campaign is active,
-    ' unless the test is the donation's own.
+    ' unless the test is the donation's own; the offer declined is not counted among the messages.
     Public Property Donar As Boolean
 
     ' An answer for the first modal form of type T: the action fills it in and closes it.
