@@ -1,11 +1,24 @@
 ' Delivery orders, quotes, the invoices made from them and withholding vouchers (issue 14); the
 ' import of the ERP's orders and quotes (issue 22).
+' Delivery orders, quotes, the invoices made from them and withholding vouchers (issue 14); the
+' import of the ERP's orders and quotes (issue 22).
 Public Class DocumentosTests
-    ' The program reads and writes amounts in the store's locale (es-VE), as start.sh runs it.
+    Implements IDisposable
+    Private Cultura As Globalization.CultureInfo
+
+    ' The program reads and writes amounts in the store's locale (es-VE), as start.sh runs it; the
+    ' other tests get their locale back.
     Public Sub New()
         Limpiar()
         AceptarCajas()
-        EnUi(Sub() Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-VE"))
+        EnUi(Sub()
+                 Cultura = Threading.Thread.CurrentThread.CurrentCulture
+                 Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-VE")
+             End Sub)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        EnUi(Sub() Threading.Thread.CurrentThread.CurrentCulture = Cultura)
     End Sub
 
     Private Shared Sub Tecla(f As Form, manejador As String, k As Keys, Optional control As Control = Nothing)
