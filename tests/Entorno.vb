@@ -98,7 +98,7 @@ Public Module Entorno
     End Sub
 
     ' The cashier declines the donation the processing of a sale offers while a campaign is active,
-    ' unless the test is the donation's own.
+    ' unless the test is the donation's own; the offer declined is not counted among the messages.
     Public Property Donar As Boolean
 
     ' An answer for the first modal form of type T: the action fills it in and closes it.

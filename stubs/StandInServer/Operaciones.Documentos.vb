@@ -7,12 +7,16 @@
 Partial Public NotInheritable Class Operaciones
     Private Shared ReadOnly Partes() As String = {"HDR", "LINE", "SERIAL", "UBICACIONES", "LOTES"}
 
-    ' The tables of a kind of document, made on first use with the columns of the invoice's.
+    ' The tables of a kind of document, with the columns of the invoice's (added to a table another
+    ' job's seed made with fewer).
     Private Shared Function Piezas(tipo As String) As String()
-        For Each p As String In Partes.Where(Function(x) Not Db.Tables.Contains(tipo & x))
-            Dim t As DataTable = Db.Tables("Factura" & p).Clone()
-            t.TableName = tipo & p
-            Db.Tables.Add(t)
+        For Each p As String In Partes
+            Dim t As DataTable = If(Db.Tables(tipo & p), Db.Tables.Add(tipo & p))
+            For Each c As DataColumn In Db.Tables("Factura" & p).Columns.Cast(Of DataColumn)().Where(Function(x) Not t.Columns.Contains(x.ColumnName)).ToArray()
+                t.Columns.Add(c.ColumnName, c.DataType)
+            Next
+            ' The forms' totals read a line's quantity from its sixth column (Cells(5)).
+            If p = "LINE" Then t.Columns("Cantidad").SetOrdinal(5)
         Next
         For Each p As String In Partes
             ColumnasDeFactura(Db.Tables(tipo & p), p)
@@ -44,7 +48,8 @@ Partial Public NotInheritable Class Operaciones
         Return Conjunto(Tabla("LINE", Filas(tipo & "LINE", filtro), tipo & "LINE"))
     End Function
 
-    ' Stores the tables the program sent in place of the document's earlier copy (column/value pairs).
+    ' Stores the tables the program sent in place of the document's earlier copy (column/value pairs);
+    ' a value the program left empty takes the empty value of its type, as the database's defaults do.
     Private Shared Sub DocGuardar(tipo As String, ds As DataSet, ParamArray clave() As Object)
         For Each p As String In Piezas(tipo)
             For Each r As DataRow In Filas(tipo & p, clave)
@@ -52,7 +57,10 @@ Partial Public NotInheritable Class Operaciones
             Next
             If ds.Tables.Contains(p) Then
                 For Each r As DataRow In ds.Tables(p).Rows.Cast(Of DataRow)().Where(Function(x) x.RowState <> DataRowState.Deleted)
-                    Copiar(r, Agregar(tipo & p))
+                    Dim n As DataRow = Agregar(tipo & p)
+                    For Each c As DataColumn In r.Table.Columns.Cast(Of DataColumn)().Where(Function(x) Not IsDBNull(r(x)) AndAlso n.Table.Columns.Contains(x.ColumnName))
+                        n(c.ColumnName) = r(c)
+                    Next
                 Next
             End If
         Next
