@@ -90,7 +90,7 @@ Public Class EventosTests
                                             End Sub)
                  p.btn_opciones.PerformClick()
              End Sub)
-        Assert.True(filas > 0 AndAlso CDec(detalle) = CDec(fondo), $"{filas} {detalle} {fondo} | " & String.Join("|", Mensajes))
+        Assert.True(filas > 0 AndAlso detalle <> "" AndAlso CDec(detalle) = CDec(fondo), $"{filas} {detalle} {fondo} | " & String.Join("|", Mensajes))
         Assert.Contains("Corte X generado satisfactoriamente", Mensajes)
         Assert.NotEqual("", Desde(RegistroImpresoras, antes))
         Assert.True(p.Enabled)
@@ -104,7 +104,7 @@ Public Class EventosTests
         Dim p As Frm_Main = IniciarCaja()
         Dim pagado As New List(Of Decimal), usd As Decimal, eur As Decimal, moneda As String = "", numero As String = ""
         Dim momento = Now
-        For Each s In {"A10", "B05"}
+        For Each s In {"A02", "B01", "C05"}
             Responder(Of Frm_EfectivoOMSeriales)(Sub(f)
                                                      f.Txt_serial.Text = s
                                                      f.Btn_Agregar.PerformClick()
@@ -113,10 +113,12 @@ Public Class EventosTests
         Next
         Responder(Of Frm_EfectivoOM)(Sub(om)
                                          Tecla(om, "Txt_Montous_KeyDown", Keys.Enter, om.Txt_Montous)
-                                         om.Btn_d10.PerformClick()
-                                         pagado.Add(CDec(om.txt_Pagado.Text))
-                                         om.Btn_d5.PerformClick()
-                                         pagado.Add(CDec(om.txt_Pagado.Text))
+                                         For Each b In {om.Btn_d2, om.Btn_d1, om.Btn_d5}
+                                             Olvidar()
+                                             b.PerformClick()
+                                             pagado.Add(CDec(om.txt_Pagado.Text))
+                                         Next
+                                         pagado.Add(CDec(om.txt_aPagar.Text))
                                          om.Btn_Aceptar.PerformClick()
                                      End Sub)
         Responder(Of Frm_VueltoEfectivoOM)(Sub(v)
@@ -156,7 +158,7 @@ Public Class EventosTests
                      ConfigTickera.PrinterTipoDocumento = tipo
                  End Try
              End Sub)
-        Assert.True(pagado.Count = 2 AndAlso pagado(0) = 10D AndAlso pagado(1) = 15D, String.Join(";", pagado) & " | " & String.Join("|", Mensajes))
+        Assert.True(pagado.Count = 4 AndAlso pagado(0) = 2D AndAlso pagado(1) = 3D AndAlso pagado(2) = pagado(3), String.Join(";", pagado) & " | " & String.Join("|", Mensajes))
         Assert.Equal("EUROS", moneda)
         Assert.InRange(eur, usd * ConfigPOS.TasaCambio.TasaUsd / ConfigPOS.TasaCambio.TasaEuro - 0.02D, usd * ConfigPOS.TasaCambio.TasaUsd / ConfigPOS.TasaCambio.TasaEuro + 0.02D)
         Dim lineas = TablaServidor("CobrosLINE").Select($"NroCobro = '{TablaServidor("FacturaHDR").Select($"NumFactura = '{numero}'").Single()("NCobro")}' AND TipoCobro = 'Efectivo OM'")

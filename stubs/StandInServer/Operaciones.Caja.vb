@@ -483,6 +483,7 @@ Partial Public NotInheritable Class Operaciones
     Public Shared Function GetArqueoCaja_FondoDeCaja(CodApertura As String, CodigoVendedorPOS As String, NroTurno As Integer, TipoReporte As String) As DataSet
         Dim t As DataTable = Tabla("Table", Fondo(CodApertura, Vendedor(TipoReporte, CodigoVendedorPOS), Turno(TipoReporte, NroTurno)), "FondoCajaLINE")
         t.Columns.Add("DescripcionMoneda")
+        t.Columns("MontoUSD").ColumnName = "MontoUsd" ' as Frm_ListaMov's grid names it (Mono's grid finds a column by its exact name)
         For Each r As DataRow In t.Rows
             r("DescripcionMoneda") = Fila("Monedas", "CodigoMoneda", r("TipoMoneda"))?("DescripcionMoneda")
         Next
