@@ -3,7 +3,7 @@ Public Class Frm_VistaPrevia
 
 
     Private Sub Frm_VistaPrevia_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        Frm_Banner.Close()
+        Frm_Banner.Dispose() ' not Close: under Mono a form the modal preview disables ignores Close
 
     End Sub
     Private Sub Frm_Opciones_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown

@@ -59,6 +59,54 @@ Public Class EventosTests
         Assert.True(p.Enabled)
     End Sub
 
+    ' Enter on a sale's line in Frm_Main: on its ISLR code, Frm_SelectorRetencion shows the code the
+    ' customer's default gave it, F3 picks another of the customer's codes and Aceptar writes it to the
+    ' line; on its description, Frm_Banner covers the screen while the preview is open and goes with it.
+    <Fact>
+    Public Sub LaLineaCambiaSuRetencionYMuestraSuVistaPrevia()
+        Dim p As Frm_Main = IniciarCaja()
+        Dim vistos As New List(Of String), codigo As String = "", banner As Boolean
+        Dim previa = ConfigPOS.Interfaces.VistaPreviaArticulos
+        EnUi(Sub()
+                 p.Reiniciar()
+                 p.Cmb_Prefijo.Text = "J"
+                 p.txt_cedula.Text = "40111222"
+                 Invocar(p, "Txt_cedula_KeyDown", p.txt_cedula, New KeyEventArgs(Keys.Enter))
+                 p.txt_barra.Text = "7591234500509"
+                 Invocar(p, "Txt_barra_KeyDown", p.txt_barra, New KeyEventArgs(Keys.Enter))
+                 Responder(Of Frm_SelectorRetencion)(Sub(r)
+                                                         vistos.Add(r.Txt_CodRetencion.Text & " " & r.Txt_DescRetencion.Text)
+                                                         Responder(Of Frm_Busqueda)(Sub(b)
+                                                                                        b.Grd_Busqueda.CurrentCell = b.Grd_Busqueda.Rows.Cast(Of DataGridViewRow).First(Function(f) "ISLR-S05".Equals(f.Cells("CodRetencion").Value)).Cells("CodRetencion")
+                                                                                        b.Btn_Aceptar.PerformClick()
+                                                                                    End Sub)
+                                                         Tecla(r, "Frm_SelectorRetencion_KeyDown", Keys.F3)
+                                                         vistos.Add(r.Txt_CodRetencion.Text & " " & r.Txt_DescRetencion.Text & " " & r.Txt_PorcRetencion.Text)
+                                                         r.Btn_Aceptar.PerformClick()
+                                                     End Sub)
+                 ' The customer entered again once the sale has a line shows the line's ISLR column.
+                 Invocar(p, "Txt_cedula_KeyDown", p.txt_cedula, New KeyEventArgs(Keys.Enter))
+                 Supervisor()
+                 p.grd_articulos.CurrentCell = p.grd_articulos.Rows(0).Cells("CodRetISLR")
+                 Invocar(p, "Grd_articulos_KeyDown", p.grd_articulos, New KeyEventArgs(Keys.Enter))
+                 codigo = p.grd_articulos.Rows(0).Cells("CodRetISLR").Value
+                 ConfigPOS.Interfaces.VistaPreviaArticulos = True
+                 Responder(Of Frm_VistaPrevia)(Sub(v)
+                                                   banner = Application.OpenForms.OfType(Of Frm_Banner)().Any(Function(b) b.Visible)
+                                                   v.Close()
+                                               End Sub)
+                 p.grd_articulos.CurrentCell = p.grd_articulos.Rows(0).Cells("Descripcion")
+                 Invocar(p, "Grd_articulos_KeyDown", p.grd_articulos, New KeyEventArgs(Keys.Enter))
+                 ConfigPOS.Interfaces.VistaPreviaArticulos = previa
+             End Sub)
+        EnUi(Sub() banner = banner AndAlso Not Application.OpenForms.OfType(Of Frm_Banner)().Any(Function(b) b.Visible))
+        EnUi(Sub() p.Reiniciar())
+        Assert.Equal({"ISLR-S02 Honorarios profesionales", "ISLR-S05 Servicios de instalación 5,00"}, vistos)
+        Assert.Equal("ISLR-S05", codigo)
+        Assert.True(banner, String.Join("|", Mensajes))
+        Assert.True(p.Enabled)
+    End Sub
+
     ' The X count (F11 in the options): F8 prints the X report on the AEG printer, and the float's
     ' link opens Frm_ListaMov with the float's movements, adding up to the screen's amount.
     <Fact>
