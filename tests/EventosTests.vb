@@ -1,7 +1,8 @@
 ' The forms written from their callers (issue 6) and the events joined to their handlers (issue 8),
 ' run from the program's start: the forma-libre control number corrected from the correlative
-' screen, the X count's F8 and drill-down link, the USD cash screen's note buttons and the change
-' screen's euro button in a payment, and a delivery note printed as a ticket.
+' screen, a sale line's withholding selector and preview banner, the X count's F8 and drill-down
+' link, the USD cash screen's note buttons and the change screen's euro button in a payment, and a
+' delivery note printed as a ticket.
 Public Class EventosTests
     Public Sub New()
         Limpiar()
