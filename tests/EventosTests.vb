@@ -7,12 +7,14 @@ Public Class EventosTests
     Public Sub New()
         Limpiar()
         AceptarCajas()
-        EnUi(Sub() Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-VE"))
+        EnUi(Sub() Threading.Thread.CurrentThread.CurrentCulture = Ve)
     End Sub
 
     Private Shared Sub Tecla(f As Form, manejador As String, k As Keys, Optional control As Control = Nothing)
         Invocar(f, manejador, If(control, f), New KeyEventArgs(k))
     End Sub
+
+    Private Shared ReadOnly Ve As Globalization.CultureInfo = Globalization.CultureInfo.GetCultureInfo("es-VE")
 
     Private Shared Sub Supervisor()
         Responder(Of Frm_Autorizacion)(Sub(a)
@@ -139,7 +141,7 @@ Public Class EventosTests
                                             End Sub)
                  p.btn_opciones.PerformClick()
              End Sub)
-        Assert.True(filas > 0 AndAlso detalle <> "" AndAlso CDec(detalle) = CDec(fondo), $"{filas} {detalle} {fondo} | " & String.Join("|", Mensajes))
+        Assert.True(filas > 0 AndAlso detalle <> "" AndAlso Decimal.Parse(detalle, Ve) = Decimal.Parse(fondo, Ve), $"{filas} {detalle} {fondo} | " & String.Join("|", Mensajes))
         Assert.Contains("Corte X generado satisfactoriamente", Mensajes)
         Assert.NotEqual("", Desde(RegistroImpresoras, antes))
         Assert.True(p.Enabled)
