@@ -133,7 +133,7 @@ Partial Public Class Frm_Cotizacion
         Dim TotalGeneral As Decimal = 0
 
         For i As Integer = 0 To Grd_Articulos.RowCount - 1
-            CantArticulos += CDec(Grd_Articulos.Rows(i).Cells("Cantidad").Value) 'CANT
+            CantArticulos += CDec(Grd_Articulos.Rows(i).Cells(5).Value) 'CANT
             TotalSubTotal += CDec(Grd_Articulos.Rows(i).Cells("TotalLinea").Value)
             TotalImpuesto += CDec(Grd_Articulos.Rows(i).Cells("MontoImpuesto").Value)
             ' The bolívar discount total includes the line, loyalty and payment-method discounts.

@@ -150,7 +150,7 @@ Partial Public Class Frm_NotaDeEntrega
         Dim montodescfidel As Decimal = 0
         'AQUI ENCONTRAMOS LOS TOTALES EN BOLIVARES Y EN USD
         For i As Integer = 0 To grd_articulos.RowCount - 1
-            descuentosArticulos += CDec(grd_articulos.Rows(i).Cells("MontoDescuento").Value)
+            descuentosArticulos += CDec(grd_articulos.Rows(i).Cells(5).Value)
             subtotalArticulos += CDec(grd_articulos.Rows(i).Cells("TotalLinea").Value)
             ivaArticulos += CDec(grd_articulos.Rows(i).Cells("MontoImpuesto").Value)
             descuentos_ += CDec(grd_articulos.Rows(i).Cells("MontoDescuento").Value) +
