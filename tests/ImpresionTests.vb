@@ -26,7 +26,11 @@ Public Class ImpresionTests
                                        Invocar(o, "Frm_Opciones_KeyDown", o, New KeyEventArgs(tecla))
                                        Invocar(o, "Frm_Opciones_KeyDown", o, New KeyEventArgs(Keys.Escape))
                                    End Sub)
-        EnUi(Sub() Invocar(principal, "Frm_Main_KeyDown", principal, New KeyEventArgs(Keys.F7)))
+        ' The options built afresh, with the settings the test has just given (an earlier test's may be kept).
+        EnUi(Sub()
+                 EVSAZA.My.MyProject.Forms.Frm_Opciones = Nothing
+                 Invocar(principal, "Frm_Main_KeyDown", principal, New KeyEventArgs(Keys.F7))
+             End Sub)
     End Sub
 
     ' Reprint (F7 in the options) of the document of a kind that the filter (number or RIF) finds.
