@@ -37,8 +37,16 @@ Partial Public NotInheritable Class Operaciones
         Return Tablas("BancosMerchant")
     End Function
 
+    ' The notes of a currency, with the count and total the cash calculator fills in.
     Public Shared Function GetDenominaciosByCodMoneda(CodMoneda As String) As DataSet
-        Return Consulta("Denominaciones", "CodMoneda", CodMoneda)
+        Dim ds As DataSet = Consulta("Denominaciones", "CodMoneda", CodMoneda)
+        For Each c As String In {"Cantidad", "Total"}
+            ds.Tables(0).Columns.Add(c, GetType(Decimal))
+            For Each r As DataRow In ds.Tables(0).Rows
+                r(c) = 0D
+            Next
+        Next
+        Return ds
     End Function
 
     ' The accounts of a merchant affiliation, by acquiring bank and card type.

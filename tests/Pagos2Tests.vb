@@ -1,0 +1,147 @@
+' The rest of the payment methods of Frm_Pago (issue 12): one sale paid at once with the methods the
+' register takes by hand (cash by notes, foreign cash, cheque, food cards, coupons, other tenders),
+' with change; as PagosTests, the register prints on "PrinterX" and the invoice is checked on the
+' stand-in server with its payments.
+Public Class Pagos2Tests
+    Private ReadOnly P As Frm_Main
+
+    Public Sub New()
+        Limpiar()
+        P = IniciarCaja()
+        IniciarPasarelas()
+        EnUi(Sub()
+                 Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-VE")
+                 P.Reiniciar()
+             End Sub)
+        ' No donation is made: the question is declined whenever the sale offers it.
+        Respuestas.Add(Function(f)
+                           Dim m = TryCast(f, FrmMensaje_AceptarCancelar)
+                           If m Is Nothing OrElse Not m.LblMensaje.Text.Contains("donativo") Then Return False
+                           m.Btn_Cancelar.PerformClick()
+                           Return True
+                       End Function)
+        ' The tender a method opens Frm_FormasPago for, and its bank, are the first offered.
+        Siempre(Of Frm_FormasPago)(Sub(t) t.FLPanel_FormaPago.Controls.OfType(Of Button)().First().PerformClick())
+        Siempre(Of Frm_Bancos)(Sub(t) t.FLPanel_Bancos.Controls.OfType(Of Button)().First().PerformClick())
+    End Sub
+
+    ' An answer for every modal form of type T.
+    Private Shared Sub Siempre(Of T As Form)(accion As Action(Of T))
+        Respuestas.Add(Function(f)
+                           If TypeOf f IsNot T Then Return False
+                           accion(CType(f, T))
+                           Return True
+                       End Function)
+    End Sub
+
+    ' A customer and some articles by barcode, then F6 with the register on the given gateway
+    ' ("S" Sitef, "" none); the payment form is answered by the action. Hands back the invoice number.
+    Private Function Vender(articulos As Integer, tipo As String, accion As Action(Of Frm_Pago)) As String
+        Dim numero As String = ""
+        EnUi(Sub()
+                 P.txt_cedula.Text = "12345678"
+                 Invocar(P, "Txt_cedula_KeyDown", P.txt_cedula, New KeyEventArgs(Keys.Enter))
+                 For i As Integer = 1 To articulos
+                     P.txt_barra.Text = "7591234500011"
+                     Invocar(P, "Txt_barra_KeyDown", P.txt_barra, New KeyEventArgs(Keys.Enter))
+                 Next
+                 numero = P.Lbl_NroFactura.Text
+                 Dim modelo As String = EVSAZA.Globales.ConfigCaja.ModeloImpresora, auto As Boolean = EVSAZA.Globales.ConfigPOS.ImprimirDocAuto
+                 EVSAZA.Globales.ConfigCaja.ModeloImpresora = "PrinterX"
+                 EVSAZA.Globales.ConfigPOS.ImprimirDocAuto = False
+                 Pasarela(tipo)
+                 Responder(Of ReportsLaunch)(Sub(r) r.Close())
+                 Responder(Of Frm_Pago)(Sub(f)
+                                            accion(f)
+                                            If f.Visible Then f.Btn_Cancelar.PerformClick()
+                                        End Sub)
+                 Invocar(P, "Frm_Main_KeyDown", P, New KeyEventArgs(Keys.F6))
+                 Pasarela("")
+                 EVSAZA.Globales.ConfigCaja.ModeloImpresora = modelo
+                 EVSAZA.Globales.ConfigPOS.ImprimirDocAuto = auto
+             End Sub)
+        Return numero
+    End Function
+
+    Private Shared Sub Pasarela(tipo As String)
+        Dim caja As Object = EVSAZA.Globales.ConfigCaja
+        caja.GetType().GetProperty("PasarelaPago").SetValue(caja, tipo <> "")
+        caja.GetType().GetProperty("TipoPasarelaPago").SetValue(caja, tipo)
+        EVSAZA.Globales.stf.CargarConfiguracion()
+        If tipo = "S" Then EVSAZA.Globales.stf.Login()
+    End Sub
+
+    Private Shared Sub Tecla(f As Form, metodo As String, k As Keys)
+        Invocar(f, metodo, f, New KeyEventArgs(k))
+    End Sub
+
+    Private Shared Function Lineas(numero As String) As DataRow()
+        Dim hdr As DataRow = TablaServidor("FacturaHDR").Select($"NumFactura = '{numero}'").Single()
+        Return TablaServidor("CobrosLINE").Select($"NroCobro = '{hdr("NCobro")}'")
+    End Function
+
+    ' A method by its button, an amount in Bs (or in USD where the method takes dollars) and its
+    ' reference, added as a payment line.
+    Private Shared Sub Pagar(f As Frm_Pago, boton As String, monto As Decimal, Optional usd As Boolean = False)
+        CType(f.Controls.Find(boton, True)(0), Object).PerformClick()
+        If usd Then f.Txt_Usd.Text = FormatNumber(monto, 2) Else f.Txt_Monto.Text = FormatNumber(monto, 2)
+        f.Txt_NroTransaccion.Text = "R" & boton.Length & f.Cobros.Tables("LINE").Rows.Count
+        f.Txt_Lote.Text = "1"
+        f.Btn_Agregar.PerformClick()
+    End Sub
+
+    ' Ten articles paid with 2 notes of 50 Bs counted in the calculator, cheque, food card and ticket,
+    ' corporate benefit, a 1 USD coupon, other tenders and withholdings, 5 EUR in notes, and 10 USD
+    ' for the rest: the change goes back in Bs, and each payment is saved with the invoice.
+    <Fact>
+    Public Sub UnaVentaSePagaConVariasFormasYMonedasYDaVuelto()
+        Dim pagos As New List(Of Integer)
+        Dim vuelto As Decimal
+        EVSAZA.Globales.ConfigPOS.Interfaces.CalculadorDenomEfectivo = True
+        Responder(Of Frm_DenominacionesEfectivo)(Sub(d)
+                                                     d.Grd_Monedas.CurrentCell = d.Grd_Monedas.Rows(1).Cells("Cantidad")
+                                                     Invocar(d, "Grd_Monedas_KeyDown", d.Grd_Monedas, New KeyEventArgs(Keys.Enter))
+                                                     d.Btn_Aceptar.PerformClick()
+                                                 End Sub)
+        Responder(Of Frm_Monto)(Sub(m)
+                                    m.txt_filtro.Text = "2"
+                                    m.Btn_Aceptar.PerformClick()
+                                End Sub)
+        Responder(Of Frm_EfectivoOM)(Sub(e)
+                                         e.Btn_EuroM.PerformClick()
+                                         e.Txt_Montous.Text = FormatNumber(5, 2)
+                                         e.Btn_e5.PerformClick()
+                                         e.Btn_Agregar.PerformClick()
+                                         e.Btn_Aceptar.PerformClick()
+                                     End Sub)
+        Responder(Of Frm_PagoRapidoOM)(Sub(r)
+                                           r.Txt_Monto.Text = FormatNumber(10, 2)
+                                           r.Btn_Aceptar.PerformClick()
+                                       End Sub)
+        Responder(Of Frm_Vueltos)(Sub(v)
+                                      vuelto = CDec(v.txt_aPagar.Text)
+                                      v.Btn_Efectivo.PerformClick()
+                                      v.Btn_Agregar.PerformClick()
+                                      v.Btn_Aceptar.PerformClick()
+                                  End Sub)
+        Dim numero As String = Vender(10, "", Sub(f)
+                                                  f.Btn_Efectivo.PerformClick()
+                                                  Tecla(f, "Frm_Pago_KeyDown", Keys.F4)
+                                                  For Each m In {("Btn_Cheque", 50D), ("Btn_TarjAlimentacion", 30D), ("Btn_TckAlimentacion", 20D), ("Btn_BeneficioCorp", 10D),
+                                                                 ("Btn_OtrasFormasPago", 10D), ("Btn_OtrasRetenciones", 10D)}
+                                                      Pagar(f, m.Item1, m.Item2)
+                                                  Next
+                                                  Pagar(f, "Btn_Cupon", 1, True)
+                                                  f.Btn_EfectivoOM.PerformClick()
+                                                  f.Btn_PagoRapidoOM.PerformClick()
+                                                  pagos.Add(f.Cobros.Tables("LINE").Rows.Count)
+                                                  Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
+                                              End Sub)
+        Assert.True(Mensajes.Count = 0, String.Join("|", Mensajes))
+        Dim l As DataRow() = Lineas(numero)
+        Assert.Equal({"Efectivo", "Cheque", "Tarjeta alimentación", "Ticket alimentación", "Beneficio Corporativo", "Otras Formas de Pago",
+                      "Otras Retenciones", "Cupon", "Efectivo OM", "Efectivo OM"}, l.Select(Function(x) CStr(x("TipoCobro"))))
+        Assert.Equal(100D, CDec(l(0)("Monto")))
+        Assert.Equal(vuelto, CDec(TablaServidor("VueltosHDR").Select($"NDocumento = '{numero}'").Single()("MontoVuelto")))
+    End Sub
+End Class
