@@ -17,7 +17,7 @@ Partial Class Frm_Pago
     Friend WithEvents Lbl_Banco As Label
     Friend WithEvents Label1 As Label
     Friend WithEvents Label5 As Label
-    Friend WithEvents Btn_Cheque As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents Btn_Cheque As KLK_ComponentesVisuales.Buttons.RJButton
     Friend WithEvents Lbl_FormaPago As Label
     Friend WithEvents Txt_NroTransaccion As DevComponents.DotNetBar.Controls.TextBoxX
     Friend WithEvents Txt_Monto As DevComponents.DotNetBar.Controls.TextBoxX
@@ -34,8 +34,8 @@ Partial Class Frm_Pago
     Friend WithEvents Txt_baseIGTF As DevComponents.DotNetBar.Controls.TextBoxX
     Friend WithEvents Txt_TMontoIGTF As DevComponents.DotNetBar.Controls.TextBoxX
     Friend WithEvents Txt_MontoIGTF As DevComponents.DotNetBar.Controls.TextBoxX
-    Friend WithEvents Btn_TarjAlimentacion As DevComponents.DotNetBar.ButtonX
-    Friend WithEvents Btn_TckAlimentacion As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents Btn_TarjAlimentacion As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_TckAlimentacion As KLK_ComponentesVisuales.Buttons.RJButton
     Friend WithEvents ToolTip1 As ToolTip
     Friend WithEvents Txt_MontoIGTF_usd As DevComponents.DotNetBar.Controls.TextBoxX
     Friend WithEvents Txt_Usd1 As DevComponents.DotNetBar.Controls.TextBoxX
@@ -43,7 +43,7 @@ Partial Class Frm_Pago
     Friend WithEvents Label32 As Label
     Friend WithEvents lblfecha As Label
     Friend WithEvents Label31 As Label
-    Friend WithEvents Btn_OtrasRetenciones As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents Btn_OtrasRetenciones As KLK_ComponentesVisuales.Buttons.RJButton
     Friend WithEvents Lbl_Vendedor As Label
     Friend WithEvents Txt_NomVendedorCobro As DevComponents.DotNetBar.Controls.TextBoxX
     Friend WithEvents Lbl_CodVendedorCobro As Label

@@ -21,8 +21,15 @@ Public Class Pagos2Tests
                            Return True
                        End Function)
         ' The tender a method opens Frm_FormasPago for, and its bank, are the first offered.
-        Siempre(Of Frm_FormasPago)(Sub(t) t.FLPanel_FormaPago.Controls.OfType(Of Button)().First().PerformClick())
-        Siempre(Of Frm_Bancos)(Sub(t) t.FLPanel_Bancos.Controls.OfType(Of Button)().First().PerformClick())
+        Siempre(Of Frm_FormasPago)(Sub(t)
+                                       File.AppendAllText("/tmp/p2.log", "FP " & t.FLPanel_FormaPago.Controls.Count & vbLf)
+                                       t.FLPanel_FormaPago.Controls.OfType(Of Button)().First().PerformClick()
+                                       File.AppendAllText("/tmp/p2.log", "FP fin" & vbLf)
+                                   End Sub)
+        Siempre(Of Frm_Bancos)(Sub(t)
+                                   File.AppendAllText("/tmp/p2.log", "BA " & t.FLPanel_Bancos.Controls.Count & vbLf)
+                                   t.FLPanel_Bancos.Controls.OfType(Of Button)().First().PerformClick()
+                               End Sub)
     End Sub
 
     ' An answer for every modal form of type T.
@@ -52,7 +59,11 @@ Public Class Pagos2Tests
                  Pasarela(tipo)
                  Responder(Of ReportsLaunch)(Sub(r) r.Close())
                  Responder(Of Frm_Pago)(Sub(f)
-                                            accion(f)
+                                            Try
+                                                accion(f)
+                                            Catch ex As Exception
+                                                Mensajes.Add(ex.ToString())
+                                            End Try
                                             If f.Visible Then f.Btn_Cancelar.PerformClick()
                                         End Sub)
                  Invocar(P, "Frm_Main_KeyDown", P, New KeyEventArgs(Keys.F6))
@@ -82,10 +93,12 @@ Public Class Pagos2Tests
 
     ' A method by its button, an amount in Bs (or in USD where the method takes dollars) and its
     ' reference, added as a payment line.
-    Private Shared Sub Pagar(f As Frm_Pago, boton As String, monto As Decimal, Optional usd As Boolean = False)
-        CType(f.Controls.Find(boton, True)(0), Object).PerformClick()
+    Private Shared Sub Pagar(f As Frm_Pago, boton As Button, monto As Decimal, Optional usd As Boolean = False)
+        File.AppendAllText("/tmp/p2.log", boton.Text & " " & f.Cobros.Tables("LINE").Rows.Count & " " & String.Join("|", Mensajes) & vbLf)
+        boton.PerformClick()
+        File.AppendAllText("/tmp/p2.log", "clic " & f.Lbl_FormaPago.Text & vbLf)
         If usd Then f.Txt_Usd.Text = FormatNumber(monto, 2) Else f.Txt_Monto.Text = FormatNumber(monto, 2)
-        f.Txt_NroTransaccion.Text = "R" & boton.Length & f.Cobros.Tables("LINE").Rows.Count
+        f.Txt_NroTransaccion.Text = "R" & boton.Text.Length & f.Cobros.Tables("LINE").Rows.Count
         f.Txt_Lote.Text = "1"
         f.Btn_Agregar.PerformClick()
     End Sub
@@ -96,6 +109,10 @@ Public Class Pagos2Tests
     <Fact>
     Public Sub UnaVentaSePagaConVariasFormasYMonedasYDaVuelto()
         Dim pagos As New List(Of Integer)
+        Call New Threading.Thread(Sub()
+                                      Threading.Thread.Sleep(45000)
+                                      File.AppendAllText("/tmp/p2.log", String.Join(", ", Application.OpenForms.Cast(Of Form)().Select(Function(x) x.GetType().Name & If(x.Visible, "+V", "") & If(x.Modal, "+M", "") & If(x.Enabled, "+E", ""))) & vbLf)
+                                  End Sub) With {.IsBackground = True}.Start()
         Dim vuelto As Decimal
         EVSAZA.Globales.ConfigPOS.Interfaces.CalculadorDenomEfectivo = True
         Responder(Of Frm_DenominacionesEfectivo)(Sub(d)
@@ -104,16 +121,22 @@ Public Class Pagos2Tests
                                                      d.Btn_Aceptar.PerformClick()
                                                  End Sub)
         Responder(Of Frm_Monto)(Sub(m)
+                                    File.AppendAllText("/tmp/p2.log", "Monto" & vbLf)
                                     m.txt_filtro.Text = "2"
                                     m.Btn_Aceptar.PerformClick()
                                 End Sub)
         Responder(Of Frm_EfectivoOM)(Sub(e)
                                          e.Btn_EuroM.PerformClick()
                                          e.Txt_Montous.Text = FormatNumber(5, 2)
+                                         Invocar(e, "Txt_Montous_KeyDown", e.Txt_Montous, New KeyEventArgs(Keys.Enter))
                                          e.Btn_e5.PerformClick()
-                                         e.Btn_Agregar.PerformClick()
                                          e.Btn_Aceptar.PerformClick()
                                      End Sub)
+        Responder(Of Frm_EfectivoOMSeriales)(Sub(e)
+                                                 e.Txt_serial.Text = "EA12345678"
+                                                 e.Btn_Agregar.PerformClick()
+                                                 e.Btn_Aceptar.PerformClick()
+                                             End Sub)
         Responder(Of Frm_PagoRapidoOM)(Sub(r)
                                            r.Txt_Monto.Text = FormatNumber(10, 2)
                                            r.Btn_Aceptar.PerformClick()
@@ -125,14 +148,17 @@ Public Class Pagos2Tests
                                       v.Btn_Aceptar.PerformClick()
                                   End Sub)
         Dim numero As String = Vender(10, "", Sub(f)
-                                                  f.Btn_Efectivo.PerformClick()
-                                                  Tecla(f, "Frm_Pago_KeyDown", Keys.F4)
-                                                  For Each m In {("Btn_Cheque", 50D), ("Btn_TarjAlimentacion", 30D), ("Btn_TckAlimentacion", 20D), ("Btn_BeneficioCorp", 10D),
-                                                                 ("Btn_OtrasFormasPago", 10D), ("Btn_OtrasRetenciones", 10D)}
+                                                  For Each m In {(f.Btn_TarjAlimentacion, 30D), (f.Btn_Cheque, 50D), (f.Btn_TckAlimentacion, 20D), (f.Btn_BeneficioCorp, 10D),
+                                                                 (f.Btn_OtrasFormasPago, 10D), (f.Btn_OtrasRetenciones, 10D)}
                                                       Pagar(f, m.Item1, m.Item2)
                                                   Next
-                                                  Pagar(f, "Btn_Cupon", 1, True)
+                                                  Pagar(f, f.Btn_Cupon, 1, True)
+                                                  File.AppendAllText("/tmp/p2.log", "E " & String.Join("|", Mensajes) & vbLf)
+                                                  f.Btn_Efectivo.PerformClick()
+                                                  Tecla(f, "Frm_Pago_KeyDown", Keys.F4)
+                                                  File.AppendAllText("/tmp/p2.log", "OM " & f.Cobros.Tables("LINE").Rows.Count & " " & String.Join("|", Mensajes) & vbLf)
                                                   f.Btn_EfectivoOM.PerformClick()
+                                                  File.AppendAllText("/tmp/p2.log", "R " & f.Cobros.Tables("LINE").Rows.Count & " " & String.Join("|", Mensajes) & vbLf)
                                                   f.Btn_PagoRapidoOM.PerformClick()
                                                   pagos.Add(f.Cobros.Tables("LINE").Rows.Count)
                                                   Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
