@@ -22,14 +22,9 @@ Public Class Pagos2Tests
                        End Function)
         ' The tender a method opens Frm_FormasPago for, and its bank, are the first offered.
         Siempre(Of Frm_FormasPago)(Sub(t)
-                                       File.AppendAllText("/tmp/p2.log", "FP " & t.FLPanel_FormaPago.Controls.Count & vbLf)
                                        t.FLPanel_FormaPago.Controls.OfType(Of Button)().First().PerformClick()
-                                       File.AppendAllText("/tmp/p2.log", "FP fin" & vbLf)
                                    End Sub)
-        Siempre(Of Frm_Bancos)(Sub(t)
-                                   File.AppendAllText("/tmp/p2.log", "BA " & t.FLPanel_Bancos.Controls.Count & vbLf)
-                                   t.FLPanel_Bancos.Controls.OfType(Of Button)().First().PerformClick()
-                               End Sub)
+        Siempre(Of Frm_Bancos)(Sub(t) t.FLPanel_Bancos.Controls.OfType(Of Button)().First().PerformClick())
     End Sub
 
     ' An answer for every modal form of type T.
@@ -94,9 +89,7 @@ Public Class Pagos2Tests
     ' A method by its button, an amount in Bs (or in USD where the method takes dollars) and its
     ' reference, added as a payment line.
     Private Shared Sub Pagar(f As Frm_Pago, boton As Button, monto As Decimal, Optional usd As Boolean = False)
-        File.AppendAllText("/tmp/p2.log", boton.Text & " " & f.Cobros.Tables("LINE").Rows.Count & " " & String.Join("|", Mensajes) & vbLf)
         boton.PerformClick()
-        File.AppendAllText("/tmp/p2.log", "clic " & f.Lbl_FormaPago.Text & vbLf)
         If usd Then f.Txt_Usd.Text = FormatNumber(monto, 2) Else f.Txt_Monto.Text = FormatNumber(monto, 2)
         f.Txt_NroTransaccion.Text = "R" & boton.Text.Length & f.Cobros.Tables("LINE").Rows.Count
         f.Txt_Lote.Text = "1"
@@ -108,11 +101,6 @@ Public Class Pagos2Tests
     ' for the rest: the change goes back in Bs, and each payment is saved with the invoice.
     <Fact>
     Public Sub UnaVentaSePagaConVariasFormasYMonedasYDaVuelto()
-        Dim pagos As New List(Of Integer)
-        Call New Threading.Thread(Sub()
-                                      Threading.Thread.Sleep(45000)
-                                      File.AppendAllText("/tmp/p2.log", String.Join(", ", Application.OpenForms.Cast(Of Form)().Select(Function(x) x.GetType().Name & If(x.Visible, "+V", "") & If(x.Modal, "+M", "") & If(x.Enabled, "+E", ""))) & vbLf)
-                                  End Sub) With {.IsBackground = True}.Start()
         Dim vuelto As Decimal
         EVSAZA.Globales.ConfigPOS.Interfaces.CalculadorDenomEfectivo = True
         Responder(Of Frm_DenominacionesEfectivo)(Sub(d)
@@ -121,7 +109,6 @@ Public Class Pagos2Tests
                                                      d.Btn_Aceptar.PerformClick()
                                                  End Sub)
         Responder(Of Frm_Monto)(Sub(m)
-                                    File.AppendAllText("/tmp/p2.log", "Monto" & vbLf)
                                     m.txt_filtro.Text = "2"
                                     m.Btn_Aceptar.PerformClick()
                                 End Sub)
@@ -153,21 +140,91 @@ Public Class Pagos2Tests
                                                       Pagar(f, m.Item1, m.Item2)
                                                   Next
                                                   Pagar(f, f.Btn_Cupon, 1, True)
-                                                  File.AppendAllText("/tmp/p2.log", "E " & String.Join("|", Mensajes) & vbLf)
                                                   f.Btn_Efectivo.PerformClick()
                                                   Tecla(f, "Frm_Pago_KeyDown", Keys.F4)
-                                                  File.AppendAllText("/tmp/p2.log", "OM " & f.Cobros.Tables("LINE").Rows.Count & " " & String.Join("|", Mensajes) & vbLf)
+                                                  EVSAZA.Globales.ConfigPOS.Interfaces.CalculadorDenomEfectivo = False
                                                   f.Btn_EfectivoOM.PerformClick()
-                                                  File.AppendAllText("/tmp/p2.log", "R " & f.Cobros.Tables("LINE").Rows.Count & " " & String.Join("|", Mensajes) & vbLf)
                                                   f.Btn_PagoRapidoOM.PerformClick()
-                                                  pagos.Add(f.Cobros.Tables("LINE").Rows.Count)
                                                   Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
                                               End Sub)
         Assert.True(Mensajes.Count = 0, String.Join("|", Mensajes))
         Dim l As DataRow() = Lineas(numero)
-        Assert.Equal({"Efectivo", "Cheque", "Tarjeta alimentación", "Ticket alimentación", "Beneficio Corporativo", "Otras Formas de Pago",
-                      "Otras Retenciones", "Cupon", "Efectivo OM", "Efectivo OM"}, l.Select(Function(x) CStr(x("TipoCobro"))))
-        Assert.Equal(100D, CDec(l(0)("Monto")))
+        Assert.Equal({"Tarjeta alimentación", "Cheque", "Ticket alimentación", "Beneficio Corporativo", "Otras Formas de Pago", "Otras Retenciones",
+                      "Cupon", "EFECTIVO", "Efectivo OM", "Efectivo OM"}, l.Select(Function(x) CStr(x("TipoCobro"))))
+        Assert.Equal({30D, 50D, 36.5D, 100D}, {l(0)("Monto"), l(1)("Monto"), l(6)("Monto"), l(7)("Monto")}.Select(Function(m) Math.Round(CDec(m), 2)))
+        Assert.Equal({"", "", "", "", "", "", "", "", "EUROS", "DOLARES"}, l.Select(Function(x) CStr(x("ComentarioUSD"))))
         Assert.Equal(vuelto, CDec(TablaServidor("VueltosHDR").Select($"NDocumento = '{numero}'").Single()("MontoVuelto")))
+    End Sub
+
+    ' Paid in cash, the sale is saved without printing: F9 as a delivery-note document, F12 as a manual
+    ' invoice and F11 as a contingency invoice, these two with the supervisor's approval and the number
+    ' typed in Frm_SelcNumCorrelativo; each without the mode on gives the program's message.
+    <Fact>
+    Public Sub LaVentaSeGuardaSinImprimirManualYDeContingencia()
+        Dim casos = {(Keys.F9, P.Chk_NotaEntrega, ""), (Keys.F12, P.Chk_FactManual, "M0000" & Now.ToString("HHmmss")), (Keys.F11, P.chk_factcont, "C" & Now.ToString("HHmmss"))}
+        Dim guardadas As New List(Of String)
+        EVSAZA.Globales.ConfigPOS.ManejaDocNoFiscal = True
+        Siempre(Of Frm_Autorizacion)(Sub(a)
+                                         a.Txt_con.Text = "9999"
+                                         a.Btn_Aceptar.PerformClick()
+                                     End Sub)
+        For Each c In casos
+            Dim numero As String = Vender(1, "", Sub(f)
+                                                     f.Btn_Efectivo.PerformClick()
+                                                     f.Btn_Agregar.PerformClick()
+                                                     Tecla(f, "Frm_Pago_KeyDown", c.Item1)
+                                                     c.Item2.Checked = True
+                                                     Tecla(f, "Frm_Pago_KeyDown", c.Item1)
+                                                     Dim n = Application.OpenForms.OfType(Of Frm_SelcNumCorrelativo)().SingleOrDefault()
+                                                     If n IsNot Nothing Then
+                                                         n.txt_filtro.Text = c.Item3
+                                                         n.Btn_Aceptar.PerformClick()
+                                                     End If
+                                                 End Sub)
+            EnUi(Sub() c.Item2.Checked = False)
+            guardadas.Add(If(c.Item3 = "", numero, c.Item3))
+        Next
+        EVSAZA.Globales.ConfigPOS.ManejaDocNoFiscal = False
+        Assert.Equal({"Debe activar la modalidad de Nota de Entrega", "Debe activar la modalidad de facturación manual",
+                      "Debe activar la modalidad de facturación de Contigencia"}, Mensajes)
+        Dim hdr As DataTable = TablaServidor("FacturaHDR")
+        Assert.Equal({False, True, True}, guardadas.Select(Function(n) CBool(hdr.Select($"NumFactura = '{n}'").Single()("Manual"))))
+    End Sub
+
+    ' F8 sells on credit to a customer allowed it: the invoice is saved as a credit document with
+    ' nothing paid, and the collections job's Frm_CobroFactura finds it and collects it in cash.
+    <Fact>
+    Public Sub LaVentaACreditoSeGuardaYSeCobraDespues()
+        EVSAZA.Globales.ConfigPOS.Modulos.ManejaFacturacionACredito = True
+        Dim numero As String = Vender(2, "", Sub(f)
+                                                 EVSAZA.Globales.ClienteVentaCredito = True
+                                                 Tecla(f, "Frm_Pago_KeyDown", Keys.F8)
+                                                 Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
+                                             End Sub)
+        Dim doc As DataRow = TablaServidor("FacturasCredito").Select($"NumDoc = '{numero}'").Single()
+        Dim usd As Decimal = CDec(doc("MontoSinAplicarUSD"))
+        Assert.True(usd > 0, String.Join("|", Mensajes))
+        Assert.Equal("CREDITO", TablaServidor("FacturaHDR").Select($"NumFactura = '{numero}'").Single()("TipoFactura"))
+        Responder(Of Frm_CobroFactura)(Sub(c)
+                                           Responder(Of Frm_Busqueda)(Sub(b)
+                                                                          b.Grd_Busqueda.CurrentCell = b.Grd_Busqueda.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("CodCliente").Value) = CStr(doc("CodCliente"))).Cells("CodCliente")
+                                                                          b.Btn_Aceptar.PerformClick()
+                                                                      End Sub)
+                                           c.Btn_Buscar.PerformClick()
+                                           Dim fila As DataGridViewRow = c.Grd_Facturas.Rows.Cast(Of DataGridViewRow)().First(Function(x) CStr(x.Cells("NumDoc").Value) = numero)
+                                           fila.Cells("Sel").Value = True
+                                           Invocar(c, "SeleccionarLinea", c.Grd_Facturas, New DataGridViewCellEventArgs(fila.Cells("Sel").ColumnIndex, fila.Index))
+                                           c.Txt_aCobrarUsd.Text = FormatNumber(usd, 2)
+                                           c.Txt_aCobrar.Text = FormatNumber(usd * 36.5D, 2)
+                                           c.Btn_guardar.PerformClick()
+                                       End Sub)
+        Responder(Of Frm_PagoCred)(Sub(f)
+                                       f.Btn_Efectivo.PerformClick()
+                                       f.Btn_Agregar.PerformClick()
+                                       f.Btn_guardar.PerformClick()
+                                   End Sub)
+        Responder(Of Frm_Opciones)(Sub(o) Invocar(o, "OnKeyDown", New KeyEventArgs(Keys.F5)))
+        EnUi(Sub() Invocar(P, "OnKeyDown", New KeyEventArgs(Keys.F7)))
+        Assert.True(CDec(TablaServidor("FacturasCredito").Select($"NumDoc = '{numero}'").Single()("MontoSinAplicarUSD")) = 0, String.Join("|", Mensajes))
     End Sub
 End Class
