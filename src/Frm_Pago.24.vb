@@ -432,7 +432,7 @@ Partial Public Class Frm_Pago
                 Next i
             End If
 
-            If Btn_Efectivo.Checked Or Btn_TckAlimentacion.Checked Or Btn_OtrasRetenciones.Checked Or
+            If Btn_Efectivo.Checked Or Btn_Cheque.Checked Or Btn_TckAlimentacion.Checked Or Btn_OtrasRetenciones.Checked Or
                 Btn_BeneficioCorp.Checked Then
 
                 If CDec(Txt_Monto.Text) > CDec(Txt_Restan.Text) Then

@@ -13,10 +13,10 @@ Public Class Pagos2Tests
                  Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-VE")
                  P.Reiniciar()
              End Sub)
-        ' No donation is made: the question is declined whenever the sale offers it.
+        ' No donation is made and no voucher copy printed: those questions are declined whenever asked.
         Respuestas.Add(Function(f)
                            Dim m = TryCast(f, FrmMensaje_AceptarCancelar)
-                           If m Is Nothing OrElse Not m.LblMensaje.Text.Contains("donativo") Then Return False
+                           If m Is Nothing OrElse Not (m.LblMensaje.Text.Contains("donativo") OrElse m.LblMensaje.Text.StartsWith("¿Desea imprimir")) Then Return False
                            m.Btn_Cancelar.PerformClick()
                            Return True
                        End Function)
@@ -168,6 +168,7 @@ Public Class Pagos2Tests
                                          a.Txt_con.Text = "9999"
                                          a.Btn_Aceptar.PerformClick()
                                      End Sub)
+        Siempre(Of Frm_SelectorMonedaFormaLibre)(Sub(m) m.Btn_Aceptar.PerformClick())
         For Each c In casos
             Dim numero As String = Vender(1, "", Sub(f)
                                                      f.Btn_Efectivo.PerformClick()
@@ -191,11 +192,15 @@ Public Class Pagos2Tests
         Assert.Equal({False, True, True}, guardadas.Select(Function(n) CBool(hdr.Select($"NumFactura = '{n}'").Single()("Manual"))))
     End Sub
 
-    ' F8 sells on credit to a customer allowed it: the invoice is saved as a credit document with
-    ' nothing paid, and the collections job's Frm_CobroFactura finds it and collects it in cash.
+    ' F8 sells on credit to a customer allowed it: approved by the supervisor, the invoice is saved as a
+    ' credit document with nothing paid, and the collections job's Frm_CobroFactura finds it and collects it in cash.
     <Fact>
     Public Sub LaVentaACreditoSeGuardaYSeCobraDespues()
         EVSAZA.Globales.ConfigPOS.Modulos.ManejaFacturacionACredito = True
+        Siempre(Of Frm_Autorizacion)(Sub(a)
+                                         a.Txt_con.Text = "9999"
+                                         a.Btn_Aceptar.PerformClick()
+                                     End Sub)
         Dim numero As String = Vender(2, "", Sub(f)
                                                  EVSAZA.Globales.ClienteVentaCredito = True
                                                  Tecla(f, "Frm_Pago_KeyDown", Keys.F8)
@@ -226,5 +231,63 @@ Public Class Pagos2Tests
         Responder(Of Frm_Opciones)(Sub(o) Invocar(o, "OnKeyDown", New KeyEventArgs(Keys.F5)))
         EnUi(Sub() Invocar(P, "OnKeyDown", New KeyEventArgs(Keys.F7)))
         Assert.True(CDec(TablaServidor("FacturasCredito").Select($"NumDoc = '{numero}'").Single()("MontoSinAplicarUSD")) = 0, String.Join("|", Mensajes))
+    End Sub
+
+    ' Through the register's Sitef gateway (stubs/Pasarelas): a transfer, a mobile payment and a Zelle
+    ' checked by their references, BioPago, and 5 USD in cash for the rest with the change in Bs; each
+    ' line is saved with the reference the gateway approved.
+    <Fact>
+    Public Sub UnaVentaSePagaPorLaPasarelaConTransferenciaPagoMovilBioPagoYZelle()
+        For Each t In {GetType(Frm_SelectorTipoTranferenciaNacional), GetType(Frm_SelectorTipoPagoMovil), GetType(Frm_SelectorTipoBioPago), GetType(Frm_SelectorTipoTranferenciaInternacional)}
+            Respuestas.Add(Function(f)
+                               If f.GetType() IsNot t Then Return False
+                               CType(f.Controls.Find("Btn_PasarelaPago", True)(0), Button).PerformClick()
+                               Return True
+                           End Function)
+        Next
+        Responder(Of Frm_TranferenciaSitef)(Sub(t)
+                                                t.Cbo_BancoEmisor.SelectedIndex = 0
+                                                t.Txt_monto.Text = FormatNumber(50, 2)
+                                                t.Txt_referencia.Text = "11112222"
+                                                t.Btn_procesar.PerformClick()
+                                            End Sub)
+        Responder(Of Frm_PagoMovilSitef)(Sub(t)
+                                             t.Cbo_BancoEmisor.SelectedIndex = 0
+                                             t.Txt_telefono.Text = "04141112233"
+                                             t.Txt_monto.Text = FormatNumber(40, 2)
+                                             t.Txt_referencia.Text = "223344"
+                                             t.Btn_procesar.PerformClick()
+                                         End Sub)
+        Responder(Of Frm_BioPagoSitef)(Sub(t)
+                                           t.Txt_monto.Text = FormatNumber(30, 2)
+                                           t.Btn_procesar.PerformClick()
+                                       End Sub)
+        Responder(Of Frm_ZelleSitef)(Sub(t)
+                                         t.Txt_telefono.Text = "04141112233"
+                                         t.Txt_monto.Text = FormatNumber(1, 2)
+                                         t.Txt_Referencia.Text = "ZL334455"
+                                         t.Btn_procesar.PerformClick()
+                                     End Sub)
+        Responder(Of Frm_PagoRapidoOM)(Sub(r)
+                                           r.Txt_Monto.Text = FormatNumber(5, 2)
+                                           r.Btn_Aceptar.PerformClick()
+                                       End Sub)
+        Responder(Of Frm_Vueltos)(Sub(v)
+                                      v.Btn_Efectivo.PerformClick()
+                                      v.Btn_Agregar.PerformClick()
+                                      v.Btn_Aceptar.PerformClick()
+                                  End Sub)
+        Dim numero As String = Vender(6, "S", Sub(f)
+                                                  For Each b In {f.Btn_Transferencia, f.Btn_PagoMovil, f.Btn_BioPago, f.Btn_TransferenciaOM, f.Btn_PagoRapidoOM}
+                                                      b.PerformClick()
+                                                  Next
+                                                  Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
+                                              End Sub)
+        Dim l As DataRow() = Lineas(numero)
+        Assert.True(l.Length = 5, String.Join("|", Mensajes))
+        Assert.Equal({"Transferencia", "Pago móvil", "BioPago", "Transferencia OM", "Efectivo OM"}, l.Select(Function(x) CStr(x("TipoCobro"))))
+        Assert.Equal({"11112222", "223344", "ZL334455"}, {l(0)("NTransaccion"), l(1)("NTransaccion"), l(3)("NTransaccion")})
+        Dim pasarela As String = File.ReadAllText(OperacionesPasarela)
+        Assert.Contains($"""referencia"":""{l(2)("NTransaccion")}""", pasarela)
     End Sub
 End Class
