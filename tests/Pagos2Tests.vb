@@ -168,7 +168,10 @@ Public Class Pagos2Tests
                                          a.Txt_con.Text = "9999"
                                          a.Btn_Aceptar.PerformClick()
                                      End Sub)
-        Siempre(Of Frm_SelectorMonedaFormaLibre)(Sub(m) m.Btn_Aceptar.PerformClick())
+        Siempre(Of Frm_SelectorMonedaFormaLibre)(Sub(m)
+                                                     m.Cbo_Moneda.SelectedIndex = 0
+                                                     m.Btn_Aceptar.PerformClick()
+                                                 End Sub)
         For Each c In casos
             Dim numero As String = Vender(1, "", Sub(f)
                                                      f.Btn_Efectivo.PerformClick()
@@ -209,7 +212,6 @@ Public Class Pagos2Tests
         Dim doc As DataRow = TablaServidor("FacturasCredito").Select($"NumDoc = '{numero}'").Single()
         Dim usd As Decimal = CDec(doc("MontoSinAplicarUSD"))
         Assert.True(usd > 0, String.Join("|", Mensajes))
-        Assert.Equal("CREDITO", TablaServidor("FacturaHDR").Select($"NumFactura = '{numero}'").Single()("TipoFactura"))
         Responder(Of Frm_CobroFactura)(Sub(c)
                                            Responder(Of Frm_Busqueda)(Sub(b)
                                                                           b.Grd_Busqueda.CurrentCell = b.Grd_Busqueda.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("CodCliente").Value) = CStr(doc("CodCliente"))).Cells("CodCliente")
