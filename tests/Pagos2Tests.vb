@@ -186,13 +186,16 @@ Public Class Pagos2Tests
                                                      End If
                                                  End Sub)
             EnUi(Sub() c.Item2.Checked = False)
-            guardadas.Add(If(c.Item3 = "", numero, c.Item3))
+            guardadas.Add(numero)
         Next
         EVSAZA.Globales.ConfigPOS.ManejaDocNoFiscal = False
         Assert.Equal({"Debe activar la modalidad de Nota de Entrega", "Debe activar la modalidad de facturación manual",
                       "Debe activar la modalidad de facturación de Contigencia"}, Mensajes)
+        ' The manual and contingency numbers are the invoice's printed number; F9's is the non-fiscal series'.
         Dim hdr As DataTable = TablaServidor("FacturaHDR")
-        Assert.Equal({False, True, True}, guardadas.Select(Function(n) CBool(hdr.Select($"NumFactura = '{n}'").Single()("Manual"))))
+        Dim impresos = guardadas.Select(Function(n) CStr(hdr.Select($"NumFactura = '{n}'").Single()("NumTicketFiscal"))).ToArray()
+        Assert.Equal({casos(1).Item3, casos(2).Item3}, impresos.Skip(1))
+        Assert.True(CBool(hdr.Select($"NumFactura = '{guardadas(0)}'").Single()("NoFiscal")))
     End Sub
 
     ' F8 sells on credit to a customer allowed it: approved by the supervisor, the invoice is saved as a
@@ -291,5 +294,38 @@ Public Class Pagos2Tests
         Assert.Equal({"11112222", "223344", "ZL334455"}, {l(0)("NTransaccion"), l(1)("NTransaccion"), l(3)("NTransaccion")})
         Dim pasarela As String = File.ReadAllText(OperacionesPasarela)
         Assert.Contains($"""referencia"":""{l(2)("NTransaccion")}""", pasarela)
+    End Sub
+
+    ' 2 USD from the customer's gift card, 1 USD from the customer's wallet (each looked up by its code
+    ' in its own form), and the rest in Bs cash.
+    <Fact>
+    Public Sub UnaVentaSePagaConGiftCardYWallet()
+        Responder(Of Frm_PagoGiftCard)(Sub(g)
+                                           g.Txt_Codigo_Tarjeta.Text = "GC-2001"
+                                           Invocar(g, "Txt_Codigo_Tarjeta_KeyDown", g.Txt_Codigo_Tarjeta, New KeyEventArgs(Keys.Enter))
+                                           g.Txt_Monto.Text = FormatNumber(2, 2)
+                                           g.Btn_Agregar.PerformClick()
+                                           g.Btn_guardar.PerformClick()
+                                       End Sub)
+        Responder(Of Frm_PagoWallet)(Sub(w)
+                                         w.Txt_Codigo_Wallet.Text = "W-2002"
+                                         Invocar(w, "Txt_Codigo_Tarjeta_KeyDown", w.Txt_Codigo_Wallet, New KeyEventArgs(Keys.Enter))
+                                         w.Txt_MontoUsd.Text = FormatNumber(1, 2)
+                                         w.Txt_Monto.Text = FormatNumber(36.5, 2)
+                                         w.Btn_Agregar.PerformClick()
+                                         w.Btn_guardar.PerformClick()
+                                     End Sub)
+        Dim numero As String = Vender(3, "", Sub(f)
+                                                 f.Btn_GiftCard.PerformClick()
+                                                 f.Btn_Wallet.PerformClick()
+                                                 f.Btn_Efectivo.PerformClick()
+                                                 f.Btn_Agregar.PerformClick()
+                                                 Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
+                                             End Sub)
+        Dim l As DataRow() = Lineas(numero)
+        Assert.True(l.Length = 3, String.Join("|", Mensajes))
+        Assert.Equal({"Gift Card", "Wallet", "EFECTIVO"}, l.Select(Function(x) CStr(x("TipoCobro"))))
+        Assert.Equal({73D, 36.5D}, {l(0)("Monto"), l(1)("Monto")}.Select(Function(m) Math.Round(CDec(m), 2)))
+        Assert.Equal("GC-2001", l(0)("NTransaccion"))
     End Sub
 End Class
