@@ -40,6 +40,7 @@ Public Class Pagos2Tests
     ' ("S" Sitef, "" none); the payment form is answered by the action. Hands back the invoice number.
     Private Function Vender(articulos As Integer, tipo As String, accion As Action(Of Frm_Pago)) As String
         Dim numero As String = ""
+        Try
         EnUi(Sub()
                  P.txt_cedula.Text = "12345678"
                  Invocar(P, "Txt_cedula_KeyDown", P.txt_cedula, New KeyEventArgs(Keys.Enter))
@@ -66,6 +67,9 @@ Public Class Pagos2Tests
                  EVSAZA.Globales.ConfigCaja.ModeloImpresora = modelo
                  EVSAZA.Globales.ConfigPOS.ImprimirDocAuto = auto
              End Sub)
+        Catch ex As Exception
+            Throw New Exception(ex.Message & " Mensajes: " & String.Join("|", Mensajes), ex)
+        End Try
         Return numero
     End Function
 
@@ -234,6 +238,7 @@ Public Class Pagos2Tests
                                        f.Btn_guardar.PerformClick()
                                    End Sub)
         Responder(Of Frm_Opciones)(Sub(o) Invocar(o, "OnKeyDown", New KeyEventArgs(Keys.F5)))
+        EVSAZA.Globales.ConfigPOS.Modulos.ManejaFacturacionACredito = True
         EnUi(Sub() Invocar(P, "OnKeyDown", New KeyEventArgs(Keys.F7)))
         Assert.True(CDec(TablaServidor("FacturasCredito").Select($"NumDoc = '{numero}'").Single()("MontoSinAplicarUSD")) = 0, String.Join("|", Mensajes))
     End Sub
@@ -297,9 +302,9 @@ Public Class Pagos2Tests
     End Sub
 
     ' 2 USD from the customer's gift card, 1 USD from the customer's wallet (each looked up by its code
-    ' in its own form), and the rest in Bs cash.
+    ' in its own form), 20 Bs by card through MegaSoft (stubs/Pasarelas), and the rest in Bs cash.
     <Fact>
-    Public Sub UnaVentaSePagaConGiftCardYWallet()
+    Public Sub UnaVentaSePagaConGiftCardWalletYMegaSoft()
         Responder(Of Frm_PagoGiftCard)(Sub(g)
                                            g.Txt_Codigo_Tarjeta.Text = "GC-2001"
                                            Invocar(g, "Txt_Codigo_Tarjeta_KeyDown", g.Txt_Codigo_Tarjeta, New KeyEventArgs(Keys.Enter))
@@ -315,17 +320,28 @@ Public Class Pagos2Tests
                                          w.Btn_Agregar.PerformClick()
                                          w.Btn_guardar.PerformClick()
                                      End Sub)
+        ' The wallet's charge is confirmed with the supervisor's password.
+        Responder(Of Frm_Autorizacion)(Sub(a)
+                                           a.Txt_con.Text = "9999"
+                                           a.Btn_Aceptar.PerformClick()
+                                       End Sub)
         Dim numero As String = Vender(3, "", Sub(f)
                                                  f.Btn_GiftCard.PerformClick()
                                                  f.Btn_Wallet.PerformClick()
+                                                 EVSAZA.Globales.ms.MerchantConectado = True
+                                                 f.Btn_Merchant.PerformClick()
+                                                 f.Txt_Monto.Text = FormatNumber(20, 2)
+                                                 f.Btn_Agregar.PerformClick()
+                                                 EVSAZA.Globales.ms.MerchantConectado = False
                                                  f.Btn_Efectivo.PerformClick()
                                                  f.Btn_Agregar.PerformClick()
                                                  Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
                                              End Sub)
         Dim l As DataRow() = Lineas(numero)
-        Assert.True(l.Length = 3, String.Join("|", Mensajes))
-        Assert.Equal({"Gift Card", "Wallet", "EFECTIVO"}, l.Select(Function(x) CStr(x("TipoCobro"))))
-        Assert.Equal({73D, 36.5D}, {l(0)("Monto"), l(1)("Monto")}.Select(Function(m) Math.Round(CDec(m), 2)))
+        Assert.True(l.Length = 4, String.Join("|", Mensajes))
+        Assert.Equal({"Gift Card", "Wallet", "Merchant", "EFECTIVO"}, l.Select(Function(x) CStr(x("TipoCobro"))))
+        Assert.Equal({73D, 36.5D, 20D}, {l(0)("Monto"), l(1)("Monto"), l(2)("Monto")}.Select(Function(m) Math.Round(CDec(m), 2)))
         Assert.Equal("GC-2001", l(0)("NTransaccion"))
+        Assert.Contains($"""referencia"":""{l(2)("NTransaccion")}""", File.ReadAllText(OperacionesPasarela))
     End Sub
 End Class
