@@ -221,8 +221,13 @@ Public Class Pagos2Tests
         Assert.True(usd > 0, String.Join("|", Mensajes))
         Responder(Of Frm_CobroFactura)(Sub(c)
                                            Responder(Of Frm_Busqueda)(Sub(b)
-                                                                          b.Grd_Busqueda.CurrentCell = b.Grd_Busqueda.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("CodCliente").Value) = CStr(doc("CodCliente"))).Cells("CodCliente")
-                                                                          b.Btn_Aceptar.PerformClick()
+                                                                          Try
+                                                                              b.Grd_Busqueda.CurrentCell = b.Grd_Busqueda.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("CodCliente").Value) = CStr(doc("CodCliente"))).Cells("CodCliente")
+                                                                              b.Btn_Aceptar.PerformClick()
+                                                                          Catch ex As Exception
+                                                                              Mensajes.Add($"{ex.Message} {doc("CodCliente")} {b.Grd_Busqueda.RowCount}")
+                                                                              b.Close()
+                                                                          End Try
                                                                       End Sub)
                                            c.Btn_Buscar.PerformClick()
                                            Dim fila As DataGridViewRow = c.Grd_Facturas.Rows.Cast(Of DataGridViewRow)().First(Function(x) CStr(x.Cells("NumDoc").Value) = numero)
@@ -237,9 +242,20 @@ Public Class Pagos2Tests
                                        f.Btn_Agregar.PerformClick()
                                        f.Btn_guardar.PerformClick()
                                    End Sub)
-        Responder(Of Frm_Opciones)(Sub(o) Invocar(o, "OnKeyDown", New KeyEventArgs(Keys.F5)))
-        EVSAZA.Globales.ConfigPOS.Modulos.ManejaFacturacionACredito = True
-        EnUi(Sub() Invocar(P, "OnKeyDown", New KeyEventArgs(Keys.F7)))
+        Responder(Of Frm_Opciones)(Sub(o)
+                                       Invocar(o, "OnKeyDown", New KeyEventArgs(Keys.F5))
+                                       If o.Visible Then
+                                           Mensajes.Add($"DBG {o.Btn_cobro.Enabled} {o.Btn_cobro.Visible} {o.Btn_cobro.CanSelect} {o.Btn_cobro.Parent?.Name} {o.Btn_cobro.Parent?.Visible}")
+                                           o.Close()
+                                       End If
+                                   End Sub)
+        ' The cashier logs in again after the sale, as CobrosTests begins (the login reloads the settings).
+        EnUi(Sub()
+                 P.Hide()
+                 Entrar("1234")
+                 EVSAZA.Globales.ConfigPOS.Modulos.ManejaFacturacionACredito = True
+                 Invocar(P, "OnKeyDown", New KeyEventArgs(Keys.F7))
+             End Sub)
         Assert.True(CDec(TablaServidor("FacturasCredito").Select($"NumDoc = '{numero}'").Single()("MontoSinAplicarUSD")) = 0, String.Join("|", Mensajes))
     End Sub
 
@@ -313,7 +329,7 @@ Public Class Pagos2Tests
                                            g.Btn_guardar.PerformClick()
                                        End Sub)
         Responder(Of Frm_PagoWallet)(Sub(w)
-                                         w.Txt_Codigo_Wallet.Text = "W-2002"
+                                         w.Txt_Codigo_Wallet.Text = "W-3001"
                                          Invocar(w, "Txt_Codigo_Tarjeta_KeyDown", w.Txt_Codigo_Wallet, New KeyEventArgs(Keys.Enter))
                                          w.Txt_MontoUsd.Text = FormatNumber(1, 2)
                                          w.Txt_Monto.Text = FormatNumber(36.5, 2)
@@ -325,20 +341,20 @@ Public Class Pagos2Tests
                                            a.Txt_con.Text = "9999"
                                            a.Btn_Aceptar.PerformClick()
                                        End Sub)
+        EVSAZA.Globales.ms.MerchantConectado = True
         Dim numero As String = Vender(3, "", Sub(f)
                                                  f.Btn_GiftCard.PerformClick()
                                                  f.Btn_Wallet.PerformClick()
-                                                 EVSAZA.Globales.ms.MerchantConectado = True
                                                  f.Btn_Merchant.PerformClick()
                                                  f.Txt_Monto.Text = FormatNumber(20, 2)
                                                  f.Btn_Agregar.PerformClick()
-                                                 EVSAZA.Globales.ms.MerchantConectado = False
                                                  f.Btn_Efectivo.PerformClick()
                                                  f.Btn_Agregar.PerformClick()
                                                  Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
                                              End Sub)
+        EVSAZA.Globales.ms.MerchantConectado = False
         Dim l As DataRow() = Lineas(numero)
-        Assert.True(l.Length = 4, String.Join("|", Mensajes))
+        Assert.True(l.Length = 4, String.Join("|", Mensajes.Concat(l.Select(Function(x) CStr(x("TipoCobro"))))))
         Assert.Equal({"Gift Card", "Wallet", "Merchant", "EFECTIVO"}, l.Select(Function(x) CStr(x("TipoCobro"))))
         Assert.Equal({73D, 36.5D, 20D}, {l(0)("Monto"), l(1)("Monto"), l(2)("Monto")}.Select(Function(m) Math.Round(CDec(m), 2)))
         Assert.Equal("GC-2001", l(0)("NTransaccion"))
