@@ -38,11 +38,11 @@ Public Class Pagos2Tests
 
     ' A customer and some articles by barcode, then F6 with the register on the given gateway
     ' ("S" Sitef, "" none); the payment form is answered by the action. Hands back the invoice number.
-    Private Function Vender(articulos As Integer, tipo As String, accion As Action(Of Frm_Pago)) As String
+    Private Function Vender(articulos As Integer, tipo As String, accion As Action(Of Frm_Pago), Optional cliente As String = "12345678") As String
         Dim numero As String = ""
         Try
         EnUi(Sub()
-                 P.txt_cedula.Text = "12345678"
+                 P.txt_cedula.Text = cliente
                  Invocar(P, "Txt_cedula_KeyDown", P.txt_cedula, New KeyEventArgs(Keys.Enter))
                  For i As Integer = 1 To articulos
                      P.txt_barra.Text = "7591234500011"
@@ -215,19 +215,15 @@ Public Class Pagos2Tests
                                                  EVSAZA.Globales.ClienteVentaCredito = True
                                                  Tecla(f, "Frm_Pago_KeyDown", Keys.F8)
                                                  Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
-                                             End Sub)
+                                             End Sub, "V-20111222")
         Dim doc As DataRow = TablaServidor("FacturasCredito").Select($"NumDoc = '{numero}'").Single()
         Dim usd As Decimal = CDec(doc("MontoSinAplicarUSD"))
         Assert.True(usd > 0, String.Join("|", Mensajes))
+        Assert.StartsWith("Limite de crédito", Mensajes.Single())
         Responder(Of Frm_CobroFactura)(Sub(c)
                                            Responder(Of Frm_Busqueda)(Sub(b)
-                                                                          Try
-                                                                              b.Grd_Busqueda.CurrentCell = b.Grd_Busqueda.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("CodCliente").Value) = CStr(doc("CodCliente"))).Cells("CodCliente")
-                                                                              b.Btn_Aceptar.PerformClick()
-                                                                          Catch ex As Exception
-                                                                              Mensajes.Add($"{ex.Message} {doc("CodCliente")} {b.Grd_Busqueda.RowCount}")
-                                                                              b.Close()
-                                                                          End Try
+                                                                          b.Grd_Busqueda.CurrentCell = b.Grd_Busqueda.Rows.Cast(Of DataGridViewRow)().First(Function(r) Convert.ToString(r.Cells("CodCliente").Value) = CStr(doc("CodCliente"))).Cells("CodCliente")
+                                                                          b.Btn_Aceptar.PerformClick()
                                                                       End Sub)
                                            c.Btn_Buscar.PerformClick()
                                            Dim fila As DataGridViewRow = c.Grd_Facturas.Rows.Cast(Of DataGridViewRow)().First(Function(x) CStr(x.Cells("NumDoc").Value) = numero)
@@ -242,13 +238,7 @@ Public Class Pagos2Tests
                                        f.Btn_Agregar.PerformClick()
                                        f.Btn_guardar.PerformClick()
                                    End Sub)
-        Responder(Of Frm_Opciones)(Sub(o)
-                                       Invocar(o, "OnKeyDown", New KeyEventArgs(Keys.F5))
-                                       If o.Visible Then
-                                           Mensajes.Add($"DBG {o.Btn_cobro.Enabled} {o.Btn_cobro.Visible} {o.Btn_cobro.CanSelect} {o.Btn_cobro.Parent?.Name} {o.Btn_cobro.Parent?.Visible}")
-                                           o.Close()
-                                       End If
-                                   End Sub)
+        Responder(Of Frm_Opciones)(Sub(o) Invocar(o, "OnKeyDown", New KeyEventArgs(Keys.F5)))
         ' The cashier logs in again after the sale, as CobrosTests begins (the login reloads the settings).
         EnUi(Sub()
                  P.Hide()
