@@ -350,4 +350,30 @@ Public Class Pagos2Tests
         Assert.Equal("GC-2001", l(0)("NTransaccion"))
         Assert.Contains($"""referencia"":""{l(2)("NTransaccion")}""", File.ReadAllText(OperacionesPasarela))
     End Sub
+
+    ' Cashea through Sitef: the order is created, its down payment validated and added as a line;
+    ' removing that line with F6 cancels the order at the gateway, and the sale is left unpaid.
+    <Fact>
+    Public Sub QuitarElPagoCasheaCancelaLaOrden()
+        Dim lineas As New List(Of Integer)
+        Siempre(Of Frm_Autorizacion)(Sub(a)
+                                         a.Txt_con.Text = "9999"
+                                         a.Btn_Aceptar.PerformClick()
+                                     End Sub)
+        Responder(Of Frm_SelectorTipoCashea)(Sub(t) t.Btn_PasarelaPago.PerformClick())
+        Responder(Of Frm_CasheaSitef)(Sub(t)
+                                          t.Txt_Monto.Text = FormatNumber(2, 2)
+                                          t.Btn_procesar.PerformClick()
+                                      End Sub)
+        Vender(4, "S", Sub(f)
+                           f.Btn_Cashea.PerformClick()
+                           lineas.Add(f.Cobros.Tables("LINE").Rows.Count)
+                           f.Grd_Pagos.CurrentCell = f.Grd_Pagos.Rows(0).Cells("NroLinea")
+                           Tecla(f, "Frm_Pago_KeyDown", Keys.F6)
+                           lineas.Add(f.Cobros.Tables("LINE").Rows.Count)
+                       End Sub)
+        Assert.True(lineas.SequenceEqual({1, 0}), String.Join("|", Mensajes.Concat(lineas.Select(Function(n) n.ToString()))))
+        Assert.Contains("Orden Cashea cancelada correctamente.", Mensajes)
+        Assert.Contains("""operacion"":""cancelar-orden""", File.ReadAllText(OperacionesPasarela))
+    End Sub
 End Class
