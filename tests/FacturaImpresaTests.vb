@@ -1,0 +1,136 @@
+' A paid sale saved with F2 and printed on the register's printer model (issue 12): ImprimirFiscal
+' (Frm_Pago.13.vb) sends it to the fiscal printer stand-ins' log, the ticket printer's PDF or the
+' report print file, then GuardarFactura saves it with the fiscal number the printer gave.
+Public Class FacturaImpresaTests
+    Private ReadOnly P As Frm_Main
+
+    Public Sub New()
+        Limpiar()
+        IniciarImpresoras()
+        P = IniciarCaja()
+        EnUi(Sub()
+                 Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-VE")
+                 P.Reiniciar()
+             End Sub)
+    End Sub
+
+    ' The register's printer model (sub-model for the electronic invoice), as Frm_Main.Correlativo sets it.
+    Private Shared Sub Modelo(nombre As String, Optional submodelo As String = "")
+        ConfigCaja.ModeloImpresora = nombre
+        ConfigCaja.SudModeloImpresora = submodelo
+        ConfigCaja.PuertoImpresora = If(nombre = "VMAX", RegistroImpresoras & ".puerto", "COM1")
+        File.WriteAllText(RegistroImpresoras & ".puerto", "")
+    End Sub
+
+    ' A sale of one article paid in cash in Bs and saved with F2, the form answered by the action after
+    ' that. Hands back the invoice's number and the fiscal number Frm_Main showed.
+    Private Function Vender(Optional despues As Action(Of Frm_Pago) = Nothing) As String()
+        Dim numero As String() = Nothing
+        EnUi(Sub()
+                 P.txt_cedula.Text = "12345678"
+                 Invocar(P, "Txt_cedula_KeyDown", P.txt_cedula, New KeyEventArgs(Keys.Enter))
+                 P.txt_barra.Text = "7591234500011"
+                 Invocar(P, "Txt_barra_KeyDown", P.txt_barra, New KeyEventArgs(Keys.Enter))
+                 numero = {P.Lbl_NroFactura.Text, P.Lbl_NumFactFiscal.Text}
+                 Responder(Of Frm_Donaciones)(Sub(d) d.Btn_Cancelar.PerformClick())
+                 Responder(Of Frm_Pago)(Sub(f)
+                                            f.Btn_Efectivo.PerformClick()
+                                            f.Btn_Agregar.PerformClick()
+                                            Invocar(f, "Frm_Pago_KeyDown", f, New KeyEventArgs(Keys.F2))
+                                            If despues IsNot Nothing Then despues(f)
+                                            If Not f.IsDisposed AndAlso f.Visible Then f.Btn_Cancelar.PerformClick()
+                                        End Sub)
+                 Invocar(P, "Frm_Main_KeyDown", P, New KeyEventArgs(Keys.F6))
+                 For Each r In Application.OpenForms.OfType(Of ReportsLaunch)().ToArray() : r.Close() : Next
+             End Sub)
+        Return numero
+    End Function
+
+    Private Shared Function Factura(numero As String) As DataRow
+        Return TablaServidor("FacturaHDR").Select($"NumFactura = '{numero}'").SingleOrDefault()
+    End Function
+
+    Private Shared Function Moneda(s As Frm_SelectorMonedaFormaLibre) As Boolean
+        s.Cbo_Moneda.SelectedValue = "Bs"
+        s.Btn_Aceptar.PerformClick()
+        Return True
+    End Function
+
+    ' One sale per model: the printer's log, the ticket's PDF or the report shows the invoice's line
+    ' and number; it is saved with the fiscal number the printer issued (a fiscal printer's count of
+    ' invoices in its log) or the register's, and a free-form one with the control number it took.
+    <Fact>
+    Public Sub LaVentaSeImprimeEnCadaModeloYSeGuarda()
+        Dim auto = ConfigPOS.ImprimirDocAuto
+        ConfigPOS.ImprimirDocAuto = True
+        Try
+            For Each caso In {({"Desarrollos PNP", "PNP\tagregarReneglon", "\tPNP\tabrirFactura\t"}), ({"VMAX", "VMAX\tItem", "\tVMAX\tAbrirCF\t"}),
+                              ({"AEG", "AEG\tproF", "\tAEG\tendFac\t"}), ({"BemaTech", "BemaTech\tfactura", "\tBemaTech\tfactura\t"}),
+                              ({"Ticket", "TOTAL", ""}), ({"PrinterX", "Factura.rpt", ""}), ({"FormaLibre", "FormaLibre_Factura", ""})}
+                Limpiar()
+                Modelo(caso(0))
+                Dim log = Largo(RegistroImpresoras), rep = Largo(ArchivoReportes), momento = Now, control = ""
+                Responder(Of Frm_SelcNumCorrelativo)(Sub(c)
+                                                         control = c.txt_filtro.Text
+                                                         c.Btn_Aceptar.PerformClick()
+                                                     End Sub)
+                Respuestas.Add(Function(f) TypeOf f Is Frm_SelectorMonedaFormaLibre AndAlso Moneda(CType(f, Frm_SelectorMonedaFormaLibre)))
+                Dim numero = Vender()
+                Dim salida = If(caso(0) = "Ticket", PdfDesde(momento), Desde(RegistroImpresoras, log) & Desde(ArchivoReportes, rep))
+                Dim hdr = Factura(numero(0))
+                Assert.True(hdr IsNot Nothing AndAlso salida.Contains("Harina de ma") AndAlso salida.Contains(numero(0)) AndAlso
+                            Text.RegularExpressions.Regex.IsMatch(salida, caso(1)), caso(0) & ": " & String.Join("|", Mensajes) & vbLf & salida)
+                Dim fiscal = If(caso(2) = "", numero(1), Text.RegularExpressions.Regex.Matches(File.ReadAllText(RegistroImpresoras), caso(2)).Count.ToString("D8"))
+                Assert.Equal(fiscal, hdr("NumTicketFiscal"))
+                Assert.Equal(If(caso(0) = "FormaLibre", control, ""), hdr("NroControl").ToString())
+            Next
+        Finally
+            ConfigPOS.ImprimirDocAuto = auto
+            Modelo("FormaLibre")
+        End Try
+    End Sub
+
+    ' The electronic invoice: NOVUS gives the control number, UNIDIGITAL (after its login) the
+    ' document's id; the invoice is saved with it as sent.
+    <Fact>
+    Public Sub LaFacturaElectronicaSeEnviaYSeGuardaConSuNumero()
+        Try
+            For Each sub_ In {"NOVUS", "UNIDIGITAL"}
+                Limpiar()
+                Modelo("Factura Elect", sub_)
+                Respuestas.Add(Function(f) TypeOf f Is Frm_SelectorMonedaFormaLibre AndAlso Moneda(CType(f, Frm_SelectorMonedaFormaLibre)))
+                Responder(Of Frm_SelectorFormatoDigital)(Sub(s) s.Btn_Aceptar.PerformClick())
+                Dim numero = Vender()(0)
+                Dim hdr = Factura(numero), doc = TablaServidor("DocumentosElectronicos").Select($"Proveedor = '{sub_}' AND NumeroInterno = '{numero}'").SingleOrDefault()
+                Assert.True(hdr IsNot Nothing AndAlso doc IsNot Nothing, sub_ & ": " & String.Join("|", Mensajes))
+                Assert.True(CBool(hdr("EnviadoFactElect")))
+                Assert.Equal(doc(If(sub_ = "NOVUS", "NroControl", "StrongId")), hdr(If(sub_ = "NOVUS", "NroControl", "strongId")))
+                Assert.Contains("Harina de ma", CStr(doc("Documento")))
+            Next
+        Finally
+            Modelo("FormaLibre")
+        End Try
+    End Sub
+
+    ' A fiscal printer that cannot be reached gives the program's message and saves nothing; the
+    ' payment stays on the form, and once the printer answers F2 prints and saves the invoice.
+    <Fact>
+    Public Sub UnaImpresoraQueFallaNoPierdeLaFactura()
+        Dim antes As DataRow = Nothing, guardar As Boolean
+        Try
+            Modelo("Desarrollos PNP")
+            ConfigCaja.PuertoImpresora = ""
+            Dim numero = Vender(Sub(f)
+                                    antes = Factura(P.Lbl_NroFactura.Text)
+                                    guardar = f.Btn_guardar.Enabled AndAlso f.Cobros.Tables("LINE").Rows.Count = 1
+                                    ConfigCaja.PuertoImpresora = "COM1"
+                                    Invocar(f, "Frm_Pago_KeyDown", f, New KeyEventArgs(Keys.F2))
+                                End Sub)(0)
+            Assert.Equal({"Error abriendo puerto:  por favor verifique"}, Mensajes)
+            Assert.True(antes Is Nothing AndAlso guardar)
+            Assert.NotNull(Factura(numero))
+        Finally
+            Modelo("FormaLibre")
+        End Try
+    End Sub
+End Class
