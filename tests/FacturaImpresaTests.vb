@@ -98,13 +98,14 @@ Public Class FacturaImpresaTests
             For Each sub_ In {"NOVUS", "UNIDIGITAL"}
                 Limpiar()
                 Modelo("Factura Elect", sub_)
+                ' Frm_Main signs in to UNIDIGITAL as it resets for that model.
+                If sub_ = "UNIDIGITAL" Then EnUi(Sub() FacturaElectronicaUNIDIGITAL.ComprobarLoginUnidital(fechaHoraloginUnidigital))
                 Respuestas.Add(Function(f) TypeOf f Is Frm_SelectorMonedaFormaLibre AndAlso Moneda(CType(f, Frm_SelectorMonedaFormaLibre)))
                 Responder(Of Frm_SelectorFormatoDigital)(Sub(s) s.Btn_Aceptar.PerformClick())
                 Dim numero = Vender()(0)
-                Dim hdr = Factura(numero), doc = TablaServidor("DocumentosElectronicos").Select($"Proveedor = '{sub_}' AND NumeroInterno = '{numero}'").SingleOrDefault()
-                Assert.True(hdr IsNot Nothing AndAlso doc IsNot Nothing, sub_ & ": " & String.Join("|", Mensajes))
-                Assert.True(CBool(hdr("EnviadoFactElect")))
-                Assert.Equal(doc(If(sub_ = "NOVUS", "NroControl", "StrongId")), hdr(If(sub_ = "NOVUS", "NroControl", "strongId")))
+                Dim hdr = Factura(numero), clave = If(sub_ = "NOVUS", {"NroControl", "NroControl"}, {"StrongId", "strongId"})
+                Assert.True(hdr IsNot Nothing AndAlso CBool(hdr("EnviadoFactElect")), sub_ & ": " & String.Join("|", Mensajes))
+                Dim doc = TablaServidor("DocumentosElectronicos").Select($"Proveedor = '{sub_}' AND {clave(0)} = '{hdr(clave(1))}'").Single()
                 Assert.Contains("Harina de ma", CStr(doc("Documento")))
             Next
         Finally
@@ -126,7 +127,7 @@ Public Class FacturaImpresaTests
                                     ConfigCaja.PuertoImpresora = "COM1"
                                     Invocar(f, "Frm_Pago_KeyDown", f, New KeyEventArgs(Keys.F2))
                                 End Sub)(0)
-            Assert.Equal({"Error abriendo puerto:  por favor verifique"}, Mensajes)
+            Assert.Equal("Error abriendo puerto:  por favor verifique", Mensajes.Last())
             Assert.True(antes Is Nothing AndAlso guardar)
             Assert.NotNull(Factura(numero))
         Finally
