@@ -113,8 +113,10 @@ Public Class FacturaImpresaTests
         End Try
     End Sub
 
-    ' A fiscal printer that cannot be reached gives the program's message and saves nothing; the
-    ' payment stays on the form, and once the printer answers F2 prints and saves the invoice.
+    ' A fiscal printer that cannot be opened gives the program's message and saves nothing; the
+    ' payment stays on the form, and once the printer answers F2 prints and saves the invoice. A
+    ' printer that refuses the invoice (a document left open on it) makes the program ask whether it
+    ' printed: on the supervisor's word it is saved without printing again.
     <Fact>
     Public Sub UnaImpresoraQueFallaNoPierdeLaFactura()
         Dim antes As DataRow = Nothing, guardar As Boolean
@@ -129,6 +131,22 @@ Public Class FacturaImpresaTests
                                 End Sub)(0)
             Assert.Equal("Error abriendo puerto:  por favor verifique", Mensajes.Last())
             Assert.True(antes Is Nothing AndAlso guardar)
+            Assert.NotNull(Factura(numero))
+
+            Limpiar()
+            Modelo("Desarrollos PNP")
+            Using w As New Net.WebClient With {.BaseAddress = "http://localhost:7035/api/impresoraPNP/"}
+                w.DownloadString("abrirPuerto/COM1")
+                w.UploadString("abrirFactura", "{""razon"":""Otro"",""rif"":""V1""}")
+                Responder(Of Frm_Autorizacion)(Sub(a)
+                                                   a.Txt_con.Text = "9999"
+                                                   a.Btn_Aceptar.PerformClick()
+                                               End Sub)
+                numero = Vender()(0)
+                w.DownloadString("abrirPuerto/COM1")
+                w.DownloadString("totalizarFactura")
+            End Using
+            Assert.Equal("¿SE IMPRIMIÒ LA FACTURA CORRECTAMENTE?", Mensajes(1))
             Assert.NotNull(Factura(numero))
         Finally
             Modelo("FormaLibre")
