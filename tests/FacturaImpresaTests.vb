@@ -24,12 +24,12 @@ Public Class FacturaImpresaTests
 
     ' A sale of one article paid in cash in Bs and saved with F2, the form answered by the action after
     ' that. Hands back the invoice's number and the fiscal number Frm_Main showed.
-    Private Function Vender(Optional despues As Action(Of Frm_Pago) = Nothing) As String()
+    Private Function Vender(Optional despues As Action(Of Frm_Pago) = Nothing, Optional barra As String = "7591234500011") As String()
         Dim numero As String() = Nothing
         EnUi(Sub()
                  P.txt_cedula.Text = "12345678"
                  Invocar(P, "Txt_cedula_KeyDown", P.txt_cedula, New KeyEventArgs(Keys.Enter))
-                 P.txt_barra.Text = "7591234500011"
+                 P.txt_barra.Text = barra
                  Invocar(P, "Txt_barra_KeyDown", P.txt_barra, New KeyEventArgs(Keys.Enter))
                  numero = {P.Lbl_NroFactura.Text, P.Lbl_NumFactFiscal.Text}
                  Responder(Of Frm_Donaciones)(Sub(d) d.Btn_Cancelar.PerformClick())
@@ -86,6 +86,28 @@ Public Class FacturaImpresaTests
             Next
         Finally
             ConfigPOS.ImprimirDocAuto = auto
+            Modelo("FormaLibre")
+        End Try
+    End Sub
+
+    ' With dispatch orders on, saving prints the order of each line's dispatch location (the coffee's,
+    ' ALM1) on its printer, and its lines and the invoice are marked as dispatched.
+    <Fact>
+    Public Sub LaOrdenDeDespachoSeImprimeAlGuardar()
+        Dim emite = ConfigPOS.EmiteOrdenDespacho, tipo = ConfigPOS.TipoOrdenDespacho
+        ConfigPOS.EmiteOrdenDespacho = True
+        ConfigPOS.TipoOrdenDespacho = "R"
+        Try
+            Modelo("PrinterX")
+            Dim antes = Largo(ArchivoReportes)
+            Dim numero = Vender(barra:="7591234500042")(0)
+            Dim hojas = Desde(ArchivoReportes, antes)
+            Assert.True(hojas.Contains("Impresora: DESPACHO-VIVERES") AndAlso hojas.Contains("Café molido 500 g") AndAlso hojas.Contains(numero), String.Join("|", Mensajes) & vbLf & hojas)
+            Assert.True(CBool(Factura(numero)("ImpresoDespacho")))
+            Assert.All(TablaServidor("FacturaLINE").Select($"NumFactura = '{numero}'"), Sub(l) Assert.True(CBool(l("ImpresoDespacho"))))
+        Finally
+            ConfigPOS.EmiteOrdenDespacho = emite
+            ConfigPOS.TipoOrdenDespacho = tipo
             Modelo("FormaLibre")
         End Try
     End Sub

@@ -82,6 +82,7 @@ Partial Public NotInheritable Class Operaciones
         If Db.Tables.Contains("FacturaHDR") AndAlso Filas("FacturaHDR", "NumFactura", numero, "CodCaja", caja).Length > 0 Then Return $"La factura {numero} ya fue registrada en la caja {caja}"
         Dim cobro As String = If(DatosCobro.Tables("HDR").Rows.Count > 0, CStr(DatosCobro.Tables("HDR").Rows(0)("NroCobro")), "")
         Almacenar("Factura", DatosFactura, "TipoFactura", TipoFactura, "NoFiscal", NoFiscal, "Manual", Manual, "FechaRegistro", Now)
+        UbicarDespacho(numero)
         Almacenar("Cobros", DatosCobro)
         Almacenar("RecibosCobro", DatosReciboCobro)
         Almacenar("Denominacion", DenominacionEfectivoOM)
