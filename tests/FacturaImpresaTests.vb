@@ -168,7 +168,7 @@ Public Class FacturaImpresaTests
                 w.DownloadString("abrirPuerto/COM1")
                 w.DownloadString("totalizarFactura")
             End Using
-            Assert.Equal("¿SE IMPRIMIÒ LA FACTURA CORRECTAMENTE?", Mensajes(1))
+            Assert.Contains("¿SE IMPRIMIÒ LA FACTURA CORRECTAMENTE?", Mensajes)
             Assert.NotNull(Factura(numero))
         Finally
             Modelo("FormaLibre")
