@@ -35,7 +35,7 @@ Partial Public NotInheritable Class Operaciones
         End If
         For Each r As DataRow In p.Rows
             For Each c As DataColumn In p.Columns
-                If IsDBNull(r(c)) AndAlso c.DataType IsNot GetType(Date) Then r(c) = If(c.DataType Is GetType(String), "", Convert.ChangeType(0, c.DataType))
+                If IsDBNull(r(c)) AndAlso c.DataType IsNot GetType(Date) AndAlso GetType(IConvertible).IsAssignableFrom(c.DataType) Then r(c) = If(c.DataType Is GetType(String), "", Convert.ChangeType(0, c.DataType))
             Next
         Next
         p.AcceptChanges()
