@@ -320,10 +320,10 @@ Partial Public Class Frm_Pago
             For Each row As DataRow In DataCobrosGuardar.Tables("LINE").Rows
                 If row("FormadePago").ToString.ToUpper = "Pago Nota de crédito".ToUpper Then
                     Try
-                        ' For credit note payments, the TarjetaCredito column holds the note key
-                        ' matched against Item4. A note with no match throws, and that one is
+                        ' For credit note payments, the TarjetaCredito column holds the note number
+                        ' matched against Item1. A note with no match throws, and that one is
                         ' skipped.
-                        Dim valuenotacredito = ListNotaCredFormaPago.Where(Function(x) x.Item4 = row("TarjetaCredito")).First()
+                        Dim valuenotacredito = ListNotaCredFormaPago.Where(Function(x) x.Item1 = row("TarjetaCredito")).First()
                         cadena = Globales.Ws.UpdateNCreditoAplicado(row("TarjetaCredito"), valuenotacredito.Item4, valuenotacredito.Item3)
                     Catch ex As Exception
                     End Try

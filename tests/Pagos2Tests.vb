@@ -81,11 +81,11 @@ Public Class Pagos2Tests
         If tipo = "S" Then EVSAZA.Globales.stf.Login()
     End Sub
 
-    Private Shared Sub Tecla(f As Form, metodo As String, k As Keys)
+    Friend Shared Sub Tecla(f As Form, metodo As String, k As Keys)
         Invocar(f, metodo, f, New KeyEventArgs(k))
     End Sub
 
-    Private Shared Function Lineas(numero As String) As DataRow()
+    Friend Shared Function Lineas(numero As String) As DataRow()
         Dim hdr As DataRow = TablaServidor("FacturaHDR").Select($"NumFactura = '{numero}'").Single()
         Return TablaServidor("CobrosLINE").Select($"NroCobro = '{hdr("NCobro")}'")
     End Function

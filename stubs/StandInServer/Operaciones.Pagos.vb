@@ -158,8 +158,8 @@ Partial Public NotInheritable Class Operaciones
     ' A credit note used as payment is marked as applied.
     Public Shared Function UpdateNCreditoAplicado(NumNota As String, CodCaja As String, CodApertura As String) As String
         If Db.Tables.Contains("NotaCreditoHDR") Then
-            For Each n As DataRow In Filas("NotaCreditoHDR", "NumNotaCredito", NumNota)
-                If n.Table.Columns.Contains("Aplicada") Then n("Aplicada") = True
+            For Each n As DataRow In Filas("NotaCreditoHDR", "NumNota", NumNota, "CodCaja", CodCaja)
+                If n.Table.Columns.Contains("Aplicado") Then n("Aplicado") = True
             Next
             Guardar()
         End If

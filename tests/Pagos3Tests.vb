@@ -1,0 +1,69 @@
+' Payments from the customer's own balances (issue 12, pagos3): a sale paid in part with the customer's
+' credit note, found in Frm_Busqueda, and the rest in cash; the note is applied on the stand-in server.
+Public Class Pagos3Tests
+    Private ReadOnly P As Frm_Main
+
+    Public Sub New()
+        Limpiar()
+        P = IniciarCaja()
+        EnUi(Sub()
+                 Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-VE")
+                 P.Reiniciar()
+             End Sub)
+        Respuestas.Add(Function(f)
+                           Dim m = TryCast(f, FrmMensaje_AceptarCancelar)
+                           If m Is Nothing OrElse Not (m.LblMensaje.Text.Contains("donativo") OrElse m.LblMensaje.Text.StartsWith("¿Desea imprimir")) Then Return False
+                           m.Btn_Cancelar.PerformClick()
+                           Return True
+                       End Function)
+    End Sub
+
+    ' Customer V12345678 buys some articles paid on "PrinterX" as the action says; hands back the invoice number.
+    Private Function Vender(articulos As Integer, accion As Action(Of Frm_Pago)) As String
+        Dim numero As String = ""
+        EnUi(Sub()
+                 P.txt_cedula.Text = "12345678"
+                 Invocar(P, "Txt_cedula_KeyDown", P.txt_cedula, New KeyEventArgs(Keys.Enter))
+                 For i As Integer = 1 To articulos
+                     P.txt_barra.Text = "7591234500011"
+                     Invocar(P, "Txt_barra_KeyDown", P.txt_barra, New KeyEventArgs(Keys.Enter))
+                 Next
+                 numero = P.Lbl_NroFactura.Text
+                 Dim modelo As String = EVSAZA.Globales.ConfigCaja.ModeloImpresora, auto As Boolean = EVSAZA.Globales.ConfigPOS.ImprimirDocAuto
+                 EVSAZA.Globales.ConfigCaja.ModeloImpresora = "PrinterX"
+                 EVSAZA.Globales.ConfigPOS.ImprimirDocAuto = False
+                 Responder(Of ReportsLaunch)(Sub(r) r.Close())
+                 Responder(Of Frm_Pago)(Sub(f)
+                                            Try
+                                                accion(f)
+                                            Catch ex As Exception
+                                                Mensajes.Add(ex.ToString())
+                                            End Try
+                                            If f.Visible Then f.Btn_Cancelar.PerformClick()
+                                        End Sub)
+                 Invocar(P, "Frm_Main_KeyDown", P, New KeyEventArgs(Keys.F6))
+                 EVSAZA.Globales.ConfigCaja.ModeloImpresora = modelo
+                 EVSAZA.Globales.ConfigPOS.ImprimirDocAuto = auto
+             End Sub)
+        Return numero
+    End Function
+
+    <Fact>
+    Public Sub UnaVentaSePagaConNotaDeCreditoDelCliente()
+        Responder(Of Frm_Busqueda)(Sub(b)
+                                       b.Grd_Busqueda.CurrentCell = b.Grd_Busqueda.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("NumNota").Value) = "NC01-00003001").Cells("NumTicketFiscal")
+                                       b.Btn_Aceptar.PerformClick()
+                                   End Sub)
+        Dim numero As String = Vender(3, Sub(f)
+                                             f.Btn_PagoNotaCredito.PerformClick()
+                                             f.Btn_Agregar.PerformClick()
+                                             f.Btn_Efectivo.PerformClick()
+                                             f.Btn_Agregar.PerformClick()
+                                             Pagos2Tests.Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
+                                         End Sub)
+        Dim l As DataRow() = Pagos2Tests.Lineas(numero)
+        Assert.True(l.Length = 2, String.Join("|", Mensajes))
+        Assert.Equal({"NC01-00003001", 10D}, {l(0)("TarjetaCredito"), Math.Round(CDec(l(0)("Monto")), 2)})
+        Assert.True(CBool(TablaServidor("NotaCreditoHDR").Select("NumNota = 'NC01-00003001'").Single()("Aplicado")))
+    End Sub
+End Class
