@@ -66,4 +66,27 @@ Public Class Pagos3Tests
         Assert.Equal({"NC01-00003001", 10D}, {l(0)("TarjetaCredito"), Math.Round(CDec(l(0)("Monto")), 2)})
         Assert.True(CBool(TablaServidor("NotaCreditoHDR").Select("NumNota = 'NC01-00003001'").Single()("Aplicado")))
     End Sub
+
+    ' With balances in favour on, the same button pays with the customer's advance: 2 USD of its balance
+    ' in Frm_PagoAnticipoCliente, the rest in cash; the sale takes 2 USD off the customer's balance history.
+    <Fact>
+    Public Sub UnaVentaSePagaConElAnticipoDelCliente()
+        EVSAZA.Globales.ConfigPOS.Modulos.ManejaSaldoAfavor = True
+        Responder(Of Frm_PagoAnticipoCliente)(Sub(a)
+                                                  a.Txt_Montous.Text = FormatNumber(2, 2)
+                                                  a.Btn_Aceptar.PerformClick()
+                                              End Sub)
+        Dim numero As String = Vender(3, Sub(f)
+                                             f.Btn_PagoNotaCredito.PerformClick()
+                                             f.Btn_Efectivo.PerformClick()
+                                             f.Btn_Agregar.PerformClick()
+                                             Pagos2Tests.Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
+                                         End Sub)
+        EVSAZA.Globales.ConfigPOS.Modulos.ManejaSaldoAfavor = False
+        Dim l As DataRow() = Pagos2Tests.Lineas(numero)
+        Assert.True(l.Length = 2, String.Join("|", Mensajes))
+        Assert.Equal({"Anticipo Cliente", 2D}, {l(0)("TipoCobro"), Math.Round(CDec(l(0)("MontoUsd")), 2)})
+        Dim h As DataRow = TablaServidor("AnticiposHIST").Select($"NumDoc = '{numero}'").Single()
+        Assert.Equal({-2D, 2D}, {CDec(h("MontoUSD")), CDec(h("SaldoAnteriorUSD")) - CDec(h("SaldoUSD"))})
+    End Sub
 End Class
