@@ -394,7 +394,7 @@ Partial Public Class Frm_Pago
             dr("TasaEUR") = DatosPagosEcommerce.Tables(0).Rows(0)("TasaEUR")
             ' TasaCOP is also filled from the TasaUSD column.
             dr("TasaCOP") = DatosPagosEcommerce.Tables(0).Rows(0)("TasaUSD")
-            dr("IDpagoOM") = ""
+            dr("IDpagoOM") = 0
             dr("TipoCobroIGTF") = ""
             dr("FormadePagoIGTF") = ""
             dr("CuentaSAPIGTF") = ""

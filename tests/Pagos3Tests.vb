@@ -1,5 +1,6 @@
-' Payments from the customer's own balances (issue 12, pagos3): a sale paid in part with the customer's
-' credit note, found in Frm_Busqueda, and the rest in cash; the note is applied on the stand-in server.
+' The payment methods of Frm_Pago that draw on balances kept on the server (issue 12, pagos3): the
+' customer's credit note and advance, and an online order's waiting payments; each sale is checked on the
+' stand-in server with its payments and the balance it used.
 Public Class Pagos3Tests
     Private ReadOnly P As Frm_Main
 
@@ -18,8 +19,8 @@ Public Class Pagos3Tests
                        End Function)
     End Sub
 
-    ' Customer V12345678 buys some articles paid on "PrinterX" as the action says; hands back the invoice number.
-    Private Function Vender(articulos As Integer, accion As Action(Of Frm_Pago)) As String
+    ' Customer V12345678 buys some articles (for the given online order) paid on "PrinterX" as the action says; hands back the invoice number.
+    Private Function Vender(articulos As Integer, accion As Action(Of Frm_Pago), Optional almacen As String = Nothing) As String
         Dim numero As String = ""
         EnUi(Sub()
                  P.txt_cedula.Text = "12345678"
@@ -29,6 +30,7 @@ Public Class Pagos3Tests
                      Invocar(P, "Txt_barra_KeyDown", P.txt_barra, New KeyEventArgs(Keys.Enter))
                  Next
                  numero = P.Lbl_NroFactura.Text
+                 If almacen IsNot Nothing Then P.DatosFactura.Tables("HDR").Rows(0)("Almacen") = almacen
                  Dim modelo As String = EVSAZA.Globales.ConfigCaja.ModeloImpresora, auto As Boolean = EVSAZA.Globales.ConfigPOS.ImprimirDocAuto
                  EVSAZA.Globales.ConfigCaja.ModeloImpresora = "PrinterX"
                  EVSAZA.Globales.ConfigPOS.ImprimirDocAuto = False
@@ -88,5 +90,19 @@ Public Class Pagos3Tests
         Assert.Equal({"Anticipo Cliente", 2D}, {l(0)("TipoCobro"), Math.Round(CDec(l(0)("MontoUsd")), 2)})
         Dim h As DataRow = TablaServidor("AnticiposHIST").Select($"NumDoc = '{numero}'").Single()
         Assert.Equal({-2D, 2D}, {CDec(h("MontoUSD")), CDec(h("SaldoAnteriorUSD")) - CDec(h("SaldoUSD"))})
+    End Sub
+    ' A register that takes online orders: the sale of order EC-1001 opens Frm_Pago with the order's
+    ' waiting payments already added (GetPagosEsperaEcommerce), and F2 saves them with the invoice.
+    <Fact>
+    Public Sub LaVentaDeUnPedidoEcommerceSeCobraConSusPagos()
+        Dim tasas = EVSAZA.Globales.ConfigPOS.TasaCambio, pesos As Decimal = tasas.TasaPesos
+        EVSAZA.Globales.ConfigCaja.RecibeEcommerce = True
+        Dim numero As String = Vender(1, Sub(f) Pagos2Tests.Tecla(f, "Frm_Pago_KeyDown", Keys.F2), "EC-1001")
+        EVSAZA.Globales.ConfigCaja.RecibeEcommerce = False
+        tasas.TasaPesos = pesos
+        Assert.True(Mensajes.Count = 0, String.Join("|", Mensajes))
+        Dim l As DataRow() = Pagos2Tests.Lineas(numero)
+        Assert.Equal({"PM556677", "TR778899"}, l.Select(Function(x) CStr(x("NTransaccion"))))
+        Assert.Equal({30D, 20.81D}, l.Select(Function(x) Math.Round(CDec(x("Monto")), 2)))
     End Sub
 End Class
