@@ -18,13 +18,13 @@ Partial Class Frm_PagoCred
     Friend WithEvents Txt_baseIGTF As DevComponents.DotNetBar.Controls.TextBoxX
     Friend WithEvents Txt_IGTF As DevComponents.DotNetBar.Controls.TextBoxX
     Friend WithEvents Txt_TpagarIGTF As DevComponents.DotNetBar.Controls.TextBoxX
-    Friend WithEvents Btn_TckAlimentacion As DevComponents.DotNetBar.ButtonX
-    Friend WithEvents Btn_TarjAlimentacion As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents Btn_TckAlimentacion As KLK_ComponentesVisuales.Buttons.RJButton
+    Friend WithEvents Btn_TarjAlimentacion As KLK_ComponentesVisuales.Buttons.RJButton
     Friend WithEvents lblfp As Label
     Friend WithEvents Lbl_FormaPago As Label
-    Friend WithEvents Btn_Cheque As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents Btn_Cheque As KLK_ComponentesVisuales.Buttons.RJButton
     Friend WithEvents Btn_Cashea As DevComponents.DotNetBar.ButtonX
-    Friend WithEvents Btn_OtrasRetenciones As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents Btn_OtrasRetenciones As KLK_ComponentesVisuales.Buttons.RJButton
     Friend WithEvents ColorGroupBox3 As KLK_ComponentesVisuales.Containers.ColorGroupBox
     Friend WithEvents Txt_TasaUsd As DevComponents.DotNetBar.LabelX
     Friend WithEvents Label31 As Label
