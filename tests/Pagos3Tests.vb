@@ -50,22 +50,40 @@ Public Class Pagos3Tests
         Return numero
     End Function
 
+    ' Four articles paid with the customer's credit note (found in Frm_Busqueda), 20.000 COP in
+    ' 10.000 notes with their two serials, and the rest in Bs cash: the note is marked applied.
     <Fact>
-    Public Sub UnaVentaSePagaConNotaDeCreditoDelCliente()
+    Public Sub UnaVentaSePagaConNotaDeCreditoDelClienteYPesos()
         Responder(Of Frm_Busqueda)(Sub(b)
                                        b.Grd_Busqueda.CurrentCell = b.Grd_Busqueda.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("NumNota").Value) = "NC01-00003001").Cells("NumTicketFiscal")
                                        b.Btn_Aceptar.PerformClick()
                                    End Sub)
-        Dim numero As String = Vender(3, Sub(f)
+        Responder(Of Frm_EfectivoOM)(Sub(e)
+                                         e.Btn_PesoM.PerformClick()
+                                         e.Txt_Montous.Text = FormatNumber(20000, 2)
+                                         Invocar(e, "Txt_Montous_KeyDown", e.Txt_Montous, New KeyEventArgs(Keys.Enter))
+                                         e.Btn_p10mil.PerformClick()
+                                         e.Btn_Aceptar.PerformClick()
+                                     End Sub)
+        Responder(Of Frm_EfectivoOMSeriales)(Sub(s)
+                                                 For Each n In {"CO1", "CO2"}
+                                                     s.Txt_serial.Text = n & Now.ToString("HHmmss")
+                                                     s.Btn_Agregar.PerformClick()
+                                                 Next
+                                                 s.Btn_Aceptar.PerformClick()
+                                             End Sub)
+        Dim numero As String = Vender(4, Sub(f)
                                              f.Btn_PagoNotaCredito.PerformClick()
                                              f.Btn_Agregar.PerformClick()
+                                             f.Btn_EfectivoOM.PerformClick()
                                              f.Btn_Efectivo.PerformClick()
                                              f.Btn_Agregar.PerformClick()
                                              Pagos2Tests.Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
                                          End Sub)
         Dim l As DataRow() = Pagos2Tests.Lineas(numero)
-        Assert.True(l.Length = 2, String.Join("|", Mensajes))
+        Assert.True(l.Length = 3, String.Join("|", Mensajes))
         Assert.Equal({"NC01-00003001", 10D}, {l(0)("TarjetaCredito"), Math.Round(CDec(l(0)("Monto")), 2)})
+        Assert.Equal({"Efectivo OM", "PESOS", "EFECTIVO"}, {l(1)("TipoCobro"), l(1)("ComentarioUSD"), l(2)("TipoCobro")})
         Assert.True(CBool(TablaServidor("NotaCreditoHDR").Select("NumNota = 'NC01-00003001'").Single()("Aplicado")))
     End Sub
 
