@@ -37,8 +37,16 @@ Partial Public NotInheritable Class Operaciones
         Return Tablas("BancosMerchant")
     End Function
 
+    ' The notes of a currency, with the count and total the cash calculator fills in.
     Public Shared Function GetDenominaciosByCodMoneda(CodMoneda As String) As DataSet
-        Return Consulta("Denominaciones", "CodMoneda", CodMoneda)
+        Dim ds As DataSet = Consulta("Denominaciones", "CodMoneda", CodMoneda)
+        For Each c As String In {"Cantidad", "Total"}
+            ds.Tables(0).Columns.Add(c, GetType(Decimal))
+            For Each r As DataRow In ds.Tables(0).Rows
+                r(c) = 0D
+            Next
+        Next
+        Return ds
     End Function
 
     ' The accounts of a merchant affiliation, by acquiring bank and card type.
@@ -82,6 +90,7 @@ Partial Public NotInheritable Class Operaciones
         If Db.Tables.Contains("FacturaHDR") AndAlso Filas("FacturaHDR", "NumFactura", numero, "CodCaja", caja).Length > 0 Then Return $"La factura {numero} ya fue registrada en la caja {caja}"
         Dim cobro As String = If(DatosCobro.Tables("HDR").Rows.Count > 0, CStr(DatosCobro.Tables("HDR").Rows(0)("NroCobro")), "")
         Almacenar("Factura", DatosFactura, "TipoFactura", TipoFactura, "NoFiscal", NoFiscal, "Manual", Manual, "FechaRegistro", Now)
+        UbicarDespacho(numero)
         Almacenar("Cobros", DatosCobro)
         Almacenar("RecibosCobro", DatosReciboCobro)
         Almacenar("Denominacion", DenominacionEfectivoOM)
@@ -149,8 +158,8 @@ Partial Public NotInheritable Class Operaciones
     ' A credit note used as payment is marked as applied.
     Public Shared Function UpdateNCreditoAplicado(NumNota As String, CodCaja As String, CodApertura As String) As String
         If Db.Tables.Contains("NotaCreditoHDR") Then
-            For Each n As DataRow In Filas("NotaCreditoHDR", "NumNotaCredito", NumNota)
-                If n.Table.Columns.Contains("Aplicada") Then n("Aplicada") = True
+            For Each n As DataRow In Filas("NotaCreditoHDR", "NumNota", NumNota, "CodCaja", CodCaja)
+                If n.Table.Columns.Contains("Aplicado") Then n("Aplicado") = True
             Next
             Guardar()
         End If
