@@ -54,6 +54,8 @@ Public Class Pagos3Tests
     ' 10.000 notes with their two serials, and the rest in Bs cash: the note is marked applied.
     <Fact>
     Public Sub UnaVentaSePagaConNotaDeCreditoDelClienteYPesos()
+        ' Without balances in favour the button pays with credit notes (a test before may have set them).
+        EVSAZA.Globales.ConfigPOS.Modulos.ManejaSaldoAfavor = False
         Responder(Of Frm_Busqueda)(Sub(b)
                                        b.Grd_Busqueda.CurrentCell = b.Grd_Busqueda.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("NumNota").Value) = "NC01-00003001").Cells("NumTicketFiscal")
                                        b.Btn_Aceptar.PerformClick()
