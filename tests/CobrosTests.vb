@@ -23,7 +23,11 @@ Public Class CobrosTests
     ' Frm_Main F7 opens the options, and the key opens the job.
     Private Sub Opciones(k As Keys)
         Responder(Of Frm_Opciones)(Sub(f) Tecla(f, k))
-        EnUi(Sub() Tecla(Principal, Keys.F7))
+        ' The options built afresh, with the settings this test gives (an earlier test's may be kept).
+        EnUi(Sub()
+                 EVSAZA.My.MyProject.Forms.Frm_Opciones = Nothing
+                 Tecla(Principal, Keys.F7)
+             End Sub)
     End Sub
 
     Private Sub Tecla(c As Control, k As Keys)
