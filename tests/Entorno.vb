@@ -120,16 +120,23 @@ Public Module Entorno
         Directory.CreateDirectory(DatosServidor)
         Dim inicio As New ProcessStartInfo("sh", $"-c 'exec mono ""{Path.Combine(Raiz, "stubs", "StandInServer", "bin", "Debug", "net48", "StandInServer.exe")}"" ""{Path.Combine(Carpeta, "EVSAZA.exe")}"" > ""{DatosServidor}/servidor.log"" 2>&1'") With {.UseShellExecute = False}
         inicio.EnvironmentVariables("STANDIN_DATA") = DatosServidor
-        Servidor = Process.Start(inicio)
-        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() If Not Servidor.HasExited Then Servidor.Kill()
-        Dim limite As Date = Now.AddSeconds(60)
-        Do Until Sirve(1623) OrElse Now > limite OrElse Servidor.HasExited
-            Thread.Sleep(300)
-        Loop
+        Servidor = Arrancar(inicio, 1623, 60)
         File.WriteAllText(Path.Combine(Carpeta, "config_file.xml"), "<?xml version=""1.0"" standalone=""yes""?><NewDataSet><Servidores><Servidor>CENTRAL</Servidor><URL>http://localhost:1623/FRONTWS.asmx</URL></Servidores></NewDataSet>")
         File.WriteAllText(Path.Combine(Carpeta, "caja.sys"), "01" & vbCrLf)
         Environment.CurrentDirectory = Carpeta
     End Sub
+
+    ' A stand-in's process, stopped when the run ends, once it serves on its port (or the seconds given
+    ' have passed, or it has ended).
+    Private Function Arrancar(inicio As ProcessStartInfo, puerto As Integer, segundos As Integer) As Process
+        Dim p As Process = Process.Start(inicio)
+        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() If Not p.HasExited Then p.Kill()
+        Dim limite As Date = Now.AddSeconds(segundos)
+        Do Until Sirve(puerto) OrElse Now > limite OrElse p.HasExited
+            Thread.Sleep(200)
+        Loop
+        Return p
+    End Function
 
     Public Function Sirve(puerto As Integer) As Boolean
         Try
@@ -209,12 +216,7 @@ Public Module Entorno
         Dim inicio As New ProcessStartInfo("sh", $"-c 'exec mono ""{Path.Combine(Raiz, "stubs", "Pasarelas", "bin", "Debug", "net48", "Pasarelas.exe")}"" > ""{DatosServidor}/pasarelas.log"" 2>&1'") With {.UseShellExecute = False}
         inicio.EnvironmentVariables("PASARELAS_DATOS") = OperacionesPasarela
         inicio.EnvironmentVariables("PASARELAS_RECHAZAR") = MontoRechazado
-        Pasarelas = Process.Start(inicio)
-        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() If Not Pasarelas.HasExited Then Pasarelas.Kill()
-        Dim limite As Date = Now.AddSeconds(30)
-        Do Until Sirve(5000) OrElse Now > limite OrElse Pasarelas.HasExited
-            Thread.Sleep(200)
-        Loop
+        Pasarelas = Arrancar(inicio, 5000, 30)
     End Sub
 #End Region
 
@@ -237,12 +239,7 @@ Public Module Entorno
     Public Sub IniciarImpresoras()
         If Impresoras IsNot Nothing Then Exit Sub
         If Sirve(7035) Then Throw New InvalidOperationException("Another printer stand-in already serves on port 7035: run the tests alone or in a network namespace of their own")
-        Impresoras = Process.Start(New ProcessStartInfo("sh", $"-c 'exec mono ""{Path.Combine(Raiz, "stubs", "ImpresorasLocales", "bin", "Debug", "net48", "ImpresorasLocales.exe")}"" > ""{RegistroImpresoras}.salida"" 2>&1'") With {.UseShellExecute = False})
-        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() If Not Impresoras.HasExited Then Impresoras.Kill()
-        Dim limite As Date = Now.AddSeconds(30)
-        Do Until Sirve(7038) OrElse Now > limite OrElse Impresoras.HasExited
-            Thread.Sleep(200)
-        Loop
+        Impresoras = Arrancar(New ProcessStartInfo("sh", $"-c 'exec mono ""{Path.Combine(Raiz, "stubs", "ImpresorasLocales", "bin", "Debug", "net48", "ImpresorasLocales.exe")}"" > ""{RegistroImpresoras}.salida"" 2>&1'") With {.UseShellExecute = False}, 7038, 30)
     End Sub
 
     ' What a file got past a length read before (empty while it does not exist).
@@ -307,11 +304,7 @@ Public Module Entorno
         ds.ReadXml(archivo, XmlReadMode.ReadSchema)
         cambio(ds)
         ds.WriteXml(archivo, XmlWriteMode.WriteSchema)
-        Servidor = Process.Start(Servidor.StartInfo)
-        Dim limite As Date = Now.AddSeconds(60)
-        Do Until Sirve(1623) OrElse Now > limite
-            Thread.Sleep(300)
-        Loop
+        Servidor = Arrancar(Servidor.StartInfo, 1623, 60)
     End Sub
 
     ' The program closed and started again, as after a crash: a fresh Frm_Main (the old one, hidden and its
@@ -336,12 +329,7 @@ Public Module Entorno
     Public Function IniciarCorreo() As String
         Dim buzon As String = Path.Combine(DatosServidor, "correo")
         If Correo Is Nothing Then
-            Correo = Process.Start(New ProcessStartInfo("/usr/bin/python3", $"-c ""import sys,threading;from aiosmtpd.controller import Controller;from aiosmtpd.handlers import Mailbox;from aiosmtpd.smtp import AuthResult;Controller(Mailbox(sys.argv[1]),hostname=sys.argv[2],port=int(sys.argv[3]),auth_require_tls=False,authenticator=lambda *a:AuthResult(success=(a[4].login,a[4].password)==(sys.argv[4].encode(),sys.argv[5].encode()))).start();threading.Event().wait()"" ""{buzon}"" {Globales.ConfigPOS.Email.SMTP} {Globales.ConfigPOS.Email.Puerto} {Globales.ConfigPOS.Email.EmailNotificacion} {Globales.ConfigPOS.Email.PasswordEmailNotificacion}") With {.UseShellExecute = False})
-            AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() If Not Correo.HasExited Then Correo.Kill()
-            Dim limite As Date = Now.AddSeconds(30)
-            Do Until Sirve(CInt(Globales.ConfigPOS.Email.Puerto)) OrElse Now > limite OrElse Correo.HasExited
-                Thread.Sleep(300)
-            Loop
+            Correo = Arrancar(New ProcessStartInfo("/usr/bin/python3", $"-c ""import sys,threading;from aiosmtpd.controller import Controller;from aiosmtpd.handlers import Mailbox;from aiosmtpd.smtp import AuthResult;Controller(Mailbox(sys.argv[1]),hostname=sys.argv[2],port=int(sys.argv[3]),auth_require_tls=False,authenticator=lambda *a:AuthResult(success=(a[4].login,a[4].password)==(sys.argv[4].encode(),sys.argv[5].encode()))).start();threading.Event().wait()"" ""{buzon}"" {Globales.ConfigPOS.Email.SMTP} {Globales.ConfigPOS.Email.Puerto} {Globales.ConfigPOS.Email.EmailNotificacion} {Globales.ConfigPOS.Email.PasswordEmailNotificacion}") With {.UseShellExecute = False}, CInt(Globales.ConfigPOS.Email.Puerto), 30)
         End If
         Return Path.Combine(buzon, "new")
     End Function
