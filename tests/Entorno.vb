@@ -27,6 +27,9 @@ Public Module Entorno
         Mensajes.Clear()
         Respuestas.Clear()
         Donar = False
+        ' Frm_Opciones closed by an earlier test keeps its handle under Mono (Created), and Frm_Main's
+        ' F7 would only bring it to the front: it is let go between tests.
+        If Hilo IsNot Nothing AndAlso Thread.CurrentThread IsNot Hilo Then EnUi(Sub() EVSAZA.My.MyProject.Forms.Frm_Opciones = Nothing)
     End Sub
 
     ' Runs the action on the UI thread, with the dialog watcher going, and hands back its exception.
