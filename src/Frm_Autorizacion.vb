@@ -75,6 +75,7 @@ Public Class Frm_Autorizacion
             Case "RECUPERAR NOTA DE ENTREGA" : Return "FRONT_Recuperar_Nota_de_Entrega"
             Case "REIMPRIMIR" : Return "FRONT_Reimprimir"
             Case "TasaAlterna" : Return "FRONT_Tasa_alterna"
+            Case "TOKEN PUNTOS FIDELIDAD" : Return "FRONT_PuntosFidelidad"
         End Select
         Return ""
     End Function

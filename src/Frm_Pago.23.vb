@@ -22,7 +22,8 @@ Partial Public Class Frm_Pago
 
             Llenar(Hdr, "NumTicketFiscal", NumFactFiscal, "NCobro", NroCobro, "EnEspera", False, "FacturaACredito", Credito,
                    "MontoSinAplicar", SinAplicar, "MontoSinAplicarUSD", SinAplicar / Tasa, "MontoIGTF", MontoIGTF, "BaseIGTF", BaseIGTF,
-                   "MontoIGTF_Usd", MontoIGTF / Tasa, "BaseIGTF_Usd", BaseIGTF / Tasa, "HoraFinFactura", Date.Now)
+                   "MontoIGTF_Usd", MontoIGTF / Tasa, "BaseIGTF_Usd", BaseIGTF / Tasa, "HoraFinFactura", Date.Now,
+                   "PuntosFidelizacionGastados", PuntosGastados + PuntosFidelidadFormaPago)
 
             For Each r As DataRow In Cobros.Tables("LINE").Rows
                 Llenar(r, "NroCobro", NroCobro, "NFactura", Hdr("NumFactura"))

@@ -1,7 +1,8 @@
 ' Stand-in for the payment gateways the register calls over HTTP, which can't be had here:
 ' - Sitef's local card service (the code's fixed http://localhost:5000/api/<operación>),
 ' - Sitef's web API (ConfigSitef.UrlSitef, seeded as http://localhost:5000/sitef/),
-' - the MegaSoft merchant service (Principal.UrlMegasoft, http://localhost:5000/megasoft),
+' - the MegaSoft merchant service (Principal.UrlMegasoft, http://localhost:5000/megasoft; a terminal
+'   addressed as .../megasoft/usd is one that takes the customers' dollar transfers),
 ' - InstaPago's point-of-sale terminal (ConfigInstaPago.UrlPuntoVentaInstaPagos, http://localhost:5000/instapago).
 ' All are served on loopback port PASARELAS_PUERTO (5000). A payment is approved with a new
 ' reference unless its amount is listed in PASARELAS_RECHAZAR (e.g. "66.60;120"), which is declined
@@ -50,7 +51,7 @@ Module Pasarelas
                 Select Case If(partes.FirstOrDefault(), "").ToLower()
                     Case "api" : salida = SitefLocal(partes.Last(), q)
                     Case "sitef" : salida = SitefWeb(partes, q)
-                    Case "megasoft" : salida = MegaSoft(partes.Last(), q)
+                    Case "megasoft" : salida = MegaSoft(partes.Last(), q, partes.Contains("usd"))
                     Case "instapago" : salida = InstaPago(q)
                 End Select
             End SyncLock
@@ -297,8 +298,9 @@ Module Pasarelas
     ' terminal's options: the void of the open batch's last payment (its keypad would ask which),
     ' the last approved and last processed vouchers, pre-close, close and the last close; and the
     ' prepaid cards: a card's PIN set, and its balance once it has one (nothing tops cards up here).
-    ' A voucher is a file whose name the reply gives.
-    Private Function MegaSoft(op As String, q As JObject) As Object
+    ' A voucher is a file whose name the reply gives. The dollar terminal's payment (in USD cents) is a
+    ' transfer: no card, in USD.
+    Private Function MegaSoft(op As String, q As JObject, usd As Boolean) As Object
         If op = "ping" Then Return "pong"
         If op = "terminate" Then Return "terminado"
         Dim accion As String = q.Value(Of String)("accion")
@@ -306,8 +308,9 @@ Module Pasarelas
             Case "tarjeta", "creacionCashea"
                 Dim m As Decimal = Monto(q, "montoTransaccion", True)
                 If Rechazada(m) Then Registrar("megasoft", "rechazo", m, q) : Return Merchant("51", "FONDOS INSUFICIENTES", q, Nothing)
-                Dim r As JObject = Registrar("megasoft", accion, m, q)
+                Dim r As JObject = Registrar("megasoft", If(usd, "transferenciaUsd", accion), m, q)
                 Dim res As JObject = Merchant("00", "APROBADA", q, r)
+                If usd Then res("descrMoneda") = "USD" : res("tipoTarjeta") = " " : res("tipoProducto") = "" : res("numeroTarjeta") = ""
                 If accion = "creacionCashea" Then
                     Dim inicial As Decimal = Math.Round(m * 0.4D, 2)
                     res("montoTransaccion") = (inicial * 100).ToString("0", Inv)

@@ -1,0 +1,200 @@
+' The last payment methods of Frm_Pago (issue 12, pagos4): the customer's loyalty points with their
+' token, a dollar transfer through the MegaSoft terminal, a mobile payment by QR through Sitef, and
+' the IGTF a payment in foreign cash gives; each sale is checked on the stand-in server.
+Public Class Pagos4Tests
+    Private ReadOnly P As Frm_Main
+
+    Public Sub New()
+        Limpiar()
+        P = IniciarCaja()
+        IniciarPasarelas()
+        EnUi(Sub()
+                 Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-VE")
+                 P.Reiniciar()
+             End Sub)
+        Respuestas.Add(Function(f)
+                           Dim m = TryCast(f, FrmMensaje_AceptarCancelar)
+                           If m Is Nothing OrElse Not (m.LblMensaje.Text.Contains("donativo") OrElse m.LblMensaje.Text.StartsWith("¿Desea imprimir")) Then Return False
+                           m.Btn_Cancelar.PerformClick()
+                           Return True
+                       End Function)
+    End Sub
+
+    ' A customer buys some articles paid on "PrinterX" as the action says, the register on the given
+    ' gateway ("S" Sitef, "" none); hands back the invoice number.
+    Private Function Vender(cliente As String, articulos As Integer, accion As Action(Of Frm_Pago), Optional tipo As String = "") As String
+        Dim numero As String = ""
+        EnUi(Sub()
+                 P.txt_cedula.Text = cliente
+                 Invocar(P, "Txt_cedula_KeyDown", P.txt_cedula, New KeyEventArgs(Keys.Enter))
+                 For i As Integer = 1 To articulos
+                     P.txt_barra.Text = "7591234500011"
+                     Invocar(P, "Txt_barra_KeyDown", P.txt_barra, New KeyEventArgs(Keys.Enter))
+                 Next
+                 numero = P.Lbl_NroFactura.Text
+                 Dim modelo As String = EVSAZA.Globales.ConfigCaja.ModeloImpresora, auto As Boolean = EVSAZA.Globales.ConfigPOS.ImprimirDocAuto
+                 EVSAZA.Globales.ConfigCaja.ModeloImpresora = "PrinterX"
+                 EVSAZA.Globales.ConfigPOS.ImprimirDocAuto = False
+                 Pasarela(tipo)
+                 Responder(Of ReportsLaunch)(Sub(r) r.Close())
+                 Responder(Of Frm_Pago)(Sub(f)
+                                            Try
+                                                accion(f)
+                                            Catch ex As Exception
+                                                Mensajes.Add(ex.ToString())
+                                            End Try
+                                            If f.Visible Then f.Btn_Cancelar.PerformClick()
+                                        End Sub)
+                 Invocar(P, "Frm_Main_KeyDown", P, New KeyEventArgs(Keys.F6))
+                 Pasarela("")
+                 EVSAZA.Globales.ConfigCaja.ModeloImpresora = modelo
+                 EVSAZA.Globales.ConfigPOS.ImprimirDocAuto = auto
+             End Sub)
+        Return numero
+    End Function
+
+    Private Shared Sub Pasarela(tipo As String)
+        Dim caja As Object = EVSAZA.Globales.ConfigCaja
+        caja.GetType().GetProperty("PasarelaPago").SetValue(caja, tipo <> "")
+        caja.GetType().GetProperty("TipoPasarelaPago").SetValue(caja, tipo)
+        EVSAZA.Globales.stf.CargarConfiguracion()
+        If tipo = "S" Then EVSAZA.Globales.stf.Login()
+    End Sub
+
+    ' The rest of the sale in Bs cash, and F2.
+    Private Shared Sub Cerrar(f As Frm_Pago)
+        f.Btn_Efectivo.PerformClick()
+        f.Btn_Agregar.PerformClick()
+        Pagos2Tests.Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
+    End Sub
+
+    Private Shared Function Puntos() As Decimal
+        Return CDec(TablaServidor("Clientes").Select("CodCliente = 'V26303030'").Single()("PtosAcumulados"))
+    End Function
+
+    ' Customer V26303030 (programme F02: 100 points a dollar) pays 200 of his points in
+    ' Frm_PagoPtosFidelizacion: the cashier's password as token is refused with the program's message,
+    ' the supervisor's is taken; the invoice spends the 200 points and the customer's balance drops.
+    <Fact>
+    Public Sub UnaVentaSePagaConPuntosDeFidelidadYSuToken()
+        Dim antes As Decimal = Puntos()
+        For Each clave In {"1234", "9999"}
+            Responder(Of Frm_Autorizacion)(Sub(a)
+                                               a.Txt_con.Text = clave
+                                               a.Btn_Aceptar.PerformClick()
+                                           End Sub)
+        Next
+        Responder(Of Frm_PagoPtosFidelizacion)(Sub(p)
+                                                   p.Txt_PtosAGastar.Focus()
+                                                   p.Txt_PtosAGastar.Text = "200"
+                                                   p.btn_aplicar.PerformClick()
+                                                   p.btn_aplicar.PerformClick()
+                                               End Sub)
+        Dim numero As String = Vender("26303030", 3, Sub(f)
+                                                         f.Btn_PuntosFidelidad.PerformClick()
+                                                         Cerrar(f)
+                                                     End Sub)
+        Dim l As DataRow() = Pagos2Tests.Lineas(numero)
+        Assert.True(l.Length = 2, String.Join("|", Mensajes))
+        Assert.Equal({"Puntos Fidelidad", "EFECTIVO"}, l.Select(Function(x) CStr(x("TipoCobro"))))
+        Assert.Equal(2D, Math.Round(CDec(l(0)("MontoUSD")), 2))
+        Assert.Equal(200D, CDec(TablaServidor("FacturaHDR").Select($"NumFactura = '{numero}'").Single()("PuntosFidelizacionGastados")))
+        Assert.Equal(antes - 200, Puntos())
+        Assert.Equal({"El usuario no posee privilegios para autorizar esta transacción"}, Mensajes.Where(Function(m) Not m.StartsWith("Respuesta")))
+    End Sub
+
+    ' With the MegaSoft terminal taking dollar transfers (ms.TrasfMerchantUsd, the terminal at
+    ' .../megasoft/usd), Frm_TransfInternacionalMegasoft asks the dollars: 66,60 USD are declined with
+    ' the terminal's answer, 2 USD are approved and saved in Bs as a transfer in dollars.
+    <Fact>
+    Public Sub UnaTransferenciaEnDolaresPorMegaSoft()
+        Dim ms = EVSAZA.Globales.ms, url As String = ms.ms_url
+        For Each usd In {CDec(MontoRechazado.Replace(".", ",")), 2D}
+            Responder(Of Frm_TransfInternacionalMegasoft)(Sub(t)
+                                                              t.Txt_MontoUSD.Text = FormatNumber(usd, 2)
+                                                              t.Btn_Aceptar.PerformClick()
+                                                          End Sub)
+        Next
+        ms.MerchantConectado = True
+        ms.TrasfMerchantUsd = True
+        ms.ms_url = url & "/usd"
+        Dim numero As String = Vender("12345678", 3, Sub(f)
+                                                         f.Btn_MegaSoft.PerformClick()
+                                                         EVSAZA.My.MyProject.Forms.Frm_TransfInternacionalMegasoft = Nothing
+                                                         f.Btn_MegaSoft.PerformClick()
+                                                         Cerrar(f)
+                                                     End Sub)
+        ms.MerchantConectado = False
+        ms.TrasfMerchantUsd = False
+        ms.ms_url = url
+        Dim l As DataRow() = Pagos2Tests.Lineas(numero)
+        Assert.True(l.Length = 2, String.Join("|", Mensajes))
+        Assert.Equal({"Transferencia Merchant", "DOLARES", "73,00"}, {l(0)("TipoCobro"), l(0)("ComentarioUSD"), FormatNumber(l(0)("Monto"), 2)})
+        Assert.Contains($"""operacion"":""transferenciaUsd"",""numero"":{CInt(l(0)("NTransaccion"))},", File.ReadAllText(OperacionesPasarela))
+        Assert.Equal("Respuesta del merchant: ""FONDOS INSUFICIENTES""", Mensajes.First())
+    End Sub
+
+    ' Through Sitef, Frm_PagoMovilSitef's QR for what is left to pay is shown in Frm_QrPagoMovil with
+    ' the gateway's picture; the customer's payment is then checked by its reference and saved.
+    <Fact>
+    Public Sub UnPagoMovilConQrPorSitef()
+        Dim qr As Drawing.Image = Nothing, referencia As String = Now.ToString("HHmmss") & "7"
+        Responder(Of Frm_SelectorTipoPagoMovil)(Sub(s) s.Btn_PasarelaPago.PerformClick())
+        Responder(Of Frm_PagoMovilSitef)(Sub(t)
+                                             t.Btn_GenerarQR.PerformClick()
+                                             Dim q As Frm_QrPagoMovil = EVSAZA.My.MyProject.Forms.Frm_QrPagoMovil, limite As Date = Now.AddSeconds(20)
+                                             Do Until q.PictureBox_PreviewProductos.Image IsNot Nothing OrElse Now > limite
+                                                 Application.DoEvents()
+                                                 Threading.Thread.Sleep(50)
+                                             Loop
+                                             qr = q.PictureBox_PreviewProductos.Image
+                                             q.Close()
+                                             t.Cbo_BancoEmisor.SelectedIndex = 0
+                                             t.Txt_telefono.Text = "04141112233"
+                                             t.Txt_referencia.Text = referencia
+                                             t.Btn_procesar.PerformClick()
+                                         End Sub)
+        Dim restan As Decimal
+        Dim numero As String = Vender("12345678", 2, Sub(f)
+                                                         restan = CDec(f.Txt_Restan.Text)
+                                                         f.Btn_PagoMovil.PerformClick()
+                                                         Pagos2Tests.Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
+                                                     End Sub, "S")
+        Dim l As DataRow() = Pagos2Tests.Lineas(numero)
+        Assert.True(l.Length = 1, String.Join("|", Mensajes))
+        Assert.Equal({"Pago móvil", referencia}, {l(0)("TipoCobro"), l(0)("NTransaccion")})
+        Assert.NotNull(qr)
+        Dim pedido = File.ReadAllLines(OperacionesPasarela).Last(Function(x) x.Contains("""getQrSitef"""))
+        Assert.Contains($"""amount"":""{restan.ToString("0.00", Globalization.CultureInfo.InvariantCulture)}""", pedido)
+    End Sub
+
+    Private Shared Sub IgtfCaja(valor As Boolean)
+        Dim c As Object = EVSAZA.Globales.ConfigCaja
+        c.GetType().GetProperty("IGTFCaja").SetValue(c, valor)
+    End Sub
+
+    ' With IGTF on (company and register, 3 %), 2 USD in foreign cash give an IGTF of 3 % of their
+    ' 73 Bs, paid as its own line with the rest in Bs cash; the invoice keeps its amount and base.
+    <Fact>
+    Public Sub ElPagoEnDivisasGeneraElIgtf()
+        Dim empresa As Boolean = EVSAZA.Globales.ConfigEmpresa.IGTF, caja As Boolean = EVSAZA.Globales.ConfigCaja.IGTFCaja
+        EVSAZA.Globales.ConfigEmpresa.IGTF = True
+        IgtfCaja(True)
+        Responder(Of Frm_PagoRapidoOM)(Sub(r)
+                                           r.Txt_Monto.Text = FormatNumber(2, 2)
+                                           r.Btn_Aceptar.PerformClick()
+                                       End Sub)
+        Dim numero As String = Vender("12345678", 3, Sub(f)
+                                                         f.Btn_PagoRapidoOM.PerformClick()
+                                                         Cerrar(f)
+                                                         If f.Visible Then Cerrar(f)
+                                                     End Sub)
+        EVSAZA.Globales.ConfigEmpresa.IGTF = empresa
+        IgtfCaja(caja)
+        Dim l As DataRow() = Pagos2Tests.Lineas(numero)
+        Dim hdr As DataRow = TablaServidor("FacturaHDR").Select($"NumFactura = '{numero}'").Single()
+        Assert.True(l.Any(Function(x) CStr(x("TipoCobro")) = "IGTF"), String.Join("|", Mensajes.Concat(l.Select(Function(x) $"{x("TipoCobro")} {x("Monto")}"))))
+        Assert.Equal({2.19D, 73D}, {Math.Round(CDec(hdr("MontoIGTF")), 2), Math.Round(CDec(hdr("BaseIGTF")), 2)})
+        Assert.Contains("Esta transacción genera un IGTF de: Bs. 2,19", Mensajes)
+    End Sub
+End Class
