@@ -309,7 +309,7 @@ Public Class Frm_PagoMovilSitef
 
 
             Dim BancoSeleccionado As String = ""
-            BancoSeleccionado = CStr(DTBancosAdquirientes.AsEnumerable().Where(Function(b) b.Field(Of String)("Codigo") = Banco).FirstOrDefault().Item("TlfPagoMovil"))
+            BancoSeleccionado = CStr(DTBancosAdquirientes.AsEnumerable().Where(Function(b) b.Field(Of String)("Codigo") = CStr(Cbo_BancoDestinatario.SelectedValue)).FirstOrDefault().Item("TlfPagoMovil"))
             If String.IsNullOrWhiteSpace(BancoSeleccionado) Then
                 FrmMensaje_SoloAceptar.Show("No se ha configurado un número de telefono para este banco", "Información del Sistema")
                 Exit Sub

@@ -109,7 +109,7 @@ Public Class Pagos4Tests
     <Fact>
     Public Sub UnaTransferenciaEnDolaresPorMegaSoft()
         Dim ms = EVSAZA.Globales.ms, url As String = ms.ms_url
-        For Each usd In {CDec(MontoRechazado.Replace(".", ",")), 2D}
+        For Each usd In {Decimal.Parse(MontoRechazado, Globalization.CultureInfo.InvariantCulture), 2D}
             Responder(Of Frm_TransfInternacionalMegasoft)(Sub(t)
                                                               t.Txt_MontoUSD.Text = FormatNumber(usd, 2)
                                                               t.Btn_Aceptar.PerformClick()
@@ -129,7 +129,8 @@ Public Class Pagos4Tests
         ms.ms_url = url
         Dim l As DataRow() = Pagos2Tests.Lineas(numero)
         Assert.True(l.Length = 2, String.Join("|", Mensajes))
-        Assert.Equal({"Transferencia Merchant", "DOLARES", "73,00"}, {l(0)("TipoCobro"), l(0)("ComentarioUSD"), FormatNumber(l(0)("Monto"), 2)})
+        Assert.Equal({"Transferencia Merchant", "DOLARES"}, {l(0)("TipoCobro"), l(0)("ComentarioUSD")})
+        Assert.Equal(73D, Math.Round(CDec(l(0)("Monto")), 2))
         Assert.Contains($"""operacion"":""transferenciaUsd"",""numero"":{CInt(l(0)("NTransaccion"))},", File.ReadAllText(OperacionesPasarela))
         Assert.Equal("Respuesta del merchant: ""FONDOS INSUFICIENTES""", Mensajes.First())
     End Sub
