@@ -4,7 +4,7 @@ Partial Public Class Frm_Pago
     ''' <summary>
     ''' Fills in what the payments decide before the sale is printed or saved, as
     ''' Frm_PagoCred.Btn_guardar_Click does for a collection: the invoice header (number, credit,
-    ''' IGTF, unapplied balance), the collection header and lines and, for a credit sale with a down
+    ''' IGTF, unapplied balance, points spent), the collection header and lines and, for a credit sale with a down
     ''' payment, the collection receipt. SinImprimir is True when the sale is saved without the
     ''' fiscal printer (manual invoice or delivery note). Any error is logged and shown, and gives
     ''' False.

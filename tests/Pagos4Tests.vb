@@ -188,7 +188,6 @@ Public Class Pagos4Tests
         Dim numero As String = Vender("12345678", 3, Sub(f)
                                                          f.Btn_PagoRapidoOM.PerformClick()
                                                          Cerrar(f)
-                                                         If f.Visible Then Cerrar(f)
                                                      End Sub)
         EVSAZA.Globales.ConfigEmpresa.IGTF = empresa
         IgtfCaja(caja)
