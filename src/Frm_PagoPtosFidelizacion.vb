@@ -56,7 +56,7 @@ Public Class Frm_PagoPtosFidelizacion
 
     Private Sub Frm_PagoPtosFidelizacion_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         Select Case e.KeyCode
-            Case Keys.F3
+            Case Keys.F2
                 btn_aplicar.PerformClick()
             Case Keys.Escape
                 Me.Close()

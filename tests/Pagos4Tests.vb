@@ -74,7 +74,7 @@ Public Class Pagos4Tests
 
     ' Customer V26303030 (programme F02: 100 points a dollar) pays 200 of his points in
     ' Frm_PagoPtosFidelizacion: the cashier's password as token is refused with the program's message,
-    ' the supervisor's is taken; the invoice spends the 200 points and the customer's balance drops.
+    ' the supervisor's is taken (F2 applies); the invoice spends the 200 points and the customer's balance drops.
     <Fact>
     Public Sub UnaVentaSePagaConPuntosDeFidelidadYSuToken()
         Dim antes As Decimal = Puntos()
@@ -88,7 +88,7 @@ Public Class Pagos4Tests
                                                    p.Txt_PtosAGastar.Focus()
                                                    p.Txt_PtosAGastar.Text = "200"
                                                    p.btn_aplicar.PerformClick()
-                                                   p.btn_aplicar.PerformClick()
+                                                   Pagos2Tests.Tecla(p, "Frm_PagoPtosFidelizacion_KeyDown", Keys.F2)
                                                End Sub)
         Dim numero As String = Vender("26303030", 3, Sub(f)
                                                          f.Btn_PuntosFidelidad.PerformClick()
