@@ -87,6 +87,17 @@ Public Class InstaPagos
 
 #End Region
 
+    ''' <summary>
+    ''' The address of one of InstaPago's web APIs. EVSAZA_INSTAPAGO_URL, where set, serves them all
+    ''' from another address (a test gateway on this machine): that address, the API's host and its path.
+    ''' </summary>
+    Friend Shared Function Api(url As String) As String
+        Dim otra As String = Environment.GetEnvironmentVariable("EVSAZA_INSTAPAGO_URL")
+        If String.IsNullOrEmpty(otra) Then Return url
+        Dim u As New Uri(url)
+        Return otra.TrimEnd("/"c) & "/" & u.Host & u.AbsolutePath
+    End Function
+
 #Region "Clases"
 
     ''' <summary>
@@ -114,7 +125,11 @@ Public Class InstaPagos
     ''' </summary>
     Public Class InstaPagoApiMultibanco
 
-        Private ReadOnly urlApiBase As String = "https://merchant.instapago.com/services/api"
+        Private ReadOnly Property urlApiBase As String
+            Get
+                Return Api("https://merchant.instapago.com/services/api")
+            End Get
+        End Property
 
         Public Property keyId As String = ""
         Public Property publickeyid As String = ""
@@ -605,7 +620,11 @@ Public Class InstaPagos
     ''' </summary>
     Public Class InstaPagoApiZelle
 
-        Private ReadOnly urlApiBase As String = "https://api.pagosz.instapago.com/api"
+        Private ReadOnly Property urlApiBase As String
+            Get
+                Return Api("https://api.pagosz.instapago.com/api")
+            End Get
+        End Property
 
 #Region "Autenticacion"
         Public Property user As String = ""
@@ -821,6 +840,8 @@ Public Class InstaPagos
             Dim resultado As New ResultadoOperacion With {.EjecucionCorrecta = False, .JsonRespuesta = String.Empty}
             Dim Url As String = String.Format("{0}/api/v1/transacciones/validar", urlApiBase)
             Try
+                ' The token comes from the sign-in, made once before the first validation.
+                If BearerToken = "" Then GetToken()
                 Dim requestMessage As New HttpRequestMessage(HttpMethod.Post, Url)
                 ' This header is added to this request only, not to the client defaults. The token
                 ' is the whole header value; no scheme word is put in front of it here.
@@ -1322,7 +1343,11 @@ Public Class InstaPagos
     Public Class InstaPagosCashea
 
         ' URL base para las operaciones de API
-        Private ReadOnly urlApiBase As String = "https://api.bnpl.instapago.com/"
+        Private ReadOnly Property urlApiBase As String
+            Get
+                Return Api("https://api.bnpl.instapago.com/")
+            End Get
+        End Property
 
         Public Property ApiKey As String = ""
         Public Property KeyId As String = ""

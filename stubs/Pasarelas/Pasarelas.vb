@@ -2,7 +2,9 @@
 ' - Sitef's local card service (the code's fixed http://localhost:5000/api/<operación>),
 ' - Sitef's web API (ConfigSitef.UrlSitef, seeded as http://localhost:5000/sitef/),
 ' - the MegaSoft merchant service (Principal.UrlMegasoft, http://localhost:5000/megasoft),
-' - InstaPago's point-of-sale terminal (ConfigInstaPago.UrlPuntoVentaInstaPagos, http://localhost:5000/instapago).
+' - InstaPago's point-of-sale terminal (ConfigInstaPago.UrlPuntoVentaInstaPagos, http://localhost:5000/instapago),
+'   and its web APIs (multibank payments, Zelle, Cashea), each under its host there
+'   (http://localhost:5000/instapago/<host>/<path>, where the program's EVSAZA_INSTAPAGO_URL sends them).
 ' All are served on loopback port PASARELAS_PUERTO (5000). A payment is approved with a new
 ' reference unless its amount is listed in PASARELAS_RECHAZAR (e.g. "66.60;120"), which is declined
 ' as a bank declines it. Every approved operation (and a declined MegaSoft card payment, its last
@@ -51,10 +53,12 @@ Module Pasarelas
                     Case "api" : salida = SitefLocal(partes.Last(), q)
                     Case "sitef" : salida = SitefWeb(partes, q)
                     Case "megasoft" : salida = MegaSoft(partes.Last(), q)
-                    Case "instapago" : salida = InstaPago(q)
+                    Case "instapago" : salida = InstaPago(partes, Campos(ctx.Request, texto, q))
                 End Select
             End SyncLock
             If salida Is Nothing Then ctx.Response.StatusCode = 404 : salida = "Ruta desconocida: " & ctx.Request.Url.AbsolutePath
+        Dim j As JObject = TryCast(salida, JObject)
+        If j?("_http") IsNot Nothing Then ctx.Response.StatusCode = CInt(j("_http")) : j.Remove("_http")
         Catch ex As Exception
             ctx.Response.StatusCode = 500
             salida = ex.Message
@@ -364,12 +368,85 @@ Module Pasarelas
 #End Region
 
 #Region "InstaPago"
-    ' The DX8000 terminal: a card purchase for an amount in cents.
-    Private Function InstaPago(q As JObject) As JObject
-        Dim m As Decimal = Monto(q, "monto", True)
-        If Rechazada(m) Then Return New JObject From {{"success", False}, {"message", "TRANSACCION RECHAZADA - FONDOS INSUFICIENTES"}}
-        Dim r As JObject = Registrar("instapago", q.Value(Of String)("operacion"), m, q)
-        Return New JObject From {{"success", True}, {"message", "APROBADA"}, {"reference", r("referencia")}, {"lote", r("lote")}, {"Bank", "0102"}, {"cardtype", "1"}}
+    Private ReadOnly Tokens As New HashSet(Of String)
+
+    ' A request's query and form fields (keys in lower case), its method and authorization, beside its JSON body's.
+    Private Function Campos(r As HttpListenerRequest, texto As String, q As JObject) As JObject
+        For Each par In r.Url.Query.TrimStart("?"c).Split("&"c).Concat(If(q.Count = 0, texto.Split("&"c), {}))
+            Dim kv() As String = par.Split({"="c}, 2)
+            If kv.Length = 2 Then q(Uri.UnescapeDataString(kv(0)).ToLower()) = Uri.UnescapeDataString(kv(1).Replace("+", " "))
+        Next
+        q("metodo") = r.HttpMethod
+        q("autorizacion") = If(r.Headers("Authorization"), "")
+        Return q
+    End Function
+
+    Private Function Respuesta(exito As Boolean, codigo As String, mensaje As JToken, Optional r As JObject = Nothing) As JObject
+        Dim o As New JObject From {{"success", exito}, {"code", codigo}, {"message", mensaje}}
+        If r IsNot Nothing Then o("reference") = r("referencia") : o("referencedest") = r("referencia") : o("amount") = r("monto")
+        Return o
+    End Function
+
+    ' The DX8000 terminal (/instapago/transaction): a card purchase for an amount in cents. The web
+    ' APIs under their hosts: the multibank API's affiliated banks, a customer's mobile payment (P2P)
+    ' or transfer (P2C) verified once by its reference, and change sent by mobile payment (C2P) or
+    ' transfer; Zelle's sign-in and a Zelle verified once with its token; Cashea orders, created,
+    ' verified (their 40% down payment paid), confirmed with the invoice, or cancelled.
+    Private Function InstaPago(p() As String, q As JObject) As JObject
+        Dim op As String = p.Last().ToLower(), m As Decimal
+        Select Case If(p.Length > 2, p(1), "")
+            Case ""
+                m = Monto(q, "monto", True)
+                If Rechazada(m) Then Return New JObject From {{"success", False}, {"message", "TRANSACCION RECHAZADA - FONDOS INSUFICIENTES"}}
+                Dim r As JObject = Registrar("instapago", q.Value(Of String)("operacion"), m, q)
+                Return New JObject From {{"success", True}, {"message", "APROBADA"}, {"reference", r("referencia")}, {"lote", r("lote")}, {"Bank", "0102"}, {"cardtype", "1"}}
+            Case "merchant.instapago.com"
+                m = Monto(q, "amount")
+                Select Case op
+                    Case "getaffiliatedbanks"
+                        Return Respuesta(True, "200", New JArray(New JObject From {{"idSudeBan", "0102"}, {"smallName", "VENEZUELA"}}, New JObject From {{"idSudeBan", "0134"}, {"smallName", "BANESCO"}}))
+                    Case "validatepayment", "validate"
+                        Dim ref As String = q.Value(Of String)("reference")
+                        If String.IsNullOrWhiteSpace(ref) OrElse Rechazada(m) Then Return Respuesta(False, "404", "Pago no encontrado")
+                        If Buscar("instapago", op, ref) IsNot Nothing Then Return Respuesta(False, "409", "El pago ya fue validado")
+                        Return Respuesta(True, "200", "Pago validado", Registrar("instapago", op, m, q, ref))
+                    Case "change", "send"
+                        If Rechazada(m) Then Return Respuesta(False, "400", "Operación rechazada por el banco")
+                        Return Respuesta(True, "201", "Operación aprobada", Registrar("instapago", op, m, q))
+                End Select
+            Case "api.pagosz.instapago.com"
+                If op = "login" Then
+                    If String.IsNullOrEmpty(q.Value(Of String)("email")) OrElse String.IsNullOrEmpty(q.Value(Of String)("password")) Then Return New JObject From {{"_http", 401}, {"errors", New JObject From {{"email", "Credenciales inválidas"}}}}
+                    Dim t As String = Guid.NewGuid().ToString("N")
+                    Tokens.Add(t)
+                    Return New JObject From {{"token", t}}
+                End If
+                If Not Tokens.Contains(q.Value(Of String)("autorizacion")) Then Return New JObject From {{"_http", 401}, {"message", "No autorizado"}}
+                Dim ref As String = q.Value(Of String)("referencia")
+                m = Monto(q, "monto")
+                If String.IsNullOrWhiteSpace(ref) OrElse Rechazada(m) Then Return New JObject From {{"_http", 404}, {"message", "Transacción no encontrada"}}
+                If Buscar("instapago", "zelle", ref) IsNot Nothing Then Return New JObject From {{"_http", 409}, {"message", "La transacción ya fue validada"}}
+                Dim z As JObject = Registrar("instapago", "zelle", m, q, ref)
+                Return New JObject From {{"referencia", ref}, {"monto", m}, {"estado", "VALIDADA"}, {"fecha", z("fecha")}}
+            Case "api.bnpl.instapago.com"
+                If op = "transactions" Then
+                    m = Monto(q, "amount")
+                    If Rechazada(m) Then Return New JObject From {{"success", False}, {"message", "Cliente sin línea de crédito disponible"}}
+                    Return New JObject From {{"transactionId", Registrar("instapago", "orden", m, q, Guid.NewGuid().ToString())("referencia")}}
+                End If
+                Dim id As String = If(q.Value(Of String)("metodo") = "DELETE", op, p(p.Length - 2))
+                Dim orden As JObject = Buscar("instapago", "orden", id)
+                If orden Is Nothing Then Return New JObject From {{"success", False}, {"message", "Orden no encontrada"}}
+                Dim total As Decimal = CDec(orden("monto")), inicial As Decimal = Math.Round(total * 0.4D, 2)
+                Select Case If(q.Value(Of String)("metodo") = "DELETE", "cancelar", op)
+                    Case "verify" : Return New JObject From {{"success", True}, {"amount", total}, {"downPayment", inicial}, {"fees", 0}, {"downPaymentStatus", "PAID"}}
+                    Case "confirm" : Return New JObject From {{"purchaseId", Registrar("instapago", "confirmacion", total, q, id)("numero")}, {"status", "CONFIRMED"}}
+                    Case "cancelar"
+                        Registrar("instapago", "cancelacion", total, q, id)
+                        Return New JObject From {{"success", True}, {"message", "Orden cancelada"}}
+                End Select
+        End Select
+        Return Nothing
     End Function
 #End Region
 End Module

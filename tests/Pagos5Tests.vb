@@ -1,0 +1,161 @@
+' Payments through InstaPago, the register's gateway when its settings say "I" (issue 12, pagos5), and
+' change given by transfer or mobile payment through Frm_Vueltos: through InstaPago, Sitef or a foreign
+' transfer. InstaPago's terminal and web APIs are the stand-in stubs/Pasarelas (EVSAZA_INSTAPAGO_URL
+' points the APIs there); each invoice is checked on the stand-in server with its payments and change.
+Public Class Pagos5Tests
+    Private ReadOnly P As Frm_Main
+
+    Public Sub New()
+        Limpiar()
+        P = IniciarCaja()
+        IniciarPasarelas()
+        Environment.SetEnvironmentVariable("EVSAZA_INSTAPAGO_URL", "http://localhost:5000/instapago")
+        EnUi(Sub()
+                 Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-VE")
+                 P.Reiniciar()
+             End Sub)
+        ' No donation and no voucher copies; each method's selector takes the gateway.
+        Respuestas.Add(Function(f)
+                           Dim m = TryCast(f, FrmMensaje_AceptarCancelar)
+                           If m Is Nothing OrElse Not (m.LblMensaje.Text.Contains("donativo") OrElse m.LblMensaje.Text.StartsWith("¿Desea imprimir")) Then Return False
+                           m.Btn_Cancelar.PerformClick()
+                           Return True
+                       End Function)
+        Respuestas.Add(Function(f)
+                           If Not f.GetType().Name.StartsWith("Frm_SelectorTipo") Then Return False
+                           CType(f.Controls.Find("Btn_PasarelaPago", True)(0), Button).PerformClick()
+                           Return True
+                       End Function)
+        Respuestas.Add(Function(f)
+                           Dim a = TryCast(f, Frm_Autorizacion)
+                           If a Is Nothing Then Return False
+                           a.Txt_con.Text = "9999"
+                           a.Btn_Aceptar.PerformClick()
+                           Return True
+                       End Function)
+    End Sub
+
+    ' Customer V12345678 buys some articles, paid on "PrinterX" with the register on the given gateway
+    ' ("I" InstaPago, "S" Sitef) as the action says; hands back the invoice number.
+    Private Function Vender(articulos As Integer, tipo As String, accion As Action(Of Frm_Pago)) As String
+        Dim numero As String = ""
+        EnUi(Sub()
+                 P.txt_cedula.Text = "12345678"
+                 Invocar(P, "Txt_cedula_KeyDown", P.txt_cedula, New KeyEventArgs(Keys.Enter))
+                 For i As Integer = 1 To articulos
+                     P.txt_barra.Text = "7591234500011"
+                     Invocar(P, "Txt_barra_KeyDown", P.txt_barra, New KeyEventArgs(Keys.Enter))
+                 Next
+                 numero = P.Lbl_NroFactura.Text
+                 Dim modelo As String = EVSAZA.Globales.ConfigCaja.ModeloImpresora, auto As Boolean = EVSAZA.Globales.ConfigPOS.ImprimirDocAuto
+                 EVSAZA.Globales.ConfigCaja.ModeloImpresora = "PrinterX"
+                 EVSAZA.Globales.ConfigPOS.ImprimirDocAuto = False
+                 Pasarela(tipo)
+                 Responder(Of ReportsLaunch)(Sub(r) r.Close())
+                 Responder(Of Frm_Pago)(Sub(f)
+                                            Try
+                                                accion(f)
+                                            Catch ex As Exception
+                                                Mensajes.Add(ex.ToString())
+                                            End Try
+                                            If f.Visible Then f.Btn_Cancelar.PerformClick()
+                                        End Sub)
+                 Invocar(P, "Frm_Main_KeyDown", P, New KeyEventArgs(Keys.F6))
+                 Pasarela("")
+                 EVSAZA.Globales.ConfigCaja.ModeloImpresora = modelo
+                 EVSAZA.Globales.ConfigPOS.ImprimirDocAuto = auto
+             End Sub)
+        Return numero
+    End Function
+
+    ' The register's gateway as its configuration loads it.
+    Private Shared Sub Pasarela(tipo As String)
+        Dim caja As Object = EVSAZA.Globales.ConfigCaja
+        caja.GetType().GetProperty("PasarelaPago").SetValue(caja, tipo <> "")
+        caja.GetType().GetProperty("TipoPasarelaPago").SetValue(caja, tipo)
+        EVSAZA.Globales.stf.CargarConfiguracion()
+        EVSAZA.Globales.InstPgo.CargarConfiguracion()
+        If tipo <> "I" Then EVSAZA.Globales.InstPgo.ManejaInstaPagos = False
+        If tipo = "S" Then EVSAZA.Globales.stf.Login()
+    End Sub
+
+    Private Shared Function Vueltos(numero As String) As DataRow()
+        Return TablaServidor("VueltosHDR").Select($"NDocumento = '{numero}'")
+    End Function
+
+    ' Through InstaPago: a card on its terminal, a mobile payment, a transfer and a Zelle verified by
+    ' their references, a Cashea order confirmed on saving, and 5 USD in cash; the change goes back by
+    ' transfer and by mobile payment through InstaPago. Each line keeps the reference the gateway gave.
+    <Fact>
+    Public Sub UnaVentaSePagaPorInstaPagoYElVueltoVaPorTransferenciaYPagoMovil()
+        Dim refs As String() = {"1" & Now.ToString("HHmmss"), "2" & Now.ToString("HHmmssff"), "3" & Now.ToString("HHmmss")}
+        Dim vuelto As Decimal
+        Responder(Of Frm_TarjetaInstaPago)(Sub(t)
+                                               t.Txt_monto.Text = FormatNumber(50, 2)
+                                               t.Btn_procesar.PerformClick()
+                                           End Sub)
+        Responder(Of Frm_PagoMovilInstaPago)(Sub(t)
+                                                 t.Cbo_BancoEmisor.SelectedIndex = 0
+                                                 t.Txt_monto.Text = FormatNumber(40, 2)
+                                                 t.Txt_referencia.Text = refs(0)
+                                                 t.Btn_procesar.PerformClick()
+                                             End Sub)
+        Responder(Of Frm_TranferenciaInstaPago)(Sub(t)
+                                                    t.Cbo_BancoEmisor.SelectedIndex = 0
+                                                    t.Txt_monto.Text = FormatNumber(30, 2)
+                                                    t.Txt_referencia.Text = refs(1)
+                                                    t.Btn_procesar.PerformClick()
+                                                End Sub)
+        Responder(Of Frm_ZelleInstaPago)(Sub(t)
+                                             t.Txt_monto.Text = FormatNumber(1, 2)
+                                             t.Txt_Referencia.Text = refs(2)
+                                             t.Btn_procesar.PerformClick()
+                                         End Sub)
+        Responder(Of Frm_CasheaInstaPago)(Sub(t)
+                                              t.Txt_Monto.Text = FormatNumber(1, 2)
+                                              t.Btn_procesar.PerformClick()
+                                          End Sub)
+        Responder(Of Frm_PagoRapidoOM)(Sub(r)
+                                           r.Txt_Monto.Text = FormatNumber(5, 2)
+                                           r.Btn_Aceptar.PerformClick()
+                                       End Sub)
+        Responder(Of Frm_Vueltos)(Sub(v)
+                                      vuelto = CDec(v.txt_aPagar.Text)
+                                      v.Btn_Transferencia.PerformClick()
+                                      v.Btn_PagoMovil.PerformClick()
+                                      v.Btn_Aceptar.PerformClick()
+                                  End Sub)
+        Responder(Of Frm_VueltoTransferenciaInstaPago)(Sub(t)
+                                                           t.Txt_monto.Text = FormatNumber(10, 2)
+                                                           t.Txt_NumCuenta.Text = "01020000000000000001"
+                                                           t.Cbo_BancoDestinatario.SelectedIndex = 0
+                                                           t.Btn_procesar.PerformClick()
+                                                       End Sub)
+        Responder(Of Frm_VueltoPagoMovilInstaPago)(Sub(t)
+                                                       t.Cbo_BancoDestinatario.SelectedIndex = 0
+                                                       t.Btn_procesar.PerformClick()
+                                                   End Sub)
+        Dim numero As String = Vender(6, "I", Sub(f)
+                                                  For Each b In {f.Btn_TarjetaDebito, f.Btn_PagoMovil, f.Btn_Transferencia, f.Btn_TransferenciaOM, f.Btn_Cashea, f.Btn_PagoRapidoOM}
+                                                      b.PerformClick()
+                                                  Next
+                                                  Pagos2Tests.Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
+                                              End Sub)
+        Dim l As DataRow() = Pagos2Tests.Lineas(numero)
+        Assert.True(l.Length = 6, String.Join("|", Mensajes))
+        Assert.Equal({"Tarjeta débito", "Pago móvil", "Transferencia", "Transferencia OM", "Cashea", "Efectivo OM"}, l.Select(Function(x) CStr(x("TipoCobro"))))
+        Assert.Equal(refs, {l(1)("NTransaccion"), l(2)("NTransaccion"), l(3)("NTransaccion")})
+        Dim pasarela As String = File.ReadAllText(OperacionesPasarela)
+        For Each r In {l(0)("NTransaccion"), l(4)("NTransaccion")}
+            Assert.Contains($"""referencia"":""{r}""", pasarela)
+        Next
+        Assert.Contains("""operacion"":""confirmacion""", pasarela)
+        ' The change: 10 Bs by transfer and the rest by mobile payment, each with the gateway's reference.
+        Dim dv As DataRow() = Vueltos(numero)
+        Assert.Equal({"Transferencia", "Pago móvil"}, dv.Select(Function(x) CStr(x("TipoCobro"))))
+        Assert.Equal({10D, vuelto - 10D}, dv.Select(Function(x) Math.Round(CDec(x("MontoVuelto")), 2)))
+        For Each x In dv
+            Assert.Contains($"""referencia"":""{x("NTransaccion")}""", pasarela)
+        Next
+    End Sub
+End Class
