@@ -141,8 +141,10 @@ Public Class Pagos5Tests
                                                   Next
                                                   Pagos2Tests.Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
                                               End Sub)
+        ' Only the gateway's approvals and the Cashea order's creation and confirmation on saving are shown.
+        Assert.True(Mensajes.Count = 8 AndAlso Mensajes.All(Function(m) m.Contains("satisfactoriamente") OrElse m.StartsWith("Orden")), String.Join("|", Mensajes))
         Dim l As DataRow() = Pagos2Tests.Lineas(numero)
-        Assert.True(l.Length = 6, String.Join("|", Mensajes))
+        Assert.Equal(6, l.Length)
         Assert.Equal({"Tarjeta débito", "Pago móvil", "Transferencia", "Transferencia OM", "Cashea", "Efectivo OM"}, l.Select(Function(x) CStr(x("TipoCobro"))))
         Assert.Equal(refs, {l(1)("NTransaccion"), l(2)("NTransaccion"), l(3)("NTransaccion")})
         Dim pasarela As String = File.ReadAllText(OperacionesPasarela)
@@ -157,5 +159,84 @@ Public Class Pagos5Tests
         For Each x In dv
             Assert.Contains($"""referencia"":""{x("NTransaccion")}""", pasarela)
         Next
+    End Sub
+
+    ' Through Sitef, paid with 10 USD in cash: the change goes back 1 USD by a foreign transfer (Zelle),
+    ' 10 Bs by a Sitef transfer and the rest by a Sitef mobile payment, saved with the invoice.
+    <Fact>
+    Public Sub ElVueltoVaPorTransferenciaExtranjeraYPorSitef()
+        Dim vuelto As Decimal, zelle As String = "ZV" & Now.ToString("HHmmss")
+        Responder(Of Frm_PagoRapidoOM)(Sub(r)
+                                           r.Txt_Monto.Text = FormatNumber(10, 2)
+                                           r.Btn_Aceptar.PerformClick()
+                                       End Sub)
+        Responder(Of Frm_Vueltos)(Sub(v)
+                                      vuelto = CDec(v.txt_aPagar.Text)
+                                      For Each b In {v.Btn_TransferenciaOM, v.Btn_Transferencia, v.Btn_PagoMovil, v.Btn_Aceptar}
+                                          b.PerformClick()
+                                      Next
+                                  End Sub)
+        Responder(Of Frm_VueltoTransferenciaOM)(Sub(t)
+                                                    t.Txt_Montous.Text = FormatNumber(1, 2)
+                                                    t.Txt_NtransaccionUSD.Text = zelle
+                                                    t.Btn_Aceptar.PerformClick()
+                                                End Sub)
+        Responder(Of Frm_VueltoTransferenciaSitef)(Sub(t)
+                                                       t.Txt_monto.Text = FormatNumber(10, 2)
+                                                       t.Txt_NumCuenta.Text = "01340000000000000002"
+                                                       t.Cbo_BancoDestinatario.SelectedIndex = 0
+                                                       t.Btn_procesar.PerformClick()
+                                                   End Sub)
+        Responder(Of Frm_VueltoPagoMovilSitef)(Sub(t)
+                                                   t.Cbo_BancoDestinatario.SelectedIndex = 0
+                                                   t.Btn_procesar.PerformClick()
+                                               End Sub)
+        Dim numero As String = Vender(3, "S", Sub(f)
+                                                  f.Btn_PagoRapidoOM.PerformClick()
+                                                  Pagos2Tests.Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
+                                              End Sub)
+        Dim dv As DataRow() = Vueltos(numero)
+        Assert.True(dv.Length = 3, String.Join("|", Mensajes))
+        Assert.Equal({"Transferencia OM", "Transferencia", "Pago móvil"}, dv.Select(Function(x) CStr(x("TipoCobro"))))
+        Assert.Equal({36.5D, 10D, vuelto - 46.5D}, dv.Select(Function(x) Math.Round(CDec(x("MontoVuelto")), 2)))
+        Assert.Equal({zelle, "USD"}, {dv(0)("NTransaccion"), dv(0)("CodMoneda")})
+        Dim pasarela As String = File.ReadAllText(OperacionesPasarela)
+        For Each x In dv.Skip(1)
+            Assert.Contains($"""referencia"":""{x("NTransaccion")}""", pasarela)
+        Next
+    End Sub
+
+    ' The program's messages through InstaPago: a card the bank declines, a mobile payment without its
+    ' reference, and the same reference verified a second time; only the first verification is a line.
+    <Fact>
+    Public Sub InstaPagoRechazaLaTarjetaYLaReferenciaSinONoRepetida()
+        Dim facturas As Integer = TablaServidor("FacturaHDR").Rows.Count, lineas As Integer
+        Dim referencia As String = "4" & Now.ToString("HHmmss")
+        Responder(Of Frm_TarjetaInstaPago)(Sub(t)
+                                               t.Txt_monto.Text = FormatNumber(CDec(MontoRechazado.Replace(".", ",")), 2)
+                                               t.Btn_procesar.PerformClick()
+                                               t.Close()
+                                           End Sub)
+        For Each r In {"", referencia, referencia}
+            Responder(Of Frm_PagoMovilInstaPago)(Sub(t)
+                                                     t.Cbo_BancoEmisor.SelectedIndex = 0
+                                                     t.Txt_monto.Text = FormatNumber(10, 2)
+                                                     t.Txt_referencia.Text = r
+                                                     t.Btn_procesar.PerformClick()
+                                                     If t.Visible Then t.Close()
+                                                 End Sub)
+        Next
+        Vender(2, "I", Sub(f)
+                           f.Btn_TarjetaDebito.PerformClick()
+                           For i As Integer = 1 To 3
+                               f.Btn_PagoMovil.PerformClick()
+                           Next
+                           lineas = f.Cobros.Tables("LINE").Rows.Count
+                       End Sub)
+        Const Api As String = "No se ha obtenido una respuesta satisfactoria de la API de InstaPago." & vbCrLf & "Respuesta: "
+        Assert.Equal({Api & "TRANSACCION RECHAZADA - FONDOS INSUFICIENTES", "Debe indicar la referencia", "Transacción validada satisfactoriamente",
+                      Api & "El pago ya fue validado", "Se cancelaran todos los pagos agregados ¿Desea continuar?"}, Mensajes)
+        Assert.Equal(1, lineas)
+        Assert.Equal(facturas, TablaServidor("FacturaHDR").Rows.Count)
     End Sub
 End Class
