@@ -1,7 +1,5 @@
 ' Delivery orders, quotes, the invoices made from them and withholding vouchers (issue 14); the
 ' import of the ERP's orders and quotes (issue 22).
-' Delivery orders, quotes, the invoices made from them and withholding vouchers (issue 14); the
-' import of the ERP's orders and quotes (issue 22).
 Public Class DocumentosTests
     Implements IDisposable
     Private Cultura As Globalization.CultureInfo
@@ -124,9 +122,10 @@ Public Class DocumentosTests
     End Sub
 
     ' A quote of two lines is saved, printed (report Cotizacion) and marked to be sent; reopened, it
-    ' takes a third line under its own number; F10 loads it into the sale.
+    ' takes a third line under its own number; F10 loads it into the sale, which is paid and saved as
+    ' an invoice of the quote's lines and totals, and the quote is marked as processed.
     <Fact>
-    Public Sub LaCotizacionSeGuardaImprimeEnviaReabreYCargaEnLaVenta()
+    Public Sub LaCotizacionSeGuardaImprimeEnviaReabreYSeFactura()
         Dim p As Frm_Main = IniciarCaja()
         Dim impresion As Long = Largo(), numero As String = ""
         Opcion(Of Frm_Cotizacion)(p, Keys.F9, Sub(c)
@@ -158,7 +157,12 @@ Public Class DocumentosTests
         Assert.True(p.DatosFactura.Tables("LINE").Rows.Count = 3, String.Join("|", Mensajes))
         Assert.Equal("CT", p.DatosFactura.Tables("HDR").Rows(0)("DocumentoBase"))
         Assert.Equal(numero, p.DatosFactura.Tables("HDR").Rows(0)("NCotizacion"))
-        EnUi(Sub() p.Reiniciar())
+        Dim factura As DataRow = Pagar(p), linea As Func(Of DataRow, String) = Function(l) $"{l("CodArticulo")}|{CDec(l("Cantidad")):0.##}|{CDec(l("PrecioUSD")):0.00}|{CDec(l("TotalLineaUSD")):0.00}"
+        Assert.Equal(TablaServidor("CotizacionLINE").Select($"NumFactura = '{numero}'", "NumLineas").Select(linea),
+                     TablaServidor("FacturaLINE").Select($"NumFactura = '{factura("NumFactura")}'", "NumLineas").Select(linea))
+        ' The sale prices bolívars by its own rounding: the totals agree within a cent a line.
+        Assert.InRange(CDec(factura("Total")) - CDec(hdr("Total")), -0.03D, 0.03D)
+        Assert.True(TablaServidor("CotizacionHDR").Select($"NumFactura = '{numero}'").Single()("Procesada"))
     End Sub
 
     ' A delivery order or a quote with no article, or with no customer, is refused with the program's
