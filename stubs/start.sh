@@ -9,6 +9,7 @@ app="$root/src/bin/Debug/net48"
 srv="$root/stubs/StandInServer/bin/Debug/net48"
 export STANDIN_DATA="${STANDIN_DATA:-$root/stubs/StandInServer/bin/datos}"
 export MONO_IOMAP=all
+export EVSAZA_INSTAPAGO_URL="${EVSAZA_INSTAPAGO_URL:-http://localhost:5000/instapago}"
 
 if [ "${1:-}" = "--fresh" ]; then rm -rf "$STANDIN_DATA" "$app/config_file.xml" "$app/caja.sys"; fi
 if [ ! -f "$app/EVSAZA.exe" ] || [ -n "$(find "$root/src" -name '*.vb' -newer "$app/EVSAZA.exe" -print -quit)" ]; then
