@@ -43,12 +43,12 @@ Partial Public NotInheritable Class Operaciones
     End Function
 
     ' The documents of a kind issued at a register (any register when CodCaja is empty), newest first;
-    ' held sales are not documents.
+    ' held sales are not documents (a delivery order is saved waiting to be invoiced, EnEspera, and is one).
     Private Shared Function Emitidos(TipoDoc As String, CodCaja As String) As IEnumerable(Of DataRow)
         Dim t = Clase(TipoDoc)(0) & "HDR"
         If Not Db.Tables.Contains(t) Then Return {}
         Return Filas(t).Where(Function(r) (CodCaja = "" OrElse String.Equals(Valor(r, "CodCaja").ToString(), CodCaja, StringComparison.OrdinalIgnoreCase)) AndAlso
-                                  Not Valor(r, "EnEspera").Equals(True) AndAlso Not Valor(r, "Anulado").Equals(True)).Reverse()
+                                  Not (t = "FacturaHDR" AndAlso Valor(r, "EnEspera").Equals(True)) AndAlso Not Valor(r, "Anulado").Equals(True)).Reverse()
     End Function
 
     ' The list the reprint screens show: a row per document with the keys they send back.
