@@ -133,7 +133,10 @@ Public Module Entorno
     ' have passed, or it has ended).
     Private Function Arrancar(inicio As ProcessStartInfo, puerto As Integer, segundos As Integer) As Process
         Dim p As Process = Process.Start(inicio)
-        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() If Not p.HasExited Then p.Kill()
+        ' The tests' domain is unloaded at the end of the run before the process exits (or in its place).
+        Dim parar As EventHandler = Sub() If Not p.HasExited Then p.Kill()
+        AddHandler AppDomain.CurrentDomain.ProcessExit, parar
+        AddHandler AppDomain.CurrentDomain.DomainUnload, parar
         Dim limite As Date = Now.AddSeconds(segundos)
         Do Until Sirve(puerto) OrElse Now > limite OrElse p.HasExited
             Thread.Sleep(200)
