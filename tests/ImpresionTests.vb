@@ -64,10 +64,10 @@ Public Class ImpresionTests
             Assert.Contains("[imágenes: 1]", ticket)
             Modelo("PrinterX")
             Reimprimir(principal, "FACT", "09000090")
-            Reimprimir(principal, "NC", "00000004")
-            Reimprimir(principal, "NE", "00000003")
+            Reimprimir(principal, "NC", "00000904")
+            Reimprimir(principal, "NE", "00000903")
             Modelo("FormaLibre")
-            Reimprimir(principal, "ND", "00000002")
+            Reimprimir(principal, "ND", "00000902")
             Dim reportes = Desde(ArchivoReportes, antes) ' amounts in the locale the earlier tests set (es-VE or invariant)
             Assert.True(ticket.Contains("Harina de maíz") AndAlso Text.RegularExpressions.Regex.IsMatch(ticket, "TOTAL +Bs 249[.,]81"), String.Join("|", Mensajes) & vbLf & ticket)
             For Each esperado In {"Factura.rpt", "Documento = COPIA", "Aceite vegetal 1 l", "249.81", "NotaCredito.rpt", "50.81",
