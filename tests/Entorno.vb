@@ -259,12 +259,26 @@ Public Module Entorno
         Return Text.Encoding.UTF8.GetString(b, CInt(largoAntes), b.Length - CInt(largoAntes))
     End Function
 
-    ' The text of the first PDF the ticket printer writes after a moment (it prints in the background).
-    Public Function PdfDesde(momento As Date) As String
-        Dim carpeta = If(Environment.GetEnvironmentVariable("EVSAZA_PDF_DIR"), Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF"))
+    ' The PDFs the ticket printer has written once its queue is empty (jobs of earlier steps are
+    ' written in the background, after the moment a test starts printing): the test's own are the others.
+    Public Function PdfsHechos() As HashSet(Of String)
+        Dim limite As Date = Now.AddSeconds(60)
+        Do
+            Dim l = Process.Start(New ProcessStartInfo("lpstat", "-o") With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
+            Dim cola = l.StandardOutput.ReadToEnd()
+            l.WaitForExit()
+            If cola.Trim() = "" OrElse Now > limite Then Exit Do
+            Thread.Sleep(300)
+        Loop
+        Return New HashSet(Of String)(If(Directory.Exists(CarpetaPdf), Directory.GetFiles(CarpetaPdf, "*.pdf"), {}))
+    End Function
+    Private ReadOnly Property CarpetaPdf As String = If(Environment.GetEnvironmentVariable("EVSAZA_PDF_DIR"), Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF"))
+
+    ' The text of the first PDF the ticket printer writes that is not among those given (it prints in the background).
+    Public Function PdfDesde(hechos As HashSet(Of String)) As String
         Dim limite As Date = Now.AddSeconds(40)
         Do
-            Dim pdf = If(Directory.Exists(carpeta), New DirectoryInfo(carpeta).GetFiles("*.pdf").Where(Function(f) f.LastWriteTime >= momento.AddSeconds(-1)).OrderBy(Function(f) f.LastWriteTime).FirstOrDefault(), Nothing)
+            Dim pdf = If(Directory.Exists(CarpetaPdf), New DirectoryInfo(CarpetaPdf).GetFiles("*.pdf").Where(Function(f) Not hechos.Contains(f.FullName)).OrderBy(Function(f) f.LastWriteTime).FirstOrDefault(), Nothing)
             If pdf IsNot Nothing Then
                 Thread.Sleep(500)
                 Dim p = Process.Start(New ProcessStartInfo("pdftotext", $"-layout ""{pdf.FullName}"" -") With {.UseShellExecute = False, .RedirectStandardOutput = True})

@@ -154,7 +154,7 @@ Public Class EventosTests
     Public Sub LosBilletesSumanElVueltoPasaAEurosYLaNotaSeImprime()
         Dim p As Frm_Main = IniciarCaja()
         Dim pagado As New List(Of Decimal), usd As Decimal, eur As Decimal, moneda As String = "", numero As String = ""
-        Dim momento = Now
+        Dim momento = PdfsHechos()
         For Each s In {"A02", "B01", "C05"}
             Responder(Of Frm_EfectivoOMSeriales)(Sub(f)
                                                      f.Txt_serial.Text = s

@@ -69,7 +69,7 @@ Public Class FacturaImpresaTests
                               ({"Ticket", "TOTAL", ""}), ({"PrinterX", "Factura.rpt", ""}), ({"FormaLibre", "FormaLibre_Factura", ""})}
                 Limpiar()
                 Modelo(caso(0))
-                Dim log = Largo(RegistroImpresoras), rep = Largo(ArchivoReportes), momento = Now, control = ""
+                Dim log = Largo(RegistroImpresoras), rep = Largo(ArchivoReportes), momento = PdfsHechos(), control = ""
                 Responder(Of Frm_SelcNumCorrelativo)(Sub(c)
                                                          control = c.txt_filtro.Text
                                                          c.Btn_Aceptar.PerformClick()
@@ -79,7 +79,7 @@ Public Class FacturaImpresaTests
                 Dim salida = If(caso(0) = "Ticket", PdfDesde(momento), Desde(RegistroImpresoras, log) & Desde(ArchivoReportes, rep))
                 Dim hdr = Factura(numero(0))
                 Assert.True(hdr IsNot Nothing AndAlso salida.Contains("Harina de ma") AndAlso salida.Contains(numero(0)) AndAlso
-                            Text.RegularExpressions.Regex.IsMatch(salida, caso(1)), caso(0) & ": " & String.Join("|", Mensajes) & vbLf & salida)
+                            Text.RegularExpressions.Regex.IsMatch(salida, caso(1)), caso(0) & " " & numero(0) & ": " & String.Join("|", Mensajes) & vbLf & salida)
                 ' A fiscal printer's own number (its count of invoices, which earlier tests on other ports share
                 ' the log with), else the register's.
                 If caso(2) = "" Then Assert.Equal(numero(1), hdr("NumTicketFiscal")) Else Assert.Matches("^0*[1-9][0-9]*$", CStr(hdr("NumTicketFiscal")))

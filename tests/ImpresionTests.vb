@@ -54,7 +54,7 @@ Public Class ImpresionTests
         ConfigPOS.Modulos.ManejaNDebito = True
         ConfigPOS.Modulos.ManejaOrdenDeEntrega = True
         Try
-            Dim antes = Largo(ArchivoReportes), momento = Now
+            Dim antes = Largo(ArchivoReportes), momento = PdfsHechos()
             Modelo("Ticket")
             ConfigTickera.ImprimirCodigoBarra = True
             ConfigTickera.ContenidoCodigoBarra = "{0}"
@@ -160,7 +160,7 @@ Public Class ImpresionTests
                 Assert.True(log.Contains("SITEF") AndAlso log.Contains("REF 123456") AndAlso log.Contains("Monto Donacion"), m & ": " & String.Join("|", Mensajes) & vbLf & log)
             Next
             Voucher("Ticket")
-            Dim momento = Now
+            Dim momento = PdfsHechos()
             EnUi(Sub() ImprimirVoucherSitef("APROBADA" & vbCrLf & "REF 654321"))
             Assert.Contains("REF 654321", PdfDesde(momento))
         Finally
