@@ -19,8 +19,7 @@ Partial Public Class Frm_Pago
 
             'Seleccionamos las formas de pago que no suman puntos
             FormasPago.Add(UCase(Btn_PagoNotaCredito.Text))
-            ' Contains is case-sensitive, so a FormaPag value is left out only if it is stored in
-            ' upper case, as these button texts are.
+            ' A payment line's TipoCobro is compared in upper case, as these button texts are.
             FormasPago.Add(UCase(Btn_Cashea.Text))
             FormasPago.Add(UCase(Btn_GiftCard.Text))
             FormasPago.Add(UCase(Btn_Wallet.Text))
@@ -33,7 +32,7 @@ Partial Public Class Frm_Pago
             ' Only the payment rows not in the list add to the amount. The minimum spend and the
             ' points are both based on this amount, not on the sale total.
             MontoPagoSegunFormas = (From pagos In Cobros.Tables(1)
-                                    Where Not FormasPago.Contains(pagos.Field(Of String)("FormaPag"))
+                                    Where Not FormasPago.Contains(UCase(pagos.Field(Of String)("TipoCobro")))
                                     Select pagos.Field(Of Decimal)("MontoUSD")).Sum
 
             If Not ((DatosFidelizacion.Tables.Count > 0) AndAlso (DatosFidelizacion.Tables(0).Rows.Count > 0)) OrElse CBool(DatosFidelizacion.Tables(0).Rows(0)("PuntosFidelidad")) = False Then

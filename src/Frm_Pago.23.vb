@@ -4,7 +4,7 @@ Partial Public Class Frm_Pago
     ''' <summary>
     ''' Fills in what the payments decide before the sale is printed or saved, as
     ''' Frm_PagoCred.Btn_guardar_Click does for a collection: the invoice header (number, credit,
-    ''' IGTF, unapplied balance, points spent), the collection header and lines and, for a credit sale with a down
+    ''' IGTF, unapplied balance, points spent and earned), the collection header and lines and, for a credit sale with a down
     ''' payment, the collection receipt. SinImprimir is True when the sale is saved without the
     ''' fiscal printer (manual invoice or delivery note). Any error is logged and shown, and gives
     ''' False.
@@ -19,11 +19,16 @@ Partial Public Class Frm_Pago
             Dim MontoIGTF As Decimal = Cobros.Tables("LINE").Select("TipoCobro = 'IGTF'").Sum(Function(r) CDec(r("Monto")))
             Dim BaseIGTF As Decimal = If(ConfigPOS.IGTF.PorcIGTF > 0, MontoIGTF * 100 / ConfigPOS.IGTF.PorcIGTF, 0D)
             Dim Fecha As Date = If(Frm_Main.ContabilizacionFechasAnteriores, G_FechaContabilizacion, Date.Today)
+            ' The points a loyalty customer earns with the sale, worked out before anything is saved.
+            Dim Ganados As Decimal = 0
+            Dim Cliente As DataTable = If(Frm_Main.DatosCliente.Tables.Count > 0, Frm_Main.DatosCliente.Tables(0), New DataTable)
+            If Cliente.Rows.Count > 0 AndAlso Cliente.Columns.Contains("Fidelizacion") AndAlso Cliente.Rows(0)("Fidelizacion").Equals(True) AndAlso
+                Not CalcularPuntosFidelizacion(Ganados) Then Return False
 
             Llenar(Hdr, "NumTicketFiscal", NumFactFiscal, "NCobro", NroCobro, "EnEspera", False, "FacturaACredito", Credito,
                    "MontoSinAplicar", SinAplicar, "MontoSinAplicarUSD", SinAplicar / Tasa, "MontoIGTF", MontoIGTF, "BaseIGTF", BaseIGTF,
                    "MontoIGTF_Usd", MontoIGTF / Tasa, "BaseIGTF_Usd", BaseIGTF / Tasa, "HoraFinFactura", Date.Now,
-                   "PuntosFidelizacionGastados", PuntosGastados + PuntosFidelidadFormaPago)
+                   "PuntosFidelizacionGastados", PuntosGastados + PuntosFidelidadFormaPago, "PuntosFidelizacionGanados", Ganados)
 
             For Each r As DataRow In Cobros.Tables("LINE").Rows
                 Llenar(r, "NroCobro", NroCobro, "NFactura", Hdr("NumFactura"))

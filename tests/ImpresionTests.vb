@@ -50,6 +50,8 @@ Public Class ImpresionTests
     <Fact>
     Public Sub LosDocumentosSeReimprimenConSusLineasYTotales()
         Dim principal = IniciarCaja()
+        ' The modules as they were, put back after (a later test's options may rely on them).
+        Dim modulos = {ConfigPOS.Modulos.ReimprimeFactura, ConfigPOS.Modulos.ManejaNDebito, ConfigPOS.Modulos.ManejaOrdenDeEntrega}
         ConfigPOS.Modulos.ReimprimeFactura = True
         ConfigPOS.Modulos.ManejaNDebito = True
         ConfigPOS.Modulos.ManejaOrdenDeEntrega = True
@@ -83,9 +85,9 @@ Public Class ImpresionTests
                 Assert.True(Mensajes.Any(Function(m) m.StartsWith(caso(1))), caso(0) & ": " & String.Join("|", Mensajes))
             Next
         Finally
-            ConfigPOS.Modulos.ReimprimeFactura = False
-            ConfigPOS.Modulos.ManejaNDebito = False
-            ConfigPOS.Modulos.ManejaOrdenDeEntrega = False
+            ConfigPOS.Modulos.ReimprimeFactura = modulos(0)
+            ConfigPOS.Modulos.ManejaNDebito = modulos(1)
+            ConfigPOS.Modulos.ManejaOrdenDeEntrega = modulos(2)
             EnUi(Sub() principal.Correlativo())
         End Try
     End Sub
@@ -93,7 +95,7 @@ Public Class ImpresionTests
     ' A collection receipt (Alt+E in the options) reprints its report with its own invoices.
     <Fact>
     Public Sub ElReciboDeCobroSeReimprime()
-        Dim principal = IniciarCaja()
+        Dim principal = IniciarCaja(), credito = ConfigPOS.Modulos.ManejaFacturacionACredito
         ConfigPOS.Modulos.ManejaFacturacionACredito = True
         Try
             Dim antes = Largo(ArchivoReportes)
@@ -106,7 +108,7 @@ Public Class ImpresionTests
             Dim reporte = Desde(ArchivoReportes, antes)
             Assert.True(reporte.Contains("ReciboCobro.rpt") AndAlso reporte.Contains("RC01-000090") AndAlso reporte.Contains("09000090"), String.Join("|", Mensajes) & vbLf & reporte)
         Finally
-            ConfigPOS.Modulos.ManejaFacturacionACredito = False
+            ConfigPOS.Modulos.ManejaFacturacionACredito = credito
         End Try
     End Sub
 

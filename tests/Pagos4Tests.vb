@@ -74,7 +74,8 @@ Public Class Pagos4Tests
 
     ' Customer V26303030 (programme F02: 100 points a dollar) pays 200 of his points in
     ' Frm_PagoPtosFidelizacion: the cashier's password as token is refused with the program's message,
-    ' the supervisor's is taken (F2 applies); the invoice spends the 200 points and the customer's balance drops.
+    ' the supervisor's is taken (F2 applies); the invoice spends the 200 points, earns those of its cash,
+    ' and the customer's balance follows.
     <Fact>
     Public Sub UnaVentaSePagaConPuntosDeFidelidadYSuToken()
         Dim antes As Decimal = Puntos()
@@ -98,8 +99,11 @@ Public Class Pagos4Tests
         Assert.True(l.Length = 2, String.Join("|", Mensajes))
         Assert.Equal({"Puntos Fidelidad", "EFECTIVO"}, l.Select(Function(x) CStr(x("TipoCobro"))))
         Assert.Equal(2D, Math.Round(CDec(l(0)("MontoUSD")), 2))
-        Assert.Equal(200D, CDec(TablaServidor("FacturaHDR").Select($"NumFactura = '{numero}'").Single()("PuntosFidelizacionGastados")))
-        Assert.Equal(antes - 200, Puntos())
+        Dim hdr As DataRow = TablaServidor("FacturaHDR").Select($"NumFactura = '{numero}'").Single(), ganados As Decimal = CDec(hdr("PuntosFidelizacionGanados"))
+        Assert.Equal(200D, CDec(hdr("PuntosFidelizacionGastados")))
+        ' The cash earns 10 points a dollar; the points paid earn none.
+        Assert.True(ganados > 0 AndAlso Math.Round(CDec(l(1)("MontoUSD")) * 10, 2) = Math.Round(ganados, 2), ganados & " " & CStr(l(1)("MontoUSD")))
+        Assert.Equal(antes - 200 + ganados, Puntos())
         Assert.Equal({"El usuario no posee privilegios para autorizar esta transacción"}, Mensajes.Where(Function(m) Not m.StartsWith("Respuesta")))
     End Sub
 
