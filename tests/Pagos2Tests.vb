@@ -13,13 +13,7 @@ Public Class Pagos2Tests
                  Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-VE")
                  P.Reiniciar()
              End Sub)
-        ' No donation is made and no voucher copy printed: those questions are declined whenever asked.
-        Respuestas.Add(Function(f)
-                           Dim m = TryCast(f, FrmMensaje_AceptarCancelar)
-                           If m Is Nothing OrElse Not (m.LblMensaje.Text.Contains("donativo") OrElse m.LblMensaje.Text.StartsWith("¿Desea imprimir")) Then Return False
-                           m.Btn_Cancelar.PerformClick()
-                           Return True
-                       End Function)
+        SinDonativoNiCopias()
         ' The tender a method opens Frm_FormasPago for, and its bank, are the first offered.
         Siempre(Of Frm_FormasPago)(Sub(t)
                                        t.FLPanel_FormaPago.Controls.OfType(Of Button)().First().PerformClick()
@@ -36,19 +30,30 @@ Public Class Pagos2Tests
                        End Function)
     End Sub
 
-    ' A customer and some articles by barcode, then F6 with the register on the given gateway
-    ' ("S" Sitef, "" none); the payment form is answered by the action. Hands back the invoice number.
-    Private Function Vender(articulos As Integer, tipo As String, accion As Action(Of Frm_Pago), Optional cliente As String = "12345678") As String
+    ' No donation is made and no voucher copy printed: those questions are declined whenever asked.
+    Friend Shared Sub SinDonativoNiCopias()
+        Respuestas.Add(Function(f)
+                           Dim m = TryCast(f, FrmMensaje_AceptarCancelar)
+                           If m Is Nothing OrElse Not (m.LblMensaje.Text.Contains("donativo") OrElse m.LblMensaje.Text.StartsWith("¿Desea imprimir")) Then Return False
+                           m.Btn_Cancelar.PerformClick()
+                           Return True
+                       End Function)
+    End Sub
+
+    ' A customer and some articles by barcode, then F6 on Frm_Main with the register on the given gateway
+    ' ("S" Sitef, "I" InstaPago, "" none) and printing on "PrinterX"; the payment form is answered by the
+    ' action. Hands back the invoice number. The payment tests' one sale.
+    Friend Shared Function Vender(p As Frm_Main, articulos As Integer, tipo As String, accion As Action(Of Frm_Pago), Optional cliente As String = "12345678") As String
         Dim numero As String = ""
         Try
         EnUi(Sub()
-                 P.txt_cedula.Text = cliente
-                 Invocar(P, "Txt_cedula_KeyDown", P.txt_cedula, New KeyEventArgs(Keys.Enter))
+                 p.txt_cedula.Text = cliente
+                 Invocar(p, "Txt_cedula_KeyDown", p.txt_cedula, New KeyEventArgs(Keys.Enter))
                  For i As Integer = 1 To articulos
-                     P.txt_barra.Text = "7591234500011"
-                     Invocar(P, "Txt_barra_KeyDown", P.txt_barra, New KeyEventArgs(Keys.Enter))
+                     p.txt_barra.Text = "7591234500011"
+                     Invocar(p, "Txt_barra_KeyDown", p.txt_barra, New KeyEventArgs(Keys.Enter))
                  Next
-                 numero = P.Lbl_NroFactura.Text
+                 numero = p.Lbl_NroFactura.Text
                  Dim modelo As String = EVSAZA.Globales.ConfigCaja.ModeloImpresora, auto As Boolean = EVSAZA.Globales.ConfigPOS.ImprimirDocAuto
                  EVSAZA.Globales.ConfigCaja.ModeloImpresora = "PrinterX"
                  EVSAZA.Globales.ConfigPOS.ImprimirDocAuto = False
@@ -62,7 +67,7 @@ Public Class Pagos2Tests
                                             End Try
                                             If f.Visible Then f.Btn_Cancelar.PerformClick()
                                         End Sub)
-                 Invocar(P, "Frm_Main_KeyDown", P, New KeyEventArgs(Keys.F6))
+                 Invocar(p, "Frm_Main_KeyDown", p, New KeyEventArgs(Keys.F6))
                  Pasarela("")
                  EVSAZA.Globales.ConfigCaja.ModeloImpresora = modelo
                  EVSAZA.Globales.ConfigPOS.ImprimirDocAuto = auto
@@ -73,11 +78,14 @@ Public Class Pagos2Tests
         Return numero
     End Function
 
+    ' The register's gateway as its configuration loads it, with the Sitef sign-in Frm_Main's setup makes.
     Private Shared Sub Pasarela(tipo As String)
         Dim caja As Object = EVSAZA.Globales.ConfigCaja
         caja.GetType().GetProperty("PasarelaPago").SetValue(caja, tipo <> "")
         caja.GetType().GetProperty("TipoPasarelaPago").SetValue(caja, tipo)
         EVSAZA.Globales.stf.CargarConfiguracion()
+        EVSAZA.Globales.InstPgo.CargarConfiguracion()
+        If tipo <> "I" Then EVSAZA.Globales.InstPgo.ManejaInstaPagos = False
         If tipo = "S" Then EVSAZA.Globales.stf.Login()
     End Sub
 
@@ -138,7 +146,7 @@ Public Class Pagos2Tests
                                       v.Btn_Agregar.PerformClick()
                                       v.Btn_Aceptar.PerformClick()
                                   End Sub)
-        Dim numero As String = Vender(10, "", Sub(f)
+        Dim numero As String = Vender(P, 10, "", Sub(f)
                                                   For Each m In {(f.Btn_TarjAlimentacion, 30D), (f.Btn_Cheque, 50D), (f.Btn_TckAlimentacion, 20D), (f.Btn_BeneficioCorp, 10D),
                                                                  (f.Btn_OtrasFormasPago, 10D), (f.Btn_OtrasRetenciones, 10D)}
                                                       Pagar(f, m.Item1, m.Item2)
@@ -177,7 +185,7 @@ Public Class Pagos2Tests
                                                      m.Btn_Aceptar.PerformClick()
                                                  End Sub)
         For Each c In casos
-            Dim numero As String = Vender(1, "", Sub(f)
+            Dim numero As String = Vender(P, 1, "", Sub(f)
                                                      f.Btn_Efectivo.PerformClick()
                                                      f.Btn_Agregar.PerformClick()
                                                      Tecla(f, "Frm_Pago_KeyDown", c.Item1)
@@ -211,7 +219,7 @@ Public Class Pagos2Tests
                                          a.Txt_con.Text = "9999"
                                          a.Btn_Aceptar.PerformClick()
                                      End Sub)
-        Dim numero As String = Vender(2, "", Sub(f)
+        Dim numero As String = Vender(P, 2, "", Sub(f)
                                                  EVSAZA.Globales.ClienteVentaCredito = True
                                                  Tecla(f, "Frm_Pago_KeyDown", Keys.F8)
                                                  Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
@@ -293,7 +301,7 @@ Public Class Pagos2Tests
                                       v.Btn_Agregar.PerformClick()
                                       v.Btn_Aceptar.PerformClick()
                                   End Sub)
-        Dim numero As String = Vender(6, "S", Sub(f)
+        Dim numero As String = Vender(P, 6, "S", Sub(f)
                                                   For Each b In {f.Btn_Transferencia, f.Btn_PagoMovil, f.Btn_BioPago, f.Btn_TransferenciaOM, f.Btn_PagoRapidoOM}
                                                       b.PerformClick()
                                                   Next
@@ -332,7 +340,7 @@ Public Class Pagos2Tests
                                            a.Btn_Aceptar.PerformClick()
                                        End Sub)
         EVSAZA.Globales.ms.MerchantConectado = True
-        Dim numero As String = Vender(3, "", Sub(f)
+        Dim numero As String = Vender(P, 3, "", Sub(f)
                                                  f.Btn_GiftCard.PerformClick()
                                                  f.Btn_Wallet.PerformClick()
                                                  f.Btn_Merchant.PerformClick()
@@ -365,7 +373,7 @@ Public Class Pagos2Tests
                                           t.Txt_Monto.Text = FormatNumber(2, 2)
                                           t.Btn_procesar.PerformClick()
                                       End Sub)
-        Vender(4, "S", Sub(f)
+        Vender(P, 4, "S", Sub(f)
                            f.Btn_Cashea.PerformClick()
                            lineas.Add(f.Cobros.Tables("LINE").Rows.Count)
                            f.Grd_Pagos.CurrentCell = f.Grd_Pagos.Rows(0).Cells("NroLinea")

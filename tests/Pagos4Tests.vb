@@ -12,54 +12,15 @@ Public Class Pagos4Tests
                  Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-VE")
                  P.Reiniciar()
              End Sub)
-        Respuestas.Add(Function(f)
-                           Dim m = TryCast(f, FrmMensaje_AceptarCancelar)
-                           If m Is Nothing OrElse Not (m.LblMensaje.Text.Contains("donativo") OrElse m.LblMensaje.Text.StartsWith("¿Desea imprimir")) Then Return False
-                           m.Btn_Cancelar.PerformClick()
-                           Return True
-                       End Function)
+        Pagos2Tests.SinDonativoNiCopias()
     End Sub
 
     ' A customer buys some articles paid on "PrinterX" as the action says, the register on the given
     ' gateway ("S" Sitef, "" none); hands back the invoice number.
     Private Function Vender(cliente As String, articulos As Integer, accion As Action(Of Frm_Pago), Optional tipo As String = "") As String
-        Dim numero As String = ""
-        EnUi(Sub()
-                 P.txt_cedula.Text = cliente
-                 Invocar(P, "Txt_cedula_KeyDown", P.txt_cedula, New KeyEventArgs(Keys.Enter))
-                 For i As Integer = 1 To articulos
-                     P.txt_barra.Text = "7591234500011"
-                     Invocar(P, "Txt_barra_KeyDown", P.txt_barra, New KeyEventArgs(Keys.Enter))
-                 Next
-                 numero = P.Lbl_NroFactura.Text
-                 Dim modelo As String = EVSAZA.Globales.ConfigCaja.ModeloImpresora, auto As Boolean = EVSAZA.Globales.ConfigPOS.ImprimirDocAuto
-                 EVSAZA.Globales.ConfigCaja.ModeloImpresora = "PrinterX"
-                 EVSAZA.Globales.ConfigPOS.ImprimirDocAuto = False
-                 Pasarela(tipo)
-                 Responder(Of ReportsLaunch)(Sub(r) r.Close())
-                 Responder(Of Frm_Pago)(Sub(f)
-                                            Try
-                                                accion(f)
-                                            Catch ex As Exception
-                                                Mensajes.Add(ex.ToString())
-                                            End Try
-                                            If f.Visible Then f.Btn_Cancelar.PerformClick()
-                                        End Sub)
-                 Invocar(P, "Frm_Main_KeyDown", P, New KeyEventArgs(Keys.F6))
-                 Pasarela("")
-                 EVSAZA.Globales.ConfigCaja.ModeloImpresora = modelo
-                 EVSAZA.Globales.ConfigPOS.ImprimirDocAuto = auto
-             End Sub)
-        Return numero
+        Return Pagos2Tests.Vender(P, articulos, tipo, accion, cliente)
     End Function
 
-    Private Shared Sub Pasarela(tipo As String)
-        Dim caja As Object = EVSAZA.Globales.ConfigCaja
-        caja.GetType().GetProperty("PasarelaPago").SetValue(caja, tipo <> "")
-        caja.GetType().GetProperty("TipoPasarelaPago").SetValue(caja, tipo)
-        EVSAZA.Globales.stf.CargarConfiguracion()
-        If tipo = "S" Then EVSAZA.Globales.stf.Login()
-    End Sub
 
     ' The rest of the sale in Bs cash, and F2.
     Private Shared Sub Cerrar(f As Frm_Pago)

@@ -15,12 +15,7 @@ Public Class Pagos5Tests
                  P.Reiniciar()
              End Sub)
         ' No donation and no voucher copies; each method's selector takes the gateway.
-        Respuestas.Add(Function(f)
-                           Dim m = TryCast(f, FrmMensaje_AceptarCancelar)
-                           If m Is Nothing OrElse Not (m.LblMensaje.Text.Contains("donativo") OrElse m.LblMensaje.Text.StartsWith("¿Desea imprimir")) Then Return False
-                           m.Btn_Cancelar.PerformClick()
-                           Return True
-                       End Function)
+        Pagos2Tests.SinDonativoNiCopias()
         Respuestas.Add(Function(f)
                            If Not f.GetType().Name.StartsWith("Frm_SelectorTipo") Then Return False
                            CType(f.Controls.Find("Btn_PasarelaPago", True)(0), Button).PerformClick()
@@ -38,46 +33,8 @@ Public Class Pagos5Tests
     ' Customer V12345678 buys some articles, paid on "PrinterX" with the register on the given gateway
     ' ("I" InstaPago, "S" Sitef) as the action says; hands back the invoice number.
     Private Function Vender(articulos As Integer, tipo As String, accion As Action(Of Frm_Pago)) As String
-        Dim numero As String = ""
-        EnUi(Sub()
-                 P.txt_cedula.Text = "12345678"
-                 Invocar(P, "Txt_cedula_KeyDown", P.txt_cedula, New KeyEventArgs(Keys.Enter))
-                 For i As Integer = 1 To articulos
-                     P.txt_barra.Text = "7591234500011"
-                     Invocar(P, "Txt_barra_KeyDown", P.txt_barra, New KeyEventArgs(Keys.Enter))
-                 Next
-                 numero = P.Lbl_NroFactura.Text
-                 Dim modelo As String = EVSAZA.Globales.ConfigCaja.ModeloImpresora, auto As Boolean = EVSAZA.Globales.ConfigPOS.ImprimirDocAuto
-                 EVSAZA.Globales.ConfigCaja.ModeloImpresora = "PrinterX"
-                 EVSAZA.Globales.ConfigPOS.ImprimirDocAuto = False
-                 Pasarela(tipo)
-                 Responder(Of ReportsLaunch)(Sub(r) r.Close())
-                 Responder(Of Frm_Pago)(Sub(f)
-                                            Try
-                                                accion(f)
-                                            Catch ex As Exception
-                                                Mensajes.Add(ex.ToString())
-                                            End Try
-                                            If f.Visible Then f.Btn_Cancelar.PerformClick()
-                                        End Sub)
-                 Invocar(P, "Frm_Main_KeyDown", P, New KeyEventArgs(Keys.F6))
-                 Pasarela("")
-                 EVSAZA.Globales.ConfigCaja.ModeloImpresora = modelo
-                 EVSAZA.Globales.ConfigPOS.ImprimirDocAuto = auto
-             End Sub)
-        Return numero
+        Return Pagos2Tests.Vender(P, articulos, tipo, accion)
     End Function
-
-    ' The register's gateway as its configuration loads it.
-    Private Shared Sub Pasarela(tipo As String)
-        Dim caja As Object = EVSAZA.Globales.ConfigCaja
-        caja.GetType().GetProperty("PasarelaPago").SetValue(caja, tipo <> "")
-        caja.GetType().GetProperty("TipoPasarelaPago").SetValue(caja, tipo)
-        EVSAZA.Globales.stf.CargarConfiguracion()
-        EVSAZA.Globales.InstPgo.CargarConfiguracion()
-        If tipo <> "I" Then EVSAZA.Globales.InstPgo.ManejaInstaPagos = False
-        If tipo = "S" Then EVSAZA.Globales.stf.Login()
-    End Sub
 
     Private Shared Function Vueltos(numero As String) As DataRow()
         Return TablaServidor("VueltosHDR").Select($"NDocumento = '{numero}'")

@@ -18,41 +18,9 @@ Public Class PagosTests
     ' A customer and three articles by barcode, then F6 with the register on the given gateway
     ' ("S" Sitef, "" none); the payment form is answered by the action. Hands back the invoice number.
     Private Function Vender(tipo As String, accion As Action(Of Frm_Pago)) As String
-        Dim numero As String = ""
-        EnUi(Sub()
-                 P.txt_cedula.Text = "12345678"
-                 Invocar(P, "Txt_cedula_KeyDown", P.txt_cedula, New KeyEventArgs(Keys.Enter))
-                 For i As Integer = 1 To 3
-                     P.txt_barra.Text = "7591234500011"
-                     Invocar(P, "Txt_barra_KeyDown", P.txt_barra, New KeyEventArgs(Keys.Enter))
-                 Next
-                 numero = P.Lbl_NroFactura.Text
-                 Dim modelo As String = EVSAZA.Globales.ConfigCaja.ModeloImpresora, auto As Boolean = EVSAZA.Globales.ConfigPOS.ImprimirDocAuto
-                 EVSAZA.Globales.ConfigCaja.ModeloImpresora = "PrinterX"
-                 EVSAZA.Globales.ConfigPOS.ImprimirDocAuto = False
-                 Pasarela(tipo)
-                 Responder(Of ReportsLaunch)(Sub(r) r.Close())
-                 Responder(Of Frm_Pago)(Sub(f)
-                                            accion(f)
-                                            If f.Visible Then f.Btn_Cancelar.PerformClick()
-                                        End Sub)
-                 Invocar(P, "Frm_Main_KeyDown", P, New KeyEventArgs(Keys.F6))
-                 Pasarela("")
-                 EVSAZA.Globales.ConfigCaja.ModeloImpresora = modelo
-                 EVSAZA.Globales.ConfigPOS.ImprimirDocAuto = auto
-             End Sub)
-        Return numero
+        Return Pagos2Tests.Vender(P, 3, tipo, accion)
     End Function
 
-    ' The register's gateway ("S" Sitef, "" none) as its configuration loads it, with the Sitef sign-in
-    ' Frm_Main's setup makes.
-    Private Shared Sub Pasarela(tipo As String)
-        Dim caja As Object = EVSAZA.Globales.ConfigCaja
-        caja.GetType().GetProperty("PasarelaPago").SetValue(caja, tipo <> "")
-        caja.GetType().GetProperty("TipoPasarelaPago").SetValue(caja, tipo)
-        EVSAZA.Globales.stf.CargarConfiguracion()
-        If tipo = "S" Then EVSAZA.Globales.stf.Login()
-    End Sub
 
     Private Shared Sub Tecla(f As Frm_Pago, k As Keys)
         Invocar(f, "Frm_Pago_KeyDown", f, New KeyEventArgs(k))
