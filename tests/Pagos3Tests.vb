@@ -11,12 +11,7 @@ Public Class Pagos3Tests
                  Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-VE")
                  P.Reiniciar()
              End Sub)
-        Respuestas.Add(Function(f)
-                           Dim m = TryCast(f, FrmMensaje_AceptarCancelar)
-                           If m Is Nothing OrElse Not (m.LblMensaje.Text.Contains("donativo") OrElse m.LblMensaje.Text.StartsWith("¿Desea imprimir")) Then Return False
-                           m.Btn_Cancelar.PerformClick()
-                           Return True
-                       End Function)
+        Pagos2Tests.SinDonativoNiCopias()
     End Sub
 
     ' Customer V12345678 buys some articles (for the given online order) paid on "PrinterX" as the action says; hands back the invoice number.
