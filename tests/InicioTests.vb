@@ -1,4 +1,4 @@
-' The start: the login's server list, and logging in to open the register (issues 2 and 10).
+' The start: the login's server list, logging in to open the register, and the sale screen it opens (issues 2, 10 and 26).
 Public Class InicioTests
     Public Sub New()
         Limpiar()
@@ -83,5 +83,18 @@ Public Class InicioTests
                  Entrar("1234")
              End Sub)
         Assert.Equal("Frm_ArqueoCaja_X", pantalla)
+    End Sub
+
+    ' Frm_Main opens showing the whole sale screen: maximized as its designer asks, or at least at its
+    ' MinimumSize (issue 26).
+    <Fact>
+    Public Sub LaPantallaDeVentaAbreAlMenosDeSuTamanoMinimo()
+        Dim principal As Frm_Main = IniciarCaja()
+        Dim tam As Drawing.Size, minimo As Drawing.Size
+        EnUi(Sub()
+                 tam = principal.Size
+                 minimo = principal.MinimumSize
+             End Sub)
+        Assert.True(tam.Width >= minimo.Width AndAlso tam.Height >= minimo.Height, tam.ToString())
     End Sub
 End Class
