@@ -15,6 +15,10 @@ if [ "${1:-}" = "--fresh" ]; then rm -rf "$STANDIN_DATA" "$app/config_file.xml" 
 if [ ! -f "$app/EVSAZA.exe" ] || [ -n "$(find "$root/src" -name '*.vb' -newer "$app/EVSAZA.exe" -print -quit)" ]; then
   dotnet build "$root/src/EVSAZA.vbproj" -v q -nologo
 fi
+# The splash's stand-in (stubs/Splash), beside the program, which starts it as its splash.exe.
+if [ ! -f "$app/splash.exe" ] || [ "$root/stubs/Splash/Splash.vb" -nt "$app/splash.exe" ]; then
+  dotnet build "$root/stubs/Splash/Splash.vbproj" -v q -nologo -o "$app"
+fi
 if [ ! -f "$srv/StandInServer.exe" ] || [ -n "$(find "$root/stubs/StandInServer" -maxdepth 1 -newer "$srv/StandInServer.exe" -print -quit)" ]; then
   dotnet build "$root/stubs/StandInServer/StandInServer.vbproj" -v q -nologo
 fi
