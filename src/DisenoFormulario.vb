@@ -66,21 +66,29 @@ Module DisenoFormulario
                 If Panel Is Nothing Then f.Controls.Add(b) Else Panel.Controls.Add(b)
             ElseIf TypeOf o Is Control AndAlso Not (TypeOf o Is Panel OrElse TypeOf o Is GroupBox) Then
                 Dim ctl As Control = o
+                Dim rotulo As String = ctl.Name.Substring(ctl.Name.IndexOf("_"c) + 1)
                 If TypeOf ctl Is TextBoxBase Then
                     If Montos.Any(Function(m) ctl.Name.IndexOf(m, StringComparison.OrdinalIgnoreCase) >= 0) Then ctl.Text = FormatNumber(0, 2)
                 ElseIf ctl.Name = "Label10" Then
                     ctl.Text = "Restan"
                 ElseIf (TypeOf ctl Is Label OrElse TypeOf ctl Is ButtonBase) AndAlso Not ctl.Name Like "Label#*" Then
-                    ctl.Text = ctl.Name.Substring(ctl.Name.IndexOf("_"c) + 1)
+                    ctl.Text = rotulo
                 End If
                 ' The payment grids list the lines the screen adds; the user neither types nor adds rows there.
                 If TypeOf ctl Is DataGridView Then CType(ctl, DataGridView).AllowUserToAddRows = False : CType(ctl, DataGridView).ReadOnly = True
                 Dim w As Integer = If(TypeOf ctl Is DataGridView, 640, If(TypeOf ctl Is ButtonBase, 110, 150))
-                Dim h As Integer = If(TypeOf ctl Is DataGridView, 200, If(TypeOf ctl Is ButtonBase, 40, 26))
+                Dim h As Integer = If(TypeOf ctl Is DataGridView, 200, If(TypeOf ctl Is ButtonBase, 40, If(TypeOf ctl Is TextBoxBase, 42, 26)))
                 If x + w > 1090 Then
                     x = If(Panel Is Nothing, 10, 440) : y += alto + 6 : alto = 0
                 End If
                 ctl.SetBounds(x, y, w, h)
+                ' A text box takes its caption above it, shown while the box is.
+                If TypeOf ctl Is TextBoxBase Then
+                    Dim leyenda As New Label With {.Text = rotulo, .Bounds = New Rectangle(x, y, w, 16)}
+                    ctl.SetBounds(x, y + 16, w, 26)
+                    AddHandler ctl.VisibleChanged, Sub() leyenda.Visible = ctl.Visible
+                    f.Controls.Add(leyenda)
+                End If
                 x += w + 6 : alto = Math.Max(alto, h)
                 f.Controls.Add(ctl)
             End If

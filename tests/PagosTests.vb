@@ -116,4 +116,21 @@ Public Class PagosTests
                       "Debe colocar un número de transacción", "Debe Completar el pago"}, Mensajes)
         Assert.Equal(facturas, TablaServidor("FacturaHDR").Rows.Count)
     End Sub
+
+    ' Frm_Pago, whose layout DisenoFormulario builds, shows above each text box the caption its name
+    ' gives; a box the screen hides (the IGTF ones: the store has no IGTF) hides its caption (issue 26).
+    <Fact>
+    Public Sub CadaCajaDelPagoLlevaSuTituloEncimaYSeOcultaConEl()
+        Dim titulos As New Dictionary(Of String, String), igtf As Boolean = True
+        Vender("", Sub(f)
+                       For Each t As TextBoxBase In f.Controls.OfType(Of TextBoxBase)()
+                           Dim l As Label = f.Controls.OfType(Of Label)().FirstOrDefault(Function(x) x.Left = t.Left AndAlso x.Bottom = t.Top)
+                           titulos(t.Name) = If(l Is Nothing, "", l.Text & If(l.Visible = t.Visible, "", " (visible: " & l.Visible & ")"))
+                       Next
+                       igtf = f.Txt_IGTF.Visible
+                   End Sub)
+        Assert.Empty(titulos.Where(Function(t) t.Value <> t.Key.Substring(4)))
+        Assert.Equal("Restan", titulos("Txt_Restan"))
+        Assert.False(igtf)
+    End Sub
 End Class
