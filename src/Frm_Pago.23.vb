@@ -28,7 +28,7 @@ Partial Public Class Frm_Pago
             Llenar(Hdr, "NumTicketFiscal", NumFactFiscal, "NCobro", NroCobro, "EnEspera", False, "FacturaACredito", Credito,
                    "MontoSinAplicar", SinAplicar, "MontoSinAplicarUSD", SinAplicar / Tasa, "MontoIGTF", MontoIGTF, "BaseIGTF", BaseIGTF,
                    "MontoIGTF_Usd", MontoIGTF / Tasa, "BaseIGTF_Usd", BaseIGTF / Tasa, "HoraFinFactura", Date.Now,
-                   "PuntosFidelizacionGastados", PuntosGastados + PuntosFidelidadFormaPago, "PuntosFidelizacionGanados", Ganados)
+                   "PuntosFidelizacionGastados", Frm_Main.PuntosGastados + PuntosFidelidadFormaPago, "PuntosFidelizacionGanados", Ganados)
 
             For Each r As DataRow In Cobros.Tables("LINE").Rows
                 Llenar(r, "NroCobro", NroCobro, "NFactura", Hdr("NumFactura"))

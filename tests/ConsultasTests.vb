@@ -26,12 +26,16 @@ Public Class ConsultasTests
 
     ' Frm_Main's F7 opens Frm_Opciones, where the key given opens the job's form; the answer acts on it.
     Private Sub Opcion(Of T As Form)(tecla As Keys, accion As Action(Of T))
+        Opcion(Principal, tecla, accion)
+    End Sub
+
+    Friend Shared Sub Opcion(Of T As Form)(p As Frm_Main, tecla As Keys, accion As Action(Of T))
         Contestar(Of T)(accion)
         Contestar(Of Frm_Opciones)(Sub(o)
                                        Invocar(o, "Frm_Opciones_KeyDown", o, New KeyEventArgs(tecla))
                                        If Not o.IsDisposed Then Invocar(o, "Frm_Opciones_KeyDown", o, New KeyEventArgs(Keys.Escape))
                                    End Sub)
-        EnUi(Sub() Invocar(Principal, "Frm_Main_KeyDown", Principal, New KeyEventArgs(Keys.F7)))
+        EnUi(Sub() Invocar(p, "Frm_Main_KeyDown", p, New KeyEventArgs(Keys.F7)))
     End Sub
 
     Private Shared Sub Esperar(hecho As Func(Of Boolean))
@@ -138,10 +142,10 @@ Public Class ConsultasTests
         Assert.StartsWith("2 Aceite", vistos(1))
     End Sub
     ' Alt+D opens the loyalty options, where the key given picks the job.
-    Private Sub Fidelizacion(tecla As Keys)
-        Opcion(Of Frm_OpcionesFidelizacion)(Keys.Alt Or Keys.D, Sub(f)
-                                                                    Invocar(f, "Frm_OpcionesFidelizacion_KeyDown", f, New KeyEventArgs(tecla))
-                                                                End Sub)
+    Friend Shared Sub Fidelizacion(p As Frm_Main, tecla As Keys)
+        Opcion(Of Frm_OpcionesFidelizacion)(p, Keys.Alt Or Keys.D, Sub(f)
+                                                                       Invocar(f, "Frm_OpcionesFidelizacion_KeyDown", f, New KeyEventArgs(tecla))
+                                                                   End Sub)
     End Sub
 
     Private Sub Cliente(cedula As String)
@@ -154,7 +158,7 @@ Public Class ConsultasTests
     <Fact>
     Public Sub ElDescuentoDeFidelidadCanjeaPuntosDelClienteQueLosTiene()
         EnUi(Sub() Cliente("26202020"))
-        Fidelizacion(Keys.F2)
+        Fidelizacion(Principal, Keys.F2)
         Assert.Contains("El cliente No posee puntos acumulados", Mensajes)
 
         EnUi(Sub()
@@ -168,7 +172,7 @@ Public Class ConsultasTests
                                                     d.Txt_PtosAGastar.Text = "100"
                                                     d.btn_aplicar.PerformClick()
                                                 End Sub)
-        Fidelizacion(Keys.F2)
+        Fidelizacion(Principal, Keys.F2)
         Dim linea As DataRow = Principal.DatosFactura.Tables("LINE").Rows(0)
         Dim base As Decimal = linea("TotalLineaDespDescUsd")
         Dim vistos = {Principal.PorcDescAdicionalFidelizacion, Principal.PuntosGastados, linea("PorcDescFidel"), linea("MontoDescuentoFidelUsd"), CDec(RemCurSymbol(Principal.Txt_TotalUSD.Text))}
@@ -208,7 +212,7 @@ Public Class ConsultasTests
                                            a.Txt_con.Text = "9999"
                                            a.Btn_Aceptar.PerformClick()
                                        End Sub)
-        Fidelizacion(Keys.F3)
+        Fidelizacion(Principal, Keys.F3)
 
         Dim ticket As DataRow = TablaServidor("CashBackHDR").Select("CodCliente = 'V26101010'").Last()
         Dim lineas = TablaServidor("CashBackLINE").Select($"NroDoc = '{ticket("NroDoc")}'").Select(Function(l) $"{l("TipoCobro")} {l("CodMoneda")} {l("MontoUsd"):0.00} {l("NroTransaccion")} {l("NombreBanco")}")

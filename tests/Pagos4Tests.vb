@@ -29,8 +29,8 @@ Public Class Pagos4Tests
         Pagos2Tests.Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
     End Sub
 
-    Private Shared Function Puntos() As Decimal
-        Return CDec(TablaServidor("Clientes").Select("CodCliente = 'V26303030'").Single()("PtosAcumulados"))
+    Private Shared Function Puntos(Optional cliente As String = "V26303030") As Decimal
+        Return CDec(TablaServidor("Clientes").Select($"CodCliente = '{cliente}'").Single()("PtosAcumulados"))
     End Function
 
     ' Customer V26303030 (programme F02: 100 points a dollar) pays 200 of his points in
@@ -66,6 +66,40 @@ Public Class Pagos4Tests
         Assert.True(ganados > 0 AndAlso Math.Round(CDec(l(1)("MontoUSD")) * 10, 2) = Math.Round(ganados, 2), ganados & " " & CStr(l(1)("MontoUSD")))
         Assert.Equal(antes - 200 + ganados, Puntos())
         Assert.Equal({"El usuario no posee privilegios para autorizar esta transacción"}, Mensajes.Where(Function(m) Not m.StartsWith("Respuesta")))
+    End Sub
+
+    ' Customer V26404040 (programme F01: 1 % more discount for every 10 points, 1 USD for every 20 points
+    ' paid) spends 50 points on a 5 % loyalty discount (Alt+D, F2) before the sale, and 20 more as a
+    ' payment with the supervisor's token: the invoice spends the 70 and the customer's balance follows.
+    <Fact>
+    Public Sub UnClienteF01GastaPuntosEnElDescuentoYEnElPago()
+        Dim antes As Decimal = Puntos("V26404040")
+        Responder(Of Frm_Autorizacion)(Sub(a)
+                                           a.Txt_con.Text = "9999"
+                                           a.Btn_Aceptar.PerformClick()
+                                       End Sub)
+        EnUi(Sub()
+                 P.txt_cedula.Text = "26404040"
+                 Invocar(P, "Txt_cedula_KeyDown", P.txt_cedula, New KeyEventArgs(Keys.Enter))
+             End Sub)
+        Responder(Of Frm_DescuentoFidelizacion)(Sub(d)
+                                                    d.Txt_PtosAGastar.Focus()
+                                                    d.Txt_PtosAGastar.Text = "50"
+                                                    d.btn_aplicar.PerformClick()
+                                                End Sub)
+        ConsultasTests.Fidelizacion(P, Keys.F2)
+        Responder(Of Frm_PagoPtosFidelizacion)(Sub(d)
+                                                   d.Txt_PtosAGastar.Focus()
+                                                   d.Txt_PtosAGastar.Text = "20"
+                                                   d.btn_aplicar.PerformClick()
+                                               End Sub)
+        Dim numero As String = Vender("26404040", 3, Sub(f)
+                                                         f.Btn_PuntosFidelidad.PerformClick()
+                                                         Cerrar(f)
+                                                     End Sub)
+        Dim gastados = TablaServidor("FacturaHDR").Select($"NumFactura = '{numero}'").Select(Function(h) CDec(h("PuntosFidelizacionGastados")))
+        Assert.True(gastados.SequenceEqual({70D}), String.Join("|", Mensajes.Concat(gastados.Select(Function(g) g.ToString()))))
+        Assert.Equal(antes - 70, Puntos("V26404040"))
     End Sub
 
     ' With the MegaSoft terminal taking dollar transfers (ms.TrasfMerchantUsd, the terminal at
