@@ -315,25 +315,34 @@ Public Class Pagos2Tests
         Assert.Contains($"""referencia"":""{l(2)("NTransaccion")}""", pasarela)
     End Sub
 
-    ' 2 USD from the customer's gift card, 1 USD from the customer's wallet (each looked up by its code
-    ' in its own form), 20 Bs by card through MegaSoft (stubs/Pasarelas), and the rest in Bs cash.
-    <Fact>
-    Public Sub UnaVentaSePagaConGiftCardWalletYMegaSoft()
+    ' Frm_PagoGiftCard and Frm_PagoWallet answered: the customer's gift card GC-2001 and wallet W-3001, each
+    ' looked up by its code, are charged the USD given (the wallet's also in Bs) and saved; with saldos,
+    ' the balance each form shows after the charge is kept there and the form is left unsaved.
+    Friend Shared Sub GiftCardYWallet(tarjeta As Decimal, wallet As Decimal, Optional saldos As List(Of Decimal) = Nothing)
         Responder(Of Frm_PagoGiftCard)(Sub(g)
                                            g.Txt_Codigo_Tarjeta.Text = "GC-2001"
                                            Invocar(g, "Txt_Codigo_Tarjeta_KeyDown", g.Txt_Codigo_Tarjeta, New KeyEventArgs(Keys.Enter))
-                                           g.Txt_Monto.Text = FormatNumber(2, 2)
+                                           g.Txt_Monto.Text = FormatNumber(tarjeta, 2)
                                            g.Btn_Agregar.PerformClick()
-                                           g.Btn_guardar.PerformClick()
+                                           saldos?.Add(CDec(g.Txt_Saldo.Text))
+                                           If saldos Is Nothing Then g.Btn_guardar.PerformClick() Else g.Btn_Cancelar.PerformClick()
                                        End Sub)
         Responder(Of Frm_PagoWallet)(Sub(w)
                                          w.Txt_Codigo_Wallet.Text = "W-3001"
                                          Invocar(w, "Txt_Codigo_Tarjeta_KeyDown", w.Txt_Codigo_Wallet, New KeyEventArgs(Keys.Enter))
-                                         w.Txt_MontoUsd.Text = FormatNumber(1, 2)
-                                         w.Txt_Monto.Text = FormatNumber(36.5, 2)
+                                         w.Txt_MontoUsd.Text = FormatNumber(wallet, 2)
+                                         w.Txt_Monto.Text = FormatNumber(wallet * 36.5D, 2)
                                          w.Btn_Agregar.PerformClick()
-                                         w.Btn_guardar.PerformClick()
+                                         saldos?.Add(CDec(w.Txt_SaldoUsd.Text))
+                                         If saldos Is Nothing Then w.Btn_guardar.PerformClick() Else w.Btn_Cancelar.PerformClick()
                                      End Sub)
+    End Sub
+
+    ' 2 USD from the customer's gift card, 1 USD from the customer's wallet (each looked up by its code
+    ' in its own form), 20 Bs by card through MegaSoft (stubs/Pasarelas), and the rest in Bs cash.
+    <Fact>
+    Public Sub UnaVentaSePagaConGiftCardWalletYMegaSoft()
+        GiftCardYWallet(2, 1)
         ' The wallet's charge is confirmed with the supervisor's password.
         Responder(Of Frm_Autorizacion)(Sub(a)
                                            a.Txt_con.Text = "9999"

@@ -1,6 +1,7 @@
 ' The last payment methods of Frm_Pago (issue 12, pagos4): the customer's loyalty points with their
 ' token, a dollar transfer through the MegaSoft terminal, a mobile payment by QR through Sitef, and
-' the IGTF a payment in foreign cash gives; each sale is checked on the stand-in server.
+' the IGTF a payment in foreign cash gives; the points a loyalty discount spends, and the balance a gift
+' card and a wallet keep after a sale (issue 28); each sale is checked on the stand-in server.
 Public Class Pagos4Tests
     Private ReadOnly P As Frm_Main
 
@@ -100,6 +101,33 @@ Public Class Pagos4Tests
         Dim gastados = TablaServidor("FacturaHDR").Select($"NumFactura = '{numero}'").Select(Function(h) CDec(h("PuntosFidelizacionGastados")))
         Assert.True(gastados.SequenceEqual({70D}), String.Join("|", Mensajes.Concat(gastados.Select(Function(g) g.ToString()))))
         Assert.Equal(antes - 70, Puntos("V26404040"))
+    End Sub
+
+    ' GC-2001 pays 4 USD and wallet W-3001 1 USD of a sale; in the next sale Frm_PagoGiftCard and
+    ' Frm_PagoWallet show balances that much lower, and refuse a charge above them that the old balances
+    ' would have covered.
+    <Fact>
+    Public Sub LaGiftCardYLaWalletQuedanConElSaldoQueLesDejaLaVenta()
+        Dim tarjeta As Decimal = CDec(TablaServidor("GiftCards").Select("CodTarjeta = 'GC-2001'").Single()("SaldoActual"))
+        Dim wallet As Decimal = CDec(TablaServidor("Wallets").Select("CodWallet = 'W-3001'").Single()("SaldoUsd"))
+        Dim saldos As New List(Of Decimal)
+        Responder(Of Frm_Autorizacion)(Sub(a)
+                                           a.Txt_con.Text = "9999"
+                                           a.Btn_Aceptar.PerformClick()
+                                       End Sub)
+        Pagos2Tests.GiftCardYWallet(4, 1)
+        Dim pagar As Action(Of Frm_Pago) = Sub(f)
+                                              f.Btn_GiftCard.PerformClick()
+                                              f.Btn_Wallet.PerformClick()
+                                          End Sub
+        Vender("12345678", 4, Sub(f)
+                                  pagar(f)
+                                  Cerrar(f)
+                              End Sub)
+        Pagos2Tests.GiftCardYWallet(tarjeta - 2, wallet - 0.5D, saldos)
+        Vender("12345678", 1, pagar)
+        Assert.True(saldos.SequenceEqual({tarjeta - 4, wallet - 1}), String.Join("|", Mensajes.Concat(saldos.Select(Function(s) s.ToString()))))
+        Assert.Equal(2, Mensajes.Where(Function(m) m.StartsWith("Saldo insuficiente")).Count())
     End Sub
 
     ' With the MegaSoft terminal taking dollar transfers (ms.TrasfMerchantUsd, the terminal at

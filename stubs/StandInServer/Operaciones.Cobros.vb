@@ -135,6 +135,7 @@ Partial Public NotInheritable Class Operaciones
             f("MontoSinAplicarUSD") = l("MontoSinAplicarUSD")
         Next
         Anexar("Cobros", DatosCobro)
+        DescontarSaldos(DatosCobro)
         Anexar("RecibosCobro", DatosReciboCobro)
         Anexar("Vueltos", DatosVueltos)
         Anexar("Reintegros", DatosReintegro)

@@ -116,6 +116,7 @@ Partial Public NotInheritable Class Operaciones
             Asignar(c, "NumDoc", numero, "FechaDoc", Today, "Tipo", "Factura", "TipoDoc", "FA")
         End If
         CanjearPuntos(hdr)
+        DescontarSaldos(DatosCobro)
         Avanzar(caja, numero, CStr(hdr("NumTicketFiscal")), NoFiscal)
         If cobro <> "" Then Consumir("Cobro", caja, cobro)
         For Each r As DataRow In If(DatosReciboCobro.Tables("HDR")?.Rows.Cast(Of DataRow)(), {})
