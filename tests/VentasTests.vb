@@ -180,7 +180,8 @@ Public Class VentasTests
     End Sub
 
     ' An unknown id offers to create the customer (Frm_Clientes saves it with its fiscal address and
-    ' the sale takes it); editing a customer needs a supervisor and saves the change.
+    ' the sale takes it); editing a customer (a seeded one, with no loyalty programme) needs a
+    ' supervisor and saves the change.
     <Fact>
     Public Sub ElClienteNuevoSeCreaYSeEdita()
         EnUi(Sub()
@@ -198,15 +199,16 @@ Public Class VentasTests
         Assert.Equal(1, TablaServidor("ClienteDirecciones").Select("CodCliente = 'V-11222333' AND CodDireccion = 'FISCAL'").Length)
 
         EnUi(Sub()
+                 Cliente("20111222")
                  Autorizar("9999")
                  Responder(Of Frm_Clientes)(Sub(c)
-                                                c.Txt_Telefono.Text = "04165550707"
+                                                c.Txt_Telefono.Text = "04125550707"
                                                 c.Btn_guardar.PerformClick()
                                             End Sub)
                  Invocar(P, "Label2_Click", P.Label2, EventArgs.Empty)
              End Sub)
-        Assert.Equal(1, TablaServidor("Clientes").Select("CodCliente = 'V-11222333' AND Telefono = '04165550707'").Length)
-        Assert.Equal("04165550707", P.txt_telefono.Text)
+        Assert.Equal(1, TablaServidor("Clientes").Select("CodCliente = 'V-20111222' AND Telefono = '04125550707'").Length)
+        Assert.Equal("04125550707", P.txt_telefono.Text)
     End Sub
 
     ' A weighed article takes the weight typed in Frm_Monto, or the one its scale label carries
