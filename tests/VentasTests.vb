@@ -295,6 +295,39 @@ Public Class VentasTests
         Assert.Empty(Mensajes)
     End Sub
 
+    ' In a store that asks the reason of a price change, Frm_Motivo offers the active reasons and
+    ' the one chosen goes with the change to the audit.
+    <Fact>
+    Public Sub ElCambioDePrecioLlevaSuMotivo()
+        Dim motivos As New List(Of String)
+        EVSAZA.Globales.ConfigPOS.ManejaMotivosCambioPrecio = True
+        Try
+            EnUi(Sub()
+                     Cliente("12345678")
+                     Articulo("A0003")
+                     Editar(0, "PrecioUSD")
+                     Autorizar("9999")
+                     Responder(Of Frm_Motivo)(Sub(m)
+                                                  motivos.AddRange(m.Cbo_Motivo.Items.Cast(Of DataRowView).Select(Function(r) CStr(r("NombreMotivo"))))
+                                                  m.Cbo_Motivo.SelectedIndex = m.Cbo_Motivo.FindStringExact("Precio de la competencia")
+                                                  m.Btn_Aceptar.PerformClick()
+                                              End Sub)
+                     Responder(Of Frm_CambioPrecio)(Sub(c)
+                                                        c.Txt_PrecioUSD.Focus()
+                                                        c.Txt_PrecioUSD.Text = "3,00"
+                                                        c.Btn_Aceptar.PerformClick()
+                                                    End Sub)
+                     Enter()
+                 End Sub)
+        Finally
+            EVSAZA.Globales.ConfigPOS.ManejaMotivosCambioPrecio = False
+        End Try
+        Assert.Equal({"Error de etiquetado", "Mercancía con defecto", "Precio de la competencia"}, motivos)
+        Assert.Equal(3D, Math.Round(CDec(Lineas(0)("PrecioUsd")), 2))
+        Assert.Single(TablaServidor("Auditoria").Select("TipoAccion = 'Cambio Precio' AND Accion LIKE '%A0003%' AND Accion LIKE '%Motivo: Precio de la competencia%'"))
+        Assert.Empty(Mensajes)
+    End Sub
+
     ' On the sale's second page (F12), the seller changed through its search (Alt+V) and the
     ' warehouse through its combo with a supervisor's authorisation; the manual and contingency
     ' modes, which exclude each other.

@@ -1,6 +1,6 @@
-' Handlers of the operations the cashier's selling jobs on Frm_Main call (issue 11): customers,
-' articles with their prices, stock and promotions, the sales put on hold, and the checks of the
-' sale's processing before the payment.
+' Handlers of the operations the cashier's selling jobs on Frm_Main call (issues 11 and 27):
+' customers, articles with their prices, units, stock and promotions, the reasons of a price
+' change, the sales put on hold, and the checks of the sale's processing before the payment.
 Partial Public NotInheritable Class Operaciones
     ' The columns a row of the seed leaves without a value get the empty value of their type (or
     ' the one given), as the service's tables have none empty; dates stay unset.
@@ -220,6 +220,13 @@ Partial Public NotInheritable Class Operaciones
 
     Public Shared Function GetExistenciaDisponiblePOS(DatosArticulo As DataSet, NumPedido As String) As DataSet
         Return GetExistenciaPOS(DatosArticulo)
+    End Function
+#End Region
+
+#Region "Cambio de precio"
+    ' The reasons the cashier may give for a line's new price.
+    Public Shared Function GetMotivosCambioPrecioActivos() As DataSet
+        Return Consulta("MotivosCambioPrecio", "Activo", True)
     End Function
 #End Region
 
