@@ -36,7 +36,7 @@ Public Class Frm_UndMedAltSelect2
         FormularioUndMed.ShowDialog()
         DtrUndM = DrUndMed
         CodLista = Cod_ListaP
-        ' Guardar and cancel dispose the form, which ends ShowDialog and returns here.
+        ' Guardar and cancel close and dispose the form, which ends ShowDialog and returns here.
         Return IdBoton
     End Function
 
@@ -134,11 +134,13 @@ Public Class Frm_UndMedAltSelect2
         End If
 
         IdBoton = 1
+        FormularioUndMed.Close()
         FormularioUndMed.Dispose()
     End Sub
 
     Private Sub Btn_Cancelar_Click(sender As Object, e As EventArgs) Handles Btn_Cancelar.Click
         IdBoton = 0
+        FormularioUndMed.Close()
         FormularioUndMed.Dispose()
     End Sub
     'Aca se imprimiran todos los mensajes

@@ -328,6 +328,48 @@ Public Class VentasTests
         Assert.Empty(Mensajes)
     End Sub
 
+    ' In a store that sells by units of measure, an article of a group with a box of 12 asks its
+    ' unit as it is added (Frm_UndMedAltSelect2); the line's unit is changed again from its cell
+    ' (Frm_UndMedAltSelect, with a supervisor), its factor and price following the unit.
+    <Fact>
+    Public Sub LaLineaSeVendeEnOtraUnidadDeMedida()
+        Dim pos = EVSAZA.Globales.ConfigPOS
+        pos.VentaPorUndMed = True
+        pos.PreguntarUndMedAgregar = True
+        Dim linea As Func(Of String) = Function() $"{Lineas(0)("ArtUMVenta")}:{CDec(Lineas(0)("ArtFactorUM"))}:{CDec(Lineas(0)("TotalCantidadXUndMed"))}:{CDec(Lineas(0)("PrecioUsd")).ToString("N2", Globalization.CultureInfo.GetCultureInfo("es-VE"))}"
+        Try
+            EnUi(Sub()
+                     Cliente("12345678")
+                     Responder(Of Frm_UndMedAltSelect2)(Sub(u)
+                                                            u.Cbo_UndMed.SelectedValue = "CJ12"
+                                                            u.Btn_Aceptar.PerformClick()
+                                                        End Sub)
+                     Articulo("A0007")
+                 End Sub)
+            Assert.Equal("CJ12:12:12:18,00", linea())
+            ' A box of 12 at 1,50 + 16%.
+            Assert.Equal(20.88D, Monto(P.Txt_TotalUSD.Text))
+            Assert.True(P.Enabled)
+
+            EnUi(Sub()
+                     P.DarFormato()
+                     Editar(0, "ArtUMVenta")
+                     Autorizar("9999")
+                     Responder(Of Frm_UndMedAltSelect)(Sub(u)
+                                                           u.Cbo_UndMed.SelectedValue = "UND"
+                                                           u.Btn_Aceptar.PerformClick()
+                                                       End Sub)
+                     Enter()
+                 End Sub)
+        Finally
+            pos.VentaPorUndMed = False
+            pos.PreguntarUndMedAgregar = False
+        End Try
+        Assert.Equal("UND:1:1:1,50", linea())
+        Assert.Equal(1.74D, Monto(P.Txt_TotalUSD.Text))
+        Assert.Empty(Mensajes)
+    End Sub
+
     ' On the sale's second page (F12), the seller changed through its search (Alt+V) and the
     ' warehouse through its combo with a supervisor's authorisation; the manual and contingency
     ' modes, which exclude each other.

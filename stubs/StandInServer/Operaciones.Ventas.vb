@@ -221,6 +221,16 @@ Partial Public NotInheritable Class Operaciones
     Public Shared Function GetExistenciaDisponiblePOS(DatosArticulo As DataSet, NumPedido As String) As DataSet
         Return GetExistenciaPOS(DatosArticulo)
     End Function
+
+    ' The units of a group of units of measure, each of FactorUndMd base units.
+    Public Shared Function GetUnidadesMedidaByGrupoUM(CodGrpUM As String) As DataSet
+        Return Consulta("UnidadesMedida", "IDGrpUndMedida", CodGrpUM)
+    End Function
+
+    ' The article's own sale unit (UMVenta), the one its lines take by default.
+    Public Shared Function GetUndMedidaDeVentaDefaultByCodigo(CodArticulo As String) As DataSet
+        Return Conjunto(Articulo(CodArticulo, ""))
+    End Function
 #End Region
 
 #Region "Cambio de precio"
