@@ -501,7 +501,7 @@ Public Class VentasTests
                  Responder(Of Frm_CopiarFactura)(Sub(c)
                                                      c.Dt_Desde.Value = New Date(2025, 6, 1)
                                                      c.Btn_Buscar.PerformClick()
-                                                     c.Grd_Facturas.CurrentCell = c.Grd_Facturas.Rows.Cast(Of DataGridViewRow).First(Function(r) "A01-00000100".Equals(r.Cells("NumFactura").Value)).Cells("NumFactura")
+                                                     c.Grd_Facturas.CurrentCell = c.Grd_Facturas.Rows.Cast(Of DataGridViewRow).First(Function(r) "A01-00000090".Equals(r.Cells("NumFactura").Value)).Cells("NumFactura")
                                                      c.Btn_Copiar.PerformClick()
                                                  End Sub)
                  Invocar(P, "Label17_Click", P.Label17, EventArgs.Empty)
@@ -509,9 +509,9 @@ Public Class VentasTests
         Assert.Equal({"P001:PROMOCION"}, promociones)
         Assert.Equal({"Solo puedes seleccionar combos por esta opción."}, Mensajes)
         Assert.Equal("Pedro González", P.txt_nombre.Text)
-        Assert.Equal({"A0001:2", "A0002:1"}, Lineas.Select(Function(l) l("CodArticulo") & ":" & CInt(l("Cantidad"))))
-        ' 2 x 1,20 + 16% + 1,10 exempt.
-        Assert.Equal(3.88D, Monto(P.Txt_TotalUSD.Text))
+        Assert.Equal({"A0001:2", "A0003:1"}, Lineas.Select(Function(l) l("CodArticulo") & ":" & CInt(l("Cantidad"))))
+        ' (2 x 1,20 + 3,50) + 16%.
+        Assert.Equal(6.84D, Monto(P.Txt_TotalUSD.Text))
     End Sub
 
     ' With the register's RFID reader (the GReader stand-in on its port, reading the tags of its tag
