@@ -370,6 +370,34 @@ Public Class VentasTests
         Assert.Empty(Mensajes)
     End Sub
 
+    ' In a store with an alternate rate (here 40,00), Label21 applies it with the supervisor's
+    ' authorisation and reprices the sale in Bs.
+    <Fact>
+    Public Sub LaTasaAlternaSeAplicaConAutorizacion()
+        Dim tasas = EVSAZA.Globales.ConfigPOS.TasaCambio
+        Dim alterna As Decimal = tasas.TasaUsd_Alt
+        tasas.ManejaTasaAlterna = True
+        tasas.TasaUsd_Alt = 40D
+        Try
+            EnUi(Sub()
+                     Cliente("12345678")
+                     Articulo("A0003")
+                     Autorizar("9999")
+                     Invocar(P, "Label21_Click", P.Label21, EventArgs.Empty)
+                 End Sub)
+            Assert.True(P.Chk_TasaAlt.Checked)
+            ' 3,50 + 16% at 40,00 Bs.
+            Assert.Equal(162.4D, Monto(P.txt_total.Text))
+            Assert.Equal(4.06D, Monto(P.Txt_TotalUSD.Text))
+            Assert.Empty(Mensajes)
+        Finally
+            EnUi(Sub() P.Chk_TasaAlt.Checked = False)
+            tasas.ManejaTasaAlterna = False
+            tasas.TasaUsd_Alt = alterna
+            tasas.TasaUsd = tasas.TasaUsdResp
+        End Try
+    End Sub
+
     ' On the sale's second page (F12), the seller changed through its search (Alt+V) and the
     ' warehouse through its combo with a supervisor's authorisation; the manual and contingency
     ' modes, which exclude each other.
