@@ -180,7 +180,8 @@ Public Class VentasTests
     End Sub
 
     ' An unknown id offers to create the customer (Frm_Clientes saves it with its fiscal address and
-    ' the sale takes it); editing a customer needs a supervisor and saves the change.
+    ' the sale takes it); editing a customer (a seeded one, with no loyalty programme) needs a
+    ' supervisor and saves the change.
     <Fact>
     Public Sub ElClienteNuevoSeCreaYSeEdita()
         EnUi(Sub()
@@ -198,15 +199,16 @@ Public Class VentasTests
         Assert.Equal(1, TablaServidor("ClienteDirecciones").Select("CodCliente = 'V-11222333' AND CodDireccion = 'FISCAL'").Length)
 
         EnUi(Sub()
+                 Cliente("20111222")
                  Autorizar("9999")
                  Responder(Of Frm_Clientes)(Sub(c)
-                                                c.Txt_Telefono.Text = "04165550707"
+                                                c.Txt_Telefono.Text = "04125550707"
                                                 c.Btn_guardar.PerformClick()
                                             End Sub)
                  Invocar(P, "Label2_Click", P.Label2, EventArgs.Empty)
              End Sub)
-        Assert.Equal(1, TablaServidor("Clientes").Select("CodCliente = 'V-11222333' AND Telefono = '04165550707'").Length)
-        Assert.Equal("04165550707", P.txt_telefono.Text)
+        Assert.Equal(1, TablaServidor("Clientes").Select("CodCliente = 'V-20111222' AND Telefono = '04125550707'").Length)
+        Assert.Equal("04125550707", P.txt_telefono.Text)
     End Sub
 
     ' A weighed article takes the weight typed in Frm_Monto, or the one its scale label carries
@@ -291,6 +293,109 @@ Public Class VentasTests
         ' 1,00 + 16% + (4,80 - 10%) + 16% + 1,00 exempt.
         Assert.Equal(7.17D, Monto(P.Txt_TotalUSD.Text))
         Assert.Empty(Mensajes)
+    End Sub
+
+    ' In a store that asks the reason of a price change, Frm_Motivo offers the active reasons and
+    ' the one chosen goes with the change to the audit.
+    <Fact>
+    Public Sub ElCambioDePrecioLlevaSuMotivo()
+        Dim motivos As New List(Of String)
+        EVSAZA.Globales.ConfigPOS.ManejaMotivosCambioPrecio = True
+        Try
+            EnUi(Sub()
+                     Cliente("12345678")
+                     Articulo("A0003")
+                     Editar(0, "PrecioUSD")
+                     Autorizar("9999")
+                     Responder(Of Frm_Motivo)(Sub(m)
+                                                  motivos.AddRange(m.Cbo_Motivo.Items.Cast(Of DataRowView).Select(Function(r) CStr(r("NombreMotivo"))))
+                                                  m.Cbo_Motivo.SelectedIndex = m.Cbo_Motivo.FindStringExact("Precio de la competencia")
+                                                  m.Btn_Aceptar.PerformClick()
+                                              End Sub)
+                     Responder(Of Frm_CambioPrecio)(Sub(c)
+                                                        c.Txt_PrecioUSD.Focus()
+                                                        c.Txt_PrecioUSD.Text = "3,00"
+                                                        c.Btn_Aceptar.PerformClick()
+                                                    End Sub)
+                     Enter()
+                 End Sub)
+        Finally
+            EVSAZA.Globales.ConfigPOS.ManejaMotivosCambioPrecio = False
+        End Try
+        Assert.Equal({"Error de etiquetado", "Mercancía con defecto", "Precio de la competencia"}, motivos)
+        Assert.Equal(3D, Math.Round(CDec(Lineas(0)("PrecioUsd")), 2))
+        Assert.Single(TablaServidor("Auditoria").Select("TipoAccion = 'Cambio Precio' AND Accion LIKE '%A0003%' AND Accion LIKE '%Motivo: Precio de la competencia%'"))
+        Assert.Empty(Mensajes)
+    End Sub
+
+    ' In a store that sells by units of measure, an article of a group with a box of 12 asks its
+    ' unit as it is added (Frm_UndMedAltSelect2); the line's unit is changed again from its cell
+    ' (Frm_UndMedAltSelect, with a supervisor), its factor and price following the unit.
+    <Fact>
+    Public Sub LaLineaSeVendeEnOtraUnidadDeMedida()
+        Dim pos = EVSAZA.Globales.ConfigPOS
+        pos.VentaPorUndMed = True
+        pos.PreguntarUndMedAgregar = True
+        Dim linea As Func(Of String) = Function() $"{Lineas(0)("ArtUMVenta")}:{CDec(Lineas(0)("ArtFactorUM"))}:{CDec(Lineas(0)("TotalCantidadXUndMed"))}:{CDec(Lineas(0)("PrecioUsd")).ToString("N2", Globalization.CultureInfo.GetCultureInfo("es-VE"))}"
+        Try
+            EnUi(Sub()
+                     Cliente("12345678")
+                     Responder(Of Frm_UndMedAltSelect2)(Sub(u)
+                                                            u.Cbo_UndMed.SelectedValue = "CJ12"
+                                                            u.Btn_Aceptar.PerformClick()
+                                                        End Sub)
+                     Articulo("A0007")
+                 End Sub)
+            Assert.Equal("CJ12:12:12:18,00", linea())
+            ' A box of 12 at 1,50 + 16%.
+            Assert.Equal(20.88D, Monto(P.Txt_TotalUSD.Text))
+            Assert.True(P.Enabled)
+
+            EnUi(Sub()
+                     P.DarFormato()
+                     Editar(0, "ArtUMVenta")
+                     Autorizar("9999")
+                     Responder(Of Frm_UndMedAltSelect)(Sub(u)
+                                                           u.Cbo_UndMed.SelectedValue = "UND"
+                                                           u.Btn_Aceptar.PerformClick()
+                                                       End Sub)
+                     Enter()
+                 End Sub)
+        Finally
+            pos.VentaPorUndMed = False
+            pos.PreguntarUndMedAgregar = False
+        End Try
+        Assert.Equal("UND:1:1:1,50", linea())
+        Assert.Equal(1.74D, Monto(P.Txt_TotalUSD.Text))
+        Assert.Empty(Mensajes)
+    End Sub
+
+    ' In a store with an alternate rate (here 40,00), Label21 applies it with the supervisor's
+    ' authorisation and reprices the sale in Bs.
+    <Fact>
+    Public Sub LaTasaAlternaSeAplicaConAutorizacion()
+        Dim tasas = EVSAZA.Globales.ConfigPOS.TasaCambio
+        Dim alterna As Decimal = tasas.TasaUsd_Alt
+        tasas.ManejaTasaAlterna = True
+        tasas.TasaUsd_Alt = 40D
+        Try
+            EnUi(Sub()
+                     Cliente("12345678")
+                     Articulo("A0003")
+                     Autorizar("9999")
+                     Invocar(P, "Label21_Click", P.Label21, EventArgs.Empty)
+                 End Sub)
+            Assert.True(P.Chk_TasaAlt.Checked)
+            ' 3,50 + 16% at 40,00 Bs.
+            Assert.Equal(162.4D, Monto(P.txt_total.Text))
+            Assert.Equal(4.06D, Monto(P.Txt_TotalUSD.Text))
+            Assert.Empty(Mensajes)
+        Finally
+            EnUi(Sub() P.Chk_TasaAlt.Checked = False)
+            tasas.ManejaTasaAlterna = False
+            tasas.TasaUsd_Alt = alterna
+            tasas.TasaUsd = tasas.TasaUsdResp
+        End Try
     End Sub
 
     ' On the sale's second page (F12), the seller changed through its search (Alt+V) and the
@@ -424,7 +529,7 @@ Public Class VentasTests
                  Responder(Of Frm_CopiarFactura)(Sub(c)
                                                      c.Dt_Desde.Value = New Date(2025, 6, 1)
                                                      c.Btn_Buscar.PerformClick()
-                                                     c.Grd_Facturas.CurrentCell = c.Grd_Facturas.Rows.Cast(Of DataGridViewRow).First(Function(r) "A01-00000100".Equals(r.Cells("NumFactura").Value)).Cells("NumFactura")
+                                                     c.Grd_Facturas.CurrentCell = c.Grd_Facturas.Rows.Cast(Of DataGridViewRow).First(Function(r) "A01-00000090".Equals(r.Cells("NumFactura").Value)).Cells("NumFactura")
                                                      c.Btn_Copiar.PerformClick()
                                                  End Sub)
                  Invocar(P, "Label17_Click", P.Label17, EventArgs.Empty)
@@ -432,9 +537,9 @@ Public Class VentasTests
         Assert.Equal({"P001:PROMOCION"}, promociones)
         Assert.Equal({"Solo puedes seleccionar combos por esta opción."}, Mensajes)
         Assert.Equal("Pedro González", P.txt_nombre.Text)
-        Assert.Equal({"A0001:2", "A0002:1"}, Lineas.Select(Function(l) l("CodArticulo") & ":" & CInt(l("Cantidad"))))
-        ' 2 x 1,20 + 16% + 1,10 exempt.
-        Assert.Equal(3.88D, Monto(P.Txt_TotalUSD.Text))
+        Assert.Equal({"A0001:2", "A0003:1"}, Lineas.Select(Function(l) l("CodArticulo") & ":" & CInt(l("Cantidad"))))
+        ' (2 x 1,20 + 3,50) + 16%.
+        Assert.Equal(6.84D, Monto(P.Txt_TotalUSD.Text))
     End Sub
 
     ' With the register's RFID reader (the GReader stand-in on its port, reading the tags of its tag
