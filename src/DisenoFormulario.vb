@@ -75,6 +75,8 @@ Module DisenoFormulario
                 End If
                 ' The payment grids list the lines the screen adds; the user neither types nor adds rows there.
                 If TypeOf ctl Is DataGridView Then CType(ctl, DataGridView).AllowUserToAddRows = False : CType(ctl, DataGridView).ReadOnly = True
+                ' The change button starts off: the screens switch it on when there is change (Label10 "Cambio").
+                If ctl.Name = "Btn_vuelto" Then ctl.Enabled = False
                 Dim w As Integer = If(TypeOf ctl Is DataGridView, 640, If(TypeOf ctl Is ButtonBase, 110, 150))
                 Dim h As Integer = If(TypeOf ctl Is DataGridView, 200, If(TypeOf ctl Is ButtonBase, 40, 26))
                 If x + w > 1090 Then

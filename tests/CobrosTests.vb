@@ -1,6 +1,6 @@
 ' Collecting credit invoices and customers' advances, from Frm_Opciones (Frm_Main F7) (issue 15).
 Public Class CobrosTests
-    Private Const Ana As String = "V-20111222", Luis As String = "V-20333444", Carla As String = "V-20555666"
+    Private Const Ana As String = "V-20111222", Luis As String = "V-20333444", Carla As String = "V-20555666", Rosa As String = "V-20999111"
     Private ReadOnly Antes As Long = Largo(ArchivoReportes)
     Private ReadOnly Principal As Frm_Main
 
@@ -100,6 +100,44 @@ Public Class CobrosTests
                                        End Sub)
         Opciones(Keys.F5)
         Assert.Equal({"Debe seleccionar una factura para procesar el pago", "El monto ingresado es mayor a monto a pagar"}, Mensajes)
+    End Sub
+
+    ' Rosa owes 20 USD (730 Bs) and pays 300 Bs in cash: the change button gives nothing back and
+    ' the collection is refused as incomplete. 500 Bs more pay it with 70 Bs over, which Frm_Vueltos
+    ' offers as change and gives in cash: the invoice is paid and the change recorded.
+    <Fact>
+    Public Sub UnCobroCortoSeRechazaYUnoDeMasDaElVuelto()
+        Dim ofrecido, quedaba As Decimal
+        Responder(Of Frm_CobroFactura)(Sub(f)
+                                           Buscar(f, Rosa, "FC00000104")
+                                           f.Btn_guardar.PerformClick()
+                                       End Sub)
+        Responder(Of Frm_Vueltos)(Sub(v)
+                                      ofrecido = CDec(v.txt_aPagar.Text)
+                                      v.Btn_Efectivo.PerformClick()
+                                      v.Btn_Agregar.PerformClick()
+                                      v.Btn_Aceptar.PerformClick()
+                                  End Sub)
+        Responder(Of Frm_PagoCred)(Sub(f)
+                                       f.Btn_Efectivo.PerformClick()
+                                       f.Txt_Monto.Text = FormatNumber(300, 2)
+                                       f.Btn_Agregar.PerformClick()
+                                       f.Btn_vuelto.PerformClick()
+                                       f.Btn_guardar.PerformClick()
+                                       If Not f.Visible Then Exit Sub
+                                       quedaba = Saldo("FC00000104")
+                                       f.Btn_Efectivo.PerformClick()
+                                       f.Txt_Monto.Text = FormatNumber(500, 2)
+                                       f.Btn_Agregar.PerformClick()
+                                       f.Btn_guardar.PerformClick()
+                                   End Sub)
+        Opciones(Keys.F5)
+        Assert.Equal({"Debe completar el pago"}, Mensajes)
+        Assert.Equal(20D, quedaba)
+        Assert.Equal(70D, ofrecido)
+        Assert.Equal(0D, Saldo("FC00000104"))
+        Dim cobro As String = TablaServidor("RecibosCobroLINE").Select("NFactura = 'FC00000104'").Single()("NroCobro")
+        Assert.Equal(70D, TablaServidor("CobrosLINE").Select($"NroCobro = '{cobro}'").Sum(Function(l) CDec(l("MontoCambio"))))
     End Sub
 
     Private Function SaldoAFavor(cliente As String) As Decimal
