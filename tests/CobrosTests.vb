@@ -1,6 +1,6 @@
 ' Collecting credit invoices and customers' advances, from Frm_Opciones (Frm_Main F7) (issue 15).
 Public Class CobrosTests
-    Private Const Ana As String = "V-20111222", Luis As String = "V-20333444", Carla As String = "V-20555666", Rosa As String = "V-20999111"
+    Private Const Ana As String = "V-20111222", Luis As String = "V-20333444", Carla As String = "V-20555666", Marta As String = "V-20999111"
     Private ReadOnly Antes As Long = Largo(ArchivoReportes)
     Private ReadOnly Principal As Frm_Main
 
@@ -21,27 +21,27 @@ Public Class CobrosTests
     End Sub
 
     ' Frm_Main F7 opens the options, and the key opens the job.
-    Private Sub Opciones(k As Keys)
+    Friend Shared Sub Opciones(p As Frm_Main, k As Keys)
         Responder(Of Frm_Opciones)(Sub(f) Tecla(f, k))
         ' The options built afresh, with the settings this test gives (an earlier test's may be kept).
         EnUi(Sub()
                  EVSAZA.My.MyProject.Forms.Frm_Opciones = Nothing
-                 Tecla(Principal, Keys.F7)
+                 Tecla(p, Keys.F7)
              End Sub)
     End Sub
 
-    Private Sub Tecla(c As Control, k As Keys)
+    Private Shared Sub Tecla(c As Control, k As Keys)
         Invocar(c, "OnKeyDown", New KeyEventArgs(k))
     End Sub
 
     ' The search form's row whose column holds the value, accepted.
-    Private Sub Elegir(b As Frm_Busqueda, columna As String, valor As String)
+    Private Shared Sub Elegir(b As Frm_Busqueda, columna As String, valor As String)
         b.Grd_Busqueda.CurrentCell = b.Grd_Busqueda.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(columna).Value) = valor).Cells(columna)
         b.Btn_Aceptar.PerformClick()
     End Sub
 
     ' The customer found through the search, and its documents ticked as a click on "Sel" does.
-    Private Sub Buscar(f As Frm_CobroFactura, cliente As String, ParamArray docs() As String)
+    Friend Shared Sub Buscar(f As Frm_CobroFactura, cliente As String, ParamArray docs() As String)
         Responder(Of Frm_Busqueda)(Sub(b) Elegir(b, "CodCliente", cliente))
         f.Btn_Buscar.PerformClick()
         For Each r As DataGridViewRow In f.Grd_Facturas.Rows
@@ -51,7 +51,7 @@ Public Class CobrosTests
         Next
     End Sub
 
-    Private Function Saldo(doc As String) As Decimal
+    Friend Shared Function Saldo(doc As String) As Decimal
         Return TablaServidor("FacturasCredito").Select($"NumDoc = '{doc}'")(0)("MontoSinAplicarUSD")
     End Function
 
@@ -76,7 +76,7 @@ Public Class CobrosTests
                                        f.Btn_Agregar.PerformClick()
                                        f.Btn_guardar.PerformClick()
                                    End Sub)
-        Opciones(Keys.F5)
+        Opciones(Principal, Keys.F5)
         Dim cobro As String = TablaServidor("RecibosCobroLINE").Select("NFactura = 'FC00000102'")(0)("NroCobro")
         Dim lineas = TablaServidor("CobrosLINE").Select($"NroCobro = '{cobro}'")
         Assert.True(lineas.Length = 2, String.Join("|", Mensajes))
@@ -98,26 +98,21 @@ Public Class CobrosTests
                                            f.Btn_guardar.PerformClick()
                                            f.Btn_Cancelar.PerformClick()
                                        End Sub)
-        Opciones(Keys.F5)
+        Opciones(Principal, Keys.F5)
         Assert.Equal({"Debe seleccionar una factura para procesar el pago", "El monto ingresado es mayor a monto a pagar"}, Mensajes)
     End Sub
 
-    ' Rosa owes 20 USD (730 Bs) and pays 300 Bs in cash: the change button gives nothing back and
+    ' Marta owes 20 USD (730 Bs) and pays 300 Bs in cash: the change button gives nothing back and
     ' the collection is refused as incomplete. 500 Bs more pay it with 70 Bs over, which Frm_Vueltos
     ' offers as change and gives in cash: the invoice is paid and the change recorded.
     <Fact>
     Public Sub UnCobroCortoSeRechazaYUnoDeMasDaElVuelto()
         Dim ofrecido, quedaba As Decimal
         Responder(Of Frm_CobroFactura)(Sub(f)
-                                           Buscar(f, Rosa, "FC00000104")
+                                           Buscar(f, Marta, "FC00000104")
                                            f.Btn_guardar.PerformClick()
                                        End Sub)
-        Responder(Of Frm_Vueltos)(Sub(v)
-                                      ofrecido = CDec(v.txt_aPagar.Text)
-                                      v.Btn_Efectivo.PerformClick()
-                                      v.Btn_Agregar.PerformClick()
-                                      v.Btn_Aceptar.PerformClick()
-                                  End Sub)
+        Pagos2Tests.VueltoEnEfectivo(Sub(m) ofrecido = m)
         Responder(Of Frm_PagoCred)(Sub(f)
                                        f.Btn_Efectivo.PerformClick()
                                        f.Txt_Monto.Text = FormatNumber(300, 2)
@@ -131,7 +126,7 @@ Public Class CobrosTests
                                        f.Btn_Agregar.PerformClick()
                                        f.Btn_guardar.PerformClick()
                                    End Sub)
-        Opciones(Keys.F5)
+        Opciones(Principal, Keys.F5)
         Assert.Equal({"Debe completar el pago"}, Mensajes)
         Assert.Equal(20D, quedaba)
         Assert.Equal(70D, ofrecido)
@@ -170,7 +165,7 @@ Public Class CobrosTests
                                              f.Btn_Anular.PerformClick()
                                              f.Btn_Salir.PerformClick()
                                          End Sub)
-        Opciones(Keys.F8)
+        Opciones(Principal, Keys.F8)
         Assert.Equal({"Anticipo guardado con exito", "Anticipo anulado"}, Mensajes)
         Assert.Equal(antes + 25, tomado)
         Assert.Equal(TablaServidor("AnticiposHIST").Select($"CodCliente = '{Luis}'").Length - 1, movimientos)
@@ -188,7 +183,7 @@ Public Class CobrosTests
                                              TomarAnticipo(f, Carla, 60)
                                              f.Btn_Salir.PerformClick()
                                          End Sub)
-        Opciones(Keys.F8)
+        Opciones(Principal, Keys.F8)
         Responder(Of Frm_CobroFactura)(Sub(f)
                                            Buscar(f, Carla, "FC00000103")
                                            f.Btn_guardar.PerformClick()
@@ -198,7 +193,7 @@ Public Class CobrosTests
                                        f.Btn_PagoNotaCredito.PerformClick()
                                        f.Btn_guardar.PerformClick()
                                    End Sub)
-        Opciones(Keys.F5)
+        Opciones(Principal, Keys.F5)
         Assert.Equal(0D, Saldo("FC00000103"))
         Assert.Equal(antes + 20, SaldoAFavor(Carla))
         Assert.Equal("Anticipo Cliente", TablaServidor("CobrosLINE").Select("NFactura = 'FC00000103'")(0)("TipoCobro"))

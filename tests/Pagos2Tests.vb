@@ -93,6 +93,16 @@ Public Class Pagos2Tests
         Invocar(f, metodo, f, New KeyEventArgs(k))
     End Sub
 
+    ' The change Frm_Vueltos offers, given back in Bs cash; the action gets its amount.
+    Friend Shared Sub VueltoEnEfectivo(ofrecido As Action(Of Decimal))
+        Responder(Of Frm_Vueltos)(Sub(v)
+                                      ofrecido(CDec(v.txt_aPagar.Text))
+                                      v.Btn_Efectivo.PerformClick()
+                                      v.Btn_Agregar.PerformClick()
+                                      v.Btn_Aceptar.PerformClick()
+                                  End Sub)
+    End Sub
+
     Friend Shared Function Lineas(numero As String) As DataRow()
         Dim hdr As DataRow = TablaServidor("FacturaHDR").Select($"NumFactura = '{numero}'").Single()
         Return TablaServidor("CobrosLINE").Select($"NroCobro = '{hdr("NCobro")}'")
@@ -140,12 +150,7 @@ Public Class Pagos2Tests
                                            r.Txt_Monto.Text = FormatNumber(10, 2)
                                            r.Btn_Aceptar.PerformClick()
                                        End Sub)
-        Responder(Of Frm_Vueltos)(Sub(v)
-                                      vuelto = CDec(v.txt_aPagar.Text)
-                                      v.Btn_Efectivo.PerformClick()
-                                      v.Btn_Agregar.PerformClick()
-                                      v.Btn_Aceptar.PerformClick()
-                                  End Sub)
+        VueltoEnEfectivo(Sub(m) vuelto = m)
         Dim numero As String = Vender(P, 10, "", Sub(f)
                                                   For Each m In {(f.Btn_TarjAlimentacion, 30D), (f.Btn_Cheque, 50D), (f.Btn_TckAlimentacion, 20D), (f.Btn_BeneficioCorp, 10D),
                                                                  (f.Btn_OtrasFormasPago, 10D), (f.Btn_OtrasRetenciones, 10D)}

@@ -1,6 +1,7 @@
 ' The last payment methods of Frm_Pago (issue 12, pagos4): the customer's loyalty points with their
-' token, a dollar transfer through the MegaSoft terminal, a mobile payment by QR through Sitef, and
-' the IGTF a payment in foreign cash gives; each sale is checked on the stand-in server.
+' token, a dollar transfer through the MegaSoft terminal, a mobile payment by QR through Sitef or by
+' hand (issue 28), and the IGTF a payment in foreign cash gives; each sale is checked on the stand-in
+' server.
 Public Class Pagos4Tests
     Private ReadOnly P As Frm_Main
 
@@ -161,5 +162,50 @@ Public Class Pagos4Tests
         Assert.True(l.Any(Function(x) CStr(x("TipoCobro")) = "IGTF"), String.Join("|", Mensajes.Concat(l.Select(Function(x) $"{x("TipoCobro")} {x("Monto")}"))))
         Assert.Equal({2.19D, 73D}, {Math.Round(CDec(hdr("MontoIGTF")), 2), Math.Round(CDec(hdr("BaseIGTF")), 2)})
         Assert.Contains("Esta transacción genera un IGTF de: Bs. 2,19", Mensajes)
+    End Sub
+
+    ' With no gateway, Frm_DatosPagoMovil takes a mobile payment by hand, checked on the server by the
+    ' payer's id, reference and bank against the payments received: Pedro's pays his sale; used again
+    ' in a collection it is "ya registrado" and, with no approval, not taken; Marta's own pays her invoice.
+    <Fact>
+    Public Sub UnPagoMovilManualSeTomaUnaVez()
+        Dim credito As Boolean = EVSAZA.Globales.ConfigPOS.Modulos.ManejaFacturacionACredito
+        For i As Integer = 1 To 2 ' the tender of the sale's payment and of the collection's
+            Responder(Of Frm_FormasPago)(Sub(t) t.FLPanel_FormaPago.Controls.OfType(Of Button)().First().PerformClick())
+        Next
+        Responder(Of Frm_DatosPagoMovil)(Sub(d) PagoMovil(d, "12345678", "0134", "00112233"))
+        Responder(Of Frm_DatosPagoMovil)(Sub(d)
+                                             PagoMovil(d, "12345678", "0134", "00112233")
+                                             PagoMovil(d, "20999111", "0102", "00445566")
+                                         End Sub)
+        Responder(Of Frm_Autorizacion)(Sub(a) a.Btn_Cancelar.PerformClick())
+        Dim numero As String = Vender("12345678", 2, Sub(f)
+                                                         f.Btn_PagoMovil.PerformClick()
+                                                         Pagos2Tests.Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
+                                                     End Sub)
+        EVSAZA.Globales.ConfigPOS.Modulos.ManejaFacturacionACredito = True
+        Responder(Of Frm_CobroFactura)(Sub(f)
+                                           CobrosTests.Buscar(f, "V-20999111", "FC00000105")
+                                           f.Btn_guardar.PerformClick()
+                                       End Sub)
+        Responder(Of Frm_PagoCred)(Sub(f)
+                                       f.Btn_PagoMovil.PerformClick()
+                                       f.Btn_guardar.PerformClick()
+                                   End Sub)
+        CobrosTests.Opciones(P, Keys.F5)
+        EVSAZA.Globales.ConfigPOS.Modulos.ManejaFacturacionACredito = credito
+        Dim l As DataRow() = Pagos2Tests.Lineas(numero)
+        Assert.Equal({"Pago móvil", "00112233"}, {l.Single()("TipoCobro"), l(0)("NTransaccion")})
+        Assert.Equal({"El pago ya ha sido registrado"}, Mensajes)
+        Assert.Equal(0D, CobrosTests.Saldo("FC00000105"))
+        Assert.Equal("00445566", TablaServidor("CobrosLINE").Select("NFactura = 'FC00000105'").Single()("NTransaccion"))
+    End Sub
+
+    ' The payer's id, the bank and the reference of the payment, accepted.
+    Private Shared Sub PagoMovil(d As Frm_DatosPagoMovil, cedula As String, banco As String, referencia As String)
+        d.txt_Cedula.Text = cedula
+        d.Cmb_bancos.SelectedValue = banco
+        d.Txt_NroTransaccion.Text = referencia
+        d.Btn_Aceptar.PerformClick()
     End Sub
 End Class
