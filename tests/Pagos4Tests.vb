@@ -42,10 +42,7 @@ Public Class Pagos4Tests
     Public Sub UnaVentaSePagaConPuntosDeFidelidadYSuToken()
         Dim antes As Decimal = Puntos()
         For Each clave In {"1234", "9999"}
-            Responder(Of Frm_Autorizacion)(Sub(a)
-                                               a.Txt_con.Text = clave
-                                               a.Btn_Aceptar.PerformClick()
-                                           End Sub)
+            VentasTests.Autorizar(clave)
         Next
         Responder(Of Frm_PagoPtosFidelizacion)(Sub(p)
                                                    p.Txt_PtosAGastar.Focus()
@@ -75,10 +72,7 @@ Public Class Pagos4Tests
     <Fact>
     Public Sub UnClienteF01GastaPuntosEnElDescuentoYEnElPago()
         Dim antes As Decimal = Puntos("V26404040")
-        Responder(Of Frm_Autorizacion)(Sub(a)
-                                           a.Txt_con.Text = "9999"
-                                           a.Btn_Aceptar.PerformClick()
-                                       End Sub)
+        VentasTests.Autorizar("9999")
         EnUi(Sub()
                  P.txt_cedula.Text = "26404040"
                  Invocar(P, "Txt_cedula_KeyDown", P.txt_cedula, New KeyEventArgs(Keys.Enter))
@@ -111,10 +105,7 @@ Public Class Pagos4Tests
         Dim tarjeta As Decimal = CDec(TablaServidor("GiftCards").Select("CodTarjeta = 'GC-2001'").Single()("SaldoActual"))
         Dim wallet As Decimal = CDec(TablaServidor("Wallets").Select("CodWallet = 'W-3001'").Single()("SaldoUsd"))
         Dim saldos As New List(Of Decimal)
-        Responder(Of Frm_Autorizacion)(Sub(a)
-                                           a.Txt_con.Text = "9999"
-                                           a.Btn_Aceptar.PerformClick()
-                                       End Sub)
+        VentasTests.Autorizar("9999")
         Pagos2Tests.GiftCardYWallet(4, 1)
         Dim pagar As Action(Of Frm_Pago) = Sub(f)
                                               f.Btn_GiftCard.PerformClick()

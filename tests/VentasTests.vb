@@ -36,7 +36,7 @@ Public Class VentasTests
         Invocar(P, "Grd_articulos_KeyDown", P.grd_articulos, New KeyEventArgs(Keys.Enter))
     End Sub
 
-    Private Shared Sub Autorizar(clave As String)
+    Friend Shared Sub Autorizar(clave As String)
         Responder(Of Frm_Autorizacion)(Sub(a)
                                            a.Txt_con.Text = clave
                                            a.Btn_Aceptar.PerformClick()
