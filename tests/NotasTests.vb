@@ -232,12 +232,15 @@ Public Class NotasTests
 
     ' A manual credit note (Ctrl+M, F12) on an invoice the payments path saved: the supervisor
     ' authorises it in Frm_Autorizacion, its number is typed in Frm_SelcNumCorrelativo, and it is
-    ' saved unprinted under that number; the printer's correlative stays as it was.
+    ' saved unprinted under that number; the printer's correlative stays as it was. The sale took
+    ' the article off the stock and the note puts it back.
     <Fact>
     Public Sub UnaNotaDeCreditoManualSeGuardaConElNumeroEscrito()
         Caja()
         Dim fiscal As String = Correlativo("NumActualNC")
+        Dim antes As Decimal = Stock("A0002")
         Dim factura As String = Vender()
+        Assert.Equal(antes - 1, Stock("A0002"))
         EnCaja("FormaLibre", Sub()
             Abrir(Of Frm_NotaCredito)(Keys.F3, Sub(nc)
                 Tecla(nc, Keys.Control Or Keys.M)
@@ -255,6 +258,7 @@ Public Class NotasTests
         Assert.Equal("PARCIAL MANUAL", nota("TipoNotaCredito"))
         Assert.Equal(factura, nota("FacturaAfectada"))
         Assert.Equal(fiscal, Correlativo("NumActualNC"))
+        Assert.Equal(antes, Stock("A0002"))
     End Sub
 
     ' A credit note on a delivery note (Ctrl+N, where the store handles non-fiscal documents),

@@ -1,8 +1,9 @@
 ' Handlers of the payment screen's forms (Frm_Pago and the payment dialogs) and of saving an invoice
 ' with its payments (issue 12): merchant banks and accounts, note denominations, the register's Zelle
 ' sequence at Sitef, raffles, and CreateUpdateFacturaTrans, which stores what the program sends, each
-' table under the name of its document (FacturaHDR, CobrosLINE, VueltosHDR...), and takes the numbers
-' it used. The payment methods, banks and collection tables are those of Operaciones.Cobros.vb.
+' table under the name of its document (FacturaHDR, CobrosLINE, VueltosHDR...), takes its articles off
+' the stock and takes the numbers it used. The payment methods, banks and collection tables are those
+' of Operaciones.Cobros.vb.
 Partial Public NotInheritable Class Operaciones
 
     ' Stores each table of a DataSet the program sent under <prefijo><tabla>, made from the table's
@@ -91,6 +92,11 @@ Partial Public NotInheritable Class Operaciones
         Dim cobro As String = If(DatosCobro.Tables("HDR").Rows.Count > 0, CStr(DatosCobro.Tables("HDR").Rows(0)("NroCobro")), "")
         Almacenar("Factura", DatosFactura, "TipoFactura", TipoFactura, "NoFiscal", NoFiscal, "Manual", Manual, "FechaRegistro", Now)
         UbicarDespacho(numero)
+        ' The articles sold leave the warehouse, services aside.
+        For Each l As DataRow In DatosFactura.Tables("LINE").Rows
+            Dim e As DataRow = Fila("Existencias", "CodArticulo", l("CodArticulo"), "CodigoAlmacen", l("CodigoAlmacen"))
+            If e IsNot Nothing AndAlso Not l("ArtServicio").Equals(True) Then e("Existencia") -= CDec(l("TotalCantidadXUndMed"))
+        Next
         Almacenar("Cobros", DatosCobro)
         Almacenar("RecibosCobro", DatosReciboCobro)
         Almacenar("Denominacion", DenominacionEfectivoOM)
