@@ -167,8 +167,7 @@ Partial Public NotInheritable Class Operaciones
             fl("CantidadPiezasDevueltas") = If(IsDBNull(fl("CantidadPiezasDevueltas")), 0D, fl("CantidadPiezasDevueltas")) + l("Cantidad")
             fl("Devolucion") = CDec(fl("CantidadPiezasDevueltas")) >= CDec(fl("Cantidad"))
             fl("NumNotaCredito") = n("NumNota")
-            Dim e As DataRow = Fila("Existencias", "CodArticulo", l("CodArticulo"), "CodigoAlmacen", l("CodigoAlmacen"))
-            If e IsNot Nothing AndAlso Not CBool(l("ArtServicio")) Then e("Existencia") += CDec(l("TotalCantidadXUndMed"))
+            MoverExistencia(l, 1)
         Next
         ' The serials go back whole; a lot, by the quantity the note returns of it.
         For Each s As DataRow In DatosNotaCredito.Tables("SERIAL").Rows.Cast(Of DataRow)().Concat(DatosNotaCredito.Tables("LOTES").Rows.Cast(Of DataRow)())
@@ -224,8 +223,7 @@ Partial Public NotInheritable Class Operaciones
         Dim r As String = GuardarNota("NotaDebito", DatosNotaDebito)
         If r <> "0" Then Return r
         For Each l As DataRow In DatosNotaDebito.Tables("LINE").Rows
-            Dim e As DataRow = Fila("Existencias", "CodArticulo", l("CodArticulo"), "CodigoAlmacen", l("CodigoAlmacen"))
-            If e IsNot Nothing AndAlso Not l("ArtServicio").Equals(True) Then e("Existencia") -= CDec(l("TotalCantidadXUndMed"))
+            MoverExistencia(l, -1)
         Next
         If Not Manual Then AvanzarCorrelativo(n("CodCaja"), "NumActualNotaDebito", n("NumTicketFiscal"))
         AvanzarCorrelativo(n("CodCaja"), "NumActualNotaDebitoPOS", n("NumNota"))

@@ -92,10 +92,8 @@ Partial Public NotInheritable Class Operaciones
         Dim cobro As String = If(DatosCobro.Tables("HDR").Rows.Count > 0, CStr(DatosCobro.Tables("HDR").Rows(0)("NroCobro")), "")
         Almacenar("Factura", DatosFactura, "TipoFactura", TipoFactura, "NoFiscal", NoFiscal, "Manual", Manual, "FechaRegistro", Now)
         UbicarDespacho(numero)
-        ' The articles sold leave the warehouse, services aside.
         For Each l As DataRow In DatosFactura.Tables("LINE").Rows
-            Dim e As DataRow = Fila("Existencias", "CodArticulo", l("CodArticulo"), "CodigoAlmacen", l("CodigoAlmacen"))
-            If e IsNot Nothing AndAlso Not l("ArtServicio").Equals(True) Then e("Existencia") -= CDec(l("TotalCantidadXUndMed"))
+            MoverExistencia(l, -1)
         Next
         Almacenar("Cobros", DatosCobro)
         Almacenar("RecibosCobro", DatosReciboCobro)
@@ -131,6 +129,13 @@ Partial Public NotInheritable Class Operaciones
         Guardar()
         Return "0"
     End Function
+
+    ' A document line's units (TotalCantidadXUndMed) go into its article's warehouse (1) or out of it
+    ' (-1); a service has no stock.
+    Private Shared Sub MoverExistencia(l As DataRow, sentido As Integer)
+        Dim e As DataRow = Fila("Existencias", "CodArticulo", l("CodArticulo"), "CodigoAlmacen", l("CodigoAlmacen"))
+        If e IsNot Nothing AndAlso Not l("ArtServicio").Equals(True) Then e("Existencia") += sentido * CDec(l("TotalCantidadXUndMed"))
+    End Sub
 
     ' The register's invoice numbers move past the ones an invoice used: its own and the printer's (the
     ' fiscal printer's, or the register's non-fiscal series).
