@@ -117,7 +117,7 @@ Public Class NotasTests
     Private Shared Function Correlativo(columna As String) As String
         Return Fila("CajaCorrelativos", "CodCaja = '01'")(columna)
     End Function
-    Private Shared Function Stock(articulo As String) As Decimal
+    Friend Shared Function Stock(articulo As String) As Decimal
         Return Fila("Existencias", $"CodArticulo = '{articulo}'")("Existencia")
     End Function
 

@@ -289,7 +289,7 @@ Public Class VentasTests
             EVSAZA.Globales.ConfigPOS.ListaPrecio.ManejaListasdePrecios = False
         End Try
         Assert.Equal({"1:1,00:0:1", "1:4,80:10:1", "2:1,00:0:1"}, Lineas.Select(Function(l) $"{l("CodigoListaPrecio")}:{CDec(l("PrecioUsd")).ToString("N2", Globalization.CultureInfo.GetCultureInfo("es-VE"))}:{CDec(l("PorcDescuento"))}:{CDec(l("Cantidad"))}"))
-        Assert.Equal(CDec(TablaServidor("Existencias").Select("CodArticulo = 'A0004' AND CodigoAlmacen = '01'")(0)("Existencia")), CDec(existencia))
+        Assert.Equal(NotasTests.Stock("A0004"), CDec(existencia))
         ' 1,00 + 16% + (4,80 - 10%) + 16% + 1,00 exempt.
         Assert.Equal(7.17D, Monto(P.Txt_TotalUSD.Text))
         Assert.Empty(Mensajes)
