@@ -4,8 +4,8 @@ Public Class CobrosTests
     Private ReadOnly Antes As Long = Largo(ArchivoReportes)
     Private ReadOnly Principal As Frm_Main
 
-    ' The program reads and writes amounts in the store's locale (es-VE); the store works with credit
-    ' invoices and balances in favour.
+    ' The program reads and writes amounts in the store's locale (es-VE); the seeded store works with
+    ' credit invoices and balances in favour.
     Public Sub New()
         Limpiar()
         EnUi(Sub() Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.GetCultureInfo("es-VE"))
@@ -16,8 +16,6 @@ Public Class CobrosTests
                  Entrar("1234")
              End Sub)
         Limpiar()
-        EVSAZA.Globales.ConfigPOS.Modulos.ManejaFacturacionACredito = True
-        EVSAZA.Globales.ConfigPOS.Modulos.ManejaSaldoAfavor = True
     End Sub
 
     ' Frm_Main F7 opens the options, and the key opens the job.

@@ -50,11 +50,6 @@ Public Class ImpresionTests
     <Fact>
     Public Sub LosDocumentosSeReimprimenConSusLineasYTotales()
         Dim principal = IniciarCaja()
-        ' The modules as they were, put back after (a later test's options may rely on them).
-        Dim modulos = {ConfigPOS.Modulos.ReimprimeFactura, ConfigPOS.Modulos.ManejaNDebito, ConfigPOS.Modulos.ManejaOrdenDeEntrega}
-        ConfigPOS.Modulos.ReimprimeFactura = True
-        ConfigPOS.Modulos.ManejaNDebito = True
-        ConfigPOS.Modulos.ManejaOrdenDeEntrega = True
         Try
             Dim antes = Largo(ArchivoReportes), momento = PdfsHechos()
             Modelo("Ticket")
@@ -85,9 +80,6 @@ Public Class ImpresionTests
                 Assert.True(Mensajes.Any(Function(m) m.StartsWith(caso(1))), caso(0) & ": " & String.Join("|", Mensajes))
             Next
         Finally
-            ConfigPOS.Modulos.ReimprimeFactura = modulos(0)
-            ConfigPOS.Modulos.ManejaNDebito = modulos(1)
-            ConfigPOS.Modulos.ManejaOrdenDeEntrega = modulos(2)
             EnUi(Sub() principal.Correlativo())
         End Try
     End Sub
@@ -95,21 +87,15 @@ Public Class ImpresionTests
     ' A collection receipt (Alt+E in the options) reprints its report with its own invoices.
     <Fact>
     Public Sub ElReciboDeCobroSeReimprime()
-        Dim principal = IniciarCaja(), credito = ConfigPOS.Modulos.ManejaFacturacionACredito
-        ConfigPOS.Modulos.ManejaFacturacionACredito = True
-        Try
-            Dim antes = Largo(ArchivoReportes)
-            Responder(Of Frm_ReimprimirReciboCobro)(Sub(r)
-                                                        r.txt_filtro.Text = "RC01-000090"
-                                                        r.Btn_guardar.PerformClick()
-                                                        If Not r.IsDisposed Then r.Btn_Cancelar.PerformClick()
-                                                    End Sub)
-            Opcion(principal, Keys.Alt Or Keys.E)
-            Dim reporte = Desde(ArchivoReportes, antes)
-            Assert.True(reporte.Contains("ReciboCobro.rpt") AndAlso reporte.Contains("RC01-000090") AndAlso reporte.Contains("09000090"), String.Join("|", Mensajes) & vbLf & reporte)
-        Finally
-            ConfigPOS.Modulos.ManejaFacturacionACredito = credito
-        End Try
+        Dim principal = IniciarCaja(), antes = Largo(ArchivoReportes)
+        Responder(Of Frm_ReimprimirReciboCobro)(Sub(r)
+                                                    r.txt_filtro.Text = "RC01-000090"
+                                                    r.Btn_guardar.PerformClick()
+                                                    If Not r.IsDisposed Then r.Btn_Cancelar.PerformClick()
+                                                End Sub)
+        Opcion(principal, Keys.Alt Or Keys.E)
+        Dim reporte = Desde(ArchivoReportes, antes)
+        Assert.True(reporte.Contains("ReciboCobro.rpt") AndAlso reporte.Contains("RC01-000090") AndAlso reporte.Contains("09000090"), String.Join("|", Mensajes) & vbLf & reporte)
     End Sub
 
     ' A dispatch order (Alt+C in the options) is reprinted once per location, each on its location's

@@ -296,7 +296,6 @@ Public Class NotasTests
         Dim antes As Decimal = Stock("A0004")
         Dim impreso As Long = Largo(ArchivoReportes)
         EnCaja("FormaLibre", Sub()
-            Globales.ConfigPOS.Modulos.ManejaNDebito = True
             Abrir(Of Frm_NotaDebito)(Keys.Alt Or Keys.H, Sub(nd)
                 nd.Cbo_TipoNotaDebito.SelectedIndex = 0
                 ElegirFacturaND(nd, "901")
@@ -328,7 +327,6 @@ Public Class NotasTests
     Public Sub UnaNotaDeDebitoManualSeGuardaConElNumeroEscrito()
         Caja()
         EnCaja("FormaLibre", Sub()
-            Globales.ConfigPOS.Modulos.ManejaNDebito = True
             Abrir(Of Frm_NotaDebito)(Keys.Alt Or Keys.H, Sub(nd)
                 Tecla(nd, Keys.Control Or Keys.M)
                 nd.Cbo_TipoNotaDebito.SelectedIndex = 0
@@ -360,7 +358,6 @@ Public Class NotasTests
                 Escribir(nc.txt_barra, "A0001")
                 nc.Close()
             End Sub)
-            Globales.ConfigPOS.Modulos.ManejaNDebito = True
             Abrir(Of Frm_NotaDebito)(Keys.Alt Or Keys.H, Sub(nd)
                 nd.Cbo_TipoNotaDebito.SelectedIndex = 0
                 ElegirFacturaND(nd, "999999")

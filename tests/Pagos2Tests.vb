@@ -219,7 +219,6 @@ Public Class Pagos2Tests
     ' credit document with nothing paid, and the collections job's Frm_CobroFactura finds it and collects it in cash.
     <Fact>
     Public Sub LaVentaACreditoSeGuardaYSeCobraDespues()
-        EVSAZA.Globales.ConfigPOS.Modulos.ManejaFacturacionACredito = True
         Siempre(Of Frm_Autorizacion)(Sub(a)
                                          a.Txt_con.Text = "9999"
                                          a.Btn_Aceptar.PerformClick()
@@ -256,7 +255,6 @@ Public Class Pagos2Tests
         EnUi(Sub()
                  P.Hide()
                  Entrar("1234")
-                 EVSAZA.Globales.ConfigPOS.Modulos.ManejaFacturacionACredito = True
                  Invocar(P, "OnKeyDown", New KeyEventArgs(Keys.F7))
              End Sub)
         Assert.True(CDec(TablaServidor("FacturasCredito").Select($"NumDoc = '{numero}'").Single()("MontoSinAplicarUSD")) = 0, String.Join("|", Mensajes))

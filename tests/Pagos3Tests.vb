@@ -49,7 +49,8 @@ Public Class Pagos3Tests
     ' 10.000 notes with their two serials, and the rest in Bs cash: the note is marked applied.
     <Fact>
     Public Sub UnaVentaSePagaConNotaDeCreditoDelClienteYPesos()
-        ' Without balances in favour the button pays with credit notes (a test before may have set them).
+        ' Without balances in favour the button pays with credit notes; the seeded store's are put back
+        ' after (only the login loads them).
         EVSAZA.Globales.ConfigPOS.Modulos.ManejaSaldoAfavor = False
         Responder(Of Frm_Busqueda)(Sub(b)
                                        b.Grd_Busqueda.CurrentCell = b.Grd_Busqueda.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("NumNota").Value) = "NC01-00003001").Cells("NumTicketFiscal")
@@ -77,6 +78,7 @@ Public Class Pagos3Tests
                                              f.Btn_Agregar.PerformClick()
                                              Pagos2Tests.Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
                                          End Sub)
+        EVSAZA.Globales.ConfigPOS.Modulos.ManejaSaldoAfavor = True
         Dim l As DataRow() = Pagos2Tests.Lineas(numero)
         Assert.True(l.Length = 3, String.Join("|", Mensajes))
         Assert.Equal({"NC01-00003001", 10D}, {l(0)("TarjetaCredito"), Math.Round(CDec(l(0)("Monto")), 2)})
@@ -84,11 +86,10 @@ Public Class Pagos3Tests
         Assert.True(CBool(TablaServidor("NotaCreditoHDR").Select("NumNota = 'NC01-00003001'").Single()("Aplicado")))
     End Sub
 
-    ' With balances in favour on, the same button pays with the customer's advance: 2 USD of its balance
+    ' With the store's balances in favour on, the same button pays with the customer's advance: 2 USD of its balance
     ' in Frm_PagoAnticipoCliente, the rest in cash; the sale takes 2 USD off the customer's balance history.
     <Fact>
     Public Sub UnaVentaSePagaConElAnticipoDelCliente()
-        EVSAZA.Globales.ConfigPOS.Modulos.ManejaSaldoAfavor = True
         Responder(Of Frm_PagoAnticipoCliente)(Sub(a)
                                                   a.Txt_Montous.Text = FormatNumber(2, 2)
                                                   a.Btn_Aceptar.PerformClick()
@@ -99,7 +100,6 @@ Public Class Pagos3Tests
                                              f.Btn_Agregar.PerformClick()
                                              Pagos2Tests.Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
                                          End Sub)
-        EVSAZA.Globales.ConfigPOS.Modulos.ManejaSaldoAfavor = False
         Dim l As DataRow() = Pagos2Tests.Lineas(numero)
         Assert.True(l.Length = 2, String.Join("|", Mensajes))
         Assert.Equal({"Anticipo Cliente", 2D}, {l(0)("TipoCobro"), Math.Round(CDec(l(0)("MontoUsd")), 2)})

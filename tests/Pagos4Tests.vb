@@ -221,7 +221,6 @@ Public Class Pagos4Tests
     ' in a collection it is "ya registrado" and, with no approval, not taken; Marta's own pays her invoice.
     <Fact>
     Public Sub UnPagoMovilManualSeTomaUnaVez()
-        Dim credito As Boolean = EVSAZA.Globales.ConfigPOS.Modulos.ManejaFacturacionACredito
         For i As Integer = 1 To 2 ' the tender of the sale's payment and of the collection's
             Responder(Of Frm_FormasPago)(Sub(t) t.FLPanel_FormaPago.Controls.OfType(Of Button)().First().PerformClick())
         Next
@@ -235,7 +234,6 @@ Public Class Pagos4Tests
                                                          f.Btn_PagoMovil.PerformClick()
                                                          Pagos2Tests.Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
                                                      End Sub)
-        EVSAZA.Globales.ConfigPOS.Modulos.ManejaFacturacionACredito = True
         Responder(Of Frm_CobroFactura)(Sub(f)
                                            CobrosTests.Buscar(f, "V-20999111", "FC00000105")
                                            f.Btn_guardar.PerformClick()
@@ -245,7 +243,6 @@ Public Class Pagos4Tests
                                        f.Btn_guardar.PerformClick()
                                    End Sub)
         CobrosTests.Opciones(P, Keys.F5)
-        EVSAZA.Globales.ConfigPOS.Modulos.ManejaFacturacionACredito = credito
         Dim l As DataRow() = Pagos2Tests.Lineas(numero)
         Assert.Equal({"Pago móvil", "00112233"}, {l.Single()("TipoCobro"), l(0)("NTransaccion")})
         Assert.Equal({"El pago ya ha sido registrado"}, Mensajes)

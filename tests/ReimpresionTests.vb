@@ -4,8 +4,7 @@
 ' print file show them again.
 Public Class ReimpresionTests
     Implements IDisposable
-    Private ReadOnly P As Frm_Main, Antes As Boolean() = {ConfigPOS.Modulos.ReimprimeFactura, ConfigPOS.Modulos.ManejaOrdenDeEntrega,
-                                                          ConfigPOS.Modulos.ManejaFacturacionACredito, ConfigPOS.BusquedaEspecificaReimpresion}
+    Private ReadOnly P As Frm_Main, Antes As Boolean = ConfigPOS.BusquedaEspecificaReimpresion
 
     Public Sub New()
         Limpiar()
@@ -19,8 +18,7 @@ Public Class ReimpresionTests
 
     ' The settings the options were given are put back, and the register's printer model.
     Public Sub Dispose() Implements IDisposable.Dispose
-        ConfigPOS.Modulos.ReimprimeFactura = Antes(0) : ConfigPOS.Modulos.ManejaOrdenDeEntrega = Antes(1)
-        ConfigPOS.Modulos.ManejaFacturacionACredito = Antes(2) : ConfigPOS.BusquedaEspecificaReimpresion = Antes(3)
+        ConfigPOS.BusquedaEspecificaReimpresion = Antes
         Modelo("FormaLibre")
     End Sub
 
@@ -42,10 +40,7 @@ Public Class ReimpresionTests
                                        Invocar(o, "Frm_Opciones_KeyDown", o, New KeyEventArgs(tecla))
                                        Invocar(o, "Frm_Opciones_KeyDown", o, New KeyEventArgs(Keys.Escape))
                                    End Sub)
-        ' The options' modules on (a sale loads the store's settings again).
-        ConfigPOS.Modulos.ReimprimeFactura = True
-        ConfigPOS.Modulos.ManejaOrdenDeEntrega = True
-        ConfigPOS.Modulos.ManejaFacturacionACredito = True
+        ' The list of documents, not the search by number (a sale loads the store's settings again).
         ConfigPOS.BusquedaEspecificaReimpresion = False
         EnUi(Sub()
                  EVSAZA.My.MyProject.Forms.Frm_Opciones = Nothing

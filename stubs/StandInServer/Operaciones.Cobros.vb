@@ -194,8 +194,8 @@ Partial Public NotInheritable Class Operaciones
         Return "0"
     End Function
 
-    ' Saves the advance documents a collection, sale or advance sends (HDR, LINE and the balance
-    ' history HIST) and takes their receipt numbers.
+    ' Saves the advance documents a collection, sale, credit note or advance sends (HDR, LINE and the
+    ' balance history HIST) and takes their receipt numbers.
     Public Shared Sub GuardarAnticipo(ds As DataSet)
         Anexar("Anticipos", ds)
         For Each h As DataRow In If(ds?.Tables("HDR")?.Rows, New DataTable().Rows)

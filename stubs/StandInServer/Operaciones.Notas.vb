@@ -187,7 +187,7 @@ Partial Public NotInheritable Class Operaciones
         ' The money refunded, its foreign notes and the customer's advance.
         GuardarTablas("Reintegros", DatosReintegro)
         GuardarTablas("DenominacionesReintegro", Denominacion)
-        GuardarTablas("Anticipos", DatosAnticipo)
+        GuardarAnticipo(DatosAnticipo)
         If NoFiscal Then
             AvanzarCorrelativo(n("CodCaja"), "NumNotaCreditoNF", n("NumTicketFiscal"))
         ElseIf Not Manual Then

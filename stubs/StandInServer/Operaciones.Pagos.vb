@@ -100,7 +100,7 @@ Partial Public NotInheritable Class Operaciones
         Almacenar("Denominacion", DenominacionEfectivoOM)
         Almacenar("Vueltos", DatosVueltos, "NDocumento", numero)
         Almacenar("Denominacion", DenominacionEfectivoVueltosOM)
-        Almacenar("Anticipos", DatosAnticipo)
+        GuardarAnticipo(DatosAnticipo)
         Almacenar("Reintegros", DatosReintegro)
         Almacenar("Denominacion", DenominacionEfectivoReintegroOM)
         ' A delivery note or quote the invoice was made from is marked as invoiced; a recalled parked
