@@ -86,8 +86,9 @@ Public Class Pagos3Tests
         Assert.True(CBool(TablaServidor("NotaCreditoHDR").Select("NumNota = 'NC01-00003001'").Single()("Aplicado")))
     End Sub
 
-    ' With the store's balances in favour on, the same button pays with the customer's advance: 2 USD of its balance
-    ' in Frm_PagoAnticipoCliente, the rest in cash; the sale takes 2 USD off the customer's balance history.
+    ' With the store's balances in favour on, the same button pays with the customer's advance: 2 USD
+    ' of its balance in Frm_PagoAnticipoCliente, the rest in cash; the sale takes 2 USD off the
+    ' customer's balance history.
     <Fact>
     Public Sub UnaVentaSePagaConElAnticipoDelCliente()
         Responder(Of Frm_PagoAnticipoCliente)(Sub(a)

@@ -150,6 +150,7 @@ Partial Public NotInheritable Class Operaciones
             Consumir("Reintegro", r("CodCaja"), r("NroReintegro"))
         Next
         GuardarAnticipo(DatosAnticipo)
+        Guardar()
         Return "0"
     End Function
 
@@ -191,17 +192,18 @@ Partial Public NotInheritable Class Operaciones
             End If
         Next
         GuardarAnticipo(DatosAnticipo)
+        Guardar()
         Return "0"
     End Function
 
-    ' Saves the advance documents a collection, sale, credit note or advance sends (HDR, LINE and the
-    ' balance history HIST) and takes their receipt numbers.
+    ' Adds the advance documents a collection, sale, credit note or advance sends (HDR, LINE and the
+    ' balance history HIST) and takes their receipt numbers; the caller saves them with the rest of
+    ' its document.
     Public Shared Sub GuardarAnticipo(ds As DataSet)
         Anexar("Anticipos", ds)
         For Each h As DataRow In If(ds?.Tables("HDR")?.Rows, New DataTable().Rows)
             Consumir("ReciboAnticipo", h("CodCaja"), h("NroDoc"))
         Next
-        Guardar()
     End Sub
 
     ' The customer's balance in favour (USD): the sum of the movements of its history.
