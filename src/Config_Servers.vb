@@ -20,7 +20,7 @@ Public Class Config_Servers
         Call FormatearGrid(Me.Tabla_Servers)
 
         Try
-            If My.Computer.FileSystem.FileExists("config_file.xml") = False Then
+            If My.Computer.FileSystem.FileExists(config_file) = False Then
                 Call Create_config_file()
             End If
 
@@ -158,10 +158,11 @@ Public Class Config_Servers
                     Me.Btn_Nuevo.Text = "Cancelar"
                     Me.Btn_Eliminar.Enabled = False
                 ElseIf Me.Btn_Modificar.Text = "Guardar Cambios" Then
-                    ' The grid row index is used as the DataTable row index, so this only hits the
-                    ' right row while the grid shows the rows in table order.
-                    servers.Tables(0).Rows(Me.Tabla_Servers.CurrentRow.Index).Item(0) = Me.Txt_Server.Text
-                    servers.Tables(0).Rows(Me.Tabla_Servers.CurrentRow.Index).Item(1) = Me.Txt_URL.Text
+                    ' The DataTable row is taken from the grid row's bound item, so it stays the
+                    ' right row whatever order the grid shows.
+                    Dim fila As DataRow = CType(Me.Tabla_Servers.CurrentRow.DataBoundItem, DataRowView).Row
+                    fila.Item(0) = Me.Txt_Server.Text
+                    fila.Item(1) = Me.Txt_URL.Text
                     Me.Txt_Server.ReadOnly = True
                     Me.Txt_URL.ReadOnly = True
                     Me.Txt_Server.Text = ""
@@ -188,7 +189,7 @@ Public Class Config_Servers
             ' AllowUserToAddRows is False, so RowCount counts only real entries and this keeps at
             ' least one server in the list.
             If Me.Tabla_Servers.RowCount > 1 Then
-                servers.Tables(0).Rows.RemoveAt(Me.Tabla_Servers.CurrentRow.Index)
+                servers.Tables(0).Rows.Remove(CType(Me.Tabla_Servers.CurrentRow.DataBoundItem, DataRowView).Row)
                 Me.Txt_Server.Text = ""
                 Me.Txt_URL.Text = ""
                 Me.Tabla_Servers.Focus()
