@@ -8,9 +8,11 @@ Partial Public Class ConfiguracionPOS
     ''' Carga toda la configuracion del POS en variables publicas, desde base de datos.
     ''' </summary>
     Public Sub CargarParametrizacion()
-        ' Any exception below ends the load at that step and is discarded by the Catch. Settings
+        ' Any exception below ends the load at that step and is thrown to the caller once the
+        ' fiscal printer has been configured. Settings
         ' assigned before that step hold the new values. Later ones keep whatever they held before
         ' the call.
+        Dim ErrorCarga As Exception = Nothing
         Try
             ''Cargar informacion
             Dim Ds As New DataSet
@@ -410,6 +412,7 @@ Partial Public Class ConfiguracionPOS
         Catch ex As Exception
             Dim Mensaje As String
             Mensaje = ex.Message
+            ErrorCarga = ex
         End Try
 
         ' This is a separate Try, so the fiscal printer is configured even when loading threw or
@@ -419,6 +422,10 @@ Partial Public Class ConfiguracionPOS
         Catch ex As Exception
 
         End Try
+
+        If ErrorCarga IsNot Nothing Then
+            Throw New InvalidOperationException(ErrorCarga.Message, ErrorCarga)
+        End If
 
     End Sub
 
