@@ -43,6 +43,7 @@ Partial Public Class ConfiguracionPOS
 
         Catch ex As Exception
             Console.WriteLine("Error cargando mapeos dinámicos: " & ex.Message)
+            Throw
         End Try
     End Sub
 
