@@ -724,7 +724,7 @@ Public Class ConfiguracionTickera
                 End If
             End If
         Catch ex As Exception
-            ' The Catch does not set ImpresoraFactura, PrinterAddress2 to PrinterAddress5,
+            ' The Catch does not set ImpresoraFactura,
             ' PrinterTipoDocumento or the flag, logo and barcode properties. If the failure
             ' happens partway through loading a row, those properties keep the values assigned
             ' before the exception, so the result can mix service data with defaults.
@@ -742,9 +742,13 @@ Public Class ConfiguracionTickera
             ' exception leaves the method.
             _cTickera.PrinterRif = Globales.ConfigEmpresa.Rif
             _cTickera.Printercompany = Globales.ConfigEmpresa.Compañia
-            ' Only the first 40 characters of the address are kept here. Addresses 2-5 are not
-            ' cleared, so they can still hold earlier text.
+            ' Only the first 40 characters of the address are kept here. Addresses 2-5 are
+            ' cleared.
             _cTickera.PrinterAddress1 = Mid(Globales.ConfigEmpresa.Direccion, 1, 40)
+            _cTickera.PrinterAddress2 = ""
+            _cTickera.PrinterAddress3 = ""
+            _cTickera.PrinterAddress4 = ""
+            _cTickera.PrinterAddress5 = ""
             _cTickera.PrinterZipCode = ""
             _cTickera.PrinterSerial = ""
             _cTickera.PrinterCommentLine1 = "Gracias por su Compra"
