@@ -17,7 +17,7 @@ Public Class EnvioCorreo
 
     ''' <summary>
     ''' Builds the unbilled delivery-order PDF and emails it. Failures from report building are
-    ''' written to the log; exceptions raised outside it end silently.
+    ''' written to the log; exceptions raised outside it are written to the log as well.
     ''' </summary>
     Public Shared Sub EnviarCorreoSeniat()
         Try
@@ -34,7 +34,7 @@ Public Class EnvioCorreo
                 ErrorLog(respuesta)
             End If
         Catch ex As Exception
-
+            ErrorLog("Error: " & ex.Message)
         End Try
     End Sub
 
@@ -78,9 +78,9 @@ Public Class EnvioCorreo
             CRDocument.SetParameterValue("RutaLogo", rutaArchivos & ConfigPOS.LogoReportes)
 
             Dim rangoReporte As String
-            ' No zero padding: 5 March 2024 gives "532024". EnviarCorreo rebuilds this string from
+            ' Day and month are zero padded: 5 March 2024 gives "05032024". EnviarCorreo rebuilds this string from
             ' the same FechaServidor, and the two must match.
-            rangoReporte = FechaServidor.Day & FechaServidor.Month & FechaServidor.Year
+            rangoReporte = FechaServidor.Day.ToString("00") & FechaServidor.Month.ToString("00") & FechaServidor.Year
 
             ' Both Reportes\PDF and its SENIAT subfolder must exist before Export. Each branch
             ' checks again after creating, in case creation fails without throwing.
@@ -157,7 +157,7 @@ Public Class EnvioCorreo
     Private Shared Async Function EnviarCorreo() As Task(Of Boolean)
         Try
             Dim rangoReporte As String
-            rangoReporte = FechaServidor.Day & FechaServidor.Month & FechaServidor.Year
+            rangoReporte = FechaServidor.Day.ToString("00") & FechaServidor.Month.ToString("00") & FechaServidor.Year
 
 
             Dim Asunto As String = String.Format("Notificación de Ordenes de Entrega No Facturadas {0}", ConfigEmpresa.Compañia)
