@@ -343,7 +343,6 @@ Public Class FacturaElectronicaUNIDIGITAL
                                 End If
                             Case UCase("Tarjeta débito")
                                 paymentMethod = "tdd"
-                                Comentario = DatosCobro.Tables("LINE").Rows(i).Item("FormadePago")
                                 If Not (DatosCobro.Tables("LINE").Rows(i).Item("TipoCobro") = "IGTF") Then
                                     Comentario = DatosCobro.Tables("LINE").Rows(i).Item("FormadePago")
                                 End If
