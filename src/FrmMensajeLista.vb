@@ -2,7 +2,7 @@ Imports System.Data
 Imports KLK_ComponentesVisuales.Buttons.RJButton
 Public Class FrmMensajeLista
     ''' <summary>
-    ''' Shared and never reset, so it keeps the last button's value between calls. Only the two
+    ''' Shared; Show resets it to 2 (cancel) before each dialog. Otherwise only the two
     ''' button handlers set it.
     ''' </summary>
     Private Shared IdBoton As Integer
@@ -15,6 +15,7 @@ Public Class FrmMensajeLista
     Public Function Show(ByVal texto As String, MensajeEtiqueta As String, Datos As DataTable) As Integer
 
         nuevoMessageBox = New FrmMensajeLista()
+        IdBoton = 2
         nuevoMessageBox.Label2.Text = MensajeEtiqueta
         nuevoMessageBox.LblMensaje.Text = texto
         nuevoMessageBox.Grd_Datos.DataSource = Datos
