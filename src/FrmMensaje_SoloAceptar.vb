@@ -10,6 +10,7 @@ Public Class FrmMensaje_SoloAceptar
         nuevoMessageBox.LblMensaje.Text = texto
         nuevoMessageBox.Label2.Text = MensajeEtiqueta
 
+        IdBoton = 0
         nuevoMessageBox.ShowDialog()
 
         ' Closing a form shown with ShowDialog does not dispose it.
