@@ -3,7 +3,7 @@ Imports KLK_ComponentesVisuales
 Public Class FrmMensaje_TresOpciones
 
     ''' <summary>
-    ''' Shared and never reset by Show, so Show returns whatever value the last button stored.
+    ''' Shared; Show sets it to 3 (Cancelar) before opening, so closing the window counts as Cancelar.
     ''' </summary>
     Private Shared IdBoton As Integer
     Private Shared nuevoMessageBox As FrmMensaje_TresOpciones
@@ -15,6 +15,7 @@ Public Class FrmMensaje_TresOpciones
         nuevoMessageBox = New FrmMensaje_TresOpciones()
         nuevoMessageBox.LblMensaje.Text = texto
         nuevoMessageBox.Label2.Text = MensajeEtiqueta
+        IdBoton = 3
         nuevoMessageBox.ShowDialog()
         nuevoMessageBox.Dispose()
 
