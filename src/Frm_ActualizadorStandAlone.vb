@@ -26,12 +26,14 @@ Public Class Frm_ActualizadorStandAlone
         actualizador.SetTimeout(300)
         Try
             ProgressBar1.Value = 5
-            actualizador.ActualizarBaseDatos()
+            If Not actualizador.ActualizarBaseDatos() Then Throw New Exception("No se pudo actualizar la base de datos local")
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Me.Close()
+            Exit Sub
         End Try
-        ' This line is reached whether or not the update threw, so the window always ends full and
-        ' closes.
+        ' This line is reached only when the update succeeded, so the window then ends full and
+        ' closes. A failure is shown and the window closes without filling the bar.
         ProgressBar1.Value = 100
         Me.Close()
         Me.Dispose()
