@@ -128,9 +128,10 @@ Public Class Frm_AlmacenSelect
                     Dim query_qm = From qm In ValidaExistencia1.Tables(1) Where qm.Field(Of String)("CodArticulo") = ValidaRow.Item("CodArticulo") And qm.Field(Of String)("CodigoAlmacen") = ValidaRow.Item("CodigoAlmacen")
                     Dim total_qm = Aggregate qm In query_qm Into Sum(qm.Field(Of Decimal)("TotalCantidadXUndMed"))
 
-                    ValidaRow.Item("Cantidad") = total_qty
-                    ValidaRow.Item("TotalCantidadXUndMed") = total_qm
                     ValidaExistenciaDataSet.ImportRow(ValidaRow)
+                    Dim FilaAgregada As DataRow = ValidaExistenciaDataSet.Rows(ValidaExistenciaDataSet.Rows.Count - 1)
+                    FilaAgregada.Item("Cantidad") = total_qty
+                    FilaAgregada.Item("TotalCantidadXUndMed") = total_qm
 
                 End If
 
@@ -195,7 +196,9 @@ Public Class Frm_AlmacenSelect
                                         Else
                                             Frm_Autorizacion.Caso = "FACTURAR NEGATIVO"
                                             Frm_Autorizacion.lbl_Permiso.Text = "FACTURAR EN NEGATIVO"
-                                            Frm_Autorizacion.BringToFront()
+                                            Autoriz = False
+                                            Frm_Autorizacion.Hide()
+                                            Frm_Autorizacion.ShowDialog()
                                             Frm_Autorizacion.TopMost = True
                                             FactNeg = True
                                         End If
@@ -320,6 +323,9 @@ Public Class Frm_AlmacenSelect
                     Resp_Error = ""
                     'Validar Nuevamente el Documento
                     If ValidarExistenciaDocumentoDB(ExListaNeg, Resp_Error, Frm_Main.grd_articulos.Rows(Fila), Fila, DesAlmacen) = False Then
+                        If Resp_Error <> "" Then
+                            FrmMensaje_SoloAceptar.Show(Resp_Error, "Información del Sistema")
+                        End If
                         Frm_Main.grd_articulos.Rows(Fila).Cells("CodigoAlmacen").Value = AlmacenOLD
                         ValidaExistencia1.Tables("LINE").Rows(DesAlmacen).Item("CodigoAlmacen") = AlmacenOLD
                         Exit Sub
@@ -359,6 +365,9 @@ Public Class Frm_AlmacenSelect
                     Resp_Error = ""
                     'Validar Nuevamente el Documento
                     If ValidarExistenciaDocumentoDB(ExListaNeg, Resp_Error, Frm_Cotizacion.Grd_Articulos.Rows(Fila), Fila, DesAlmacen) = False Then
+                        If Resp_Error <> "" Then
+                            FrmMensaje_SoloAceptar.Show(Resp_Error, "Información del Sistema")
+                        End If
                         Frm_Cotizacion.Grd_Articulos.Rows(Fila).Cells("CodigoAlmacen").Value = AlmacenOLD
                         ValidaExistencia1.Tables("LINE").Rows(DesAlmacen).Item("CodigoAlmacen") = AlmacenOLD
                         Exit Sub
@@ -394,6 +403,9 @@ Public Class Frm_AlmacenSelect
                     Resp_Error = ""
                     'Validar Nuevamente el Documento
                     If ValidarExistenciaDocumentoDB(ExListaNeg, Resp_Error, Frm_NotaDeEntrega.grd_articulos.Rows(Fila), Fila, DesAlmacen) = False Then
+                        If Resp_Error <> "" Then
+                            FrmMensaje_SoloAceptar.Show(Resp_Error, "Información del Sistema")
+                        End If
                         Frm_NotaDeEntrega.grd_articulos.Rows(Fila).Cells("CodigoAlmacen").Value = AlmacenOLD
                         ValidaExistencia1.Tables("LINE").Rows(DesAlmacen).Item("CodigoAlmacen") = AlmacenOLD
                         Exit Sub
@@ -429,6 +441,9 @@ Public Class Frm_AlmacenSelect
                     Dim Resp_Error As String = ""
                     'Validar Nuevamente el Documento
                     If ValidarExistenciaDocumentoDB(ExListaNeg, Resp_Error, Frm_NotaDebito.grd_articulos.Rows(Fila), Fila, DesAlmacen) = False Then
+                        If Resp_Error <> "" Then
+                            FrmMensaje_SoloAceptar.Show(Resp_Error, "Información del Sistema")
+                        End If
                         Frm_NotaDebito.grd_articulos.Rows(Fila).Cells("CodigoAlmacen").Value = AlmacenOLD
                         ValidaExistencia1.Tables("LINE").Rows(DesAlmacen).Item("CodigoAlmacen") = AlmacenOLD
                         Exit Sub
