@@ -89,10 +89,15 @@ Public Class Frm_AmpliarFondoCaja
         Next
         ' After this no row is marked as Added or Modified when the DataSet is sent.
         DatosMontosApertura.AcceptChanges()
-        ' A failure while saving is ignored. The form still reloads the total and closes.
+        ' A failure while saving is reported and the form stays open.
         Try
             Dim data = Globales.Ws.CreateUpdateFondoDeCaja(DatosMontosApertura)
         Catch ex As Exception
+            If IsNumeric(Txt_TotalBs.Text) Then
+                Globales.MontoApertura -= CType(Txt_TotalBs.Text, Decimal)
+            End If
+            MensajeLocal(ex.Message, 1)
+            Exit Sub
 
         End Try
 
@@ -144,6 +149,9 @@ Public Class Frm_AmpliarFondoCaja
         FormatoPantalla()
         ' The same NroFDC is written on every line added and on the header row.
         NroFDC = Ws.GetNextNumberFDC(Globales.ConfigCaja.CodCaja)
+        If DatosMontosApertura.Tables.Contains("HDR") AndAlso DatosMontosApertura.Tables("HDR").Rows.Count > 0 Then
+            NroFDC = DatosMontosApertura.Tables("HDR").Rows(0)("NroFDC").ToString
+        End If
         Dim Lista As New DataSet
 
         Lista = Ws.GetMonedasTiendaAll
@@ -221,6 +229,7 @@ Public Class Frm_AmpliarFondoCaja
             Grd_MontosApertura.DataSource = DatosMontosApertura.Tables("LINE")
             Globales.FormatearGrid(Grd_MontosApertura)
             Darformato()
+            Totalizar()
         End If
     End Sub
 
@@ -276,8 +285,8 @@ Public Class Frm_AmpliarFondoCaja
             Exit Sub
         End If
         ' CDec throws on text it cannot parse. SoloNum filters keys, but pasted text is not
-        ' filtered.
-        If CDec(Txt_Montoapertura.Text) = 0 Then
+        ' filtered, so non-numeric text is rejected first.
+        If Not IsNumeric(Txt_Montoapertura.Text) OrElse CDec(Txt_Montoapertura.Text) = 0 Then
             MensajeLocal("El monto debe ser mayor a cero", 1)
             Txt_Montoapertura.Focus()
             Txt_Montoapertura.SelectAll()
