@@ -28,9 +28,10 @@ Partial Public Class Frm_ArqueoCaja
                             .TopMost = True
                         End With
                     Else
-                        Frm_Autorizacion.BringToFront()
+                        Frm_Autorizacion.Hide()
                         Frm_Autorizacion.Caso = "CERRAR_CAJA_FACT_SIN_DESPACHAR"
                         Frm_Autorizacion.lbl_Permiso.Text = "CERRAR CAJA FACT. SIN DESPACHAR"
+                        Frm_Autorizacion.ShowDialog()
                         Frm_Autorizacion.TopMost = True
                     End If
                     ' Autorizado is set by the authorization form. The close continues only when
@@ -73,23 +74,25 @@ Partial Public Class Frm_ArqueoCaja
 
             Try
                 ' Expected total is the sum of "T" tagged boxes whose upper-cased name is in
-                ' ListaTxt_TeoricosArqueable. If any text fails CDec, the exception is swallowed
-                ' and the total stays 0.
+                ' ListaTxt_TeoricosArqueable. Empty boxes count as 0; any other text that fails
+                ' CDec stops the close.
                 tot_teo = Panel1.Controls.OfType(Of TextBox)() _
-                                .Where(Function(T) T.Tag.ToString = "T" And ListaTxt_TeoricosArqueable.Contains(UCase(T.Name))) _
-                                .Sum(Function(T) CDec(T.Text))
+                                .Where(Function(T) Convert.ToString(T.Tag) = "T" And ListaTxt_TeoricosArqueable.Contains(UCase(T.Name))) _
+                                .Sum(Function(T) If(T.Text.Trim = "", 0D, CDec(T.Text)))
             Catch ex As Exception
-
+                FrmMensaje_SoloAceptar.Show("Los montos teóricos del arqueo no son válidos", msg_app_error)
+                Exit Sub
             End Try
 
             Try
-                ' Counted total covers only enabled boxes tagged "A". It also falls back to 0 if
-                ' any text fails CDec.
+                ' Counted total covers only enabled boxes tagged "A". Empty boxes count as 0; any
+                ' other text that fails CDec stops the close.
                 tot_real = Panel1.Controls.OfType(Of TextBox)() _
-                                .Where(Function(T) T.Tag.ToString = "A" And T.Enabled) _
-                                .Sum(Function(T) CDec(T.Text))
+                                .Where(Function(T) Convert.ToString(T.Tag) = "A" And T.Enabled) _
+                                .Sum(Function(T) If(T.Text.Trim = "", 0D, CDec(T.Text)))
             Catch ex As Exception
-
+                FrmMensaje_SoloAceptar.Show("Los montos del arqueo no son válidos", msg_app_error)
+                Exit Sub
             End Try
 
             ' Both totals are rounded to two decimals first, so 0.004 counts as zero and skips the
@@ -115,9 +118,10 @@ Partial Public Class Frm_ArqueoCaja
                                 .TopMost = True
                             End With
                         Else
-                            Frm_Autorizacion.BringToFront()
+                            Frm_Autorizacion.Hide()
                             Frm_Autorizacion.Caso = "CERRAR_EN_NEGATIVO"
                             Frm_Autorizacion.lbl_Permiso.Text = "CERRAR CAJA EN NEGATIVO"
+                            Frm_Autorizacion.ShowDialog()
                             Frm_Autorizacion.TopMost = True
                         End If
                         If Autorizado = False Then
@@ -147,7 +151,8 @@ Partial Public Class Frm_ArqueoCaja
                 End If
                 SumaArqueo()
             Catch ex As Exception
-
+                FrmMensaje_SoloAceptar.Show("No se pudo guardar el arqueo de caja: " & ex.Message, msg_app_error)
+                Exit Sub
             End Try
 
 
@@ -163,7 +168,7 @@ Partial Public Class Frm_ArqueoCaja
                 End If
             End If
 
-            ' Printed even when the save block above threw, since that exception is swallowed.
+            ' Printed only when the save block above completed without an exception.
             ImprimirZ(True)
 
             Try
