@@ -25,6 +25,8 @@ Partial Public Class Frm_ArqueoCaja
                 Do While True
                     If ImpresionPNP.AbrirpuertoPNP(ConfigCaja.PuertoImpresora) = True Then
                         If ImpresionPNP.ImprimirCierre("Z") Then
+                            ' The port stays open for CerrarZ, which opens the drawer on it and
+                            ' closes it; it is closed here when CerrarZ does not run or fails.
                             If CerrarCaja Then
                                 If CerrarZ() Then
                                     Try
@@ -42,11 +44,14 @@ Partial Public Class Frm_ArqueoCaja
                                     Catch
                                     End Try
                                     Btn_Guardar.Enabled = True
+                                    ImpresionPNP.CerrarpuertoPNP()
                                     ' If CerrarZ fails after the report printed, the register
                                     ' stays open. Returning here skips the success message, and
                                     ' the button is enabled again.
                                     Exit Sub
                                 End If
+                            Else
+                                ImpresionPNP.CerrarpuertoPNP()
                             End If
 
                             ' This message also appears when CerrarCaja is False, in which case
@@ -263,6 +268,7 @@ Partial Public Class Frm_ArqueoCaja
                             End Try
                             FrmMensaje_SoloAceptar.Show("Error en Impresora Fiscal:" & vbNewLine & strError, "Información del sistema")
                             ImpresionVMAX.CerrarpuertoVMAX()
+                            Btn_Guardar.Enabled = True
                             Exit Sub
                         End If
 
@@ -545,6 +551,11 @@ Partial Public Class Frm_ArqueoCaja
                             End If
                         End If
                     Else
+                        Try
+                            Globales.CerrarSplashRobusto()
+                        Catch
+                        End Try
+                        Btn_Guardar.Enabled = True
                         Exit Sub
                     End If
                 Loop
