@@ -181,7 +181,7 @@ Partial Public Class Frm_ArqueoCaja
         End If
     End Sub
 
-    Private Sub Lnk_VueltoMerchant_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles Lnk_VueltoPagoM.LinkClicked
+    Private Sub Lnk_VueltoMerchant_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles Lnk_VueltoMerchant.LinkClicked
         If Frm_ListaMov.Created = False Then
             Frm_ListaMov.StartPosition = FormStartPosition.CenterScreen
             Frm_ListaMov.Caso = "Vuelto_Merchant"
