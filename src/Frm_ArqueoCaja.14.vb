@@ -301,12 +301,12 @@ Partial Public Class Frm_ArqueoCaja
                 Lbl_IGTF.Location = New Point(Lbl_IGTF.Left, Lbl_IGTF.Top - 50)
                 Lnk_IGTF.Location = New Point(Lnk_IGTF.Left, Lnk_IGTF.Top - 50)
 
-                ' Other withholdings move up 50 px, two rows.
-                Txt_OtrasRetenciones.Location = New Point(Txt_OtrasRetenciones.Left, Txt_OtrasRetenciones.Top - 50)
-                Txt_OtrasRetenciones1.Location = New Point(Txt_OtrasRetenciones1.Left, Txt_OtrasRetenciones1.Top - 50)
-                Txt_OtrasRetenciones2.Location = New Point(Txt_OtrasRetenciones2.Left, Txt_OtrasRetenciones2.Top - 50)
-                Lbl_OtrasRetenciones.Location = New Point(Lbl_OtrasRetenciones.Left, Lbl_OtrasRetenciones.Top - 50)
-                Lnk_OtrasRetenciones.Location = New Point(Lnk_OtrasRetenciones.Left, Lnk_OtrasRetenciones.Top - 50)
+                ' Other withholdings move up 50 px, two rows, or 75 px when advances are hidden too.
+                Txt_OtrasRetenciones.Location = New Point(Txt_OtrasRetenciones.Left, Txt_OtrasRetenciones.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 50, 75))
+                Txt_OtrasRetenciones1.Location = New Point(Txt_OtrasRetenciones1.Left, Txt_OtrasRetenciones1.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 50, 75))
+                Txt_OtrasRetenciones2.Location = New Point(Txt_OtrasRetenciones2.Left, Txt_OtrasRetenciones2.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 50, 75))
+                Lbl_OtrasRetenciones.Location = New Point(Lbl_OtrasRetenciones.Left, Lbl_OtrasRetenciones.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 50, 75))
+                Lnk_OtrasRetenciones.Location = New Point(Lnk_OtrasRetenciones.Left, Lnk_OtrasRetenciones.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 50, 75))
             Else
 
 
@@ -379,7 +379,8 @@ Partial Public Class Frm_ArqueoCaja
             End If
 
             ' With IGTF off and pesos shown, the IGTF boxes are pushed right as in the other
-            ' branch. The IGTF label and link and the other-withholdings row move up one row.
+            ' branch. The IGTF label and link move up one row; the other-withholdings row moves
+            ' up one row, or two when advances are hidden too.
             If ConfigEmpresa.IGTF = False Then
                 Lbl_IGTF.Visible = False
                 Txt_IGTF.Visible = False
@@ -398,11 +399,11 @@ Partial Public Class Frm_ArqueoCaja
                 Lbl_IGTF.Location = New Point(Lbl_IGTF.Left, Lbl_IGTF.Top - 25)
                 Lnk_IGTF.Location = New Point(Lnk_IGTF.Left, Lnk_IGTF.Top - 25)
 
-                Txt_OtrasRetenciones.Location = New Point(Txt_OtrasRetenciones.Left, Txt_OtrasRetenciones.Top - 25)
-                Txt_OtrasRetenciones1.Location = New Point(Txt_OtrasRetenciones1.Left, Txt_OtrasRetenciones1.Top - 25)
-                Txt_OtrasRetenciones2.Location = New Point(Txt_OtrasRetenciones2.Left, Txt_OtrasRetenciones2.Top - 25)
-                Lbl_OtrasRetenciones.Location = New Point(Lbl_OtrasRetenciones.Left, Lbl_OtrasRetenciones.Top - 25)
-                Lnk_OtrasRetenciones.Location = New Point(Lnk_OtrasRetenciones.Left, Lnk_OtrasRetenciones.Top - 25)
+                Txt_OtrasRetenciones.Location = New Point(Txt_OtrasRetenciones.Left, Txt_OtrasRetenciones.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 25, 50))
+                Txt_OtrasRetenciones1.Location = New Point(Txt_OtrasRetenciones1.Left, Txt_OtrasRetenciones1.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 25, 50))
+                Txt_OtrasRetenciones2.Location = New Point(Txt_OtrasRetenciones2.Left, Txt_OtrasRetenciones2.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 25, 50))
+                Lbl_OtrasRetenciones.Location = New Point(Lbl_OtrasRetenciones.Left, Lbl_OtrasRetenciones.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 25, 50))
+                Lnk_OtrasRetenciones.Location = New Point(Lnk_OtrasRetenciones.Left, Lnk_OtrasRetenciones.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 25, 50))
             Else
 
                 ' With both IGTF and pesos shown, these rows move only when the advance row is
