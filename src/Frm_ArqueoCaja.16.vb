@@ -281,7 +281,9 @@ Partial Public Class Frm_ArqueoCaja
                     ms.VposInicializado = True
                 End If
             End If
-        Catch ex As Exception : End Try
+        Catch ex As Exception
+            MessageBox.Show("Error al cargar los datos del arqueo: " & ex.Message, "Informacion del Sistema", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
     End Sub
 
 End Class
