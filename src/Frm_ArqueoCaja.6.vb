@@ -119,8 +119,10 @@ Partial Public Class Frm_ArqueoCaja
         Txt_PaseBoveda2.Text = FormatNumber(CalculoMontosOM(DataArqueo.Tables("CIERRE").Rows(0).Item("PaseaBoveda2")), 2)
 
         Txt_IGTF.Text = FormatNumber(CalculoMontosOM(DataArqueo.Tables("CIERRE").Rows(0).Item("IGTF")), 2)
-        Txt_IGTF1.Text = FormatNumber(CalculoMontosOM(DataArqueo.Tables("CIERRE").Rows(0).Item("IGTF")), 2)
-        Txt_IGTF2.Text = FormatNumber(CalculoMontosOM(DataArqueo.Tables("CIERRE").Rows(0).Item("IGTF")), 2)
+        ' IGTF has a single column: it has no counted amount, and its difference is the amount
+        ' negated, as CargarMontosparaArqueo shows it.
+        Txt_IGTF1.Text = FormatNumber(CalculoMontosOM(0), 2)
+        Txt_IGTF2.Text = FormatNumber(CalculoMontosOM(DataArqueo.Tables("CIERRE").Rows(0).Item("IGTF") * -1), 2)
 
         Txt_SubTotalArqueoT.Text = FormatNumber(CalculoMontosOM(DataArqueo.Tables("CIERRE").Rows(0).Item("Total")), 2)
         Txt_SubTotalArqueo1.Text = FormatNumber(CalculoMontosOM(DataArqueo.Tables("CIERRE").Rows(0).Item("Total1")), 2)
