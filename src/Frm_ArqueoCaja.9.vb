@@ -26,7 +26,7 @@ Partial Public Class Frm_ArqueoCaja
     ''' </summary>
     Private Sub SumaArqueoTeorico()
         'Suma Arqueo Teorico
-        Txt_SubTotalArqueoT.Text = FormatNumber(CDec(Txt_Efectivo.Text) + CDec(Txt_Dolares.Text) + CDec(Txt_Euros.Text) + CDec(Txt_Pesos.Text) + CDec(Txt_TarjDebito.Text) + CDec(Txt_TarjCredito.Text) + CDec(Txt_TarjetaUSD.Text) + CDec(Txt_Transferencia.Text) + CDec(Txt_TransferenciaUSD.Text) + CDec(Txt_transEUROS1.Text) + CDec(Txt_transPESOS1.Text) - CDec(Txt_Egresos.Text) - CDec(Txt_Reintegros.Text) + CDec(Txt_IGTF.Text) + CDec(Txt_Merchant.Text) + CDec(Txt_Megasoft.Text) + CDec(Txt_PagoMovil.Text) + CDec(Txt_BioPago.Text) + CDec(Txt_Cashea.Text), 2, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault)
+        Txt_SubTotalArqueoT.Text = FormatNumber(CDec(Txt_Efectivo.Text) + CDec(Txt_Dolares.Text) + CDec(Txt_Euros.Text) + CDec(Txt_Pesos.Text) + CDec(Txt_TarjDebito.Text) + CDec(Txt_TarjCredito.Text) + CDec(Txt_TarjetaUSD.Text) + CDec(Txt_Transferencia.Text) + CDec(Txt_TransferenciaUSD.Text) + CDec(Txt_transEUROS.Text) + CDec(Txt_transPESOS.Text) - CDec(Txt_Egresos.Text) - CDec(Txt_Reintegros.Text) + CDec(Txt_IGTF.Text) + CDec(Txt_Merchant.Text) + CDec(Txt_Megasoft.Text) + CDec(Txt_PagoMovil.Text) + CDec(Txt_BioPago.Text) + CDec(Txt_Cashea.Text), 2, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault)
 
         ' The opening float is taken out so the total reflects only takings. Example: subtotal
         ' 1,250.00 with float 200.00 gives 1,050.00.
@@ -176,14 +176,16 @@ Partial Public Class Frm_ArqueoCaja
     End Sub
 
     ''' <summary>
-    ''' Copies the four totals of CIERRE row 0 into RowCIERRE, each multiplied by TasaCambio. The
-    ''' source is always row 0, never the row passed in. Example: Total 500 with rate 40 stores
-    ''' 20,000.
+    ''' Copies the four totals of CIERRE row 0 into RowCIERRE, each divided by TasaCambio. The
+    ''' source is always row 0, never the row passed in. Example: Total 20,000 with rate 40 stores
+    ''' 500. COP goes through dollars, as CalculoMontosOM does, since its rate is pesos per
+    ''' dollar.
     ''' </summary>
     Private Sub ActualizarTotalesCierreRow(RowCIERRE As DataRow, TasaCambio As Decimal, Moneda As String)
         ' CDec throws on a DBNull cell, so row 0 must already hold all four totals.
         Dim Calcular As New Func(Of Object, Decimal)(Function(x As Object) As Decimal
-                                                         Return CDec(x) * TasaCambio
+                                                         If Moneda = "COP" Then Return CDec(x) / Globales.ConfigPOS.TasaCambio.TasaUsd * TasaCambio
+                                                         Return CDec(x) / TasaCambio
                                                      End Function)
 
         RowCIERRE("Total") = Calcular(DataArqueo.Tables("CIERRE").Rows(0).Item("Total"))
