@@ -111,6 +111,7 @@ Partial Public Class Frm_ArqueoCaja_X
                     ' Retenciones
                     If IsDBNull(DataMontos.Tables("Montos").Rows(0).Item("MontoRetenido")) = True Then
                         Txt_Retenciones.Text = FormatNumber(0, 2)
+                        txt_ret1.Text = FormatNumber(0, 2)
                     Else
                         Txt_Retenciones.Text = FormatNumber(DataMontos.Tables("Montos").Rows(0).Item("MontoRetenido"), 2)
                         txt_ret1.Text = FormatNumber(DataMontos.Tables("Montos").Rows(0).Item("MontoRetenido"), 2)
