@@ -17,13 +17,19 @@ Partial Public Class Frm_ArqueoCaja_X
         Dim valorN As Integer = 0
         If cmb_Moneda.Text = "Bs" Then
             valorN = 0
+        ElseIf cmb_Moneda.Text = "USD" Then
+            valorN = 1
+        ElseIf cmb_Moneda.Text = "EUR" Then
+            valorN = 2
+        ElseIf cmb_Moneda.Text = "COP" Then
+            valorN = 3
         Else
             valorN = 1
         End If
         If DataArqueo.Tables.Count > 0 Then
             If DataArqueo.Tables("CIERRE").Rows.Count > 0 Then
-                ' Row 0 must hold the Bs figures and row 1 every other currency. CIERRE needs at
-                ' least two rows when a currency other than Bs is chosen, because the count check
+                ' Row 0 must hold the Bs figures, row 1 USD, row 2 EUR and row 3 COP. The chosen
+                ' row index must exist in CIERRE, because the count check
                 ' only guarantees row 0.
                 Txt_TotalCierreX_Fisico.Text = FormatNumber(CDec(CDec(DataArqueo.Tables("CIERRE").Rows(valorN).Item("TotalFacturaContado")) + CDec(DataArqueo.Tables("CIERRE").Rows(valorN).Item("TotalFacturaCredito")) - CDec(DataArqueo.Tables("CIERRE").Rows(valorN).Item("NC"))), 2)
             Else
