@@ -227,18 +227,20 @@ Partial Public Class Frm_ArqueoCaja_X
     End Sub
 
     ''' <summary>
-    ''' Copies the four totals of row 0 into the given row, each multiplied by TasaCambio. Row 0
+    ''' Copies the four totals of row 0 into the given row, each divided by TasaCambio. Row 0
     ''' must already hold the Bs totals when this runs. With rate 1 on row 0 it writes back the same
-    ''' values.
+    ''' values. COP goes through dollars, as CalculoMontosOM does, since its rate is pesos per
+    ''' dollar.
     ''' </summary>
     Private Sub ActualizarTotalesCierreRow(ByVal RowCIERRE As DataRow, ByVal TasaCambio As Decimal, ByVal Moneda As String)
         ' Realiza la conversión de moneda apropiada para cada columna de totales
         Dim convertToBs = Function(monto As Object) As Decimal
-                              Return CDec(monto) * TasaCambio
+                              If Moneda = "COP" Then Return CDec(monto) / Globales.ConfigPOS.TasaCambio.TasaUsd * TasaCambio
+                              Return CDec(monto) / TasaCambio
                           End Function
 
         ' Reads from row 0 of CIERRE, not from RowCIERRE, so every row is derived from row 0.
-        ' Example: a row 0 Total of 100 with rate 36 stores 3600 in the target row.
+        ' Example: a row 0 Total of 3600 with rate 36 stores 100 in the target row.
         RowCIERRE("Total") = convertToBs(DataArqueo.Tables("CIERRE").Rows(0)("Total"))
         RowCIERRE("Total1") = convertToBs(DataArqueo.Tables("CIERRE").Rows(0)("Total1"))
         RowCIERRE("Total2") = convertToBs(DataArqueo.Tables("CIERRE").Rows(0)("Total2"))
