@@ -278,7 +278,7 @@ Partial Public Class Frm_ArqueoCaja_X
             'Posicionamos y Ocultamos las retenciones
             If ConfigEmpresa.IGTF = False Then
                 ' Without IGTF its boxes are hidden, disabled and pushed right. Its label, link
-                ' and the other retention row move up 50.
+                ' and the other retention row move up 50, or 75 when the anticipo row is gone too.
                 Lbl_IGTF.Visible = False
                 Txt_IGTF.Visible = False
                 Txt_IGTF1.Visible = False
@@ -291,13 +291,13 @@ Partial Public Class Frm_ArqueoCaja_X
                 Txt_IGTF.Location = New Point(Txt_IGTF.Left + 2000, Txt_IGTF.Top)
                 Txt_IGTF1.Location = New Point(Txt_IGTF1.Left + 1700, Txt_IGTF1.Top)
                 Txt_IGTF2.Location = New Point(Txt_IGTF2.Left + 1500, Txt_IGTF2.Top)
-                Lbl_IGTF.Location = New Point(Lbl_IGTF.Left, Lbl_IGTF.Top - 50)
-                Lnk_IGTF.Location = New Point(Lnk_IGTF.Left, Lnk_IGTF.Top - 50)
-                Txt_OtrasRetenciones.Location = New Point(Txt_OtrasRetenciones.Left, Txt_OtrasRetenciones.Top - 50)
-                Txt_OtrasRetenciones1.Location = New Point(Txt_OtrasRetenciones1.Left, Txt_OtrasRetenciones1.Top - 50)
-                Txt_OtrasRetenciones2.Location = New Point(Txt_OtrasRetenciones2.Left, Txt_OtrasRetenciones2.Top - 50)
-                Lbl_OtrasRetenciones.Location = New Point(Lbl_OtrasRetenciones.Left, Lbl_OtrasRetenciones.Top - 50)
-                Lnk_OtrasRetenciones.Location = New Point(Lnk_OtrasRetenciones.Left, Lnk_OtrasRetenciones.Top - 50)
+                Lbl_IGTF.Location = New Point(Lbl_IGTF.Left, Lbl_IGTF.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 50, 75))
+                Lnk_IGTF.Location = New Point(Lnk_IGTF.Left, Lnk_IGTF.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 50, 75))
+                Txt_OtrasRetenciones.Location = New Point(Txt_OtrasRetenciones.Left, Txt_OtrasRetenciones.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 50, 75))
+                Txt_OtrasRetenciones1.Location = New Point(Txt_OtrasRetenciones1.Left, Txt_OtrasRetenciones1.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 50, 75))
+                Txt_OtrasRetenciones2.Location = New Point(Txt_OtrasRetenciones2.Left, Txt_OtrasRetenciones2.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 50, 75))
+                Lbl_OtrasRetenciones.Location = New Point(Lbl_OtrasRetenciones.Left, Lbl_OtrasRetenciones.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 50, 75))
+                Lnk_OtrasRetenciones.Location = New Point(Lnk_OtrasRetenciones.Left, Lnk_OtrasRetenciones.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 50, 75))
             Else
                 'Recuperamos las posiciones originales de las retenciones si existen
                 If ConfigPOS.Modulos.ManejaSaldoAfavor = True Then
@@ -368,7 +368,7 @@ Partial Public Class Frm_ArqueoCaja_X
             End If
 
             ' Without IGTF its boxes are hidden, disabled and pushed right. Its label, link and
-            ' the other retention row move up 25.
+            ' the other retention row move up 25, or 50 when the anticipo row is gone too.
             If ConfigEmpresa.IGTF = False Then
                 ' por ahora voy a esconder el igtf
                 Lbl_IGTF.Visible = False
@@ -383,13 +383,13 @@ Partial Public Class Frm_ArqueoCaja_X
                 Txt_IGTF.Location = New Point(Txt_IGTF.Left + 2000, Txt_IGTF.Top)
                 Txt_IGTF1.Location = New Point(Txt_IGTF1.Left + 1700, Txt_IGTF1.Top)
                 Txt_IGTF2.Location = New Point(Txt_IGTF2.Left + 1500, Txt_IGTF2.Top)
-                Lbl_IGTF.Location = New Point(Lbl_IGTF.Left, Lbl_IGTF.Top - 25)
-                Lnk_IGTF.Location = New Point(Lnk_IGTF.Left, Lnk_IGTF.Top - 25)
-                Txt_OtrasRetenciones.Location = New Point(Txt_OtrasRetenciones.Left, Txt_OtrasRetenciones.Top - 25)
-                Txt_OtrasRetenciones1.Location = New Point(Txt_OtrasRetenciones1.Left, Txt_OtrasRetenciones1.Top - 25)
-                Txt_OtrasRetenciones2.Location = New Point(Txt_OtrasRetenciones2.Left, Txt_OtrasRetenciones2.Top - 25)
-                Lbl_OtrasRetenciones.Location = New Point(Lbl_OtrasRetenciones.Left, Lbl_OtrasRetenciones.Top - 25)
-                Lnk_OtrasRetenciones.Location = New Point(Lnk_OtrasRetenciones.Left, Lnk_OtrasRetenciones.Top - 25)
+                Lbl_IGTF.Location = New Point(Lbl_IGTF.Left, Lbl_IGTF.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 25, 50))
+                Lnk_IGTF.Location = New Point(Lnk_IGTF.Left, Lnk_IGTF.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 25, 50))
+                Txt_OtrasRetenciones.Location = New Point(Txt_OtrasRetenciones.Left, Txt_OtrasRetenciones.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 25, 50))
+                Txt_OtrasRetenciones1.Location = New Point(Txt_OtrasRetenciones1.Left, Txt_OtrasRetenciones1.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 25, 50))
+                Txt_OtrasRetenciones2.Location = New Point(Txt_OtrasRetenciones2.Left, Txt_OtrasRetenciones2.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 25, 50))
+                Lbl_OtrasRetenciones.Location = New Point(Lbl_OtrasRetenciones.Left, Lbl_OtrasRetenciones.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 25, 50))
+                Lnk_OtrasRetenciones.Location = New Point(Lnk_OtrasRetenciones.Left, Lnk_OtrasRetenciones.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 25, 50))
             Else
                 'Recuperamos las posiciones originales de las retenciones si existen
                 If ConfigPOS.Modulos.ManejaSaldoAfavor = False Then
