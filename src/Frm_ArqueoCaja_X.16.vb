@@ -64,7 +64,7 @@ Partial Public Class Frm_ArqueoCaja_X
         End If
 
         If Txt_Pesos.Text.Length > 0 And Txt_Pesos1.Text.Length > 0 Then
-            Txt_Pesos2.Text = CDec(Txt_Pesos1.Text) - CDec(Txt_Pesos.Text)
+            Txt_Pesos2.Text = FormatNumber(CDec(Txt_Pesos1.Text) - CDec(Txt_Pesos.Text), 2)
         End If
 
         If Txt_TarjCredito.Text.Length > 0 And Txt_TarjCredito1.Text.Length > 0 Then
