@@ -394,6 +394,7 @@ Partial Public Class Frm_ArqueoCaja_X
 
             End Select
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Información del Sistema", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Me.ResumeLayout(False)
         Me.PerformLayout()
