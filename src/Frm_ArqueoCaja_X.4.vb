@@ -28,9 +28,12 @@ Partial Public Class Frm_ArqueoCaja_X
             'Validamos que el total de los valores de entrada sea mayor a cero
             Try
                 ' Only enabled fields tagged "A" count as counted cash, so a disabled field adds
-                ' nothing even if it holds text. If any enabled field holds text CDec rejects,
-                ' such as an empty string, the swallowed exception leaves Total_Detallado at 0.
-                Total_Detallado = (From T As TextBox In Panel1.Controls.OfType(Of TextBox)() Where T.Tag.ToString = "A" And T.Enabled Select CDec(T.Text)).Sum
+                ' nothing even if it holds text. A blank enabled field counts as zero, and text
+                ' CDec rejects stops the closing with a message.
+                Total_Detallado = (From T As TextBox In Panel1.Controls.OfType(Of TextBox)() Where T.Tag.ToString = "A" And T.Enabled Select If(String.IsNullOrWhiteSpace(T.Text), 0D, CDec(T.Text))).Sum
+            Catch ex As InvalidCastException
+                MessageBox.Show("Verifique los montos del arqueo.", "Información del Sistema", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Exit Sub
             Catch ex As Exception
 
             End Try
@@ -42,8 +45,8 @@ Partial Public Class Frm_ArqueoCaja_X
                 If FrmMensaje_AceptarCancelar.Show("El arqueo no se ha realizado ¿Desea continuar?", "Información del Sistema", "Aceptar", "Cancelar") = DialogResult.OK Then
                     ' ShowDialog blocks until the authorization form closes, so Autorizado is
                     ' already set when it is checked below. In the Else branch the form is already
-                    ' open and nothing waits for it, so the check reads Autorizado as it stands at
-                    ' that moment.
+                    ' open, so it is hidden and shown again modally to wait for it as well.
+                    Autorizado = False
                     If Frm_Autorizacion.Created = False Then
                         Frm_Autorizacion.StartPosition = FormStartPosition.CenterScreen
                         Frm_Autorizacion.Caso = "CERRAR_SIN_ARQUEAR"
@@ -54,6 +57,8 @@ Partial Public Class Frm_ArqueoCaja_X
                         Frm_Autorizacion.BringToFront()
                         Frm_Autorizacion.Caso = "CERRAR_SIN_ARQUEAR"
                         Frm_Autorizacion.lbl_Permiso.Text = "CERRAR CAJA SIN ARQUEAR"
+                        Frm_Autorizacion.Hide()
+                        Frm_Autorizacion.ShowDialog()
                         Frm_Autorizacion.TopMost = True
                     End If
 
@@ -74,6 +79,7 @@ Partial Public Class Frm_ArqueoCaja_X
                     ' "Negativo". Any other text goes on without authorization.
                     If Label2.Text = "Negativo" Then
                         If FrmMensaje_AceptarCancelar.Show("Se realizara el arqueo con una diferencia negativa ¿Desea continuar?", "Información del Sistema", "Aceptar", "Cancelar") = DialogResult.OK Then
+                            Autorizado = False
                             If Frm_Autorizacion.Created = False Then
                                 Frm_Autorizacion.StartPosition = FormStartPosition.CenterScreen
                                 Frm_Autorizacion.Caso = "CERRAR_EN_NEGATIVO"
@@ -84,6 +90,8 @@ Partial Public Class Frm_ArqueoCaja_X
                                 Frm_Autorizacion.BringToFront()
                                 Frm_Autorizacion.Caso = "CERRAR_EN_NEGATIVO"
                                 Frm_Autorizacion.lbl_Permiso.Text = "CERRAR CAJA EN NEGATIVO"
+                                Frm_Autorizacion.Hide()
+                                Frm_Autorizacion.ShowDialog()
                                 Frm_Autorizacion.TopMost = True
                             End If
 
