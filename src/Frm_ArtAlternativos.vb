@@ -95,6 +95,7 @@ Public Class Frm_ArtAlternativos
         ' The amount dialog opens only while the sum of chosen quantities differs from cantidad.
         ' With no substitutes chosen the sum is 0.
         If cantidad <> ArticulosReemplazo.Tables(0).AsEnumerable.Sum(Function(c) c.Field(Of Decimal)("Cantidad")) Then
+            If Grd_ArtAlternativos.CurrentCell Is Nothing Then Exit Sub
             Dim Fila As Integer = Grd_ArtAlternativos.CurrentCell.RowIndex
 
             ' On first use the amount window is set up and shown modally. If it already exists,
@@ -105,7 +106,7 @@ Public Class Frm_ArtAlternativos
                 Frm_Monto.Text = "Ingrese Cantidad"
                 Frm_Monto.txt_filtro.MaxLength = 10
                 Frm_Monto.Lbl_nombre.Text = "Cantidad"
-                Frm_Monto.PermiteDecimal = False
+                Frm_Monto.PermiteDecimal = PermiteDecimal
                 Frm_Monto.Caso = "CANTIDADCOMBO"
                 Frm_Monto.Label1.Text = Grd_ArtAlternativos.Rows(Fila).Cells("NomArticulo").Value
                 ' Prefills the remaining amount. For example, cantidad 5 with 3 already chosen
@@ -126,7 +127,7 @@ Public Class Frm_ArtAlternativos
                 Frm_Monto.Text = "Ingrese Cantidad"
                 Frm_Monto.txt_filtro.MaxLength = 10
                 Frm_Monto.Lbl_nombre.Text = "Cantidad"
-                Frm_Monto.PermiteDecimal = False
+                Frm_Monto.PermiteDecimal = PermiteDecimal
                 Frm_Monto.Caso = "CANTIDADCOMBO"
                 Frm_Monto.Label1.Text = Grd_ArtAlternativos.Rows(Fila).Cells("NomArticulo").Value
                 Frm_Monto.txt_filtro.Text = FormatNumber(cantidad - ArticulosReemplazo.Tables(0).AsEnumerable.Sum(Function(c) c.Field(Of Decimal)("Cantidad")), If(PermiteDecimal, 2, 0))
