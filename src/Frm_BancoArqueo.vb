@@ -76,9 +76,9 @@ Public Class Frm_BancoArqueo
                     Frm_Monto.PermiteDecimal = True
                     Frm_Monto.Caso = "CANTIDAD_TRANSBANCARIA_ARQUEO"
                     Frm_Monto.Label1.Text = ""
-                    ' The amount is seeded with zero decimals, so any cents in the row do not
+                    ' The amount is seeded with two decimals, so any cents in the row
                     ' appear in the prompt.
-                    Frm_Monto.txt_filtro.Text = FormatNumber(CDec(Grd_Bancos.Rows(rowIndex).Cells("Total").Value), 0)
+                    Frm_Monto.txt_filtro.Text = FormatNumber(CDec(Grd_Bancos.Rows(rowIndex).Cells("Total").Value), 2)
                     Frm_Monto.txt_filtro.Enabled = True
                     ' Frm_Monto receives the grid row index, so the grid order must stay aligned
                     ' with the table rows.
@@ -96,7 +96,7 @@ Public Class Frm_BancoArqueo
                     Frm_Monto.PermiteDecimal = True
                     Frm_Monto.Caso = "CANTIDAD_TRANSBANCARIA_ARQUEO"
                     Frm_Monto.Label1.Text = ""
-                    Frm_Monto.txt_filtro.Text = FormatNumber(CDec(Grd_Bancos.Rows(rowIndex).Cells("Total").Value), 0)
+                    Frm_Monto.txt_filtro.Text = FormatNumber(CDec(Grd_Bancos.Rows(rowIndex).Cells("Total").Value), 2)
                     Frm_Monto.txt_filtro.Enabled = True
                     Frm_Monto.Fila = rowIndex
                     Frm_Monto.txt_filtro.SelectAll()
