@@ -82,8 +82,8 @@ Partial Public Class Frm_Busqueda
                                                      row.Field(Of String)("CodInterno").ToLower().Replace("  ", " ").TrimStart("0"c).Contains(String.Join("", Filtrar_Por_Palabras).TrimStart("0"c)) OrElse
                                                      row.Field(Of String)("CodigoLargo").ToLower().Replace("  ", " ").TrimStart("0"c).Contains(String.Join("", Filtrar_Por_Palabras).TrimStart("0"c)) OrElse
                                                      row.Field(Of String)("Cod_CodigoBarras").ToLower().Replace("  ", " ").TrimStart("0"c).Contains(String.Join("", Filtrar_Por_Palabras).TrimStart("0"c)) OrElse
-                                                     row.Field(Of String)("SerialDevice").Replace("  ", " ").Contains(String.Join("", Filtrar_Por_Palabras)) OrElse
-                                                     (Cols_BusquedaAdicional.Count > 0 AndAlso Cols_BusquedaAdicional.[Select](Function(V) row.Field(Of String)(V).ToLower().Replace("  ", " ").TrimStart("0"c).Contains(String.Join("", Filtrar_Por_Palabras).TrimStart("0"c))).Count() > 0))
+                                                     row.Field(Of String)("SerialDevice").ToLower().Replace("  ", " ").Contains(String.Join("", Filtrar_Por_Palabras)) OrElse
+                                                     (Cols_BusquedaAdicional.Count > 0 AndAlso Cols_BusquedaAdicional.Any(Function(V) row.Field(Of String)(V).ToLower().Replace("  ", " ").TrimStart("0"c).Contains(String.Join("", Filtrar_Por_Palabras).TrimStart("0"c)))))
             End If
 
             ' CopyToDataTable throws on an empty sequence. The filters are lazy, so row errors
