@@ -456,13 +456,16 @@ Partial Public Class Frm_Busqueda
                         If _DatosCobro.Tables.Count > 0 Then
                             If _DatosCobro.Tables(0).Rows.Count > 0 Then
 
+                                Dim FilaExistente As Integer = -1
                                 If DatosCobroIGTF.Tables.Count > 0 Then
                                     ' Only one cobro row per affected invoice is kept. A second
                                     ' note against the same invoice imports nothing new, and its
-                                    ' values are written onto the last row.
+                                    ' values are written onto that invoice's row.
                                     Dim Linea() As DataRow = DatosCobroIGTF.Tables(0).Select($"NFactura = '{Grd_Busqueda.CurrentRow.Cells("FacturaAfectada").Value}'")
                                     If Linea.Length = 0 Then
                                         DatosCobroIGTF.Tables(0).ImportRow(_DatosCobro.Tables(0).Rows(0))
+                                    Else
+                                        FilaExistente = DatosCobroIGTF.Tables(0).Rows.IndexOf(Linea(0))
                                     End If
                                 Else
                                     ' The first time through, the table is created by cloning the
@@ -473,11 +476,11 @@ Partial Public Class Frm_Busqueda
                                 End If
 
 
-                                ' Fila is always the last row of DatosCobroIGTF. When a row was
-                                ' just imported it is that new row; when a row for the same
-                                ' invoice already existed, no row is added and the last row is
-                                ' overwritten anyway.
-                                Dim Fila As Integer = DatosCobroIGTF.Tables(0).Rows.Count - 1
+                                ' Fila is the row of DatosCobroIGTF for the affected invoice. When
+                                ' a row was just imported it is that new row; when a row for the
+                                ' same invoice already existed, no row is added and that row is
+                                ' updated.
+                                Dim Fila As Integer = If(FilaExistente >= 0, FilaExistente, DatosCobroIGTF.Tables(0).Rows.Count - 1)
 
                                 ''' Verificamos si  el total de NC toma todas las líneas de la factura
                                 DatosCobroIGTF.Tables(0).Rows(Fila).Item("Monto") = Grd_Busqueda.CurrentRow.Cells("MontoIGTF").Value
@@ -516,14 +519,15 @@ Partial Public Class Frm_Busqueda
                                 If DatosComparativoIGTF.Tables(1).Rows(0).Item("TotalCantidadArt") = DatosComparativoIGTF.Tables(0).Rows(0).Item("TotalCantidadArt") Then
                                     ' BaseIGTFNC is accumulated with += and never reset here, so
                                     ' each credit note picked for the same payment adds to it.
-                                    BaseIGTFNC += DatosFacturaIGTF.Tables(0).Rows(Fila).Item("BaseIGTF")
+                                    BaseIGTFNC += DatosFacturaIGTF.Tables(0).Rows(0).Item("BaseIGTF")
                                 Else
                                     BaseIGTFNC += Grd_Busqueda.CurrentRow.Cells("MontoIGTF").Value / (ConfigPOS.IGTF.PorcIGTF / 100)
                                 End If
                             End If
                         End If
                     Catch ex As Exception
-
+                        FrmMensaje_SoloAceptar.Show("No se pudo calcular el IGTF de la nota de crédito: " & ex.Message, "Información del Sistema")
+                        Exit Sub
                     End Try
 
                 End If
