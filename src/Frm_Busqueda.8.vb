@@ -169,7 +169,7 @@ Partial Public Class Frm_Busqueda
 
         Dim filtroFinal As String = ""
         ' 1. Filtro de Texto
-        Dim filtroTexto As String = txt_filtro.Text.Trim().Replace("'", "''")
+        Dim filtroTexto As String = EscapeLikeValueWildcards(txt_filtro.Text.Trim())
 
         ' 2. Aplicar filtros de combos SÓLO si estamos en modo Híbrido Y tenemos data
         If TipoHibrido = "CLIENTES" Then
