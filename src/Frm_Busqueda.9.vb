@@ -179,6 +179,7 @@ Partial Public Class Frm_Busqueda
                 End If
             End While
         Catch ex As Exception
+            Debug.WriteLine("Error carga segundo plano (página " & numeroPagina & "): " & ex.Message)
         End Try
     End Sub
 
