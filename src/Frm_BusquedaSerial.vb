@@ -10,6 +10,7 @@ Public Class Frm_BusquedaSerial
     ''' so Buscar's Tables(0) throws and its Catch shows the message.
     ''' </summary>
     Dim DatosBusqueda As New DataSet
+    Dim DtDisponibles As DataTable
     Public Caso As String = ""
     ''' <summary>
     ''' CodArticulo and CodigoAlmacen feed the stock lookup. NumFactura, CodigoCaja and
@@ -240,10 +241,10 @@ Public Class Frm_BusquedaSerial
                 Dim NotaEntrega As New DataSet
                 NotaEntrega = Frm_NotaCredito.DatosNotaCredito
 
-                Dim Seriales = (From row In NotaEntrega.Tables("LINE") Select row.Field(Of String)("Imei").ToUpper())
+                Dim Seriales = (From row In NotaEntrega.Tables("LINE") Select row.Field(Of String)("Serial").ToUpper())
 
                 Dim listaProductos = From productoRow In DatosBusqueda.Tables(0)
-                                     Where Not Seriales.Contains(productoRow.Field(Of String)("Imei").ToUpper())
+                                     Where Not Seriales.Contains(productoRow.Field(Of String)("Serial").ToUpper())
                                      Select productoRow
 
                 If listaProductos.Count > 0 Then
@@ -394,7 +395,7 @@ Public Class Frm_BusquedaSerial
                 If listaProductos.Count > 0 Then
                     dtSerialesDisponible = listaProductos.CopyToDataTable()
                 Else
-                    dtSerialesDisponible = DatosBusqueda.Tables(0).Copy()
+                    dtSerialesDisponible = DatosBusqueda.Tables(0).Clone()
                 End If
 
                 ' Second pass: also drops codes already listed in Frm_Seriales.DtSeriales, so the
@@ -406,6 +407,8 @@ Public Class Frm_BusquedaSerial
                 If ListaProductos2.Count > 0 Then
 
                     dtSerialesDisponible = ListaProductos2.CopyToDataTable()
+                Else
+                    dtSerialesDisponible = dtSerialesDisponible.Clone()
                 End If
 
                 Grd_Busqueda.DataSource = dtSerialesDisponible
@@ -442,7 +445,7 @@ Public Class Frm_BusquedaSerial
                 If listaProductos.Count > 0 Then
                     dtSerialesDisponible = listaProductos.CopyToDataTable()
                 Else
-                    dtSerialesDisponible = DatosBusqueda.Tables(0).Copy()
+                    dtSerialesDisponible = DatosBusqueda.Tables(0).Clone()
                 End If
 
                 Dim Imeis2 = (From row In Frm_Seriales.DtSeriales Select row.Field(Of String)("Imei").ToUpper())
@@ -452,6 +455,8 @@ Public Class Frm_BusquedaSerial
                 If ListaProductos2.Count > 0 Then
 
                     dtSerialesDisponible = ListaProductos2.CopyToDataTable()
+                Else
+                    dtSerialesDisponible = dtSerialesDisponible.Clone()
                 End If
 
                 Grd_Busqueda.DataSource = dtSerialesDisponible
@@ -487,7 +492,7 @@ Public Class Frm_BusquedaSerial
                 If listaProductos.Count > 0 Then
                     dtSerialesDisponible = listaProductos.CopyToDataTable()
                 Else
-                    dtSerialesDisponible = DatosBusqueda.Tables(0).Copy()
+                    dtSerialesDisponible = DatosBusqueda.Tables(0).Clone()
                 End If
 
                 Dim Seriales2 = (From row In Frm_Seriales.DtSeriales Select row.Field(Of String)("Serial").ToUpper())
@@ -497,6 +502,8 @@ Public Class Frm_BusquedaSerial
                 If ListaProductos2.Count > 0 Then
 
                     dtSerialesDisponible = ListaProductos2.CopyToDataTable()
+                Else
+                    dtSerialesDisponible = dtSerialesDisponible.Clone()
                 End If
 
                 Grd_Busqueda.DataSource = dtSerialesDisponible
@@ -532,7 +539,7 @@ Public Class Frm_BusquedaSerial
                 If listaProductos.Count > 0 Then
                     dtSerialesDisponible = listaProductos.CopyToDataTable()
                 Else
-                    dtSerialesDisponible = DatosBusqueda.Tables(0).Copy()
+                    dtSerialesDisponible = DatosBusqueda.Tables(0).Clone()
                 End If
 
                 Dim Imeis2 = (From row In Frm_Seriales.DtSeriales Select row.Field(Of String)("Imei").ToUpper())
@@ -542,6 +549,8 @@ Public Class Frm_BusquedaSerial
                 If ListaProductos2.Count > 0 Then
 
                     dtSerialesDisponible = ListaProductos2.CopyToDataTable()
+                Else
+                    dtSerialesDisponible = dtSerialesDisponible.Clone()
                 End If
 
                 Grd_Busqueda.DataSource = dtSerialesDisponible
@@ -570,16 +579,16 @@ Public Class Frm_BusquedaSerial
                 Dim NotaEntrega As New DataSet
                 NotaEntrega = Frm_NotaCredito.DatosNotaCredito
 
-                Dim Seriales = (From row In NotaEntrega.Tables("SERIAL") Select row.Field(Of String)("Imei").ToUpper())
+                Dim Seriales = (From row In NotaEntrega.Tables("SERIAL") Select row.Field(Of String)("Serial").ToUpper())
 
                 Dim listaProductos = From productoRow In DatosBusqueda.Tables(0)
-                                     Where Not Seriales.Contains(productoRow.Field(Of String)("Imei").ToUpper())
+                                     Where Not Seriales.Contains(productoRow.Field(Of String)("Serial").ToUpper())
                                      Select productoRow
 
                 If listaProductos.Count > 0 Then
                     dtSerialesDisponible = listaProductos.CopyToDataTable()
                 Else
-                    dtSerialesDisponible = DatosBusqueda.Tables(0).Copy()
+                    dtSerialesDisponible = DatosBusqueda.Tables(0).Clone()
                 End If
 
                 ' Codes already picked in Frm_SerialesNC are dropped here.
@@ -590,6 +599,8 @@ Public Class Frm_BusquedaSerial
                 If ListaProductos2.Count > 0 Then
 
                     dtSerialesDisponible = ListaProductos2.CopyToDataTable()
+                Else
+                    dtSerialesDisponible = dtSerialesDisponible.Clone()
                 End If
 
                 Grd_Busqueda.DataSource = dtSerialesDisponible
@@ -627,7 +638,7 @@ Public Class Frm_BusquedaSerial
                 If listaProductos.Count > 0 Then
                     dtSerialesDisponible = listaProductos.CopyToDataTable()
                 Else
-                    dtSerialesDisponible = DatosBusqueda.Tables(0).Copy()
+                    dtSerialesDisponible = DatosBusqueda.Tables(0).Clone()
                 End If
 
                 Dim Imeis2 = (From row In Frm_SerialesNC.DtSeriales Select row.Field(Of String)("Imei").ToUpper())
@@ -637,6 +648,8 @@ Public Class Frm_BusquedaSerial
                 If ListaProductos2.Count > 0 Then
 
                     dtSerialesDisponible = ListaProductos2.CopyToDataTable()
+                Else
+                    dtSerialesDisponible = dtSerialesDisponible.Clone()
                 End If
 
                 Grd_Busqueda.DataSource = dtSerialesDisponible
@@ -672,7 +685,7 @@ Public Class Frm_BusquedaSerial
                 If listaProductos.Count > 0 Then
                     dtSerialesDisponible = listaProductos.CopyToDataTable()
                 Else
-                    dtSerialesDisponible = DatosBusqueda.Tables(0).Copy()
+                    dtSerialesDisponible = DatosBusqueda.Tables(0).Clone()
                 End If
 
                 ' Codes already picked in Frm_SerialesNotaDebito are dropped here.
@@ -683,6 +696,8 @@ Public Class Frm_BusquedaSerial
                 If ListaProductos2.Count > 0 Then
 
                     dtSerialesDisponible = ListaProductos2.CopyToDataTable()
+                Else
+                    dtSerialesDisponible = dtSerialesDisponible.Clone()
                 End If
 
                 Grd_Busqueda.DataSource = dtSerialesDisponible
@@ -718,7 +733,7 @@ Public Class Frm_BusquedaSerial
                 If listaProductos.Count > 0 Then
                     dtSerialesDisponible = listaProductos.CopyToDataTable()
                 Else
-                    dtSerialesDisponible = DatosBusqueda.Tables(0).Copy()
+                    dtSerialesDisponible = DatosBusqueda.Tables(0).Clone()
                 End If
 
                 Dim Imeis2 = (From row In Frm_SerialesNotaDebito.DtSeriales Select row.Field(Of String)("Imei").ToUpper())
@@ -728,6 +743,8 @@ Public Class Frm_BusquedaSerial
                 If ListaProductos2.Count > 0 Then
 
                     dtSerialesDisponible = ListaProductos2.CopyToDataTable()
+                Else
+                    dtSerialesDisponible = dtSerialesDisponible.Clone()
                 End If
 
                 Grd_Busqueda.DataSource = dtSerialesDisponible
@@ -745,24 +762,22 @@ Public Class Frm_BusquedaSerial
                 Grd_Busqueda.Columns("Imei").AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
         End Select
 
+        DtDisponibles = TryCast(Grd_Busqueda.DataSource, DataTable)
         ' No row shows as selected when the dialog opens.
         Grd_Busqueda.ClearSelection()
     End Sub
 
     ''' <summary>
     ''' Rebuilds the grid from a filtered view on every keystroke. The view is over
-    ''' DatosBusqueda.Tables(0), the table the service returned in Load.
+    ''' the table Load bound, with the used codes already left out.
     ''' </summary>
     Private Sub Buscar()
         Try
             Dim dv As New DataView
             Dim filtro As String = String.Empty
-            dv.Table = DatosBusqueda.Tables(0)
+            dv.Table = If(DtDisponibles, DatosBusqueda.Tables(0))
             Dim Criterio As String = txt_filtro.Text
-            If Criterio.Contains("*") Or Criterio.Contains("%") Or Criterio.Contains("[") Or Criterio.Contains("]") Then
-                Criterio = EscapeLikeValueWildcards(Criterio)
-            End If
-            If Criterio.Contains("\'") Then
+            If Criterio.Contains("*") Or Criterio.Contains("%") Or Criterio.Contains("[") Or Criterio.Contains("]") Or Criterio.Contains("'") Then
                 Criterio = EscapeLikeValueWildcards(Criterio)
             End If
             ' Every known Caso uses the same filter. For any other value filtro stays empty and
@@ -808,10 +823,10 @@ Public Class Frm_BusquedaSerial
                 ' Passes an empty string for the part the article does not carry.
                 Frm_Seriales.AgregarSerial(If(ArtSerializado, Grd_Busqueda.CurrentRow.Cells("Serial").Value, ""), If(ArtIMEI, Grd_Busqueda.CurrentRow.Cells("Imei").Value, ""))
             Case "BUSCAR_SERIAL_AGRUPADO_NC", "BUSCAR_IMEI_AGRUPADO_NC"
-                Frm_SerialesNC.Txt_Serial.Text = Grd_Busqueda.CurrentRow.Cells("Serial").Value
+                Frm_SerialesNC.Txt_Serial.Text = If(ArtSerializado, Grd_Busqueda.CurrentRow.Cells("Serial").Value, Grd_Busqueda.CurrentRow.Cells("Imei").Value)
                 Frm_SerialesNC.AgregarSerial(If(ArtSerializado, Grd_Busqueda.CurrentRow.Cells("Serial").Value, ""), If(ArtIMEI, Grd_Busqueda.CurrentRow.Cells("Imei").Value, ""))
             Case "SERIAL_AGRUPADO_NOTA_DEBITO", "IMEI_AGRUPADO_NOTA_DEBITO"
-                Frm_SerialesNotaDebito.Txt_Serial.Text = Grd_Busqueda.CurrentRow.Cells("Serial").Value
+                Frm_SerialesNotaDebito.Txt_Serial.Text = If(ArtSerializado, Grd_Busqueda.CurrentRow.Cells("Serial").Value, Grd_Busqueda.CurrentRow.Cells("Imei").Value)
                 Frm_SerialesNotaDebito.AgregarSerial(If(ArtSerializado, Grd_Busqueda.CurrentRow.Cells("Serial").Value, ""), If(ArtIMEI, Grd_Busqueda.CurrentRow.Cells("Imei").Value, ""))
         End Select
         ' With Caso empty, Load binds nothing, so the caller has to set it again before the next
