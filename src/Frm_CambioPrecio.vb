@@ -334,9 +334,9 @@ Public Class Frm_CambioPrecio
                 ' Ceiling for a credit note in dollars: the affected invoice's (Total +
                 ' TotalRetenciones) / its TasaUSD, rounded to two decimals. Example: Total 3600,
                 ' TotalRetenciones 50, TasaUSD 36.5 gives 100.00. The check compares the
-                ' tax-inclusive unit price in Txt_PMVP_USD, not that price times the quantity.
+                ' tax-inclusive unit price in Txt_PMVP_USD times the line quantity.
                 MontoMaximoNC = CDec(FormatNumber(CDec(Frm_NotaCredito.DatosFactura.Tables("HDR").Rows(0).Item("Total") + Frm_NotaCredito.DatosFactura.Tables("HDR").Rows(0).Item("TotalRetenciones")) / Frm_NotaCredito.DatosFactura.Tables("HDR").Rows(0).Item("TasaUSD"), 2))
-                If CDec(Txt_PMVP_USD.Text) > MontoMaximoNC Then
+                If CDec(Txt_PMVP_USD.Text) * CDec(Frm_NotaCredito.grd_articulos.Rows(Fila).Cells("Cantidad").Value) > MontoMaximoNC Then
                     Call MensajeLocal("El monto definido es mayor al total de la factura afectada", 1)
                     Txt_Precio.Focus()
                     Exit Sub
