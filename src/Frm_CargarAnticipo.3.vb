@@ -148,18 +148,18 @@ Partial Public Class Frm_CargarAnticipo
             Dim Ds_RetCli As New DataSet
             Ds_RetCli = Ws.GetClienteSelectRif(cedulaoRif)
             If Ds_RetCli.Tables(0).Rows.Count > 0 Then
-                DatosCliente = Ds_RetCli.Copy
-                If DatosCliente.Tables(0).Rows.Count > 0 Then
+                If Ds_RetCli.Tables(0).Rows.Count > 0 Then
                     'Verificamos si esta bloqueado
-                    If IsDBNull(DatosCliente.Tables(0).Rows(0)("Bloqueado")) = False Then
+                    If IsDBNull(Ds_RetCli.Tables(0).Rows(0)("Bloqueado")) = False Then
                         ' DBNull counts as not blocked. A blocked customer stops the method and
                         ' leaves the fields from any earlier lookup untouched.
-                        If DatosCliente.Tables(0).Rows(0)("Bloqueado") Then
+                        If Ds_RetCli.Tables(0).Rows(0)("Bloqueado") Then
                             FrmMensaje_AceptarCancelar.Show("El cliente se encuetra bloqueado, no se permiten Transacciones al cliente seleccionado", "Información del Sistema", "Aceptar", "Cancelar")
                             Exit Sub
                         End If
                     End If
                     'Fin del Procedimiento Bloqueo
+                    DatosCliente = Ds_RetCli.Copy
                     'Mostramos los datos del cliente
                     If IsDBNull(DatosCliente.Tables(0).Rows(0)("RifCliente")) = True Then
                         Txt_cedula.Text = ""
@@ -167,8 +167,8 @@ Partial Public Class Frm_CargarAnticipo
                         Dim Algo As String = DatosCliente.Tables(0).Rows(0)("RifCliente")
                         ' The split takes one prefix letter and skips one separator: "V-12345678"
                         ' gives "12345678" in the text box and "V" in the combo.
-                        Txt_cedula.Text = cedulaoRif.Substring(2)
-                        Cmb_Prefijo.Text = cedulaoRif.Substring(0, 1)
+                        Txt_cedula.Text = Algo.Substring(2)
+                        Cmb_Prefijo.Text = Algo.Substring(0, 1)
                     End If
                     If IsDBNull(DatosCliente.Tables(0).Rows(0)("NomCliente")) = True Then
                         Txt_nomcliente.Text = ""
