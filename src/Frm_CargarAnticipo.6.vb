@@ -122,7 +122,7 @@ Partial Public Class Frm_CargarAnticipo
                     If txt_lote.Text.Trim = "" Then
                         FrmMensaje_SoloAceptar.Show("Debe colocar un número de lote", "Información del Sistema")
                         Me.KeyPreview = True
-                        Txt_NroTransaccion.Focus()
+                        txt_lote.Focus()
                         Exit Sub
                     End If
                 End If
@@ -163,11 +163,11 @@ Partial Public Class Frm_CargarAnticipo
                         If Btn_EfectivoOM.Checked Then
                             ' The currency defaults to USD when none of the currency buttons is
                             ' checked.
-                            If Frm_EfectivoOM.Btn_DolarM.Checked Then
+                            If Frm_EfectivoOM_Anticipo.Btn_DolarM.Checked Then
                                 monedaefe = "USD"
-                            ElseIf Frm_EfectivoOM.Btn_EuroM.Checked Then
+                            ElseIf Frm_EfectivoOM_Anticipo.Btn_EuroM.Checked Then
                                 monedaefe = "EUR"
-                            ElseIf Frm_EfectivoOM.Btn_PesoM.Checked Then
+                            ElseIf Frm_EfectivoOM_Anticipo.Btn_PesoM.Checked Then
                                 monedaefe = "COP"
                             Else
                                 monedaefe = "USD"
@@ -401,7 +401,7 @@ Partial Public Class Frm_CargarAnticipo
                                         Case "M"
                                             ' When the gateway does not confirm the payment, the
                                             ' handler stops here and no line is added.
-                                            If Not ObtenerPagoMegasof(nomfpago, MontoBsPago, MontoUsdPago, MontoOM, CodMoneda, porcitf, montoitf, porcislr, montoislr, codbanco, CuentaSap, CodigoCuentaBancaria, CodigoTarjeta, CodigoBanco, CodigoCaja, FormadePago) Then Exit Sub
+                                            If Not ObtenerPagoMegasof(nomfpago, MontoBsPago, MontoUsdPago, MontoOM, CodMoneda, porcitf, montoitf, porcislr, montoislr, codbanco, CuentaSap, CodigoCuentaBancaria, CodigoTarjeta, CodigoBanco, CodigoCaja, FormadePago) Then Me.KeyPreview = True : Exit Sub
                                         Case "S"
                                             ' The acquirer code passed to the accounting lookup is
                                             ' a method prefix joined to the acquirer reported by
@@ -543,7 +543,7 @@ Partial Public Class Frm_CargarAnticipo
                                         ' comes before mobile payment and BioPago, so it takes
                                         ' priority over them.
                                         If ms.MerchantConectado AndAlso (Btn_Merchant.Checked Or Btn_MegaSoft.Checked) Then
-                                            If Not ObtenerPagoMegasof(nomfpago, MontoBsPago, MontoUsdPago, MontoOM, CodMoneda, porcitf, montoitf, porcislr, montoislr, codbanco, CuentaSap, CodigoCuentaBancaria, CodigoTarjeta, CodigoBanco, CodigoCaja, FormadePago) Then Exit Sub
+                                            If Not ObtenerPagoMegasof(nomfpago, MontoBsPago, MontoUsdPago, MontoOM, CodMoneda, porcitf, montoitf, porcislr, montoislr, codbanco, CuentaSap, CodigoCuentaBancaria, CodigoTarjeta, CodigoBanco, CodigoCaja, FormadePago) Then Me.KeyPreview = True : Exit Sub
                                         Else
                                             If Btn_PagoMovil.Checked Then
                                                 CodMoneda = ""
@@ -554,7 +554,7 @@ Partial Public Class Frm_CargarAnticipo
                                                 If ValidarPogoPorPasarelaDePago Then
                                                     Select Case ConfigCaja.TipoPasarelaPago.ToUpper()
                                                         Case "M"
-                                                            If Not ObtenerPagoMegasof(nomfpago, MontoBsPago, MontoUsdPago, MontoOM, CodMoneda, porcitf, montoitf, porcislr, montoislr, codbanco, CuentaSap, CodigoCuentaBancaria, CodigoTarjeta, CodigoBanco, CodigoCaja, FormadePago) Then Exit Sub
+                                                            If Not ObtenerPagoMegasof(nomfpago, MontoBsPago, MontoUsdPago, MontoOM, CodMoneda, porcitf, montoitf, porcislr, montoislr, codbanco, CuentaSap, CodigoCuentaBancaria, CodigoTarjeta, CodigoBanco, CodigoCaja, FormadePago) Then Me.KeyPreview = True : Exit Sub
                                                         Case "S"
                                                             ' Mobile payments use the P2C- prefix for the
                                                             ' accounting lookup.
@@ -602,7 +602,7 @@ Partial Public Class Frm_CargarAnticipo
                                                     If ValidarPogoPorPasarelaDePago Then
                                                         Select Case ConfigCaja.TipoPasarelaPago.ToUpper()
                                                             Case "M"
-                                                                If Not ObtenerPagoMegasof(nomfpago, MontoBsPago, MontoUsdPago, MontoOM, CodMoneda, porcitf, montoitf, porcislr, montoislr, codbanco, CuentaSap, CodigoCuentaBancaria, CodigoTarjeta, CodigoBanco, CodigoCaja, FormadePago) Then Exit Sub
+                                                                If Not ObtenerPagoMegasof(nomfpago, MontoBsPago, MontoUsdPago, MontoOM, CodMoneda, porcitf, montoitf, porcislr, montoislr, codbanco, CuentaSap, CodigoCuentaBancaria, CodigoTarjeta, CodigoBanco, CodigoCaja, FormadePago) Then Me.KeyPreview = True : Exit Sub
                                                             Case "S"
                                                                 ' BioPago uses the BIO- prefix for the accounting
                                                                 ' lookup.
@@ -658,7 +658,7 @@ Partial Public Class Frm_CargarAnticipo
                         fpfilteredRowss = DatosAnticipo.Tables("LINE").Select($"TipoCobro = '{nomfpago}' and NroTransaccion = '{Txt_NroTransaccion.Text}'")
                     Else
                         If UCase(nomfpago) = UCase("Wallet") Then
-                            fpfilteredRowss = Cobros.Tables("LINE").Select($"TipoCobro = '{nomfpago}' and NroLote = '{txt_lote.Text}'")
+                            fpfilteredRowss = DatosAnticipo.Tables("LINE").Select($"TipoCobro = '{nomfpago}' and NroLote = '{txt_lote.Text}'")
                         Else
                             If UCase(nomfpago) = UCase("Efectivo OM") Then
                                 ' Cash in foreign currency merges per currency. A second USD
