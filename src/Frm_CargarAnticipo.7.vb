@@ -341,6 +341,7 @@ Partial Public Class Frm_CargarAnticipo
                                                                        ex.ToString(),
                                                                        vbCrLf))
             FrmMensaje_SoloAceptar.Show(String.Format("Error procesando respuesta de megasoft.{0}{1}", vbCrLf, ex.ToString), "Información de sistema")
+            Me.KeyPreview = 1
             Return False
         End Try
     End Function
