@@ -320,6 +320,9 @@ Partial Public Class Frm_CargarAnticipo
             nuevoSaldoFav = saldoanteriorFav - CDec(Txt_TotalUsd.Text)
 
 
+            ' The current data is kept so it can be put back if the void is not saved.
+            Dim respaldo As DataSet = DatosAnticipo.Copy()
+
             DatosAnticipo.Tables("HDR").Rows(0)("NroDoc") = Correlativo
             DatosAnticipo.Tables("HDR").Rows(0)("CodApertura") = CodApertura
             DatosAnticipo.Tables("HDR").Rows(0)("CodCaja") = ConfigCaja.CodCaja
@@ -382,11 +385,19 @@ Partial Public Class Frm_CargarAnticipo
             ' After AcceptChanges every row is Unchanged, so the dataset goes out with no pending
             ' row states.
             DatosAnticipo.AcceptChanges()
-            Resultado = Ws.CreateAnticipoCliente(DatosAnticipo, False)
+            Try
+                Resultado = Ws.CreateAnticipoCliente(DatosAnticipo, False)
+            Catch ex As Exception
+                Resultado = ""
+            End Try
 
             If Resultado = "0" Then
                 LimpiarControles()
                 FrmMensaje_SoloAceptar.Show("Anticipo anulado", "Información de sistema")
+            Else
+                DatosAnticipo.Clear()
+                DatosAnticipo.Merge(respaldo)
+                FrmMensaje_SoloAceptar.Show("Error al anular Anticipo", "Información de sistema")
             End If
         Else
             'esta anulado
