@@ -611,10 +611,10 @@ Public Class Frm_CargarFacturaE
 
                             'Ponemos codigo de lista de precio para que no traiga otro precio
                             DatosNuevoArticulo = DatosArticulosFactura.Tables("DatosArticulos").Select(String.Format("CodArticulo='{0}' and CodigoListaPrecio = '{1}'", r("CodArticulo"), r.Item("CodigoListaPrecio")))
+                            If DatosNuevoArticulo.Length = 0 Then Continue For
                             ' The expected price with tax is the catalog USD price plus its tax.
-                            ' Example: PrecioUsd 10 with PorcImpuesto 16 gives 11.6. This expects
-                            ' the article to be in DatosArticulos under the line's price list,
-                            ' because First throws when nothing matches.
+                            ' Example: PrecioUsd 10 with PorcImpuesto 16 gives 11.6. A line whose
+                            ' article is not in DatosArticulos under its price list is skipped.
                             Dim PrecioUSDnuevo As Decimal = CDec(DatosNuevoArticulo.First.Item("PrecioUsd")) + (CDec(DatosNuevoArticulo.First.Item("PrecioUsd")) * (r("PorcImpuesto") / 100))
                             ' The stored value is compared with the new price rounded to 6
                             ' decimals, and then as 6-decimal strings. A line counts as outdated
@@ -635,6 +635,7 @@ Public Class Frm_CargarFacturaE
                     Else
                         'Ponemos codigo de lista de precio para que no traiga otro precio
                         DatosNuevoArticulo = DatosArticulosFactura.Tables("DatosArticulos").Select(String.Format("CodArticulo='{0}' and CodigoListaPrecio = '{1}'", r("CodArticulo"), r.Item("CodigoListaPrecio")))
+                        If DatosNuevoArticulo.Length = 0 Then Continue For
                         Dim PrecioUSDnuevo As Decimal = CDec(DatosNuevoArticulo.First.Item("PrecioUsd")) + (CDec(DatosNuevoArticulo.First.Item("PrecioUsd")) * (r("PorcImpuesto") / 100))
                         If CDec(r("PrecioUntUSD")) <> CDec(FormatNumber(PrecioUSDnuevo, 6)) Then
                             If CStr(FormatNumber(r("PrecioUntUSD"), 6)) <> CStr(FormatNumber(PrecioUSDnuevo, 6)) Then
@@ -671,6 +672,7 @@ Public Class Frm_CargarFacturaE
 
                                     'Ponemos codigo de lista de precio para que no traiga otro precio
                                     DatosNuevoArticulo = DatosArticulosFactura.Tables("DatosArticulos").Select(String.Format("CodArticulo='{0}' and CodigoListaPrecio = '{1}'", r("CodArticulo"), r.Item("CodigoListaPrecio")))
+                                    If DatosNuevoArticulo.Length = 0 Then Continue For
                                     Dim PrecioUSDnuevo As Decimal = CDec(DatosNuevoArticulo.First.Item("PrecioUsd")) + (CDec(DatosNuevoArticulo.First.Item("PrecioUsd")) * (r("PorcImpuesto") / 100))
                                     If CDec(r("PrecioUntUSD")) <> CDec(FormatNumber(PrecioUSDnuevo, 6)) Then
                                         If CStr(FormatNumber(r("PrecioUntUSD"), 6)) <> CStr(FormatNumber(PrecioUSDnuevo, 6)) Then
@@ -687,6 +689,7 @@ Public Class Frm_CargarFacturaE
                             Else
                                 'Ponemos codigo de lista de precio para que no traiga otro precio
                                 DatosNuevoArticulo = DatosArticulosFactura.Tables("DatosArticulos").Select(String.Format("CodArticulo='{0}' and CodigoListaPrecio = '{1}'", r("CodArticulo"), r.Item("CodigoListaPrecio")))
+                                If DatosNuevoArticulo.Length = 0 Then Continue For
                                 Dim PrecioUSDnuevo As Decimal = CDec(DatosNuevoArticulo.First.Item("PrecioUsd")) + (CDec(DatosNuevoArticulo.First.Item("PrecioUsd")) * (r("PorcImpuesto") / 100))
                                 If CDec(r("PrecioUntUSD")) <> CDec(FormatNumber(PrecioUSDnuevo, 6)) Then
                                     If CStr(FormatNumber(r("PrecioUntUSD"), 6)) <> CStr(FormatNumber(PrecioUSDnuevo, 6)) Then
@@ -955,12 +958,14 @@ Public Class Frm_CargarFacturaE
                             EliminarCombo(DatosFactura.Tables("LINE").Rows(i)("CodCombo"))
                             BorradoCombo = True
                             BorradoLineas = True
+                            Exit For
                         Else
                             'Si el artículo item de la combo está bloqueado se borra la combo
                             If CodComLinea.First.Item("Bloqueado") = True Then
                                 EliminarCombo(DatosFactura.Tables("LINE").Rows(i)("CodCombo"))
                                 BorradoCombo = True
                                 BorradoLineas = True
+                                Exit For
                             End If
                         End If
                     End If
@@ -1156,6 +1161,7 @@ Public Class Frm_CargarFacturaE
         ' Without the FRONT_MarcaEspera permission, an authorization is required. Autorizado is
         ' cleared before it is checked and cleared again after use, so one authorization covers
         ' one change.
+        If Grd_Facturas.CurrentRow Is Nothing Then Exit Sub
         Dim AutorizadoEspera As Boolean = Globales.Ws.HasAccessFRONT(Globales.Usuario, "FRONT_MarcaEspera")
 
         If Not AutorizadoEspera Then
