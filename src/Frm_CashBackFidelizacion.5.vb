@@ -169,7 +169,7 @@ Partial Public Class Frm_CashBackFidelizacion
                 MontoOtraMoneda = CDec(Txt_MontoUsd.Text)
             ElseIf Btn_EfectivoOM.Checked Then
 
-                If Frm_CashBackFidelEfectivoOM.Btn_DolarM.Checked Then
+                If Frm_CashBackFidelEfectivoOM.Btn_DolarM.Checked Or Not (Frm_CashBackFidelEfectivoOM.Btn_EuroM.Checked Or Frm_CashBackFidelEfectivoOM.Btn_PesoM.Checked) Then
                     CodigoMoneda = "USD"
                     FieldValorFormaPago2 = CDec(Frm_CashBackFidelEfectivoOM.txt_Pagado.Text)
                     ' USD cash: bolivars = dollars × TasaUsd. For example, 10 × 36.5 = 365 Bs.
@@ -274,6 +274,7 @@ Partial Public Class Frm_CashBackFidelizacion
                             ' or merged.
                             If Not ObtenerPagoMegasof(FP, FieldValorFormaPago, FieldValorFormaPago2, MontoOtraMoneda, CodigoMoneda, PorcITF, MontoITF, PorcISLR, MontoISLR, CodigoBanco, CuentaSAP, CodigoCuentaBancaria,
                                             CodigoTarjeta, CodigoBancoFPago, CodigoCajaERP, FormaPagoERP) Then
+                                KeyPreview = True
                                 Exit Sub
                             End If
 
