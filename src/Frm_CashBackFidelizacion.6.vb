@@ -239,6 +239,7 @@ Partial Public Class Frm_CashBackFidelizacion
 
             FrmMensaje_SoloAceptar.Show($"Error procesando respuesta de megasoft.{vbNewLine}{ex.ToString}",
    "Información de sistema")
+            Me.KeyPreview = True
             Return False
         End Try
     End Function
