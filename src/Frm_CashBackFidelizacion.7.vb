@@ -215,7 +215,7 @@ Partial Public Class Frm_CashBackFidelizacion
                     ' The voucher text shows the dollar amount and the points spent, both with two
                     ' decimals.
                     Dim txtVoucher As String = String.Format("Monto CashBack: ${0}{1}", FormatNumber(DatosCashBack.Tables("HDR").Rows(0).Item("MontoUSD"), 2), vbCrLf)
-                    txtVoucher += String.Format("Puntos Consumidos: ${0}", FormatNumber(DatosCashBack.Tables("HDR").Rows(0).Item("PuntosFidelizacionGastados"), 2))
+                    txtVoucher += String.Format("Puntos Consumidos: {0}", FormatNumber(DatosCashBack.Tables("HDR").Rows(0).Item("PuntosFidelizacionGastados"), 2))
                     Dim FrmPrintDocTicket As New Frm_PrintDocTicket
                     FrmPrintDocTicket.DatosImpresion = Nothing
                     FrmPrintDocTicket.Caso = "CashBack"
