@@ -219,7 +219,7 @@ Public Class Frm_CasheaSitef
                                 End If
                                 Frm_PagoCred.CuotaInicialCasheaConfirmada = If(RtaSitef("transaction_c2p_response")("down_payment_status").ToString.ToUpper = "PAID", True, False)
                                 Frm_PagoCred.CuotaInicialMerchant = MontoInicial
-                                Frm_PagoCred.Txt_Monto.Text = FormatNumber(MontoPago * ConfigPOS.TasaCambio.TasaUsd, 2)
+                                Frm_PagoCred.Txt_Monto.Text = FormatNumber(montoBs, 2)
                                 Frm_PagoCred.Txt_Usd.Text = MontoPago
                                 Frm_PagoCred.Txt_NroTransaccion.Text = idNumber
                                 Frm_PagoCred.Txt_Lote.Text = uuid
