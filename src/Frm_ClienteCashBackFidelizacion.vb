@@ -45,6 +45,7 @@ Public Class Frm_ClienteCashBackFidelizacion
         Busqueda.Lbl_Buscar.Text = "Codigo/Nombre"
         Busqueda.txt_filtro.Focus()
         Busqueda.ShowDialog()
+        Busqueda.Dispose()
     End Sub
     Public Sub BuscarCliente(Codigo As String)
         Dim Rif As String = Codigo
@@ -72,8 +73,14 @@ Public Class Frm_ClienteCashBackFidelizacion
                     ' A null Fidelizacion value is treated as not enrolled.
                     If Not IsDBNull(ResultadoCliente.Tables(0).Rows(0)("Fidelizacion")) AndAlso CBool(ResultadoCliente.Tables(0).Rows(0)("Fidelizacion")) Then
                         Globales.DatosFidelizacion = Globales.Ws.GetFidelizacionSelectByCodigo(ResultadoCliente.Tables(0).Rows(0)("CodFidelizacion"))
-                        ' When the program lookup returns no table or no rows, all the point
-                        ' checks are skipped and the redemption screen still opens.
+                        ' When the program lookup returns no table or no rows, the option is
+                        ' refused for the customer.
+                        If Globales.DatosFidelizacion.Tables.Count = 0 OrElse Globales.DatosFidelizacion.Tables(0).Rows.Count = 0 Then
+                            FrmMensaje_SoloAceptar.Show("Opcion no disponible para el cliente", "Información del Sistema")
+                            Txt_cedula.Text = ""
+                            Txt_cedula.Focus()
+                            Exit Sub
+                        End If
                         If Globales.DatosFidelizacion.Tables.Count > 0 Then
                             If Globales.DatosFidelizacion.Tables(0).Rows.Count > 0 Then
                                 If Not CBool(Globales.DatosFidelizacion.Tables(0).Rows(0)("PuntosFidelidad")) Then
