@@ -53,8 +53,8 @@ Public Class Frm_ClienteDirecciones
         loaded = True
         Try
             ' Only an exception from the query itself reaches this Catch and resets the form. A
-            ' missing FISCAL row reaches CargarDatos as Nothing, and its own Catch ends the load
-            ' quietly.
+            ' missing FISCAL row reaches CargarDatos as Nothing, and it returns without filling
+            ' anything.
             Call CargarDatos((From DR As DataRow In DatosDireccionesCliente.Tables(0) Where DR.Field(Of String)("CodDireccion") = "FISCAL").ToArray.FirstOrDefault)
         Catch ex As Exception
             Btn_Resetear.PerformClick()
@@ -81,6 +81,7 @@ Public Class Frm_ClienteDirecciones
 
     Public Sub CargarDatos(ByVal DrDireccion As DataRow)
         Dim Ced() As String = Nothing
+        If DrDireccion Is Nothing Then Exit Sub
         Try
             ' Keeps the cascade handlers idle while the saved Pais, Estado and Condado are set
             ' below. Otherwise each assignment would reload the next list and clear it to -1
@@ -102,15 +103,19 @@ Public Class Frm_ClienteDirecciones
             Else
 
                 ' Rif is stored as "prefix-number", so "V-12345678" gives Ced(0) = "V" and Ced(1)
-                ' = "12345678". A value without a hyphen makes Ced(1) throw, and the Catch then
-                ' skips every field after this one.
+                ' = "12345678". A value without a hyphen is taken whole as the number, with no
+                ' prefix.
                 Ced = DrDireccion.Item("Rif").ToString.Split("-")
-                Txt_Rif.Text = Ced(1).ToString
+                If Ced.Length > 1 Then
+                    Txt_Rif.Text = Ced(1).ToString
+                Else
+                    Txt_Rif.Text = Ced(0).ToString
+                End If
 
             End If
 
             ' Uses the same test as above, because Ced is only filled when Rif is not null.
-            If IsDBNull(DrDireccion.Item("Rif")) Then
+            If IsDBNull(DrDireccion.Item("Rif")) OrElse Ced.Length < 2 Then
                 Cbo_Prefijo.Text = ""
             Else
                 Cbo_Prefijo.Text = Ced(0).ToString
@@ -241,7 +246,7 @@ Public Class Frm_ClienteDirecciones
             End If
 
         Catch ex As Exception
-
+            FrmMensaje_SoloAceptar.Show("No se pudieron cargar todos los datos de la dirección: " & ex.Message, "Información del Sistema")
         Finally
             CargandoBuscador = False
         End Try
@@ -424,6 +429,7 @@ Public Class Frm_ClienteDirecciones
         FrmBusqueda.txt_filtro.Focus()
         ' The search window is modal and TopMost, so this form waits until it closes.
         FrmBusqueda.ShowDialog()
+        FrmBusqueda.Dispose()
     End Sub
 
     Private Sub Cbo_Pais_SelectedIndexChanged(sender As Object, e As EventArgs) Handles Cbo_Pais.SelectedIndexChanged
@@ -485,6 +491,8 @@ Public Class Frm_ClienteDirecciones
         Next
         Cbo_Pais.SelectedIndex = -1
         Cbo_Estado.SelectedIndex = -1
+        Cbo_Condado.DataSource = Nothing
+        Cbo_Distrito.DataSource = Nothing
         Cbo_Prefijo.SelectedIndex = -1
         DTP_FechaNacimiento.Value = Date.Today
     End Sub
