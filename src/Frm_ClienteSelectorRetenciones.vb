@@ -199,10 +199,10 @@ Public Class Frm_ClienteSelectorRetenciones
             If texto.Contains("*") Or
                texto.Contains("%") Or
                texto.Contains("[") Or
-               texto.Contains("]") Then
+               texto.Contains("]") Or
+               texto.Contains("'") Then
                 texto = EscapeLikeValueWildcards(texto)
             End If
-            If texto.Contains("\'") Then texto = EscapeLikeValueWildcards(texto)
 
             ' With "ab" typed this gives "CodRetencion LIKE '%ab%' or Nombre LIKE '%ab%'"; empty
             ' text gives '%%', which lists every row.
@@ -247,7 +247,9 @@ Public Class Frm_ClienteSelectorRetenciones
             End If
 
             'Actualizar fila seleccionada
-            If sender.CurrentCell.ColumnIndex = 0 Then
+            If sender.CurrentCell Is Nothing Then
+                ' No current cell to refresh.
+            ElseIf sender.CurrentCell.ColumnIndex = 0 Then
                 sender.CurrentCell = sender(sender.CurrentCell.ColumnIndex + 1, sender.CurrentCell.RowIndex)
                 sender.CurrentCell = sender(sender.CurrentCell.ColumnIndex - 1, sender.CurrentCell.RowIndex)
             ElseIf sender.CurrentCell.ColumnIndex = sender.Columns.Count - 1 Then
@@ -291,24 +293,24 @@ Public Class Frm_ClienteSelectorRetenciones
                     Frm_Clientes.DatosRetencionesCliente.AcceptChanges()
 
 
-                    ' Only rows the current filter shows are read, so a code ticked earlier but
-                    ' hidden by the filter is not re-added after the removal above.
-                    Dim gridRows = Grd_Busqueda.Rows.OfType(Of DataGridViewRow)() _
-                                        .Where(Function(Row) Row.Cells("Checked").Value = True) _
+                    ' All rows of the loaded table are read, so a code ticked earlier but
+                    ' hidden by the filter is still re-added after the removal above.
+                    Dim gridRows = DatosBusqueda.Tables(0).AsEnumerable() _
+                                        .Where(Function(Row) Row("Checked") = True) _
                                         .Select(Function(Row) Row).ToArray()
 
-                    For Each FilaSel As DataGridViewRow In gridRows
+                    For Each FilaSel As DataRow In gridRows
                         Dim _Tabla_Detalle As DataRow
                         _Tabla_Detalle = Frm_Clientes.DatosRetencionesCliente.Tables(0).NewRow
                         _Tabla_Detalle("CodCliente") = ""
-                        _Tabla_Detalle("CodRetencion") = FilaSel.Cells("CodRetencion").Value
-                        _Tabla_Detalle("Nombre") = FilaSel.Cells("Nombre").Value
-                        _Tabla_Detalle("Tipo") = FilaSel.Cells("Tipo").Value
-                        _Tabla_Detalle("TipoContribuyente") = FilaSel.Cells("TipoContribuyente").Value
-                        _Tabla_Detalle("Porcentaje") = FilaSel.Cells("Porcentaje").Value
-                        _Tabla_Detalle("BaseMinima") = FilaSel.Cells("BaseMinima").Value
-                        _Tabla_Detalle("Sustraendo") = FilaSel.Cells("Sustraendo").Value
-                        _Tabla_Detalle("PorcBaseImponible") = FilaSel.Cells("PorcBaseImponible").Value
+                        _Tabla_Detalle("CodRetencion") = FilaSel("CodRetencion")
+                        _Tabla_Detalle("Nombre") = FilaSel("Nombre")
+                        _Tabla_Detalle("Tipo") = FilaSel("Tipo")
+                        _Tabla_Detalle("TipoContribuyente") = FilaSel("TipoContribuyente")
+                        _Tabla_Detalle("Porcentaje") = FilaSel("Porcentaje")
+                        _Tabla_Detalle("BaseMinima") = FilaSel("BaseMinima")
+                        _Tabla_Detalle("Sustraendo") = FilaSel("Sustraendo")
+                        _Tabla_Detalle("PorcBaseImponible") = FilaSel("PorcBaseImponible")
                         Frm_Clientes.DatosRetencionesCliente.Tables(0).Rows.Add(_Tabla_Detalle)
                     Next
                 Catch ex As Exception
@@ -324,22 +326,22 @@ Public Class Frm_ClienteSelectorRetenciones
                     Next
                     Frm_Clientes.DatosRetencionesCliente.AcceptChanges()
 
-                    Dim gridRows = Grd_Busqueda.Rows.OfType(Of DataGridViewRow)() _
-                                        .Where(Function(Row) Row.Cells("Checked").Value = True) _
+                    Dim gridRows = DatosBusqueda.Tables(0).AsEnumerable() _
+                                        .Where(Function(Row) Row("Checked") = True) _
                                         .Select(Function(Row) Row).ToArray()
 
-                    For Each FilaSel As DataGridViewRow In gridRows
+                    For Each FilaSel As DataRow In gridRows
                         Dim _Tabla_Detalle As DataRow
                         _Tabla_Detalle = Frm_Clientes.DatosRetencionesCliente.Tables(0).NewRow
                         _Tabla_Detalle("CodCliente") = ""
-                        _Tabla_Detalle("CodRetencion") = FilaSel.Cells("CodRetencion").Value
-                        _Tabla_Detalle("Nombre") = FilaSel.Cells("Nombre").Value
-                        _Tabla_Detalle("Tipo") = FilaSel.Cells("Tipo").Value
-                        _Tabla_Detalle("TipoContribuyente") = FilaSel.Cells("TipoContribuyente").Value
-                        _Tabla_Detalle("Porcentaje") = FilaSel.Cells("Porcentaje").Value
-                        _Tabla_Detalle("BaseMinima") = FilaSel.Cells("BaseMinima").Value
-                        _Tabla_Detalle("Sustraendo") = FilaSel.Cells("Sustraendo").Value
-                        _Tabla_Detalle("PorcBaseImponible") = FilaSel.Cells("PorcBaseImponible").Value
+                        _Tabla_Detalle("CodRetencion") = FilaSel("CodRetencion")
+                        _Tabla_Detalle("Nombre") = FilaSel("Nombre")
+                        _Tabla_Detalle("Tipo") = FilaSel("Tipo")
+                        _Tabla_Detalle("TipoContribuyente") = FilaSel("TipoContribuyente")
+                        _Tabla_Detalle("Porcentaje") = FilaSel("Porcentaje")
+                        _Tabla_Detalle("BaseMinima") = FilaSel("BaseMinima")
+                        _Tabla_Detalle("Sustraendo") = FilaSel("Sustraendo")
+                        _Tabla_Detalle("PorcBaseImponible") = FilaSel("PorcBaseImponible")
                         Frm_Clientes.DatosRetencionesCliente.Tables(0).Rows.Add(_Tabla_Detalle)
                     Next
                 Catch ex As Exception
