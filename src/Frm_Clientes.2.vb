@@ -24,9 +24,10 @@ Partial Public Class Frm_Clientes
                     Txt_Rif.Enabled = False
                     ' The stored RIF is split on hyphens. Part 0 becomes the prefix and part 1 the
                     ' number, so "J-12345678-9" shows "J" and "12345678" and drops the last part.
-                    ' A value without a hyphen has no part 1, and this line throws.
+                    ' A value without a hyphen has no part 1, so the number is left blank and the
+                    ' prefix shows the whole value.
                     ArrayRif = DatosCliente.Tables(0).Rows(0).Item("RifCliente").ToString.Split("-")
-                    Txt_Rif.Text = ArrayRif(1).ToString()
+                    Txt_Rif.Text = If(ArrayRif.Length > 1, ArrayRif(1).ToString(), "")
 
                 End If
 
