@@ -63,6 +63,8 @@ CambioAgenteRetencion:
                     Frm_Autorizacion.Caso = "CAMBIAR AGENTE RETENCION"
                     Frm_Autorizacion.lbl_Permiso.Text = "MARCAR AGENTE RETENCION"
                     Frm_Autorizacion.TopMost = True
+                    Frm_Autorizacion.Hide()
+                    Frm_Autorizacion.ShowDialog()
                 End If
 
                 If Autorizado = False Then
@@ -214,6 +216,8 @@ CambioAgenteRetencion:
                 Frm_Autorizacion.Caso = "CAMBIAR_LISTA_PRECIO"
                 Frm_Autorizacion.lbl_Permiso.Text = "CAMBIAR LISTA DE PRECIO"
                 Frm_Autorizacion.TopMost = True
+                Frm_Autorizacion.Hide()
+                Frm_Autorizacion.ShowDialog()
             End If
 
             If Globales.Autorizado = False Then
@@ -455,22 +459,29 @@ CambioAgenteRetencion:
 
 #End Region
 
+    Private validandoTelefono As Boolean = False
+
     ''' <summary>
     ''' Shared by both phone boxes, it requires at least 10 characters after trimming and returns
     ''' focus. Whitespace-only text is non-empty, so it fails too. Leave and LostFocus run in
     ''' different orders for keyboard and mouse, and whichever runs last owns the status bar.
     ''' </summary>
     Private Sub Txt_Telefono_LostFocus(sender As Object, e As EventArgs) Handles Txt_Telefono.LostFocus, Txt_TelefonoLocal.LostFocus
+        If validandoTelefono Then Exit Sub
         If (sender.TextLength > 0) Then
             Try
                 If Len(Trim(sender.Text)) < 10 Then
                     MensajeLocal("Formato de teléfono incorrecto", 1)
+                    validandoTelefono = True
                     sender.Focus()
+                    validandoTelefono = False
                     Exit Sub
                 End If
             Catch ex As Exception
                 MensajeLocal("Formato de teléfono incorrecto", 1)
+                validandoTelefono = True
                 sender.Focus()
+                validandoTelefono = False
                 Exit Sub
             End Try
         End If
