@@ -388,6 +388,7 @@ Public Class Frm_CobroFactura
             ' Moving the current cell off "Sel" and back ends the pending checkbox edit, so the
             ' bulk change reaches the data rows before they are summed. All three branches do the
             ' same.
+            If sender.CurrentCell IsNot Nothing Then
             If sender.CurrentCell.ColumnIndex = 0 Then 'AJUSTAR EN CASO DE DOUBLECLICK
                 sender.CurrentCell = sender.Item("NumTicketFiscal", sender.CurrentCell.RowIndex)
                 sender.CurrentCell = sender.Item("Sel", sender.CurrentCell.RowIndex)
@@ -397,6 +398,7 @@ Public Class Frm_CobroFactura
             Else
                 sender.CurrentCell = sender.Item("NumTicketFiscal", sender.CurrentCell.RowIndex)
                 sender.CurrentCell = sender.Item("Sel", sender.CurrentCell.RowIndex)
+            End If
             End If
             Grd_Facturas.Refresh()
             Grd_Facturas.Update()
