@@ -8,6 +8,7 @@ Public Class Frm_CondicionDeCredito
 
         ' Each call builds a fresh instance kept in the shared akb, so the button handlers can
         ' dispose the one being shown.
+        IdBoton = 0
         akb = New Frm_CondicionDeCredito
         akb.Caso = Caso
         akb.StartPosition = FormStartPosition.CenterScreen
