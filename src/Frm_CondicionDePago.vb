@@ -7,10 +7,11 @@ Public Class Frm_CondicionDePago
 
     ''' <summary>
     ''' Opens a new modal instance and returns 1 when a condition was accepted or 0 when cancelled;
-    ''' the form has no control box, so only the buttons close it.
+    ''' the form has no control box, but Alt+F4 still closes it, so the result starts at 0.
     ''' </summary>
     Public Function Show(ByVal Caso As String) As Integer
         akc = New Frm_CondicionDePago
+        IdBoton = 0
         akc.Caso = Caso
         akc.StartPosition = FormStartPosition.CenterScreen
         akc.TopMost = True
