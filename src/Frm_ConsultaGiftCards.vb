@@ -78,7 +78,7 @@ Public Class Frm_ConsultaGiftCards
         Dim codigoBarras As String = message.Trim
         Txt_Codigo_Tarjeta.Text = codigoBarras
         ' Scanned codes reuse the Enter path of the KeyDown handler, so any exception thrown by
-        ' the lookup is swallowed there as well.
+        ' the lookup is reported there as well.
         Txt_Codigo_Tarjeta_KeyDown(Txt_Codigo_Tarjeta, New System.Windows.Forms.KeyEventArgs(Keys.Enter))
     End Sub
 
@@ -102,7 +102,11 @@ Public Class Frm_ConsultaGiftCards
             End If
 
         Catch ex As Exception
-
+            MensajeLocal("Error al consultar la Giftcard: " & ex.Message, 1)
+            Txt_Codigo_Tarjeta.Text = ""
+            Txt_Saldo.Text = FormatNumber(0, 2)
+            Txt_SaldoDisponible.Text = FormatNumber(0, 2)
+            Txt_Codigo_Tarjeta.Focus()
         End Try
     End Sub
     Private Sub Txt_Codigo_Tarjeta_Leave(sender As Object, e As System.EventArgs) Handles Txt_Codigo_Tarjeta.Leave
