@@ -66,7 +66,7 @@ Public Class Frm_ConsultaWallets
         Dim pesoFiscal As String = message.Trim()
         Txt_Codigo_Wallet.Text = pesoFiscal
         ' The device path reuses the Enter handler with a synthetic Enter key, so typed and
-        ' received codes go through the same lookup and any exception there is swallowed the same
+        ' received codes go through the same lookup and any exception there is reported the same
         ' way.
         Txt_Codigo_Tarjeta_KeyDown(Txt_Codigo_Wallet, New KeyEventArgs(Keys.Enter))
     End Sub
@@ -91,6 +91,9 @@ Public Class Frm_ConsultaWallets
 
             End If
         Catch ex As Exception
+            MensajeLocal("Error al consultar la Wallet", 1)
+            Txt_Moneda.Text = ""
+            Txt_SaldoDisponible.Text = FormatNumber(0, 2)
 
         End Try
     End Sub
