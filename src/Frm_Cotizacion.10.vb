@@ -86,13 +86,15 @@ Partial Public Class Frm_Cotizacion
 
             Select Case colName
                 Case "CodArticulo"
-                    G.DrawString(Row.Cells("CodArticulo").Value?.ToString(), New Font(fontFamilyG, 9, FontStyle.Bold), brushAccent, e.CellBounds.Left + 6, e.CellBounds.Top + 15)
+                    Using fCod As New Font(fontFamilyG, 9, FontStyle.Bold)
+                        G.DrawString(Row.Cells("CodArticulo").Value?.ToString(), fCod, brushAccent, e.CellBounds.Left + 6, e.CellBounds.Top + 15)
+                    End Using
                     e.Handled = True
 
                 Case "Descripcion"
                     G.SmoothingMode = SmoothingMode.AntiAlias
                     Dim descripcion As String = Row.Cells("Descripcion").Value?.ToString()
-                    Dim fuenteDescripcion As New Font(fontFamilyG, 10, FontStyle.Bold)
+                    Using fuenteDescripcion As New Font(fontFamilyG, 10, FontStyle.Bold)
 
                     Dim lineawidth As Integer = e.CellBounds.Width - 10
 
@@ -104,7 +106,7 @@ Partial Public Class Frm_Cotizacion
                     Dim y As Integer = e.CellBounds.Top + (e.CellBounds.Height - stackHeight) / 2
 
                     ' Formato con elipsis
-                    Dim sf As New StringFormat() With {
+                    Using sf As New StringFormat() With {
     .Trimming = StringTrimming.EllipsisCharacter,
     .FormatFlags = StringFormatFlags.NoWrap
 }
@@ -117,18 +119,24 @@ Partial Public Class Frm_Cotizacion
 
 
                     ' 2. Segunda línea: unidad de medida
-                    G.DrawString(Row.Cells("ArtUMVenta").Value?.ToString(),
-             New Font(fontFamilyG, 9), brushSecondary, e.CellBounds.Left + 5, y + 18)
+                    Using fUM As New Font(fontFamilyG, 9)
+                        G.DrawString(Row.Cells("ArtUMVenta").Value?.ToString(),
+             fUM, brushSecondary, e.CellBounds.Left + 5, y + 18)
+                    End Using
 
                     ' 3. Tercera línea: código de barra
-                    G.DrawString(Row.Cells("CodBarra").Value?.ToString(),
-             New Font(fontFamilyG, 10), brushHighlight, e.CellBounds.Left + 5, y + 36)
+                    Using fBarra As New Font(fontFamilyG, 10)
+                        G.DrawString(Row.Cells("CodBarra").Value?.ToString(),
+             fBarra, brushHighlight, e.CellBounds.Left + 5, y + 36)
+                    End Using
+                    End Using
+                    End Using
 
                     e.Handled = True
 
                 Case "Cantidad", "Precio", "PrecioUSD", "PorcDescuento", "MontoImpuesto", "IVAUSD", "TotalLinea", "TotalLineaUSD", "VistaTotalLineaConImpUsd", "VistaTotalLineaConImp"
                     ' ----< PRECIO/DESCRIPCION/CANTIDAD A TODO COLOR >----
-                    Dim fmt As New StringFormat() With {
+                    Using fmt As New StringFormat() With {
         .Alignment = StringAlignment.Far,
         .LineAlignment = StringAlignment.Center
     }
@@ -154,6 +162,7 @@ Partial Public Class Frm_Cotizacion
                     Using f As New Font(fontFamilyG, 9, FontStyle.Bold)
                         G.DrawString(valorNumerico.ToString(formatoNumero) & If(colName = "PorcDescuento", "%", ""),
                  f, brushColumna, cellRect, fmt)
+                    End Using
                     End Using
                     e.Handled = True
 
