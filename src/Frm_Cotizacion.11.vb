@@ -151,7 +151,7 @@ Partial Public Class Frm_Cotizacion
                             Frm_ArtAlternativos.CodAlmacen = Grd_Articulos.Rows(fila).Cells("CodigoAlmacen").Value
                             Frm_ArtAlternativos.Lbl_CodCombo.Text = CodCombo
                             Frm_ArtAlternativos.Txt_Descripcion.Text = Grd_Articulos.Rows(fila).Cells("Descripcion").Value
-                            Frm_ArtAlternativos.Lbl_CodArt.Text = CodCombo
+                            Frm_ArtAlternativos.Lbl_CodArt.Text = Descripcion
                             Frm_ArtAlternativos.CodListaArtAlt = Grd_Articulos.Rows(fila).Cells("CodListaArtAlt").Value
                             Frm_ArtAlternativos.cantidad = Grd_Articulos.Rows(fila).Cells("Cantidad").Value
                             Frm_ArtAlternativos.NLinea = NumLineas
@@ -160,6 +160,15 @@ Partial Public Class Frm_Cotizacion
                             Frm_ArtAlternativos.ShowDialog()
                         Else
                             Frm_ArtAlternativos.BringToFront()
+                            If Grd_Articulos.Rows(fila).Cells("ArtMedible").Value = True Then
+                                Frm_ArtAlternativos.PermiteDecimal = True
+                            Else
+                                Frm_ArtAlternativos.PermiteDecimal = False
+                            End If
+                            Frm_ArtAlternativos.CodListaArtAlt = Grd_Articulos.Rows(fila).Cells("CodListaArtAlt").Value
+                            Frm_ArtAlternativos.cantidad = Grd_Articulos.Rows(fila).Cells("Cantidad").Value
+                            Frm_ArtAlternativos.NLinea = NumLineas
+                            Frm_ArtAlternativos.Combo = art
                             Frm_ArtAlternativos.Caso = "COTIZACION"
                             Frm_ArtAlternativos.TopMost = True
                             Frm_ArtAlternativos.CodCombo = CodCombo
@@ -167,7 +176,7 @@ Partial Public Class Frm_Cotizacion
                             Frm_ArtAlternativos.CodAlmacen = Grd_Articulos.Rows(fila).Cells("CodigoAlmacen").Value
                             Frm_ArtAlternativos.Lbl_CodCombo.Text = CodCombo
                             Frm_ArtAlternativos.Txt_Descripcion.Text = Grd_Articulos.Rows(fila).Cells("Descripcion").Value
-                            Frm_ArtAlternativos.Lbl_CodArt.Text = CodCombo
+                            Frm_ArtAlternativos.Lbl_CodArt.Text = Descripcion
                         End If
                     Else
                         FrmMensaje_SoloAceptar.Show("Este Artículo no posee Lista de Articulos Alternativos definida", "Informacion del Sistema")
@@ -511,8 +520,8 @@ Partial Public Class Frm_Cotizacion
                 Else
                     ' For other ERPs, the unit is used as stored, and the group comes from the
                     ' first row of the article's price lookup for its price list. If that lookup
-                    ' returns no rows, the exception ends the edit through the outer Catch, with
-                    ' no message.
+                    ' returns no rows, the exception ends the edit through the outer Catch, which
+                    ' shows the error.
                     CodUndMedida = Grd_Articulos.Rows(fila).Cells("ArtUMVenta").Value
                     DataSet = Globales.Ws.GetArticuloConsultaPrecioByListaPrecio(Grd_Articulos.Rows(fila).Cells("CodArticulo").Value, Grd_Articulos.Rows(fila).Cells("CodigoListaPrecio").Value)
                     CodGrpUd = DataSet.Tables(0).Rows(0).Item("IDGrpUndMedida")
@@ -630,6 +639,8 @@ Partial Public Class Frm_Cotizacion
             End If
 
         Catch ex As Exception
+            FrmMensaje_SoloAceptar.Show(ex.Message, "Informacion del Sistema")
+            txt_barra.Focus()
 
         End Try
     End Sub
