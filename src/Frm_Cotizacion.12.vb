@@ -234,7 +234,9 @@ Partial Public Class Frm_Cotizacion
             End If
 
             ' Combo lines (non-empty CodCombo) are never repriced here.
-            Dim FilasRow As DataRow() = DatosCotizacion.Tables("LINE").Select($"CodArticulo = '{CodArticulo}' and CodCombo = ''")
+            Dim FilaActual As DataRow = DatosCotizacion.Tables("LINE").Rows(i)
+            Dim FilasRow As DataRow() = DatosCotizacion.Tables("LINE").Select($"CodArticulo = '{CodArticulo}' and CodCombo = ''") _
+                .Where(Function(r) r Is FilaActual).ToArray()
 
             For Each Row As DataRow In FilasRow
                 Dim PrecioUnidadMedidaAnterior As Decimal = 0
@@ -322,17 +324,17 @@ Partial Public Class Frm_Cotizacion
 
                 'Total de linea con imp.
                 If Row("PorcImpuesto") > 0 Then
-                    Row("TotalLinea") = PrecioUnidadMedida * Row("Cantidad")
+                    Row("TotalLinea") = Row("Precio") * Row("Cantidad")
 
                     ' Tax is charged on the total after discount. For example, (200 - 20) * 18 /
                     ' 100 = 32.4. DescuentoMonto stays 0 when the line has no discount.
                     Row("MontoImpuesto") = ((Row("TotalLinea") - DescuentoMonto) * Row("PorcImpuesto")) / 100
                 Else
-                    Row("Exento") = PrecioUnidadMedida * Row("Cantidad")
-                    Row("TotalLinea") = PrecioUnidadMedida * Row("Cantidad")
+                    Row("Exento") = Row("Precio") * Row("Cantidad")
+                    Row("TotalLinea") = Row("Precio") * Row("Cantidad")
 
                 End If
-                ' Only the first matching line for this article is updated on each pass.
+                ' Only the current line is updated on each pass.
                 Exit For
 
             Next
