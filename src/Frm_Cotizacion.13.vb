@@ -81,8 +81,8 @@ Partial Public Class Frm_Cotizacion
                     Frm_Autorizacion.StartPosition = FormStartPosition.CenterScreen
                     Frm_Autorizacion.Caso = "CAMBIAR ALMACEN"
                     Frm_Autorizacion.lbl_Permiso.Text = "CAMBIAR ALMACEN"
-                    Frm_Autorizacion.ShowDialog()
                     Frm_Autorizacion.TopMost = True
+                    Frm_Autorizacion.ShowDialog()
                     If Autorizado Then
                         ' The flag is reset so one authorization covers only this one change.
                         Autorizado = False
