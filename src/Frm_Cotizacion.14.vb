@@ -31,6 +31,7 @@ Partial Public Class Frm_Cotizacion
         Try
             Dim DescItem As Decimal = 0
             For i = 0 To Grd_Articulos.Rows.Count - 1
+                Try
                 ' Articles that are not measurable cannot have a fractional quantity. A value such
                 ' as 2.5 is reset to 1, not rounded, and the unit-of-measure total is recalculated
                 ' from it.
@@ -113,10 +114,14 @@ Partial Public Class Frm_Cotizacion
                 End If
                 DescItem = 0
                 DescItemUsd = 0
+                Catch ex As Exception
+                    DescItem = 0
+                    DescItemUsd = 0
+                End Try
 
             Next
-            ' If a row throws, the empty Catch ends the loop there. Later rows keep their old
-            ' values, this line is skipped, and the totals below still run.
+            ' If a row throws, that row is left as it was and the loop goes on with the next
+            ' row, so later rows are still recalculated before this line runs.
             DatosCotizacion.AcceptChanges()
 
         Catch ex As Exception
