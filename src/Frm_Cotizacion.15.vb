@@ -50,7 +50,7 @@ Partial Public Class Frm_Cotizacion
                         Dim BolRetencion As Decimal = 0
 
                         'El impuesto se esta pagando antes de la retencón
-                        TotalImponible = DatosCotizacion.Tables("LINE").AsEnumerable().Where(Function(c) c.Field(Of String)("CodRetISLR") = cod).Sum(Function(c) (Math.Round(c.Field(Of Decimal)("Precio"), 4) * Math.Round(c.Field(Of Decimal)("Cantidad"), 3)) - (Math.Round(c.Field(Of Decimal)("MontoDescuento"), 2) + Math.Round(c.Field(Of Decimal)("MontoDescuentoFidel") + c.Field(Of Decimal)("MontoDescuentoFormPago"), 2)))
+                        TotalImponible = DatosCotizacion.Tables("LINE").AsEnumerable().Where(Function(c) c.Field(Of Boolean)("AplicaISLR") = True AndAlso c.Field(Of String)("CodRetISLR") = cod).Sum(Function(c) (Math.Round(c.Field(Of Decimal)("Precio"), 4) * Math.Round(c.Field(Of Decimal)("Cantidad"), 3)) - (Math.Round(c.Field(Of Decimal)("MontoDescuento"), 2) + Math.Round(c.Field(Of Decimal)("MontoDescuentoFidel") + c.Field(Of Decimal)("MontoDescuentoFormPago"), 2)))
                         ' Taxable amount is net of item, loyalty and payment-form discounts, with
                         ' price at 4 decimals and quantity at 3. Example: 1000 taxable,
                         ' PorcBaseImponible 90 gives Base 900; Porcentaje 3 gives 27, less
@@ -87,7 +87,7 @@ Partial Public Class Frm_Cotizacion
                         'Recorro Los Productos para calcular el monto a retener
                         Dim TotalImponible As Decimal = 0
                         'El impuesto se esta pagando antes de la retencón
-                        TotalImponible = DatosCotizacion.Tables("LINE").AsEnumerable().Where(Function(c) c.Field(Of String)("CodRetRRMM") = cod).Sum(Function(c) (Math.Round(c.Field(Of Decimal)("Precio"), 4) * Math.Round(c.Field(Of Decimal)("Cantidad"), 3)) - (Math.Round(c.Field(Of Decimal)("MontoDescuento"), 2) + Math.Round(c.Field(Of Decimal)("MontoDescuentoFidel") + c.Field(Of Decimal)("MontoDescuentoFormPago"), 2)))
+                        TotalImponible = DatosCotizacion.Tables("LINE").AsEnumerable().Where(Function(c) c.Field(Of Boolean)("AplicaRRMM") = True AndAlso c.Field(Of String)("CodRetRRMM") = cod).Sum(Function(c) (Math.Round(c.Field(Of Decimal)("Precio"), 4) * Math.Round(c.Field(Of Decimal)("Cantidad"), 3)) - (Math.Round(c.Field(Of Decimal)("MontoDescuento"), 2) + Math.Round(c.Field(Of Decimal)("MontoDescuentoFidel") + c.Field(Of Decimal)("MontoDescuentoFormPago"), 2)))
                         ' Municipal retention applies Porcentaje to the whole taxable amount, with
                         ' no base percentage, minimum or subtrahend. Example: 1000 at 1.5 gives
                         ' 15.
@@ -161,7 +161,7 @@ Partial Public Class Frm_Cotizacion
                 End If
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 End Class
