@@ -24,7 +24,7 @@ Partial Public Class Frm_Cotizacion
             ' configured codes, so rows with any other code, or none, appear in no total. The base
             ' is the line total minus all three discounts. For example, TotalLinea 100 with
             ' discounts 10, 5 and 0 gives 85. A DBNull in any of these decimal columns makes
-            ' Field(Of Decimal) throw, and the empty Catch then drops the whole dialog.
+            ' Field(Of Decimal) throw, and the Catch then reports the error instead of the dialog.
             BaseExenta = (From c In Linea Where c.Field(Of String)("CodImpuesto") = ConfigPOS.ImpresoraFiscal.CodImp_E Select (c.Field(Of Decimal)("TotalLinea") - (c.Field(Of Decimal)("MontoDescuento") + c.Field(Of Decimal)("MontoDescuentoFidel") + c.Field(Of Decimal)("MontoDescuentoFormPago")))).Sum()
             TotalImpuestoExeValor = (From c In Linea Where c.Field(Of String)("CodImpuesto") = ConfigPOS.ImpresoraFiscal.CodImp_E Select (c.Field(Of Decimal)("MontoImpuesto"))).Sum()
             BaseGravable = (From c In Linea Where c.Field(Of String)("CodImpuesto") = ConfigPOS.ImpresoraFiscal.CodImp_G Select (c.Field(Of Decimal)("TotalLinea") - (c.Field(Of Decimal)("MontoDescuento") + c.Field(Of Decimal)("MontoDescuentoFidel") + c.Field(Of Decimal)("MontoDescuentoFormPago")))).Sum()
@@ -62,7 +62,7 @@ Partial Public Class Frm_Cotizacion
                 Frm_InfoImpuestos.BringToFront()
             End If
         Catch ex As Exception
-
+            FrmMensaje_SoloAceptar.Show(ex.Message, "Información del Sistema")
         End Try
 
     End Sub
@@ -235,6 +235,7 @@ Partial Public Class Frm_Cotizacion
                     Report.Show()
                 Else
                     Report.ShowDialog()
+                    Report.Dispose()
                 End If
 
             Else
