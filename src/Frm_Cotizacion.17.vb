@@ -136,7 +136,7 @@ Partial Public Class Frm_Cotizacion
                 End Select
             ElseIf UCase(PrintMode) = UCase("Ticket") Then
                 Try
-                    Dim frmticket As New Frm_PrintDocTicket
+                    Using frmticket As New Frm_PrintDocTicket
                     ' DataSet.Copy gives the ticket form its own structure and data.
                     frmticket.DatosImpresion = Datos.Copy
                     frmticket.Caso = "Cotizacion"
@@ -149,6 +149,7 @@ Partial Public Class Frm_Cotizacion
                     ' at 640.
                     frmticket.Location = New Point(wa.Left - 5, wa.Bottom - frmticket.Height)
                     frmticket.ShowDialog()
+                    End Using
                 Catch ex As Exception
                     FrmMensaje_SoloAceptar.Show("Error Imprimiendo Cotización, por favor verifique", msg_app_error)
                 End Try
