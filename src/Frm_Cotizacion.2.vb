@@ -258,8 +258,8 @@ Partial Public Class Frm_Cotizacion
         Cmb_Alm.DisplayMember = Trim(CajaAlmacen.Tables(0).Columns("NombreAlmacen").ColumnName.ToString)
         Cmb_Alm.ValueMember = Trim(CajaAlmacen.Tables(0).Columns("CodigoAlmacen").ColumnName.ToString)
 
-        ' An exception here is swallowed and leaves CodAlmacenDefault unchanged, and Load carries
-        ' on to the warehouse load below even after Close is called.
+        ' If the default warehouse cannot be read, a message is shown, the form is closed and Load
+        ' stops here.
         Try
             Dim ds As New DataSet
             ds = Ws.GetCaja_AlmacenPredeterminado(ConfigCaja.CodCaja)
@@ -270,10 +270,14 @@ Partial Public Class Frm_Cotizacion
                 Call FrmMensaje_SoloAceptar.Show("Error al cargar el almacen preterminado, esta caja no posee almacen predeterminado", "Información del Sistema")
                 Me.Close()
                 Me.Dispose()
+                Exit Sub
             End If
 
         Catch ex As Exception
-
+            Call FrmMensaje_SoloAceptar.Show("Error al cargar el almacen preterminado: " & ex.Message, "Información del Sistema")
+            Me.Close()
+            Me.Dispose()
+            Exit Sub
         End Try
 
         ' Needs ValueMember set above, otherwise SelectedValue cannot select the loaded warehouse.
