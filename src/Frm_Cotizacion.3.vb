@@ -250,10 +250,11 @@ Partial Public Class Frm_Cotizacion
                         ' Prices are switched only when the setting is on and the quote already
                         ' has lines. An empty quote keeps the current list.
                         If ConfigPOS.ActListaPrecioEnCambioCliente AndAlso DatosCotizacion.Tables("LINE").Rows.Count > 0 Then
-                            If DatosCliente.Tables(0).Rows(0).Item("ListaPrecio") <> GCodListaPrecioActual Then
+                            Dim CodListaCliente As Object = If(IsDBNull(DatosCliente.Tables(0).Rows(0).Item("ListaPrecio")), ConfigPOS.ListaPrecio.CodListaPrecioSap, DatosCliente.Tables(0).Rows(0).Item("ListaPrecio"))
+                            If CodListaCliente <> GCodListaPrecioActual Then
                                 ' Prices are updated before GCodListaPrecioActual changes, so that
                                 ' global still holds the old code during the call.
-                                ActualizarPreciosPorLista(DatosCliente.Tables(0).Rows(0).Item("ListaPrecio"))
+                                ActualizarPreciosPorLista(CodListaCliente)
                                 ' A customer without a list falls back to the configured default
                                 ' code and name.
                                 If Not IsDBNull(DatosCliente.Tables(0).Rows(0).Item("ListaPrecio")) Then
@@ -270,7 +271,7 @@ Partial Public Class Frm_Cotizacion
                             End If
                         End If
                     Catch ex As Exception
-
+                        MsgBox("No se pudo actualizar la lista de precios: " & ex.Message, MsgBoxStyle.Exclamation)
                     End Try
                 End If
             End If
