@@ -17,9 +17,9 @@ Partial Public Class Frm_Cotizacion
             Rif = Cmb_Prefijo.Text & "-" & Codigo
         End If
         Try
-            ' The check runs on the full RIF, including prefix and dash, before the service is
+            ' The check runs on the full RIF less its prefix and dash, before the service is
             ' called.
-            If Rif.Length > Txt_cedula.MaxLength Then
+            If Rif.Length - 2 > Txt_cedula.MaxLength Then
                 FrmMensaje_AceptarCancelar.Show("La Longitud de la cedula/Rif no valida", "Información del Sistema", "Aceptar", "Cancelar")
                 Exit Sub
             End If
@@ -32,18 +32,18 @@ Partial Public Class Frm_Cotizacion
 
             If Ds.Tables(0).Rows.Count > 0 Then
 
-                DatosCliente = Ds.Copy
-                If DatosCliente.Tables(0).Rows.Count > 0 Then
+                If Ds.Tables(0).Rows.Count > 0 Then
                     ' A null Bloqueado counts as not locked. Only a true value blocks the
-                    ' customer.
-                    If IsDBNull(DatosCliente.Tables(0).Rows(0).Item("Bloqueado")) = True Then
+                    ' customer, and DatosCliente keeps the previous one.
+                    If IsDBNull(Ds.Tables(0).Rows(0).Item("Bloqueado")) = True Then
 
                     Else
-                        If DatosCliente.Tables(0).Rows(0).Item("Bloqueado") Then
+                        If Ds.Tables(0).Rows(0).Item("Bloqueado") Then
                             FrmMensaje_AceptarCancelar.Show("El cliente se encuetra bloqueado, no se permiten Transacciones al cliente seleccionado", "Información del Sistema", "Aceptar", "Cancelar")
                             Exit Sub
                         End If
                     End If
+                    DatosCliente = Ds.Copy
 
                     Cmb_Prefijo.Text = Mid(Rif, 1, 1)
 
@@ -181,7 +181,6 @@ Partial Public Class Frm_Cotizacion
                                         If PorcDescAdicionalFidelizacion > 100 Then
                                             PorcDescAdicionalFidelizacion = 100
                                         End If
-                                        PorcDescAdicionalFidelizacion = 0
                                     End If
 
                                     ' Points spent are the final percentage divided by the
@@ -294,6 +293,7 @@ Partial Public Class Frm_Cotizacion
         FrmLoad.Lbl_Buscar.Text = "Codigo/Cedula"
         FrmLoad.txt_filtro.Focus()
         FrmLoad.ShowDialog()
+        FrmLoad.Dispose()
     End Sub
 #End Region
 
