@@ -209,6 +209,7 @@ Partial Public Class Frm_Cotizacion
 
         F.txt_filtro.Focus()
         F.ShowDialog()
+        F.Dispose()
 
     End Sub
 
@@ -276,6 +277,7 @@ Partial Public Class Frm_Cotizacion
                             F.DatosBusqueda = DtsProductos.Copy
                             F.txt_filtro.Focus()
                             F.ShowDialog()
+                            F.Dispose()
                             ' The barcode box is cleared after the dialog closes, whatever was
                             ' picked.
                             txt_barra.Text = ""
