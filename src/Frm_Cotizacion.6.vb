@@ -502,7 +502,7 @@ NuevaLinea:
                             If Globales.GTienePromocion <> "" Then
                                 If Globales.GTienePromocion <> "05" Then
                                     Dim Cancelado As Boolean = False
-                                    Dim IndexUltimaLinea As Integer = Grd_Articulos.RowCount
+                                    Dim IndexUltimaLinea As Integer = If(IndiceAReincertar = -1, Grd_Articulos.RowCount, IndiceAReincertar + 1)
                                     Dim PromocionRecalculo As Promociones = New Promociones
                                     PromocionRecalculo.RecalcularPromocionXCambioCantidad(Globales.GTienePromocion, Peso, DatosCotizacion, Grd_Articulos.Rows(IndexUltimaLinea - 1), 0, Me, Cancelado)
 
@@ -511,7 +511,7 @@ NuevaLinea:
                                 End If
                             End If
                         End If
-                        Indice = Grd_Articulos.Rows.Count - 1
+                        Indice = If(IndiceAReincertar = -1, Grd_Articulos.Rows.Count - 1, IndiceAReincertar)
                         UltimoIndiceGrdAgregadoModificado = Indice
                         RFID = True
                         GoTo Exit_Sub
