@@ -26,6 +26,7 @@ Partial Public Class Frm_Cotizacion
         Dim MontoImpuesto As Decimal
         Dim MontoImpuestoUsd As Decimal
         Dim ExentoLocal As Decimal
+        Dim FilaComboAgregada As DataRow = Nothing
 
         If Me.txt_tasa.Text = "" Then
             Call FrmMensaje_SoloAceptar.Show("Debe indicar la tasa de cambio", "Información del Sistema")
@@ -59,7 +60,7 @@ Partial Public Class Frm_Cotizacion
             If EvaluarCombo = True Then
                 ' The limit is compared with every row already in the quote, headers and
                 ' components alike.
-                If UCase(ConfigCaja.ModeloImpresora) = UCase("FormaLibre") And DatosCotizacion.Tables("LINE").Rows.Count >= ConfigPOS.CantidadArticulosFormaLibre Then
+                If UCase(ConfigCaja.ModeloImpresora) = UCase("FormaLibre") And DatosCotizacion.Tables("LINE").Rows.Count + 1 >= ConfigPOS.CantidadArticulosFormaLibre Then
                     Call FrmMensaje_SoloAceptar.Show("Ha alcanzado el limite de artículos para el modelo de impresora actual", "Información de sistema")
                     Exit Sub
                 Else
@@ -154,6 +155,7 @@ Partial Public Class Frm_Cotizacion
                     _Filanew("AplicaRRMM") = False
                     _Filanew("CodRetRRMM") = ""
                     DatosCotizacion.Tables("LINE").Rows.Add(_Filanew)
+                    FilaComboAgregada = _Filanew
                     EvaluarCombo = False
 
                 End If
@@ -176,7 +178,7 @@ Partial Public Class Frm_Cotizacion
 
 
             ' By this point the combo header row has already been added, or its quantity raised.
-            ' The "no stock" exits below leave that row in place.
+            ' The "no stock" exits below remove a header row added by this call.
             DatosArticulos = Ws.GetArticuloConsultaPrecioByListaPrecio(Codigo, GCodListaPrecioActual)
 
 
@@ -207,10 +209,10 @@ Partial Public Class Frm_Cotizacion
                     ' and 5.00 * 0.16 = 0.80 USD. Cantidad is a string converted implicitly, so a
                     ' non-numeric value throws and ends in the Catch.
                     If DatosArticulos.Tables(0).Rows(0)("PorcImpuesto") = 0 Then
-                        ExentoLocal = (PrecioAplicaUsd * Cantidad)
+                        ExentoLocal = ((PrecioAplicaUsd * DatosArticulos.Tables(0).Rows(0)("FactorUM")) * Cantidad)
                     Else
-                        MontoImpuestoUsd = ((PrecioUsdIVA * Cantidad) * (DatosArticulos.Tables(0).Rows(0)("PorcImpuesto") / 100))
-                        MontoImpuesto = ((PrecioAplicaUsd * Cantidad) * (DatosArticulos.Tables(0).Rows(0)("PorcImpuesto") / 100))
+                        MontoImpuestoUsd = (((PrecioUsdIVA * DatosArticulos.Tables(0).Rows(0)("FactorUM")) * Cantidad) * (DatosArticulos.Tables(0).Rows(0)("PorcImpuesto") / 100))
+                        MontoImpuesto = (((PrecioAplicaUsd * DatosArticulos.Tables(0).Rows(0)("FactorUM")) * Cantidad) * (DatosArticulos.Tables(0).Rows(0)("PorcImpuesto") / 100))
                     End If
                     Impuesto = DatosArticulos.Tables(0).Rows(0)("Impuesto")
                     PorcImpuesto = DatosArticulos.Tables(0).Rows(0)("PorcImpuesto")
@@ -241,6 +243,12 @@ Partial Public Class Frm_Cotizacion
                     ' existing row with the same article, warehouse and combo instead of adding a
                     ' row.
                     If VerificaAgregarNuevaLinea(DatosArticulos, ArtSerializado, ArtImei, CodigoAlmacen, CodigoCombo, "", "") Then
+                        ' Each new component row is checked too, as the header check above counts
+                        ' only the header and the first component.
+                        If UCase(ConfigCaja.ModeloImpresora) = UCase("FormaLibre") And DatosCotizacion.Tables("LINE").Rows.Count >= ConfigPOS.CantidadArticulosFormaLibre Then
+                            Call FrmMensaje_SoloAceptar.Show("Ha alcanzado el limite de artículos para el modelo de impresora actual", "Información de sistema")
+                            Exit Sub
+                        End If
                         Dim _Filanew As DataRow
                         _Filanew = DatosCotizacion.Tables("LINE").NewRow
 
@@ -432,6 +440,7 @@ Partial Public Class Frm_Cotizacion
                     Next
                 Else
                     Call FrmMensaje_SoloAceptar.Show("Este producto no posee existencias.", "Información de sistema")
+                    QuitarComboAgregado(FilaComboAgregada)
                     CodigoAlmacen = ""
                     EsPorBarraNueva = False
 
@@ -441,6 +450,7 @@ Partial Public Class Frm_Cotizacion
                 End If 'FIN  If DatosArticulos.Tables(0).Rows.Count > 0 Then
             Else
                 Call FrmMensaje_SoloAceptar.Show("Este producto no posee existencias.", "Información de sistema")
+                QuitarComboAgregado(FilaComboAgregada)
                 CodigoAlmacen = ""
                 EsPorBarraNueva = False
 
@@ -453,11 +463,21 @@ Partial Public Class Frm_Cotizacion
             Call PintarCeldasEspeciales(Cant)
 
         Catch ex As Exception
+            If Cant = -1 Then QuitarComboAgregado(FilaComboAgregada)
+            Call FrmMensaje_SoloAceptar.Show(ex.Message, "Información de sistema")
+            Call SumaCotizacion()
             Me.txt_barra.Text = ""
         End Try
 
         ' This runs after both the Try and the Catch. The Exit Sub paths inside the Try skip it.
         Peso = 0
         MontoPeso = False
+    End Sub
+
+    Private Sub QuitarComboAgregado(Fila As DataRow)
+        If Fila IsNot Nothing Then
+            DatosCotizacion.Tables("LINE").Rows.Remove(Fila)
+            EvaluarCombo = True
+        End If
     End Sub
 End Class
