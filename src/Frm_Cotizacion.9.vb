@@ -139,9 +139,10 @@ Partial Public Class Frm_Cotizacion
                 FrmMensaje_SoloAceptar.Show("No existe ningun articulo para eliminar.", "Información del Sistema")
             End If
         Catch ex As Exception
-            ' On any error, the totals are recomputed from the rows that remain and
-            ' GRecalculoPromo is reset, so the displayed totals follow whatever is left in the
-            ' table.
+            ' On any error, the message is shown, the totals are recomputed from the rows that
+            ' remain and GRecalculoPromo is reset, so the displayed totals follow whatever is
+            ' left in the table.
+            FrmMensaje_SoloAceptar.Show(ex.Message, "Información del Sistema")
             SumaCotizacion()
             txt_barra.Focus()
             GRecalculoPromo = False
