@@ -139,9 +139,9 @@ Partial Public Class Frm_Cotizacion
                     GListaPrecioActual = Trim(DV.First.Item("NombreListaPrecio"))
                     Txt_NombreListaPrecios.Text = Trim(DV.First.Item("NombreListaPrecio"))
                 End If
-            Else
-                ' With a single price list, the first line's code stands for all of them. This
-                ' branch is also reached when the quote has no lines, and then Rows(0) throws.
+            ElseIf ListDT.Rows.Count > 0 Then
+                ' With a single price list, the first line's code stands for all of them. A
+                ' quote with no lines keeps the previous price list.
                 Dim DV() As DataRow = ds.Tables(0).Select(String.Format(" CodigoListaPrecio ='{0}'", ListDT.Rows(0).Item("CodigoListaPrecio")))
 
                 If DV.Length > 0 Then
