@@ -61,23 +61,23 @@ Public Class Frm_DatosPagoMovil
 
         If Caso = "1" Then
             Txt_Monto.Text = Frm_Pago.Txt_Monto.Text
-            ' RifCliente must have the form "prefix-number". For example, "V-12345678" gives "V"
-            ' and "12345678". A value with no hyphen makes index 1 fail here during Load.
+            ' RifCliente is expected in the form "prefix-number". For example, "V-12345678" gives "V"
+            ' and "12345678". A value with no hyphen leaves the prefix empty and fills only the ID.
             Dim CedulaCliente As String() = Frm_Main.DatosCliente.Tables(0).Rows(0)("RifCliente").ToString.Split("-")
-            Cbo_Prefijo.Text = CedulaCliente(0).ToString.ToUpper
-            txt_Cedula.Text = CedulaCliente(1).ToString
+            Cbo_Prefijo.Text = If(CedulaCliente.Length > 1, CedulaCliente(0).ToString.ToUpper, "")
+            txt_Cedula.Text = CedulaCliente(CedulaCliente.Length - 1).ToString
             txt_Telefono.Text = Frm_Main.DatosCliente.Tables(0).Rows(0)("Telefono")
         ElseIf Caso = "2" Then
             Txt_Monto.Text = Frm_PagoCred.Txt_Monto.Text
             Dim CedulaCliente As String() = Frm_CobroFactura.DatosCliente.Tables(0).Rows(0)("RifCliente").ToString.Split("-")
-            Cbo_Prefijo.Text = CedulaCliente(0).ToString.ToUpper
-            txt_Cedula.Text = CedulaCliente(1).ToString
+            Cbo_Prefijo.Text = If(CedulaCliente.Length > 1, CedulaCliente(0).ToString.ToUpper, "")
+            txt_Cedula.Text = CedulaCliente(CedulaCliente.Length - 1).ToString
             txt_Telefono.Text = Frm_CobroFactura.DatosCliente.Tables(0).Rows(0)("Telefono")
         ElseIf Caso = "3" Then
             Txt_Monto.Text = Frm_CargarAnticipo.Txt_MontoBs.Text
             Dim CedulaCliente As String() = Frm_CargarAnticipo.DatosCliente.Tables(0).Rows(0)("RifCliente").ToString.Split("-")
-            Cbo_Prefijo.Text = CedulaCliente(0).ToString.ToUpper
-            txt_Cedula.Text = CedulaCliente(1).ToString
+            Cbo_Prefijo.Text = If(CedulaCliente.Length > 1, CedulaCliente(0).ToString.ToUpper, "")
+            txt_Cedula.Text = CedulaCliente(CedulaCliente.Length - 1).ToString
             txt_Telefono.Text = Frm_CargarAnticipo.DatosCliente.Tables(0).Rows(0)("Telefono")
         End If
         MontoAPagar = CDec(Txt_Monto.Text)
@@ -154,9 +154,8 @@ Public Class Frm_DatosPagoMovil
                         ' Cleared before asking so that an approval left over from an earlier
                         ' request cannot let this payment through.
                         Autorizado = False
-                        ' Only this branch opens the authorization form as a modal dialog. When
-                        ' the form already exists it is just brought forward, and the check below
-                        ' runs straight away.
+                        ' Both branches open the authorization form as a modal dialog, so the
+                        ' check below runs only after it closes.
                         If Frm_Autorizacion.Created = False Then
                             Frm_Autorizacion.StartPosition = FormStartPosition.CenterScreen
                             Frm_Autorizacion.Caso = "AUTORIZAR PAGO MOVIL REFERENCIA DUPLICADA"
@@ -169,6 +168,8 @@ Public Class Frm_DatosPagoMovil
                             Frm_Autorizacion.BringToFront()
                             Frm_Autorizacion.Caso = "AUTORIZAR PAGO MOVIL REFERENCIA DUPLICADA"
                             Frm_Autorizacion.lbl_Permiso.Text = "AUTORIZAR PAGO MOVIL REFERENCIA DUPLICADA"
+                            Frm_Autorizacion.Hide()
+                            Frm_Autorizacion.ShowDialog()
                             Frm_Autorizacion.TopMost = True
 
                         End If
