@@ -114,8 +114,8 @@ Public Class Frm_DenominacionesArqueo
                     Frm_Monto.PermiteDecimal = False
                     Frm_Monto.Caso = "CANTIDAD_MONEDAS_ARQUEO"
                     Frm_Monto.Label1.Text = "" 'Mensaje
-                    ' Any exception from here on, such as CDec on an empty cell, lands in the
-                    ' empty Catch and skips SumarTotales.
+                    ' Any exception from here on, such as CDec on an empty cell, is shown by the
+                    ' Catch and skips SumarTotales.
                     Frm_Monto.txt_filtro.Text = FormatNumber(CDec(Grd_Monedas.Rows(Fila).Cells("Cantidad").Value), 0)
                     Frm_Monto.txt_filtro.Enabled = True
                     Frm_Monto.Fila = Fila
@@ -146,7 +146,7 @@ Public Class Frm_DenominacionesArqueo
             SumarTotales()
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
