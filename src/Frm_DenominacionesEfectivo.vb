@@ -118,8 +118,8 @@ Public Class Frm_DenominacionesEfectivo
                     Frm_Monto.PermiteDecimal = False
                     Frm_Monto.Caso = "CANTIDAD_MONEDAS_PAGO"
                     Frm_Monto.Label1.Text = ""
-                    ' CDec throws on an empty Cantidad cell, which the Catch below absorbs.
-                    Frm_Monto.txt_filtro.Text = FormatNumber(CDec(Grd_Monedas.Rows(FilaCab).Cells("Cantidad").Value), 0)
+                    ' An empty or non-numeric Cantidad cell is shown as 0.
+                    Frm_Monto.txt_filtro.Text = FormatNumber(CantidadCelda(Grd_Monedas.Rows(FilaCab).Cells("Cantidad").Value), 0)
                     Frm_Monto.txt_filtro.Enabled = True
                     Frm_Monto.Fila = FilaCab
                     Frm_Monto.BringToFront()
@@ -135,7 +135,7 @@ Public Class Frm_DenominacionesEfectivo
                     Frm_Monto.PermiteDecimal = False
                     Frm_Monto.Caso = "CANTIDAD_MONEDAS_PAGO"
                     Frm_Monto.Label1.Text = ""
-                    Frm_Monto.txt_filtro.Text = FormatNumber(CDec(Grd_Monedas.Rows(FilaCab).Cells("Cantidad").Value), 0)
+                    Frm_Monto.txt_filtro.Text = FormatNumber(CantidadCelda(Grd_Monedas.Rows(FilaCab).Cells("Cantidad").Value), 0)
                     Frm_Monto.txt_filtro.Enabled = True
                     Frm_Monto.Fila = FilaCab
                     Frm_Monto.txt_filtro.SelectAll()
@@ -149,6 +149,13 @@ Public Class Frm_DenominacionesEfectivo
         Catch ex As Exception
         End Try
     End Sub
+
+    Private Function CantidadCelda(valor As Object) As Decimal
+        Dim cantidad As Decimal = 0
+        If valor Is Nothing OrElse IsDBNull(valor) Then Return 0
+        Decimal.TryParse(valor.ToString(), cantidad)
+        Return cantidad
+    End Function
 
     Private Sub SumarTotales()
         Dim total As Decimal = 0
