@@ -152,7 +152,7 @@ Public Class Frm_DescuentoFidelizacion
             ' The 100 ceiling reads the hidden percentage box. The configured maximum and the
             ' points check below use the field last set by whichever input changed.
             ' Txt_PtosAGastar updates that field but not this box.
-            If CDec(Txt_PorcDescAdicional.Text) < 100 Then
+            If Not IsNumeric(Txt_PorcDescAdicional.Text) OrElse CDec(Txt_PorcDescAdicional.Text) < 100 Then
                 If Caso = "1" Then
                     If Globales.DatosFidelizacion.Tables.Count > 0 Then
                         If Globales.DatosFidelizacion.Tables(0).Rows.Count > 0 Then
