@@ -9,12 +9,12 @@ Public Class Frm_Donaciones
 
     ''' <summary>
     ''' Builds a fresh instance each call and shows it modally. The result is the Shared IdBoton: 1
-    ''' once a donation line has been added, 0 after Cancel. Other ways of closing leave the value
-    ''' from the previous call.
+    ''' once a donation line has been added, 0 after Cancel or any other way of closing.
     ''' </summary>
     Public Overloads Function Show(ByVal Caso As String) As Integer
         AKX = New Frm_Donaciones
         AKX.Caso = Caso
+        IdBoton = 0
         AKX.ShowDialog()
         Return IdBoton
     End Function
@@ -185,7 +185,7 @@ Public Class Frm_Donaciones
             ' configured with.
             ARTICULO_SINRUTINA_DR("Impuesto") = EVSAZA.Globales.ConfigPOS.ImpresoraFiscal.CodImp_E
             ARTICULO_SINRUTINA_DR("PrecioFijo") = True
-            ARTICULO_SINRUTINA_DR("PrecioUsd") = Precio
+            ARTICULO_SINRUTINA_DR("PrecioUsd") = Precio / EVSAZA.Globales.ConfigPOS.TasaCambio.TasaUsd
             ARTICULO_SINRUTINA_DR("Precio") = Precio
             'Homologamos los precios ingresados manualmente
             Dim Porcimpuesto As Decimal = EVSAZA.Globales.ConfigPOS.TasaCambio.TasaUsd
@@ -219,12 +219,12 @@ Public Class Frm_Donaciones
             Dim Exento_USD As Decimal = 0
             Dim IvaUSD_USD As Decimal = 0
             Dim Iva_USD As Decimal = 0
-            ' PorcImpuesto is always 0 here, so only this branch runs. Exento_USD is the USD net
-            ' times TasaUsd at 2 decimals, for example 2.50 × 40 = 100.00. IvaUSD and IvaUSD_USD
+            ' PorcImpuesto is always 0 here, so only this branch runs. Exento_USD is the local net
+            ' price, the same amount as TotalLinea, for example 100.00. IvaUSD and IvaUSD_USD
             ' stay 0.
             If ARTICULO_SINRUTINA_DR("PorcImpuesto") = 0 Then
                 Exento = PrecioUSD
-                Exento_USD = FormatNumber(Exento * EVSAZA.Globales.ConfigPOS.TasaCambio.TasaUsd, 2)
+                Exento_USD = Precio_Local
             Else
                 IvaUSD = (PrecioUSD - Exento) * (ARTICULO_SINRUTINA_DR("PorcImpuesto") / 100)
                 IvaUSD_USD = FormatNumber(IvaUSD * EVSAZA.Globales.ConfigPOS.TasaCambio.TasaUsd, 2)
@@ -345,8 +345,8 @@ Public Class Frm_Donaciones
             EVSAZA.Frm_Main.DatosFactura.Tables("LINE").Rows.Add(NewRow)
             EVSAZA.Frm_Main.SumaFactura()
         Else
-            ' The line is not added, but the caller still sets IdBoton to 1 and closes the dialog.
-            MsgBox("No se pudo agregar el articulo, por favor intente nuevamente", MsgBoxStyle.Exclamation)
+            ' The line is not added; the caller shows the error and closes the dialog without setting IdBoton to 1.
+            Throw New Exception("No se pudo agregar el articulo, por favor intente nuevamente")
         End If
     End Sub
 
