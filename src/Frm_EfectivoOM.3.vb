@@ -223,7 +223,7 @@ Partial Public Class Frm_EfectivoOM
             Me.Close()
             MyBase.Dispose()
         Catch ex As Exception
-            ex.ToString()
+            FrmMensaje_SoloAceptar.Show(ex.Message, "Información del Sistema")
         End Try
 
     End Sub
