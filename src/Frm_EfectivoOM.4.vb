@@ -471,7 +471,7 @@ Partial Public Class Frm_EfectivoOM
 
     Private Sub Txt_serial_KeyDown(sender As Object, e As KeyEventArgs) Handles Txt_serial.KeyDown
         If e.KeyCode = Keys.Enter Then
-            If Txt_Montous.Text < 0 Then
+            If Txt_Montous.TextLength = 0 OrElse Txt_Montous.Text < 0 Then
                 FrmMensaje_SoloAceptar.Show("Debe agregar un monto", "Información del Sistema")
                 Txt_serial.Focus()
                 Return
