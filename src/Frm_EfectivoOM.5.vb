@@ -126,6 +126,7 @@ Partial Public Class Frm_EfectivoOM
                         Btn_e100.Checked = True
                         CodMoneda = "EUR"
                         ValorUsd = 100
+                        SolicitaSerial()
                         Exit Select
                     End If
                     If Btn_PesoM.Checked Then
