@@ -178,7 +178,7 @@ Partial Public Class Frm_EfectivoOM_Anticipo
             Me.Close()
             Me.Dispose()
         Catch ex As Exception
-            ex.ToString()
+            FrmMensaje_SoloAceptar.Show(ex.Message, "Información del Sistema")
         End Try
     End Sub
 
