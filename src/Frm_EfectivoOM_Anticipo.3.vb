@@ -193,7 +193,7 @@ Partial Public Class Frm_EfectivoOM_Anticipo
     Private Sub Txt_serial_KeyDown(sender As Object, e As KeyEventArgs) Handles Txt_serial.KeyDown
         If e.KeyCode = Keys.Return Then
 
-            If Txt_Montous.Text < 0 Then
+            If Txt_Montous.TextLength = 0 OrElse Txt_Montous.Text < 0 Then
                 FrmMensaje_SoloAceptar.Show("Debe agregar un monto", "Información del Sistema")
                 Txt_serial.Focus()
                 Exit Sub
@@ -348,6 +348,7 @@ Partial Public Class Frm_EfectivoOM_Anticipo
                         Btn_e100.Checked = True
                         CodMoneda = "EUR"
                         ValorUsd = 100
+                        SolicitaSerial()
                         Exit Sub
                     ElseIf Btn_PesoM.Checked = True Then
                         Btn_p20mil.Checked = True
