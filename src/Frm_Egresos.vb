@@ -118,15 +118,25 @@ Public Class Frm_Egresos
 
 
                 Try
-                    ' The receipt report runs before Guardar, so printing happens while the
-                    ' withdrawal is not yet stored.
+                    ' The withdrawal is stored first; the receipt report runs only once Guardar
+                    ' has succeeded.
+                    resp = Guardar()
+
+                    ' The service returns "0" on success. Any other string, including an exception
+                    ' message from Guardar, is error text and is shown to the cashier.
+                    If resp <> "0" Then
+                        FrmMensaje_SoloAceptar.Show("No se pudo guardar el egreso de caja", "Información de sistema")
+                        MsgBox(resp)
+                        Exit Sub
+                    End If
+
                     Data_Reporte = Nothing
                     Data_Reporte1 = Nothing
                     Reporte = "ReciboEgreso"
                     Dim RForm As New ReportsLaunch
                     If RForm.Created = False Then
-                        ' With automatic printing on, the report opens modeless and saving goes
-                        ' ahead at once. Otherwise ShowDialog blocks until the cashier closes the
+                        ' With automatic printing on, the report opens modeless and the form goes
+                        ' on at once. Otherwise ShowDialog blocks until the cashier closes the
                         ' report.
                         If ConfigPOS.ImprimirDocAuto = True Then
                             RForm.Show()
@@ -146,24 +156,14 @@ Public Class Frm_Egresos
                         End If
                     End If
 
-                    ' Cerramos el splash si está abierto antes de guardar el egreso
+                    ' Cerramos el splash si está abierto tras guardar el egreso
                     Try
                         CerrarSplashRobusto()
                     Catch
                     End Try
 
-                    resp = Guardar()
-
-                    ' The service returns "0" on success. Any other string, including an exception
-                    ' message from Guardar, is error text and is shown to the cashier.
-                    If resp = "0" Then
-                        ' Fetches the next correlative before the form closes below.
-                        LimpiarControles()
-                    Else
-                        FrmMensaje_SoloAceptar.Show("No se pudo guardar el egreso de caja", "Información de sistema")
-                        MsgBox(resp)
-                        Exit Sub
-                    End If
+                    ' Fetches the next correlative before the form closes below.
+                    LimpiarControles()
 
                 Catch ex As Exception
                     Try
@@ -178,7 +178,7 @@ Public Class Frm_Egresos
                 Me.Close()
                 Me.Dispose()
             Catch ex As Exception
-
+                FrmMensaje_SoloAceptar.Show(ex.Message, "Información de sistema")
             End Try
         End If
     End Sub
