@@ -89,8 +89,8 @@ Public Class Frm_FechaContabilizacion
                 Return
             End If
 
-            ' CDec throws on text that is not a number. The empty Catch at the end then ends the
-            ' click with no message, and this form stays open.
+            ' CDec throws on text that is not a number. The Catch at the end then shows the
+            ' error message, and this form stays open.
             If CDec(Txt_TasaUSD.Text) = 0 Then
                 FrmMensaje_SoloAceptar.Show("La tasa de Cambio USD debe ser mayor a cero", "Información del sistema")
                 Txt_TasaUSD.Focus()
@@ -403,7 +403,8 @@ Public Class Frm_FechaContabilizacion
             Me.Dispose()
             Exit Sub
 
-        Catch
+        Catch ex As Exception
+            FrmMensaje_SoloAceptar.Show("Error al aplicar la fecha de contabilización: " & ex.Message, "Información del sistema")
         End Try
 
 
