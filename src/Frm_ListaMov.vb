@@ -169,7 +169,7 @@ Public Class Frm_ListaMov
         End Try
     End Sub
     ''' <summary>
-    ''' The grid shows TipoCobro, Monto and MontoUsd. TotalizarTotalesOM reads its own column names,
+    ''' The grid shows TipoCobro, Monto and MontoUsd. TotalizarTotalesOM sums Monto and MontoUsd,
     ''' and any failure there leaves both totals at 0.00.
     ''' </summary>
     Private Sub FormatoTotalesOM(ByVal datosConsultados As DataSet)
@@ -555,7 +555,7 @@ Public Class Frm_ListaMov
         txt_totalOM.Text = FormatNumber(total_USD, 2)
     End Sub
     ''' <summary>
-    ''' Reads Montovuelto and TotalUSD. If either is absent from the bound table, the catch leaves
+    ''' Reads Monto and MontoUsd. If either is absent from the bound table, the catch leaves
     ''' both boxes at 0.00.
     ''' </summary>
     Private Sub TotalizarTotalesOM()
@@ -564,8 +564,8 @@ Public Class Frm_ListaMov
         Dim dtaux As New DataTable
         dtaux = Data_Auditoria.DataSource
         Try
-            total = (From row In dtaux Select row.Field(Of Decimal)("Montovuelto")).Sum
-            total_USD = (From row In dtaux Select row.Field(Of Decimal)("TotalUSD")).Sum
+            total = (From row In dtaux Select row.Field(Of Decimal)("Monto")).Sum
+            total_USD = (From row In dtaux Select row.Field(Of Decimal)("MontoUsd")).Sum
         Catch ex As Exception
         End Try
         txt_total.Text = FormatNumber(total, 2)
