@@ -256,7 +256,7 @@ Public Class frm_ListaPrecioSelect
                 '// si es medible es igual a la cantidad, de lo contrario es la cantidad
                 If Frm_Cotizacion.Grd_Articulos.Rows(Fila).Cells("ArtMedible").Value = True Then
                     Cantidad = 1
-                    Frm_Cotizacion.Peso = Cantidad
+                    Frm_Cotizacion.Peso = Frm_Cotizacion.Grd_Articulos.Rows(Fila).Cells("Cantidad").Value
                     Frm_Cotizacion.MontoPeso = True
                 Else
                     Cantidad = Frm_Cotizacion.Grd_Articulos.Rows(Fila).Cells("Cantidad").Value
@@ -322,7 +322,7 @@ Public Class frm_ListaPrecioSelect
                 '// si es medible es igual a la cantidad, de lo contrario es la cantidad
                 If Frm_NotaDeEntrega.grd_articulos.Rows(Fila).Cells("ArtMedible").Value = True Then
                     Cantidad = 1
-                    Frm_NotaDeEntrega.Peso = Cantidad
+                    Frm_NotaDeEntrega.Peso = Frm_NotaDeEntrega.grd_articulos.Rows(Fila).Cells("Cantidad").Value
                     Frm_NotaDeEntrega.MontoPeso = True
                 Else
                     Cantidad = Frm_NotaDeEntrega.grd_articulos.Rows(Fila).Cells("Cantidad").Value
@@ -388,7 +388,7 @@ Public Class frm_ListaPrecioSelect
                 '// si es medible es igual a la cantidad, de lo contrario es la cantidad
                 If Frm_NotaDebito.grd_articulos.Rows(Fila).Cells("ArtMedible").Value = True Then
                     Cantidad = 1
-                    Frm_NotaDebito.Peso = Cantidad
+                    Frm_NotaDebito.Peso = Frm_NotaDebito.grd_articulos.Rows(Fila).Cells("Cantidad").Value
                     Frm_NotaDebito.MontoPeso = True
                 Else
                     Cantidad = Frm_NotaDebito.grd_articulos.Rows(Fila).Cells("Cantidad").Value
