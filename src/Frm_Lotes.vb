@@ -131,7 +131,7 @@ Public Class Frm_Lotes
                 Frm_Monto.Text = "Ingrese Cantidad"
                 Frm_Monto.txt_filtro.MaxLength = 10
                 Frm_Monto.Lbl_nombre.Text = "Cantidad"
-                Frm_Monto.PermiteDecimal = False
+                Frm_Monto.PermiteDecimal = PermiteDecimal
                 Frm_Monto.Caso = "CANTIDADLOTE"
                 Frm_Monto.Label1.Text = Txt_CodLote.Text
                 ' Suggests the remaining quantity. For example, CantidadMax 12 with 5 assigned
@@ -151,7 +151,7 @@ Public Class Frm_Lotes
                 Frm_Monto.Text = "Ingrese Cantidad"
                 Frm_Monto.txt_filtro.MaxLength = 10
                 Frm_Monto.Lbl_nombre.Text = "Cantidad"
-                Frm_Monto.PermiteDecimal = False
+                Frm_Monto.PermiteDecimal = PermiteDecimal
                 Frm_Monto.txt_filtro.Enabled = True
                 Frm_Monto.Caso = "CANTIDADLOTE"
                 Frm_Monto.Label1.Text = Txt_CodLote.Text
