@@ -106,7 +106,7 @@ Public Class Frm_LotesNC
                 Frm_Monto.Text = "Ingrese Cantidad"
                 Frm_Monto.txt_filtro.MaxLength = 10
                 Frm_Monto.Lbl_nombre.Text = "Cantidad"
-                Frm_Monto.PermiteDecimal = False
+                Frm_Monto.PermiteDecimal = PermiteDecimal
                 Frm_Monto.Caso = "CANTIDADLOTENC"
                 Frm_Monto.Label1.Text = Txt_CodLote.Text 'Codigo de Lote
                 ' Prefills the quantity still to assign, with CantidadMax 5 and 3 assigned giving
@@ -128,7 +128,7 @@ Public Class Frm_LotesNC
                 Frm_Monto.Text = "Ingrese Cantidad"
                 Frm_Monto.txt_filtro.MaxLength = 10
                 Frm_Monto.Lbl_nombre.Text = "Cantidad"
-                Frm_Monto.PermiteDecimal = False
+                Frm_Monto.PermiteDecimal = PermiteDecimal
                 Frm_Monto.txt_filtro.Enabled = True
                 Frm_Monto.Caso = "CANTIDADLOTENC"
                 Frm_Monto.Label1.Text = Txt_CodLote.Text 'Codigo de Lote
