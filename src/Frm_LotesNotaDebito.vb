@@ -104,7 +104,7 @@ Public Class Frm_LotesNotaDebito
                 Frm_Monto.Text = "Ingrese Cantidad"
                 Frm_Monto.txt_filtro.MaxLength = 10
                 Frm_Monto.Lbl_nombre.Text = "Cantidad"
-                Frm_Monto.PermiteDecimal = False
+                Frm_Monto.PermiteDecimal = PermiteDecimal
                 Frm_Monto.Caso = "CANTIDADLOTE_NOTA_DEBITO"
 
                 Frm_Monto.Label1.Text = Txt_CodLote.Text
@@ -126,13 +126,15 @@ Public Class Frm_LotesNotaDebito
                 Frm_Monto.Text = "Ingrese Cantidad"
                 Frm_Monto.txt_filtro.MaxLength = 10
                 Frm_Monto.Lbl_nombre.Text = "Cantidad"
-                Frm_Monto.PermiteDecimal = False
+                Frm_Monto.PermiteDecimal = PermiteDecimal
                 Frm_Monto.txt_filtro.Enabled = True
                 Frm_Monto.Caso = "CANTIDADLOTE_NOTA_DEBITO"
 
                 Frm_Monto.Label1.Text = Txt_CodLote.Text
                 Frm_Monto.txt_filtro.Text = FormatNumber((CantidadMax - Lotes.AsEnumerable().Sum(Function(row) row.Field(Of Decimal)("Cantidad"))), If(PermiteDecimal, 2, 0))
                 Frm_Monto.txt_filtro.TextAlign = HorizontalAlignment.Right
+                Frm_Monto.CantidadMax = (CantidadMax)
+                Frm_Monto.ExistenciaLote = ExistenciaLote
 
                 Frm_Monto.txt_filtro.SelectAll()
                 Frm_Monto.txt_filtro.Focus()
