@@ -276,8 +276,8 @@ Partial Public Class Frm_Main
     Dim DrSerialLinea = DatosFactura.Tables("LINE").Select($"ArtSerializado = {True} or ArtIMEI = {True}")
     If DrSerialLinea.Count > 0 Then
       For Each Reg As DataRow In DrSerialLinea
-        Dim Serial As String = Reg.Item("Serial")
-        Dim IMEI As String = Reg.Item("IMEI")
+        Dim Serial As String = Reg.Item("Serial").ToString
+        Dim IMEI As String = Reg.Item("IMEI").ToString
         ' Lines with neither a serial nor an IMEI get no SERIAL row.
         If String.IsNullOrWhiteSpace(Serial.ToString) And
             String.IsNullOrWhiteSpace(IMEI.ToString) Then
@@ -322,7 +322,7 @@ Partial Public Class Frm_Main
                     Dim NumSerial As String = Serial.Item("Serial")
                     'Verifica que el serial no esté vacío, si esta vacío se cancela la remoción del valor del serial
                     If NumSerial.ToString.Length = 0 Then
-                      Exit Sub
+                      Exit Try
                     End If
                     Result = Ws.UpdateSerialDisponible(LineaArticulo.Item("CodArticulo"), LineaArticulo.Item("CodigoAlmacen"), NumSerial, Estado)
                   Catch ex As Exception
@@ -334,7 +334,7 @@ Partial Public Class Frm_Main
                     Dim NumSerial As String = Serial.Item("IMEI")
                     'Verifica que el serial no esté vacío, si esta vacío se cancela la remoción del valor del serial
                     If NumSerial.ToString.Length = 0 Then
-                      Exit Sub
+                      Exit Try
                     End If
                     Result = Ws.UpdateIMEIDisponible(LineaArticulo.Item("CodArticulo"), LineaArticulo.Item("CodigoAlmacen"), NumSerial, Estado)
                   Catch ex As Exception
