@@ -33,20 +33,20 @@ Partial Public Class Frm_Main
                             Try
                                 Dim seria As String = fila1("Serial")
                                 If seria.ToString.Length = 0 Then
-                                    Exit Sub
+                                    Exit Try
                                 End If
                                 ' Estado is passed through unchanged as the availability state
                                 ' sent for this serial in the line's warehouse.
                                 rtn = Ws.UpdateSerialDisponible(DatosFactura.Tables("LINE").Rows(RowIndex)("CodArticulo"), DatosFactura.Tables("LINE").Rows(RowIndex)("CodigoAlmacen"), seria, Estado)
                             Catch ex As Exception
-
+                                MsgBox(ex.Message)
                             End Try
                         End If
                         If ConfigPOS.VentArticIMEI Then
                             Try
                                 Dim IMEI As String = fila1("IMEI")
                                 If IMEI.ToString.Length = 0 Then
-                                    Exit Sub
+                                    Exit Try
                                 End If
                                 rtn = Ws.UpdateIMEIDisponible(DatosFactura.Tables("LINE").Rows(RowIndex)("CodArticulo"), DatosFactura.Tables("LINE").Rows(RowIndex)("CodigoAlmacen"), IMEI, Estado)
                             Catch ex As Exception
@@ -61,7 +61,7 @@ Partial Public Class Frm_Main
                 If ConfigPOS.VentArticSerializado Then
                     Try
                         If IsDBNull(DatosFactura.Tables("LINE").Rows(RowIndex)("Serial")) Or DatosFactura.Tables("LINE").Rows(RowIndex)("Serial") = "" Then
-                            Exit Sub
+                            Exit Try
                         End If
                         Dim seria As String = DatosFactura.Tables("LINE").Rows(RowIndex)("Serial")
                         If seria.ToString.Length = 0 Then
