@@ -37,6 +37,8 @@ Partial Public Class Frm_Main
             ' Refuses when stock is zero or one more unit would exceed it; e.g. stock 3 with 3
             ' already invoiced gives 4 > 3, so it is blocked.
             If DatosArticulos.Tables(1).Rows(0)("Existencia") <= 0 Or CantCombo + 1 > DatosArticulos.Tables(1).Rows(0)("Existencia") Then
+                EvaluarCombo = False
+                AumentaCantCombo = False
                 FrmMensaje_SoloAceptar.Show("Existencia del combo agotada", "Información del Sistema")
                 txt_barra.Focus()
                 Exit Sub
