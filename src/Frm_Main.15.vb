@@ -53,9 +53,9 @@ Partial Public Class Frm_Main
                     Next
                     If EvaluarCombo = True Then
 
-                        ' The FormaLibre line limit is skipped for delivery notes. It is counted
-                        ' against rows already on the invoice, before the header is added.
-                        If UCase(ConfigCaja.ModeloImpresora) = UCase("FormaLibre") And Chk_NotaEntrega.Checked = False And DatosFactura.Tables("LINE").Rows.Count >= ConfigPOS.CantidadArticulosFormaLibre Then
+                        ' The FormaLibre line limit is skipped for delivery notes. It must leave
+                        ' room for the header and its first component.
+                        If UCase(ConfigCaja.ModeloImpresora) = UCase("FormaLibre") And Chk_NotaEntrega.Checked = False And DatosFactura.Tables("LINE").Rows.Count + 1 >= ConfigPOS.CantidadArticulosFormaLibre Then
                             FrmMensaje_SoloAceptar.Show("Ha alcanzado el limite de artículos para el modelo de impresora actual", "Información de sistema")
                             Exit Sub
                         End If
@@ -205,13 +205,13 @@ Partial Public Class Frm_Main
                             PrecioTotalLinea = PrecioUsdCombo * ConfigPOS.TasaCambio.TasaUsd
                             PrecioTotalLineaUsd = PrecioUsdCombo
 
-                            ' The exempt amount or tax amount is for Cantidad units and does not
-                            ' apply FactorUM. For example, 90 Bs × 2 × 16% = 28.80 Bs of tax.
+                            ' The exempt amount or tax amount is for Cantidad units and applies
+                            ' FactorUM, as TotalLinea does. For example, 90 Bs × 2 × 16% = 28.80 Bs of tax.
                             If DatosArticulos.Tables(0).Rows(0).Item("PorcImpuesto") = 0 Then
-                                MontoExcento = (CDbl(PrecioTotalLinea) * Cantidad)
+                                MontoExcento = (CDbl(PrecioTotalLinea) * DatosArticulos.Tables(0).Rows(0).Item("FactorUM") * Cantidad)
                             Else
-                                MontoIvaUSD = CDbl(PrecioTotalLineaUsd) * Cantidad * (DatosArticulos.Tables(0).Rows(0).Item("PorcImpuesto") / 100)
-                                MontoImpuesto = CDbl(PrecioTotalLinea) * Cantidad * (DatosArticulos.Tables(0).Rows(0).Item("PorcImpuesto") / 100)
+                                MontoIvaUSD = CDbl(PrecioTotalLineaUsd) * DatosArticulos.Tables(0).Rows(0).Item("FactorUM") * Cantidad * (DatosArticulos.Tables(0).Rows(0).Item("PorcImpuesto") / 100)
+                                MontoImpuesto = CDbl(PrecioTotalLinea) * DatosArticulos.Tables(0).Rows(0).Item("FactorUM") * Cantidad * (DatosArticulos.Tables(0).Rows(0).Item("PorcImpuesto") / 100)
                             End If
 
                             Dim CodigoIva As String = DatosArticulos.Tables(0).Rows(0).Item("Impuesto")
@@ -485,6 +485,7 @@ Partial Public Class Frm_Main
                     PintarCeldasEspeciales(Indice)
 
                 Catch ex As Exception
+                    FrmMensaje_SoloAceptar.Show(ex.Message, "Información de sistema")
                     txt_barra.Text = ""
                 End Try
 
