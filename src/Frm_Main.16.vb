@@ -457,6 +457,7 @@ Partial Public Class Frm_Main
 
             ' On any failure, SumaFactura runs over whatever the tables now hold and
             ' GRecalculoPromo is cleared. Removals already done stay in place.
+            FrmMensaje_SoloAceptar.Show(ex.Message, "Información del Sistema")
             SumaFactura()
             txt_barra.Focus()
             GRecalculoPromo = False
@@ -517,6 +518,9 @@ Partial Public Class Frm_Main
             Else
                 Select Case Globales.ConfigBalanza.CodModeloBalanza
                     Case "2", "3" 'Codigo Itronix Escalas SNR-7000(Helada)-SNR-9000(Nevera) , PE20
+                        If PuertotCOM_Balanza2.IsOpen Then
+                            PuertotCOM_Balanza2.Close()
+                        End If
                         PuertotCOM_Balanza2.PortName = Globales.ConfigCaja.PuertoBal
                         PuertotCOM_Balanza2.BaudRate = Globales.ConfigBalanza.BaudRate
                         PuertotCOM_Balanza2.Parity = Globales.ConfigBalanza.Parity
@@ -529,6 +533,9 @@ Partial Public Class Frm_Main
                             PuertotCOM_Balanza2.Open()
                         End If
                     Case "7" 'Codigo Itronix Balanza HP-6000
+                        If PuertotCOM_Balanza2.IsOpen Then
+                            PuertotCOM_Balanza2.Close()
+                        End If
                         PuertotCOM_Balanza2.PortName = Globales.ConfigCaja.PuertoBal
                         PuertotCOM_Balanza2.BaudRate = Globales.ConfigBalanza.BaudRate
                         PuertotCOM_Balanza2.Parity = Globales.ConfigBalanza.Parity
