@@ -49,7 +49,7 @@ Partial Public Class Frm_Main
             ' promotion text still counts when its discount percentage is above zero.
             isArtPromRow = Not String.IsNullOrEmpty(row.Cells("TienePromocion").Value?.ToString()) AndAlso row.Cells("TienePromocion").Value?.ToString() <> ""
             If isArtPromRow = False Then
-                isArtPromRow = row.Cells("PorcDescuento").Value > 0
+                isArtPromRow = Not IsDBNull(row.Cells("PorcDescuento").Value) AndAlso row.Cells("PorcDescuento").Value > 0
             End If
 
         End If
@@ -93,11 +93,13 @@ Partial Public Class Frm_Main
             Select Case columnName
                 Case "CodArticulo"
                     ' Pintar Código en la parte superior izquierda
-                    g.DrawString(row.Cells("CodArticulo").Value?.ToString(),
-                                New Font("Segoe UI", 9, FontStyle.Bold),
-                                CodArtBrush,
-                                e.CellBounds.Left + 6,
-                                e.CellBounds.Top + 15)
+                    Using fuenteCodigo As New Font("Segoe UI", 9, FontStyle.Bold)
+                        g.DrawString(row.Cells("CodArticulo").Value?.ToString(),
+                                    fuenteCodigo,
+                                    CodArtBrush,
+                                    e.CellBounds.Left + 6,
+                                    e.CellBounds.Top + 15)
+                    End Using
                     ' Handled = True stops the grid from painting default content over the custom
                     ' drawing.
                     e.Handled = True
@@ -107,7 +109,7 @@ Partial Public Class Frm_Main
                     g.SmoothingMode = SmoothingMode.AntiAlias
 
                     Dim descripcion As String = row.Cells("Descripcion").Value?.ToString()
-                    Dim fuenteDescripcion As New Font("Segoe UI", 9.5, FontStyle.Bold)
+                    Using fuenteDescripcion As New Font("Segoe UI", 9.5, FontStyle.Bold), fuenteUnidad As New Font("Segoe UI", 8.5), fuenteCodBarra As New Font("Segoe UI", 9)
                     Dim anchoDisponible As Integer = e.CellBounds.Width - 10 ' Margen de 5px a cada lado
                     Dim altoLinea As Integer = 45 ' Altura mínima para el texto (ajustar según fuente)
 
@@ -116,7 +118,7 @@ Partial Public Class Frm_Main
 
                     ' NoWrap with ellipsis keeps a long description on one line inside the 22-px
                     ' rectangle, so it cannot run into the unit line drawn 18 px lower.
-                    Dim formatoDescripcion As New StringFormat() With {
+                    Using formatoDescripcion As New StringFormat() With {
                             .Trimming = StringTrimming.EllipsisCharacter,
                             .FormatFlags = StringFormatFlags.NoWrap
                     }
@@ -128,17 +130,19 @@ Partial Public Class Frm_Main
 
                     ' Pintar Unidad Medida (debajo de la descripción)
                     g.DrawString(row.Cells("ArtUMVenta").Value?.ToString(),
-                                 New Font("Segoe UI", 8.5),
+                                 fuenteUnidad,
                                  descBrush,
                                  e.CellBounds.Left + 5,
                                  topPosition + 18) ' Ajusta posición vertical
 
                     ' Pintar Código Barra (debajo de la unidad de medida)
                     g.DrawString(row.Cells("CodBarra").Value?.ToString(),
-                                 New Font("Segoe UI", 9),
+                                 fuenteCodBarra,
                                  codBarBrush,
                                  e.CellBounds.Left + 5,
                                  topPosition + 32) ' Ajusta posición vertical
+                    End Using
+                    End Using
 
                     e.Handled = True
 
@@ -275,6 +279,13 @@ Partial Public Class Frm_Main
             If RowLine.Length = 0 Then Return Color.LightGray ' No encontrada 
 
             Dim rowLinea As DataRow = RowLine(0) ' Fila de LINE encontrada
+
+            ' Lotes: comparar la cantidad con la suma asignada en LOTES, que enlaza la línea por
+            ' NroLineaFactura.
+            If tablaDetalle = "LOTES" Then
+                Dim cantidadLotes As Decimal = (From row In DatosFactura.Tables(tablaDetalle) Where row("NroLineaFactura") = nroLinea).Sum(Function(r As DataRow) r.Field(Of Decimal)("Cantidad"))
+                Return If(CDec(rowLinea("Cantidad")) = cantidadLotes, Color.LightGreen, Color.Orange)
+            End If
 
             ' Comprobar agrupación básica para artículos por cantidad (Serializados, Imeis)
             If ConfigPOS.AgruparArtSerializados Then
