@@ -183,7 +183,7 @@ Partial Public Class Frm_Main
                             Frm_ArtAlternativos.CodAlmacen = grd_articulos.Rows(ArtSelected).Cells("CodigoAlmacen").Value
                             Frm_ArtAlternativos.Lbl_CodCombo.Text = CodCombo
                             Frm_ArtAlternativos.Txt_Descripcion.Text = grd_articulos.Rows(ArtSelected).Cells("Descripcion").Value
-                            Frm_ArtAlternativos.Lbl_CodArt.Text = CodCombo
+                            Frm_ArtAlternativos.Lbl_CodArt.Text = codprod
                             Frm_ArtAlternativos.CodListaArtAlt = grd_articulos.Rows(ArtSelected).Cells("CodListaArtAlt").Value
                             Frm_ArtAlternativos.cantidad = grd_articulos.Rows(ArtSelected).Cells("Cantidad").Value
                             Frm_ArtAlternativos.NLinea = NumLinea
@@ -201,7 +201,11 @@ Partial Public Class Frm_Main
                             Frm_ArtAlternativos.CodAlmacen = grd_articulos.Rows(ArtSelected).Cells("CodigoAlmacen").Value
                             Frm_ArtAlternativos.Lbl_CodCombo.Text = CodCombo
                             Frm_ArtAlternativos.Txt_Descripcion.Text = grd_articulos.Rows(ArtSelected).Cells("Descripcion").Value
-                            Frm_ArtAlternativos.Lbl_CodArt.Text = CodCombo
+                            Frm_ArtAlternativos.Lbl_CodArt.Text = codprod
+                            Frm_ArtAlternativos.CodListaArtAlt = grd_articulos.Rows(ArtSelected).Cells("CodListaArtAlt").Value
+                            Frm_ArtAlternativos.cantidad = grd_articulos.Rows(ArtSelected).Cells("Cantidad").Value
+                            Frm_ArtAlternativos.NLinea = NumLinea
+                            Frm_ArtAlternativos.Combo = DtCombs
                         End If
 
 
@@ -551,6 +555,7 @@ Partial Public Class Frm_Main
                                 Frm_Seriales.ArtIMEI = grd_articulos.Rows(ArtSelected).Cells("ArtIMEI").Value
                                 Frm_Seriales.CantidadMax = grd_articulos.Rows(ArtSelected).Cells("Cantidad").Value
                                 Frm_Seriales.NumFactura = Me.Lbl_NroFactura.Text
+                                Frm_Seriales.DtSeriales = DtSeriales
                             End If
 
                         Else
@@ -636,6 +641,7 @@ Partial Public Class Frm_Main
                                 Frm_Seriales.ArtIMEI = grd_articulos.Rows(ArtSelected).Cells("ArtIMEI").Value
                                 Frm_Seriales.CantidadMax = grd_articulos.Rows(ArtSelected).Cells("Cantidad").Value
                                 Frm_Seriales.NumFactura = Me.Lbl_NroFactura.Text
+                                Frm_Seriales.DtSeriales = DtSeriales
                             End If
 
                         Else
@@ -872,6 +878,9 @@ Partial Public Class Frm_Main
                     Frm_Lotes.CodArticulo = codprod
                     Frm_Lotes.Txt_Descripcion.Text = grd_articulos.Rows(ArtSelected).Cells("Descripcion").Value
                     Frm_Lotes.Lbl_CodArt.Text = codprod
+                    Frm_Lotes.NLinea = grd_articulos.Rows(ArtSelected).Cells("NumLineas").Value
+                    Frm_Lotes.CantidadMax = grd_articulos.Rows(ArtSelected).Cells("Cantidad").Value
+                    Frm_Lotes.Lotes = DtLote
                 End If
 
             ElseIf grd_articulos.Rows(ArtSelected).Cells("CodigoAlmacen").Selected = True Then
@@ -976,6 +985,9 @@ Partial Public Class Frm_Main
                     Frm_Ubicaciones.CodArticulo = codprod
                     Frm_Ubicaciones.Txt_Descripcion.Text = grd_articulos.Rows(ArtSelected).Cells("Descripcion").Value
                     Frm_Ubicaciones.Lbl_CodArt.Text = codprod
+                    Frm_Ubicaciones.NLinea = grd_articulos.Rows(ArtSelected).Cells("NumLineas").Value
+                    Frm_Ubicaciones.CantidadMax = grd_articulos.Rows(ArtSelected).Cells("Cantidad").Value
+                    Frm_Ubicaciones.Ubicaciones = DtUbicacion
                 End If
 
             ElseIf grd_articulos.Rows(ArtSelected).Cells("CodRetISLR").Selected Then
@@ -1042,6 +1054,7 @@ Partial Public Class Frm_Main
             End If
             txt_barra.Focus()
         Catch ex As Exception
+            FrmMensaje_SoloAceptar.Show(ex.Message, "Informacion del Sistema")
             txt_barra.Focus()
         End Try
 
