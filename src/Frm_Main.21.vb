@@ -250,17 +250,16 @@ Partial Public Class Frm_Main
                 End If
 
                 If Fila.Item("PorcImpuesto") > 0 Then
-                    Fila.Item("TotalLinea") = Precio * Fila.Item("Cantidad")
+                    Fila.Item("TotalLinea") = Fila.Item("Precio") * Fila.Item("Cantidad")
                     ' Tax is charged on the total after the discount. Example: (100 - 12) at 16%
                     ' gives 14.08.
                     Fila.Item("MontoImpuesto") = (Fila.Item("TotalLinea") - MontoDescuento) * Fila.Item("PorcImpuesto") / 100
                 Else
                     ' Tax-free lines carry their amount in Exento, and MontoImpuesto is not set
                     ' here.
-                    Fila.Item("Exento") = Precio * Fila.Item("Cantidad")
-                    Fila.Item("TotalLinea") = Precio * Fila.Item("Cantidad")
+                    Fila.Item("Exento") = Fila.Item("Precio") * Fila.Item("Cantidad")
+                    Fila.Item("TotalLinea") = Fila.Item("Precio") * Fila.Item("Cantidad")
                 End If
-                Exit For
             Next Fila
         Next
 
