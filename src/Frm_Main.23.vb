@@ -181,8 +181,8 @@ Partial Public Class Frm_Main
             ' Each line is stamped with the invoice number currently shown.
             DatosFactura.Tables("LINE").Rows(i)("NumFactura") = Lbl_NroFactura.Text
 
-            ' This expects the lookup to return at least one row, even though the check above only
-            ' guards the fixed-price re-read.
+            ' Lines whose item has no row in the lookup keep their current values.
+            If ds.Tables(0).Rows.Count = 0 Then Continue For
             If ds.Tables(0).Rows(0)("PorcImpuesto") = 0 Then
                 DatosFactura.Tables("LINE").Rows(i)("Exento") = DatosFactura.Tables("LINE").Rows(i)("TotalLinea")
             Else
