@@ -281,7 +281,7 @@ Partial Public Class Frm_Main
                 Frm_ArqueoCaja_X.ShowDialog()
             End If
         Catch ex As Exception
-
+            Exit Sub
         End Try
         ' Also stops when no closing is due, so each start of this timer runs a single check.
         TimerVerificacionCorteZ.Stop()
