@@ -71,6 +71,7 @@ Partial Public Class Frm_Main
             WsSTDA.AutorizationTokenValue = AuthorizationToken
 
         Catch ex As Exception
+            TimerRefreshToken.Stop()
             Try
                 Dim F As New Login_Login
                 F.Text = "Caja Bloqueada"
@@ -80,6 +81,7 @@ Partial Public Class Frm_Main
 
             Catch
             End Try
+            TimerRefreshToken.Start()
 
         End Try
     End Sub
@@ -158,7 +160,10 @@ Partial Public Class Frm_Main
                     ' ConfigCaja.RFID values are read just on that first open.
                     If Not PuertoAbierto Then
                         PuertoAbierto = AbrirPuertoRFID()
-                        If Not PuertoAbierto Then Exit Sub
+                        If Not PuertoAbierto Then
+                            CerrarSplashRobusto()
+                            Exit Sub
+                        End If
                         PuertoAbierto = True
                     End If
                     RFIDBuscarProducto()
@@ -167,7 +172,12 @@ Partial Public Class Frm_Main
                     Catch ex As Exception
                     End Try
                 End If
-            Catch
+            Catch ex As Exception
+                Try
+                    CerrarSplashRobusto()
+                Catch
+                End Try
+                FrmMensaje_SoloAceptar.Show("No se pudo completar la lectura RFID: " & ex.Message, "Error")
             End Try
         End If
     End Sub
