@@ -87,7 +87,7 @@ Partial Public Class Frm_Main
                 NewRowHDR("SerieSAP") = ConfigCaja.SerieSAP
                 NewRowHDR("Rif") = txt_cedula.Text
                 NewRowHDR("Telefono") = txt_telefono.Text
-                NewRowHDR("Cobrada") = True
+                NewRowHDR("Cobrada") = False
                 ' EnEspera is the flag that makes the sale recoverable as an interrupted sale.
                 NewRowHDR("EnEspera") = True
                 NewRowHDR("EnviadoASAP") = False
@@ -186,10 +186,10 @@ Partial Public Class Frm_Main
                 DatosFactura.Tables("HDR").Rows(0)("FechaVencimiento") = FechaVencimiento
                 DatosFactura.Tables("HDR").Rows(0)("Cobrada") = False
                 DatosFactura.Tables("HDR").Rows(0)("SubTotal") = CDec(RemCurSymbol(txt_subtotal.Text))
-                DatosFactura.Tables("HDR").Rows(0)("PorcDescuento") = 0
+                DatosFactura.Tables("HDR").Rows(0)("PorcDescuento") = If(TipoDescuento = "PorLinea" Or TipoDescuento = "", 0, PorcentajeDescuentoCabecera)
                 DatosFactura.Tables("HDR").Rows(0)("MontoDescuento") = CDec(RemCurSymbol(txt_descuento.Text))
                 DatosFactura.Tables("HDR").Rows(0)("MontoImpuesto") = CDec(RemCurSymbol(txt_iva.Text))
-                DatosFactura.Tables("HDR").Rows(0)("Exento") = DatosFactura.Tables("LINE").AsEnumerable().Where(Function(r) r.Field(Of Decimal)("PorcImpuesto") = 0).Sum(Function(r) r.Field(Of Decimal)("TotalLinea") - r.Field(Of Decimal)("MontoDescuento"))
+                DatosFactura.Tables("HDR").Rows(0)("Exento") = DatosFactura.Tables("LINE").AsEnumerable().Where(Function(r) r.RowState <> DataRowState.Deleted AndAlso r.Field(Of Decimal)("PorcImpuesto") = 0).Sum(Function(r) r.Field(Of Decimal)("TotalLinea") - r.Field(Of Decimal)("MontoDescuento"))
                 DatosFactura.Tables("HDR").Rows(0)("Total") = CDec(RemCurSymbol(txt_total.Text)) - If(ConfigPOS.SumaRetencionEnPago, TotalRetencion, 0)
                 DatosFactura.Tables("HDR").Rows(0)("Retencion") = MontoRetencionIVA
                 If CDec(RemCurSymbol(txt_descuento.Text)) > 0 And TipoDescuento <> "" Then
@@ -200,16 +200,16 @@ Partial Public Class Frm_Main
                 DatosFactura.Tables("HDR").Rows(0)("NoFiscal") = Chk_NotaEntrega.Checked
                 DatosFactura.Tables("HDR").Rows(0)("Comentario") = txt_comentario.Text
                 DatosFactura.Tables("HDR").Rows(0)("MontoDescuentoCabecera") = 0
-                DatosFactura.Tables("HDR").Rows(0)("MontoDescuentoLinea") = DatosFactura.Tables("LINE").AsEnumerable().Sum(Function(r) r.Field(Of Decimal)("MontoDescuento"))
+                DatosFactura.Tables("HDR").Rows(0)("MontoDescuentoLinea") = DatosFactura.Tables("LINE").AsEnumerable().Where(Function(r) r.RowState <> DataRowState.Deleted).Sum(Function(r) r.Field(Of Decimal)("MontoDescuento"))
                 DatosFactura.Tables("HDR").Rows(0)("PorcentajeDescFidel") = PorcDescFidelizacionCliente + PorcDescAdicionalFidelizacion
-                DatosFactura.Tables("HDR").Rows(0)("MontoDescuentoFidel") = DatosFactura.Tables("LINE").AsEnumerable().Sum(Function(r) r.Field(Of Decimal)("MontoDescuentoFidel"))
+                DatosFactura.Tables("HDR").Rows(0)("MontoDescuentoFidel") = DatosFactura.Tables("LINE").AsEnumerable().Where(Function(r) r.RowState <> DataRowState.Deleted).Sum(Function(r) r.Field(Of Decimal)("MontoDescuentoFidel"))
                 DatosFactura.Tables("HDR").Rows(0)("PuntosFidelizacionGanados") = 0
                 DatosFactura.Tables("HDR").Rows(0)("PuntosFidelizacionGastados") = PuntosGastados
                 DatosFactura.Tables("HDR").Rows(0)("PuntosFidelizacionDev") = 0
-                DatosFactura.Tables("HDR").Rows(0)("MontoDescuentoFormPago") = DatosFactura.Tables("LINE").AsEnumerable().Sum(Function(r) r.Field(Of Decimal)("MontoDescuentoFormPago"))
-                DatosFactura.Tables("HDR").Rows(0)("MontoDescuentoFormPagoUsd") = DatosFactura.Tables("LINE").AsEnumerable().Sum(Function(r) r.Field(Of Decimal)("MontoDescuentoFormPagoUsd"))
-                DatosFactura.Tables("HDR").Rows(0)("CodPromocionFormPago") = ""
-                DatosFactura.Tables("HDR").Rows(0)("PorcDescFormPago") = 0
+                DatosFactura.Tables("HDR").Rows(0)("MontoDescuentoFormPago") = DatosFactura.Tables("LINE").AsEnumerable().Where(Function(r) r.RowState <> DataRowState.Deleted).Sum(Function(r) r.Field(Of Decimal)("MontoDescuentoFormPago"))
+                DatosFactura.Tables("HDR").Rows(0)("MontoDescuentoFormPagoUsd") = DatosFactura.Tables("LINE").AsEnumerable().Where(Function(r) r.RowState <> DataRowState.Deleted).Sum(Function(r) r.Field(Of Decimal)("MontoDescuentoFormPagoUsd"))
+                DatosFactura.Tables("HDR").Rows(0)("CodPromocionFormPago") = CodPromocionFormaPago
+                DatosFactura.Tables("HDR").Rows(0)("PorcDescFormPago") = G_PorcDescPromocionFormaPago
                 DatosFactura.Tables("HDR").Rows(0)("EnviadoFactElect") = False
                 DatosFactura.Tables("HDR").Rows(0)("MonedaFE") = "bs"
                 DatosFactura.Tables("HDR").Rows(0)("PorcISLR") = 0
