@@ -126,6 +126,7 @@ Partial Public Class Frm_Main
                         frm.TopMost = True
                         frm.txt_filtro.Focus()
                         frm.ShowDialog()
+                        frm.Dispose()
                     End If
                 End If
             End If
@@ -207,6 +208,7 @@ Partial Public Class Frm_Main
         frm.TopMost = True
         frm.txt_filtro.Focus()
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub Btn_MedioEnvio_Click(sender As Object, e As EventArgs) Handles Btn_MedioEnvio.Click
@@ -218,6 +220,7 @@ Partial Public Class Frm_Main
         frm.TopMost = True
         frm.txt_filtro.Focus()
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
 #End Region
