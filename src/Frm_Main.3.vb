@@ -117,8 +117,10 @@ Partial Public Class Frm_Main
                 Globales.ObtenerCorrelativoFiscalImpresora()
             End If
 
-            ConfigTickera.ImpresoraFactura = DatosCorrelativos.Tables(0).Rows(0)("RutaTickera")
-            ConfigCaja.ImpresoraReportesCRT = DatosCorrelativos.Tables(0).Rows(0)("ImpresoraReportes")
+            If DatosCorrelativos.Tables(0).Rows.Count > 0 Then
+                ConfigTickera.ImpresoraFactura = DatosCorrelativos.Tables(0).Rows(0)("RutaTickera")
+                ConfigCaja.ImpresoraReportesCRT = DatosCorrelativos.Tables(0).Rows(0)("ImpresoraReportes")
+            End If
             txt_cedula.Focus()
 
         Catch ex As Exception
