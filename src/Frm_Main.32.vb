@@ -121,7 +121,8 @@ Partial Public Class Frm_Main
             End If
 
         Catch ex As Exception
-
+            FrmMensaje_SoloAceptar.Show("Error al cargar el almacen preterminado: " & ex.Message, "Información del Sistema")
+            End
         End Try
 
         Almacen.CargarAlmacen(CodAlmacenDefault)
@@ -213,12 +214,12 @@ Partial Public Class Frm_Main
         ' currency swaps them in the same spot.
         Txt_IVAUSD.Size = New Size(txt_iva.Width, txt_iva.Height)
         Txt_RetencionUSD.Size = New Size(txt_retencion.Width, txt_retencion.Height)
-        Txt_SubTotalUSD.Size = New Size(Txt_SubTotalUSD.Width, Txt_SubTotalUSD.Height)
+        Txt_SubTotalUSD.Size = New Size(txt_subtotal.Width, txt_subtotal.Height)
 
         Txt_DescuentoUSD.Location = New Point(txt_descuento.Left, txt_descuento.Top)
         Txt_IVAUSD.Location = New Point(txt_iva.Left, txt_iva.Top)
         Txt_RetencionUSD.Location = New Point(txt_retencion.Left, txt_retencion.Top)
-        Txt_SubTotalUSD.Location = New Point(Txt_SubTotalUSD.Left, Txt_SubTotalUSD.Top)
+        Txt_SubTotalUSD.Location = New Point(txt_subtotal.Left, txt_subtotal.Top)
         Txt_DescuentoUSD.Visible = False
         Txt_IVAUSD.Visible = False
         Txt_RetencionUSD.Visible = False
