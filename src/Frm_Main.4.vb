@@ -80,7 +80,7 @@ Partial Public Class Frm_Main
                     End If
                 End If
                 If DatosCliente.Tables.Count > 0 AndAlso DatosCliente.Tables(0).Rows.Count > 0 Then
-                    If DatosCliente.Tables(0).Rows(0).Item("Fidelizacion") Then
+                    If Not IsDBNull(DatosCliente.Tables(0).Rows(0).Item("Fidelizacion")) AndAlso DatosCliente.Tables(0).Rows(0).Item("Fidelizacion") Then
                         LLamarGlobo(Me, "El cliente se encuentra fidelizado", "Fidelización", Me, False)
                     End If
 
@@ -106,8 +106,9 @@ Partial Public Class Frm_Main
                         ' Lines already on the invoice are repriced only when the setting allows
                         ' it, the customer's list differs from the current one, and no backup is
                         ' being restored. With no lines, BuscarClientes assigns the list directly.
-                        If ConfigPOS.ActListaPrecioEnCambioCliente AndAlso DatosFactura.Tables("LINE").Rows.Count > 0 AndAlso DatosCliente.Tables(0).Rows(0).Item("ListaPrecio") <> GCodListaPrecioActual AndAlso Not RecuperandoRespaldo Then
-                            ActualizarPreciosPorLista(DatosCliente.Tables(0).Rows(0).Item("ListaPrecio"))
+                        Dim CodListaCliente As Object = If(IsDBNull(DatosCliente.Tables(0).Rows(0).Item("ListaPrecio")), ConfigPOS.ListaPrecio.CodListaPrecioSap, DatosCliente.Tables(0).Rows(0).Item("ListaPrecio"))
+                        If ConfigPOS.ActListaPrecioEnCambioCliente AndAlso DatosFactura.Tables("LINE").Rows.Count > 0 AndAlso CodListaCliente <> GCodListaPrecioActual AndAlso Not RecuperandoRespaldo Then
+                            ActualizarPreciosPorLista(CodListaCliente)
                             If Not IsDBNull(DatosCliente.Tables(0).Rows(0).Item("ListaPrecio")) Then
                                 GCodListaPrecioActual = DatosCliente.Tables(0).Rows(0).Item("ListaPrecio")
                             Else
@@ -139,9 +140,8 @@ Partial Public Class Frm_Main
             CodigoBusqueda = Cmb_Prefijo.Text + "-" + Codigo
         End If
         Try
-            ' The limit covers the full code, prefix and hyphen included, and not only the digits
-            ' typed.
-            If CodigoBusqueda.Length > txt_cedula.MaxLength Then
+            ' The limit covers the digits typed, without the prefix and hyphen.
+            If CodigoBusqueda.Length - 2 > txt_cedula.MaxLength Then
                 FrmMensaje_AceptarCancelar.Show("La Longitud de la cedula/Rif no valida", "Información del Sistema", "Aceptar", "Cancelar")
                 Exit Sub
             End If
@@ -152,18 +152,17 @@ Partial Public Class Frm_Main
             ' that value for unknown and blocked customers too.
             RifCliente = CodigoBusqueda
             If DatosConsulta.Tables(0).Rows.Count > 0 Then
-                DatosCliente = DatosConsulta.Copy()
-                If DatosCliente.Tables(0).Rows.Count > 0 Then
-                    ' A blocked customer exits before any field is written. DatosCliente already
-                    ' holds the blocked record here, while the screen and the invoice header still
-                    ' show the previous customer.
-                    If IsDBNull(DatosCliente.Tables(0).Rows(0).Item("Bloqueado")) Then
+                If DatosConsulta.Tables(0).Rows.Count > 0 Then
+                    ' A blocked customer exits before any field is written. DatosCliente still
+                    ' holds the previous customer, as the screen and the invoice header do.
+                    If IsDBNull(DatosConsulta.Tables(0).Rows(0).Item("Bloqueado")) Then
                     Else
-                        If DatosCliente.Tables(0).Rows(0).Item("Bloqueado") Then
+                        If DatosConsulta.Tables(0).Rows(0).Item("Bloqueado") Then
                             FrmMensaje_AceptarCancelar.Show("El cliente se encuetra bloqueado, no se permiten ventas al cliente seleccionado", "Información del Sistema", "Aceptar", "Cancelar")
                             Exit Sub
                         End If
                     End If
+                    DatosCliente = DatosConsulta.Copy()
                     ' This must run before txt_cedula is filled below. A change in prefix raises
                     ' Cmb_Prefijo_TextChanged, which clears txt_cedula, so filling the field first
                     ' would wipe the RIF that was just loaded. The prefix is the first letter of
@@ -290,7 +289,6 @@ Partial Public Class Frm_Main
                                     PorcDescAdicionalFidelizacion = Math.Round(DatosCliente.Tables(0).Rows(0).Item("PtosAcumulados"), 4) * Math.Round(DatosFidelizacion.Tables(0).Rows(0).Item("PorcDescPorCadaXPtosCanjeado") / DatosFidelizacion.Tables(0).Rows(0).Item("PorCadaXPtosCanjeado"), 4)
 
                                     If PorcDescAdicionalFidelizacion > 100 Then PorcDescAdicionalFidelizacion = 100
-                                    PorcDescAdicionalFidelizacion = 0
                                 End If
 
                                 ' Points spent are the extra discount divided by the per-point
