@@ -215,7 +215,8 @@ Partial Public Class Frm_Main
                             End If
                         End If
 
-                        With New Frm_SelcNumCorrelativo
+                        Using frmCodigo As New Frm_SelcNumCorrelativo
+                        With frmCodigo
 
                             If .Created Then
 
@@ -260,9 +261,10 @@ Partial Public Class Frm_Main
                             End If
 
                         End With
+                        End Using
 
                     Catch ex As Exception
-
+                        FrmMensaje_SoloAceptar.Show("No se pudo colocar la venta en espera." + ControlChars.NewLine + ex.Message, "Información del Sistema")
                     End Try
 
                 End If
@@ -292,7 +294,7 @@ Partial Public Class Frm_Main
 
             Loop
         Catch ex As Exception
-
+            Throw
         End Try
 
         Return NumPedido
