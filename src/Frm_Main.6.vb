@@ -50,14 +50,14 @@ Partial Public Class Frm_Main
                 ' fields set before the failing one stay changed.
                 DrH("SubTotal") = CDec(Globales.RemCurSymbol(Me.txt_subtotal.Text))
                 ' With per-line discounts, or no discount type, the header percentage is 0. The
-                ' update branch always stores 0 here.
+                ' update branch stores it the same way.
                 DrH("PorcDescuento") = If(Globales.TipoDescuento = "PorLinea" Or Globales.TipoDescuento = "", 0, Globales.PorcentajeDescuentoCabecera)
                 DrH("MontoDescuento") = CDec(Globales.RemCurSymbol(Me.txt_descuento.Text))
                 DrH("MontoImpuesto") = CDec(Globales.RemCurSymbol(Me.txt_iva.Text))
                 ' Field(Of Decimal) throws on DBNull, so every LINE row needs PorcImpuesto,
                 ' TotalLinea and MontoDescuento filled. Example: zero-tax lines of 100 with 10 off
                 ' and 50 with none give an exempt amount of 140.
-                DrH("Exento") = Me.DatosFactura.Tables("LINE").AsEnumerable().Where(Function(r) r.Field(Of Decimal)("PorcImpuesto") = 0).Sum(Function(r) r.Field(Of Decimal)("TotalLinea") - r.Field(Of Decimal)("MontoDescuento"))
+                DrH("Exento") = Me.DatosFactura.Tables("LINE").AsEnumerable().Where(Function(r) r.RowState <> DataRowState.Deleted).Where(Function(r) r.Field(Of Decimal)("PorcImpuesto") = 0).Sum(Function(r) r.Field(Of Decimal)("TotalLinea") - r.Field(Of Decimal)("MontoDescuento"))
                 ' When withholding is settled as part of payment, it is taken out of the stored
                 ' total. Example: a screen total of 1160 with 120 withheld stores 1040.
                 DrH("Total") = CDec(Globales.RemCurSymbol(Me.txt_total.Text)) - If(Globales.ConfigPOS.SumaRetencionEnPago, Me.TotalRetencion, 0)
@@ -70,7 +70,7 @@ Partial Public Class Frm_Main
                 DrH("SerieSAP") = Globales.ConfigCaja.SerieSAP
                 DrH("Rif") = Me.txt_cedula.Text
                 DrH("Telefono") = Me.txt_telefono.Text
-                DrH("Cobrada") = True
+                DrH("Cobrada") = False
                 DrH("EnEspera") = True
                 DrH("EnviadoASAP") = False
                 DrH("NumNotaCredito") = ""
@@ -113,16 +113,16 @@ Partial Public Class Frm_Main
                 DrH("MontoDescuentoCabecera") = 0
                 ' Line discounts are summed from LINE, while the header-level discount amount
                 ' stays 0.
-                DrH("MontoDescuentoLinea") = Me.DatosFactura.Tables("LINE").AsEnumerable().Sum(Function(r) r.Field(Of Decimal)("MontoDescuento"))
+                DrH("MontoDescuentoLinea") = Me.DatosFactura.Tables("LINE").AsEnumerable().Where(Function(r) r.RowState <> DataRowState.Deleted).Sum(Function(r) r.Field(Of Decimal)("MontoDescuento"))
                 ' The stored loyalty percentage is the sum of the customer's rate and the
                 ' additional one. Example: 5 plus 2 stores 7.
                 DrH("PorcentajeDescFidel") = Me.PorcDescFidelizacionCliente + Me.PorcDescAdicionalFidelizacion
-                DrH("MontoDescuentoFidel") = Me.DatosFactura.Tables("LINE").AsEnumerable().Sum(Function(r) r.Field(Of Decimal)("MontoDescuentoFidel"))
+                DrH("MontoDescuentoFidel") = Me.DatosFactura.Tables("LINE").AsEnumerable().Where(Function(r) r.RowState <> DataRowState.Deleted).Sum(Function(r) r.Field(Of Decimal)("MontoDescuentoFidel"))
                 DrH("PuntosFidelizacionGanados") = 0
                 DrH("PuntosFidelizacionGastados") = Me.PuntosGastados
                 DrH("PuntosFidelizacionDev") = 0
-                DrH("MontoDescuentoFormPago") = Me.DatosFactura.Tables("LINE").AsEnumerable().Sum(Function(r) r.Field(Of Decimal)("MontoDescuentoFormPago"))
-                DrH("MontoDescuentoFormPagoUsd") = Me.DatosFactura.Tables("LINE").AsEnumerable().Sum(Function(r) r.Field(Of Decimal)("MontoDescuentoFormPagoUsd"))
+                DrH("MontoDescuentoFormPago") = Me.DatosFactura.Tables("LINE").AsEnumerable().Where(Function(r) r.RowState <> DataRowState.Deleted).Sum(Function(r) r.Field(Of Decimal)("MontoDescuentoFormPago"))
+                DrH("MontoDescuentoFormPagoUsd") = Me.DatosFactura.Tables("LINE").AsEnumerable().Where(Function(r) r.RowState <> DataRowState.Deleted).Sum(Function(r) r.Field(Of Decimal)("MontoDescuentoFormPagoUsd"))
                 DrH("CodPromocionFormPago") = Globales.CodPromocionFormaPago
                 DrH("PorcDescFormPago") = Globales.G_PorcDescPromocionFormaPago
 
@@ -172,10 +172,10 @@ Partial Public Class Frm_Main
                 Me.DatosFactura.Tables("HDR").Rows(0).Item("FechaVencimiento") = Globales.FechaVencimiento
                 Me.DatosFactura.Tables("HDR").Rows(0).Item("Cobrada") = False 'Voy a guardarla como pendiente
                 Me.DatosFactura.Tables("HDR").Rows(0).Item("SubTotal") = CDec(Globales.RemCurSymbol(Me.txt_subtotal.Text))
-                Me.DatosFactura.Tables("HDR").Rows(0).Item("PorcDescuento") = 0
+                Me.DatosFactura.Tables("HDR").Rows(0).Item("PorcDescuento") = If(Globales.TipoDescuento = "PorLinea" Or Globales.TipoDescuento = "", 0, Globales.PorcentajeDescuentoCabecera)
                 Me.DatosFactura.Tables("HDR").Rows(0).Item("MontoDescuento") = CDec(Globales.RemCurSymbol(Me.txt_descuento.Text))
                 Me.DatosFactura.Tables("HDR").Rows(0).Item("MontoImpuesto") = CDec(Globales.RemCurSymbol(Me.txt_iva.Text))
-                Me.DatosFactura.Tables("HDR").Rows(0).Item("Exento") = Me.DatosFactura.Tables("LINE").AsEnumerable().Where(Function(r) r.Field(Of Decimal)("PorcImpuesto") = 0).Sum(Function(r) r.Field(Of Decimal)("TotalLinea") - r.Field(Of Decimal)("MontoDescuento"))
+                Me.DatosFactura.Tables("HDR").Rows(0).Item("Exento") = Me.DatosFactura.Tables("LINE").AsEnumerable().Where(Function(r) r.RowState <> DataRowState.Deleted).Where(Function(r) r.Field(Of Decimal)("PorcImpuesto") = 0).Sum(Function(r) r.Field(Of Decimal)("TotalLinea") - r.Field(Of Decimal)("MontoDescuento"))
                 Me.DatosFactura.Tables("HDR").Rows(0).Item("Total") = CDec(Globales.RemCurSymbol(Me.txt_total.Text)) - If(Globales.ConfigPOS.SumaRetencionEnPago, Me.TotalRetencion, 0)
                 Me.DatosFactura.Tables("HDR").Rows(0).Item("Retencion") = Me.MontoRetencionIVA
 
@@ -189,14 +189,14 @@ Partial Public Class Frm_Main
                 Me.DatosFactura.Tables("HDR").Rows(0).Item("Comentario") = Me.txt_comentario.Text
 
                 Me.DatosFactura.Tables("HDR").Rows(0).Item("MontoDescuentoCabecera") = 0
-                Me.DatosFactura.Tables("HDR").Rows(0).Item("MontoDescuentoLinea") = Me.DatosFactura.Tables("LINE").AsEnumerable().Sum(Function(r) r.Field(Of Decimal)("MontoDescuento"))
+                Me.DatosFactura.Tables("HDR").Rows(0).Item("MontoDescuentoLinea") = Me.DatosFactura.Tables("LINE").AsEnumerable().Where(Function(r) r.RowState <> DataRowState.Deleted).Sum(Function(r) r.Field(Of Decimal)("MontoDescuento"))
                 Me.DatosFactura.Tables("HDR").Rows(0).Item("PorcentajeDescFidel") = Me.PorcDescFidelizacionCliente + Me.PorcDescAdicionalFidelizacion
-                Me.DatosFactura.Tables("HDR").Rows(0).Item("MontoDescuentoFidel") = Me.DatosFactura.Tables("LINE").AsEnumerable().Sum(Function(r) r.Field(Of Decimal)("MontoDescuentoFidel"))
+                Me.DatosFactura.Tables("HDR").Rows(0).Item("MontoDescuentoFidel") = Me.DatosFactura.Tables("LINE").AsEnumerable().Where(Function(r) r.RowState <> DataRowState.Deleted).Sum(Function(r) r.Field(Of Decimal)("MontoDescuentoFidel"))
                 Me.DatosFactura.Tables("HDR").Rows(0).Item("PuntosFidelizacionGanados") = 0
                 Me.DatosFactura.Tables("HDR").Rows(0).Item("PuntosFidelizacionGastados") = Me.PuntosGastados
                 Me.DatosFactura.Tables("HDR").Rows(0).Item("PuntosFidelizacionDev") = 0
-                Me.DatosFactura.Tables("HDR").Rows(0).Item("MontoDescuentoFormPago") = Me.DatosFactura.Tables("LINE").AsEnumerable().Sum(Function(r) r.Field(Of Decimal)("MontoDescuentoFormPago"))
-                Me.DatosFactura.Tables("HDR").Rows(0).Item("MontoDescuentoFormPagoUsd") = Me.DatosFactura.Tables("LINE").AsEnumerable().Sum(Function(r) r.Field(Of Decimal)("MontoDescuentoFormPagoUsd"))
+                Me.DatosFactura.Tables("HDR").Rows(0).Item("MontoDescuentoFormPago") = Me.DatosFactura.Tables("LINE").AsEnumerable().Where(Function(r) r.RowState <> DataRowState.Deleted).Sum(Function(r) r.Field(Of Decimal)("MontoDescuentoFormPago"))
+                Me.DatosFactura.Tables("HDR").Rows(0).Item("MontoDescuentoFormPagoUsd") = Me.DatosFactura.Tables("LINE").AsEnumerable().Where(Function(r) r.RowState <> DataRowState.Deleted).Sum(Function(r) r.Field(Of Decimal)("MontoDescuentoFormPagoUsd"))
                 ' On a header that already exists, the payment-method promotion code and
                 ' percentage are cleared instead of taken from the current globals.
                 Me.DatosFactura.Tables("HDR").Rows(0).Item("CodPromocionFormPago") = ""
