@@ -24,15 +24,6 @@ Partial Public Class Frm_Main
                 Exit Sub
             End If
             If (FrmMensaje_AceptarCancelar.Show("Se cancelara el documento actual, ¿Desea continuar?", "Información del Sistema", "Aceptar", "Cancelar") = 1) Then
-                ' The audit entries are keyed by the first line's NumFactura. The flag is cleared
-                ' even when there are no lines.
-                If Globales.DeleteExist Then
-                    If DatosFactura.Tables("LINE").Rows.Count = 0 Then
-                    Else
-                        Globales.Ws.DeleteAuditoriaVentasExis(Globales.Usuario, DatosFactura.Tables("LINE").Rows(0)("NumFactura"))
-                    End If
-                    Globales.DeleteExist = False
-                End If
                 ' Valor codes: -1 nothing recalled or unknown type, 0 held invoice, 1 held order,
                 ' 2 price control, 3 unsaved header with nothing recalled. In "Pedido" mode an
                 ' "FA" document counts as an order (1), not as an invoice (0).
@@ -100,12 +91,21 @@ Partial Public Class Frm_Main
                         If (FrmMensaje_AceptarCancelar.Show("La factura no podra ser recuperada ¿Desea continuar?", "Información del Sistema", "Aceptar", "Cancelar") = 1) Then
                             If Not ValidarPermisoCancelarVenta() Then Exit Sub
                         Else
-                            If Not ValidarPermisoCancelarVenta() Then Exit Sub
                             Exit Sub
                         End If
                     Case Else
                         If Not ValidarPermisoCancelarVenta() Then Exit Sub
                 End Select
+
+                ' The audit entries are keyed by the first line's NumFactura. The flag is cleared
+                ' even when there are no lines.
+                If Globales.DeleteExist Then
+                    If DatosFactura.Tables("LINE").Rows.Count = 0 Then
+                    Else
+                        Globales.Ws.DeleteAuditoriaVentasExis(Globales.Usuario, DatosFactura.Tables("LINE").Rows(0)("NumFactura"))
+                    End If
+                    Globales.DeleteExist = False
+                End If
 
                 ' Clear any approval left from this cancellation so it cannot carry over to the
                 ' next sale.
