@@ -59,6 +59,7 @@ Partial Public Class Frm_Main
                 If Len(Trim(Txt_correo.Text)) = 0 Then
                     FrmMensaje_SoloAceptar.Show("El cliente no posee un correo electronico registrado", "Información del Sistema")
                     Txt_correo.Focus()
+                    Me.KeyPreview = True
                     Exit Sub
                 End If
             End If
@@ -76,10 +77,12 @@ Partial Public Class Frm_Main
 
                     If Len(CuentaBanco) = 0 Then
                         FrmMensaje_SoloAceptar.Show("El cliente no a indicado el Nro. de Cuenta", "Información del Sistema")
+                        Me.KeyPreview = True
                         Exit Sub
                     End If
                     If Len(CuentaBanco) < VK_CAPSLOCK Then
                         FrmMensaje_SoloAceptar.Show("El Nro. de Cuenta suministrado debe tener 20 digitos", "Información del Sistema")
+                        Me.KeyPreview = True
                         Exit Sub
                     Else
                         ' The first four characters of the account must match a CodigoBanco in the
@@ -91,10 +94,12 @@ Partial Public Class Frm_Main
                         If GDatos IsNot Nothing AndAlso GDatos.Tables.Count > 0 Then
                             If GDatos.Tables(0).AsEnumerable().Any(Function(row) CuentaBanco.Substring(0, 4) = row.Field(Of String)("CodigoBanco")) = False Then
                                 FrmMensaje_SoloAceptar.Show("Los primeros 4 digitos del Nro. de Cuenta no corresponden a ningún banco", "Información del Sistema")
+                                Me.KeyPreview = True
                                 Exit Sub
                             End If
                         Else
                             FrmMensaje_SoloAceptar.Show("No se pudo validar el Nro. de Cuenta, intente nuevamente", "Información del Sistema")
+                            Me.KeyPreview = True
                             Exit Sub
                         End If
 
@@ -377,7 +382,9 @@ Partial Public Class Frm_Main
             End If
 
         Catch ex As Exception
-
+            FrmMensaje_SoloAceptar.Show("No se pudo validar la existencia de los artículos, intente nuevamente", "Información del Sistema")
+            Me.KeyPreview = True
+            Exit Sub
         End Try
 
         ' Lot validation is skipped for FIFO and LIFO in any case.
@@ -475,7 +482,9 @@ ValidaCrecimientoIngresos:
                 End If
             End If
         Catch ex As Exception
-
+            FrmMensaje_SoloAceptar.Show("No se pudo verificar el crédito del cliente, intente nuevamente", "Información del Sistema")
+            Me.KeyPreview = True
+            Exit Sub
         End Try
 
 
@@ -563,14 +572,17 @@ ValidaCrecimientoIngresos:
 
                             Else
                                 btn_borrar.Enabled = True
+                                Me.KeyPreview = True
                                 Exit Sub
                             End If
                         Else
                             btn_borrar.Enabled = True
+                            Me.KeyPreview = True
                             Exit Sub
                         End If
                     Else
                         btn_borrar.Enabled = True
+                        Me.KeyPreview = True
                         Exit Sub
                     End If
                 End If
