@@ -175,6 +175,7 @@ Partial Public Class Frm_Main
                                             DeleteExist = True
                                         End If
                                     Else
+                                        Autenticado = False
                                         Return False
                                     End If
                                 Else
@@ -247,7 +248,7 @@ Partial Public Class Frm_Main
             Else
                 ' In this branch negative stock is never allowed. Any shortfall stops the sale.
                 Try
-                    If ExistenciaPOS.Tables("ExistenciaPOS").Rows.Count > 0 Then
+                    If ExistenciaPOS.Tables("ExistenciaPOS").Rows.Count >= 0 Then
 
 
                         For Each row As DataRow In dt_ValsExiste.Rows
