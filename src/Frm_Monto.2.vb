@@ -70,12 +70,15 @@ Partial Public Class Frm_Monto
                     Valida = False
                     Dim estab_ As String = ""
                     ' When the stock check returns False, the handler exits and the grid is left
-                    ' as it was. An exception raised inside this Try is swallowed and the update
-                    ' goes on.
+                    ' as it was. An exception raised inside this Try also exits and leaves the
+                    ' grid as it was.
                     If Not Me.ValidarExistenciaDocumentoDB(Valida, estab_, Frm_Main.grd_articulos.Rows(pos), pos, lin) Then
                         Exit Sub
                     End If
                 Catch ex As Exception
+                    MensajeLocal("No se pudo validar la existencia del articulo", 1)
+                    txt_filtro.Focus()
+                    Exit Sub
                 End Try
 
                 Dim PorcDesc As Decimal = 0
@@ -110,6 +113,9 @@ Partial Public Class Frm_Monto
                             Dim dtx As Integer = CInt(R_.Cells("NumLineas").Value) - 1
                             Dim FactorConversion As Decimal = 0D
                             Dim Resultado = Frm_Main.DatosFactura.Tables(1).Select(String.Format("NumLineas = '{0}'", R_.Cells("NumLineas").Value))
+                            PorcDesc = 0
+                            MontoDesc = 0
+                            MontoDescUSD = 0
                             ' FactorConversion is the member's stored quantity in the document
                             ' table divided by the edited row's old quantity, so each combo member
                             ' keeps its ratio. Example: an old edited quantity of 2 and a member
@@ -367,6 +373,9 @@ Partial Public Class Frm_Monto
                             Dim dtx As Integer = CInt(R_.Cells("NumLineas").Value) - 1
                             Dim FactorConversion As Decimal = 0D
                             Dim Resultado = Frm_Cotizacion.DatosCotizacion.Tables(1).Select(String.Format("NumLineas = '{0}'", R_.Cells("NumLineas").Value))
+                            PorcDesc = 0
+                            MontoDesc = 0
+                            MontoDescUSD = 0
                             ' The factor is computed as in the invoice case, taken from Tables(1)
                             ' of DatosCotizacion.
                             If Resultado.Length > 0 Then FactorConversion = CDec(Resultado.First.Item("Cantidad") / CantidadAct) Else FactorConversion = 1
@@ -533,6 +542,9 @@ Partial Public Class Frm_Monto
                             Dim dtx As Integer = CInt(R_.Cells("NumLineas").Value) - 1
                             Dim FactorConversion As Decimal = 0D
                             Dim Resultado = Frm_NotaDeEntrega.DatosNotaEntrega.Tables("LINE").Select(String.Format("NumLineas = '{0}'", R_.Cells("NumLineas").Value))
+                            PorcDesc = 0
+                            MontoDesc = 0
+                            MontoDescUSD = 0
                             If Resultado.Length > 0 Then FactorConversion = CDec(Resultado.First.Item("Cantidad") / CantidadAct) Else FactorConversion = 1
 
 
@@ -804,6 +816,9 @@ Partial Public Class Frm_Monto
                             Dim dtx As Integer = CInt(R_.Cells("NumLineas").Value) - 1
                             Dim FactorConversion As Decimal = 0D
                             Dim Resultado = Frm_NotaDebito.DatosNotaDebito.Tables("LINE").Select(String.Format("NumLineas = '{0}'", R_.Cells("NumLineas").Value))
+                            PorcDesc = 0
+                            MontoDesc = 0
+                            MontoDescUSD = 0
                             If Resultado.Length > 0 Then FactorConversion = CDec(Resultado.First.Item("Cantidad") / CantidadAct) Else FactorConversion = 1
 
 
