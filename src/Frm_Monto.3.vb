@@ -114,9 +114,9 @@ Partial Public Class Frm_Monto
             Dim DtDataSet As New DataTable
             DtDataSet = (ValidaExistencia1.Tables(1).Clone)
             For Each Row_Under As Object In ValidaExistencia1.Tables(1).Rows
-                ' Only the first row seen for each article and warehouse pair is imported. That
-                ' row of ValidaExistencia1 is overwritten with the pair's summed Cantidad and
-                ' TotalCantidadXUndMed. Example: lines of 2 and 3 units leave 5 in the first row.
+                ' Only the first row seen for each article and warehouse pair is imported. The
+                ' imported copy in DtDataSet holds the pair's summed Cantidad and
+                ' TotalCantidadXUndMed. Example: lines of 2 and 3 units leave 5 in the copy.
                 Dim ArtQuery() As DataRow = DtDataSet.Select(String.Format("CodArticulo='{0}' and CodigoAlmacen='{1}'", Row_Under.Item("CodArticulo"), Row_Under.Item("CodigoAlmacen")))
                 If ArtQuery.Length > 0 Then
                 Else
@@ -130,9 +130,9 @@ Partial Public Class Frm_Monto
                        And c.Field(Of String)("CodigoAlmacen") = Row_Under.Item("CodigoAlmacen")
                        Select c.Field(Of Decimal)("TotalCantidadXUndMed")).Sum()
 
-                    Row_Under.Item("Cantidad") = total
-                    Row_Under.Item("TotalCantidadXUndMed") = totaliUndMed
                     DtDataSet.ImportRow(Row_Under)
+                    DtDataSet.Rows(DtDataSet.Rows.Count - 1).Item("Cantidad") = total
+                    DtDataSet.Rows(DtDataSet.Rows.Count - 1).Item("TotalCantidadXUndMed") = totaliUndMed
                 End If
             Next
 
@@ -196,14 +196,15 @@ Partial Public Class Frm_Monto
                                         Else
                                             Frm_Autorizacion.Caso = "FACTURAR NEGATIVO"
                                             Frm_Autorizacion.lbl_Permiso.Text = "FACTURAR EN NEGATIVO"
-                                            Frm_Autorizacion.BringToFront()
+                                            Autoriz = False
+                                            Frm_Autorizacion.Hide()
+                                            Frm_Autorizacion.ShowDialog()
                                             Frm_Autorizacion.TopMost = True
                                             FactNeg = True
                                         End If
 
-                                        ' In the branch where the form already exists,
-                                        ' BringToFront does not wait, so Autoriz is read with
-                                        ' whatever value it already holds.
+                                        ' In both branches the form is shown modally, so
+                                        ' Autoriz is read after the user answers it.
                                         If Autoriz = False Then
                                             Return False
                                         End If
