@@ -194,8 +194,9 @@ Public Class Frm_MontoApertura
                 End If
 
 
-                ' A non-numeric total falls back to 0 here, but the CDec calls further down still
-                ' parse Txt_TotalBs directly.
+                ' The totals are written from the lines first, so the opening amount here and the
+                ' header further down both match them.
+                Totalizar()
                 If IsNumeric(Me.Txt_TotalBs.Text) Then
                     Globales.MontoApertura = CDec(Me.Txt_TotalBs.Text)
                 Else
@@ -275,6 +276,8 @@ Public Class Frm_MontoApertura
                     Try
                         respdata = Globales.Ws.CreateUpdateFondoDeCaja(DatosMontosApertura)
                     Catch ex As Exception
+                        FrmMensaje_SoloAceptar.Show("Se generó un error para abrir la caja. Consulte al administrador del sistema", "Informacion del Sistema")
+                        Globales.Autorizado = False
 
                     End Try
 
@@ -302,6 +305,7 @@ Public Class Frm_MontoApertura
                     FrmMensaje_SoloAceptar.Show("No posee privilegios para realizar esta acción", "Información de sistema")
                     Exit Sub
                 End If
+                Totalizar()
                 If IsNumeric(Me.Txt_TotalBs.Text) Then
                     Globales.MontoApertura = CDec(Me.Txt_TotalBs.Text)
                 Else
@@ -369,6 +373,8 @@ Public Class Frm_MontoApertura
                         Dim respuesta As String
                         respuesta = Globales.Ws.CreateUpdateFondoDeCaja(DatosMontosApertura)
                     Catch ex As Exception
+                        FrmMensaje_SoloAceptar.Show("Se generó un error para abrir la caja. Consulte al administrador del sistema", "Informacion del Sistema")
+                        Globales.Autorizado = False
 
                     End Try
 
@@ -435,8 +441,12 @@ Public Class Frm_MontoApertura
         KLK_ComponentesVisuales.UI.UiUtils.ConfigurarAtajosGlobal(Me, Globales.ConfigPOS.Interfaces.AtajosVisibles)
 
         FormatoPantalla()
-        ' NroFDC is fetched once per form load and then used for every line and for the header.
+        ' NroFDC is fetched once per form load, or taken from the fund loaded, and then used for
+        ' every line and for the header.
         NroFDC = Globales.Ws.GetNextNumberFDC(Globales.ConfigCaja.CodCaja)
+        If DatosMontosApertura.Tables.Contains("HDR") AndAlso DatosMontosApertura.Tables("HDR").Rows.Count > 0 Then
+            NroFDC = DatosMontosApertura.Tables("HDR").Rows(0)("NroFDC").ToString
+        End If
         Dim DtMonedas As New DataSet
         DtMonedas = Globales.Ws.GetMonedasTiendaAll()
 
