@@ -224,7 +224,7 @@ Public Class Login_Login
 
     Private Sub carga_inicial()
         Try
-            If Not My.Computer.FileSystem.FileExists("config_file.xml") Then
+            If Not My.Computer.FileSystem.FileExists(config_file) Then
                 Create_config_file()
             End If
 
