@@ -1548,7 +1548,7 @@ Module Globales
         xmlDoc.Element("NewDataSet").Add(New XElement("Servidores"))
         xmlDoc.Element("NewDataSet").Element("Servidores").Add(New XElement("Servidor", "LOCAL"))
         xmlDoc.Element("NewDataSet").Element("Servidores").Add(New XElement("URL", "http://Localhost/Pos/FRONTWS.asmx"))
-        My.Computer.FileSystem.WriteAllText("config_file.xml", xmlDoc.ToString(), False)
+        My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath & "\config_file.xml", xmlDoc.ToString(), False)
 
     End Sub
 
