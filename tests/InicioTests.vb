@@ -45,6 +45,49 @@ Public Class InicioTests
         Assert.Equal({"CENTRAL;http://localhost:1623/FRONTWS.asmx"}, listas(3))
     End Sub
 
+    ' With the list sorted by a column header, Config_Servers edits and deletes the entry chosen in
+    ' the grid, not the one at the same place in the file.
+    <Fact>
+    Public Sub ConfigServersEditaYBorraLaEntradaElegidaConLaListaOrdenada()
+        Dim archivo As String = Path.Combine(Carpeta, "config_file.xml")
+        Dim antes As String = If(File.Exists(archivo), File.ReadAllText(archivo), Nothing)
+        Dim listas As New List(Of String())
+        Try
+            File.WriteAllText(archivo, "<?xml version=""1.0"" standalone=""yes""?><NewDataSet><Servidores><Servidor>ZETA</Servidor><URL>http://zeta/FRONTWS.asmx</URL></Servidores><Servidores><Servidor>ALFA</Servidor><URL>http://alfa/FRONTWS.asmx</URL></Servidores></NewDataSet>")
+            EnUi(Sub()
+                     Environment.CurrentDirectory = Carpeta
+                     Dim login As New Login_Login
+                     login.Show()
+                     Dim elegir = Sub(c As Config_Servers)
+                                      c.Tabla_Servers.Sort(c.Tabla_Servers.Columns(0), System.ComponentModel.ListSortDirection.Ascending)
+                                      c.Tabla_Servers.CurrentCell = c.Tabla_Servers.Rows(0).Cells(0)
+                                      Invocar(c, "Tabla_Servers_CellClick", c.Tabla_Servers, New DataGridViewCellEventArgs(0, 0))
+                                  End Sub
+                     For Each paso As Action(Of Config_Servers) In {
+                             Sub(c As Config_Servers)
+                                 elegir(c)
+                                 c.Btn_Modificar.PerformClick() : c.Txt_URL.Text = "http://alfa:7036/FRONTWS.asmx" : c.Btn_Modificar.PerformClick()
+                             End Sub,
+                             Sub(c As Config_Servers)
+                                 elegir(c)
+                                 c.Btn_Eliminar.PerformClick()
+                             End Sub}
+                         Responder(Of Config_Servers)(Sub(c)
+                                                          paso(c)
+                                                          c.Close()
+                                                      End Sub)
+                         login.Button1.PerformClick()
+                         listas.Add(login.Combo_Servers.Items.Cast(Of Object).Select(Function(i) i.ToString().Split(";"c)(0).Trim() & ";" & i.ToString().Split(";"c)(1)).ToArray())
+                     Next
+                     login.Close()
+                 End Sub)
+        Finally
+            If antes Is Nothing Then File.Delete(archivo) Else File.WriteAllText(archivo, antes)
+        End Try
+        Assert.Equal({"ZETA;http://zeta/FRONTWS.asmx", "ALFA;http://alfa:7036/FRONTWS.asmx"}, listas(0))
+        Assert.Equal({"ZETA;http://zeta/FRONTWS.asmx"}, listas(1))
+    End Sub
+
     ' A cashier with no open register logs in, gives the float, and the register opens; logging in
     ' again goes straight to the sale. Wrong and unknown passwords get the program's messages.
     <Fact>
