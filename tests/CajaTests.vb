@@ -316,6 +316,27 @@ Public Class CajaTests
         Next
     End Sub
 
+    ' The rows in dollars, euros and pesos that the X and the Z keep beside the bolívar row hold its
+    ' totals at each currency's rate (pesos through the dollar, as the screens show them).
+    <Fact>
+    Public Sub LasFilasEnDivisasDelArqueoXYDelCierreZLlevanLosTotalesALaTasa()
+        Dim principal As Frm_Main = IniciarCaja()
+        Dim cortes As Integer = TablaServidor("CortesX").Rows.Count, cierres As Integer = TablaServidor("CierresZ").Rows.Count
+        ArqueoX(principal)
+        CierreZ(principal, Keys.F2)
+        Dim t = ConfigPOS.TasaCambio
+        For Each filas In {TablaServidor("CortesX").Rows.Cast(Of DataRow).Skip(cortes).ToArray(), TablaServidor("CierresZ").Rows.Cast(Of DataRow).Skip(cierres).ToArray()}
+            Assert.True(filas.Length = 4, String.Join("|", Mensajes))
+            Assert.Equal({"Bs", "USD", "EUR", "COP"}, filas.Select(Function(r) CStr(r("Moneda"))))
+            Assert.NotEqual(0D, CDec(filas(0)("Total1")))
+            For Each total In {"Total", "Total1", "Total2", "TotalCierre"}
+                Dim bs As Decimal = CDec(filas(0)(total))
+                Assert.Equal({Math.Round(bs / t.TasaUsd, 2), Math.Round(bs / t.TasaEuro, 2), Math.Round(bs / t.TasaUsd * t.TasaPesos, 2)},
+                             filas.Skip(1).Select(Function(r) Math.Round(CDec(r(total)), 2)))
+            Next
+        Next
+    End Sub
+
     ' The drawer (F1 in Frm_Opciones) opens on the register's printer; in back-office mode the X (F11)
     ' gives the supervisor's options, whose F5 prints the X report and F1 opens the drawer.
     <Fact>
