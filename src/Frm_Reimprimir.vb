@@ -1240,13 +1240,9 @@ Public Class Frm_Reimprimir
 
             Dim ValorFiltro As String = Txt_Filtro.Text
 
-            ' Escaping runs only when a LIKE wildcard or bracket is present; other text goes into
-            ' the filter unchanged.
-            If ValorFiltro.Contains("*") Or ValorFiltro.Contains("%") Or ValorFiltro.Contains("[") Or ValorFiltro.Contains("]") Then
-                ValorFiltro = EscapeLikeValueWildcards(ValorFiltro)
-            End If
-
-            If ValorFiltro.Contains("\'") Then
+            ' Escaping runs only when a LIKE wildcard, bracket or quote is present; other text goes
+            ' into the filter unchanged.
+            If ValorFiltro.Contains("*") Or ValorFiltro.Contains("%") Or ValorFiltro.Contains("[") Or ValorFiltro.Contains("]") Or ValorFiltro.Contains("'") Then
                 ValorFiltro = EscapeLikeValueWildcards(ValorFiltro)
             End If
 
