@@ -89,14 +89,10 @@ Public Class Frm_SelectorPromoFormaPago
 
             Dim texto As String = txt_filtro.Text
 
-            ' LIKE wildcard and bracket characters are escaped so that they match literally.
-            If texto.Contains("*") Or texto.Contains("%") Or texto.Contains("[") Or texto.Contains("]") Then
+            ' LIKE wildcard, bracket and quote characters are escaped so that they match literally.
+            If texto.Contains("*") Or texto.Contains("%") Or texto.Contains("[") Or texto.Contains("]") Or texto.Contains("'") Then
                 texto = EscapeLikeValueWildcards(texto)
 
-            End If
-
-            If texto.Contains("\'") Then
-                texto = EscapeLikeValueWildcards(texto)
             End If
 
             ' Prefix match on code, name or payment-method list. The typed text goes straight into
