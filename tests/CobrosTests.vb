@@ -172,6 +172,30 @@ Public Class CobrosTests
         Assert.Contains("ReciboAnticipo.rpt", Desde(ArchivoReportes, Antes))
     End Sub
 
+    ' Luis found, then a blocked customer's id typed and refused: the advance then taken is still
+    ' Luis's, as the screen shows, and nothing goes to the blocked customer.
+    <Fact>
+    Public Sub ElClienteBloqueadoNoReemplazaAlYaCargado()
+        Const Bloqueado As String = "E-81234567"
+        Dim antes As Decimal = SaldoAFavor(Luis), antesBloqueado As Decimal = SaldoAFavor(Bloqueado)
+        Responder(Of Frm_CargarAnticipo)(Sub(f)
+                                             Responder(Of Frm_Busqueda)(Sub(b) Elegir(b, "CodCliente", Luis))
+                                             f.Btn_BuscarCliente.PerformClick()
+                                             f.Txt_cedula.Text = Bloqueado
+                                             Tecla(f.Txt_cedula, Keys.Enter)
+                                             f.Btn_Efectivo.PerformClick()
+                                             f.Txt_MontoUsd.Text = FormatNumber(10, 2)
+                                             f.Txt_MontoBs.Text = FormatNumber(365, 2)
+                                             f.Btn_Agregar.PerformClick()
+                                             f.Btn_Guardar.PerformClick()
+                                             f.Btn_Salir.PerformClick()
+                                         End Sub)
+        Opciones(Principal, Keys.F8)
+        Assert.Equal({"El cliente se encuetra bloqueado, no se permiten Transacciones al cliente seleccionado", "Anticipo guardado con exito"}, Mensajes)
+        Assert.Equal(antes + 10, SaldoAFavor(Luis))
+        Assert.Equal(antesBloqueado, SaldoAFavor(Bloqueado))
+    End Sub
+
     ' Carla leaves 60 USD in advance and later pays her 40 USD invoice with it (Frm_PagoCred's
     ' "Anticipo Cliente", Frm_PagoAnticipoCliente): 20 USD stay in her favour.
     <Fact>
