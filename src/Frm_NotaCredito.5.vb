@@ -20,23 +20,23 @@ Partial Public Class Frm_NotaCredito
             Tbl_Zonas = Globales.Ws.GetClienteSelectRif(FilRif)
             Globales.RifCliente = FilRif
             If Tbl_Zonas.Tables(0).Rows.Count > 0 Then
-                ' DatosCliente keeps a copy of the query result, not the returned DataSet itself.
-                DatosCliente = Tbl_Zonas.Copy
 
-                If DatosCliente.Tables(0).Rows.Count > 0 Then
+                If Tbl_Zonas.Tables(0).Rows.Count > 0 Then
 
                     ' A null Bloqueado is treated as not blocked. Only a true value stops the sale
-                    ' and returns False.
-                    If IsDBNull(DatosCliente.Tables(0).Rows(0).Item("Bloqueado")) = True Then
+                    ' and returns False, and DatosCliente keeps the previous client.
+                    If IsDBNull(Tbl_Zonas.Tables(0).Rows(0).Item("Bloqueado")) = True Then
 
                     Else
-                        If DatosCliente.Tables(0).Rows(0).Item("Bloqueado") Then
+                        If Tbl_Zonas.Tables(0).Rows(0).Item("Bloqueado") Then
 
                             FrmMensaje_AceptarCancelar.Show("El cliente se encuetra bloqueado, no se permiten ventas al cliente seleccionado", "Información del Sistema", "Aceptar", "Cancelar")
 
                             Return False
                         End If
                     End If
+                    ' DatosCliente keeps a copy of the query result, not the returned DataSet itself.
+                    DatosCliente = Tbl_Zonas.Copy
                     ' A null rate leaves the IVA withholding at 0, so no IVA is withheld for this
                     ' client.
                     If IsDBNull(DatosCliente.Tables(0).Rows(0).Item("tasa")) = True Then
