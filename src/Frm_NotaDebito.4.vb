@@ -56,21 +56,21 @@ Partial Public Class Frm_NotaDebito
             ' customer or a blocked one is found.
             RifCliente = Codigo
             If ClienteEncontrado.Tables(0).Rows.Count > 0 Then
-                ' This copy is what printing reads. It is replaced before the blocked check, so a
-                ' blocked customer's data stays here after the early return.
-                Me.DatosCliente = ClienteEncontrado.Copy 'Para pasar los datos del cliente a imprimir
-                If DatosCliente.Tables(0).Rows.Count > 0 Then
+                If ClienteEncontrado.Tables(0).Rows.Count > 0 Then
 
                     'Verificacion de clientes bloqueados
-                    If IsDBNull(DatosCliente.Tables(0).Rows(0)("Bloqueado")) Then
+                    If IsDBNull(ClienteEncontrado.Tables(0).Rows(0)("Bloqueado")) Then
                     Else
                         ' The return leaves every control and field holding the previous
                         ' customer's values, and product entry is not enabled.
-                        If CBool(DatosCliente.Tables(0).Rows(0)("Bloqueado")) Then
+                        If CBool(ClienteEncontrado.Tables(0).Rows(0)("Bloqueado")) Then
                             FrmMensaje_AceptarCancelar.Show("El cliente se encuetra bloqueado, no se permiten ventas al cliente seleccionado", "Información del Sistema", "Aceptar", "Cancelar")
                             Return
                         End If
                     End If
+                    ' This copy is what printing reads. It is replaced only after the blocked
+                    ' check, so a blocked customer's data never lands here.
+                    Me.DatosCliente = ClienteEncontrado.Copy 'Para pasar los datos del cliente a imprimir
 
                     If IsDBNull(DatosCliente.Tables(0).Rows(0)("CodCliente")) Then
                         lbl_idcliente.Text = ""
@@ -189,14 +189,13 @@ Partial Public Class Frm_NotaDebito
                                 End If
                                 ' The ratio is percent per point, rounded to 4 places. For
                                 ' example, 1% per 100 points gives 0.01, so a 5% request costs 500
-                                ' points. When accumulated points fall short of that cost, this
-                                ' branch leaves the additional percent at zero.
+                                ' points. When accumulated points fall short of that cost, the
+                                ' additional percent is cut to what they cover, at most 100.
                                 If Math.Round(DatosCliente.Tables(0).Rows(0).Item("PtosAcumulados"), 4) < (PorcDescAdicionalFidelizacion / Math.Round(((DatosFidelizacion.Tables(0).Rows(0)("PorcDescPorCadaXPtosCanjeado") / DatosFidelizacion.Tables(0).Rows(0)("PorCadaXPtosCanjeado"))), 4)) Then
                                     'si no hay puntos suficientes
                                     'se calcula cuantos puntos puede gastar del total de acumulados
                                     PorcDescAdicionalFidelizacion = (Math.Round(DatosCliente.Tables(0).Rows(0).Item("PtosAcumulados"), 4) * Math.Round(((DatosFidelizacion.Tables(0).Rows(0)("PorcDescPorCadaXPtosCanjeado") / DatosFidelizacion.Tables(0).Rows(0)("PorCadaXPtosCanjeado"))), 4))
                                     If PorcDescAdicionalFidelizacion > 100 Then PorcDescAdicionalFidelizacion = 100
-                                    PorcDescAdicionalFidelizacion = 0
                                 End If
 
                                 ' Points spent are the additional percent divided by the same
