@@ -166,8 +166,9 @@ Partial Public Class Frm_NotaDeEntrega
                             ' runs before the globals change, so it still sees the old list code.
                             If ConfigPOS.ActListaPrecioEnCambioCliente Then
                                 If DatosNotaEntrega.Tables("LINE").Rows.Count > 0 Then
-                                    If DatosCliente.Tables(0).Rows(0).Item("ListaPrecio") <> GCodListaPrecioActual Then
-                                        ActualizarPreciosPorLista(DatosCliente.Tables(0).Rows(0).Item("ListaPrecio"))
+                                    Dim CodListaCliente As Object = If(IsDBNull(DatosCliente.Tables(0).Rows(0).Item("ListaPrecio")), ConfigPOS.ListaPrecio.CodListaPrecioSap, DatosCliente.Tables(0).Rows(0).Item("ListaPrecio"))
+                                    If CodListaCliente <> GCodListaPrecioActual Then
+                                        ActualizarPreciosPorLista(CodListaCliente)
 
                                         If Not IsDBNull(DatosCliente.Tables(0).Rows(0).Item("ListaPrecio")) Then
                                             Globales.GCodListaPrecioActual = DatosCliente.Tables(0).Rows(0).Item("ListaPrecio")
@@ -205,8 +206,8 @@ Partial Public Class Frm_NotaDeEntrega
         End If
 
         Try
-            ' The combined value, dash included, is checked against the box's MaxLength.
-            If rif.Length > Txt_cedula.MaxLength Then
+            ' The combined value less its prefix and dash is checked against the box's MaxLength.
+            If rif.Length - 2 > Txt_cedula.MaxLength Then
                 FrmMensaje_AceptarCancelar.Show("La Longitud de la cedula/Rif no valida", "Información del Sistema", "Aceptar", "Cancelar")
                 Exit Sub
             End If
@@ -220,21 +221,21 @@ Partial Public Class Frm_NotaDeEntrega
             RifCliente = rif
 
             If tablas.Tables(0).Rows.Count > 0 Then
-                'Guarda los datos devueltos desde memoria de los datos del cliente
-                DatosCliente = tablas.Copy
 
-                If DatosCliente.Tables(0).Rows.Count > 0 Then
+                If tablas.Tables(0).Rows.Count > 0 Then
 
 
                     ' A null Bloqueado is treated as not blocked, and loading goes on.
-                    If IsDBNull(DatosCliente.Tables(0).Rows(0).Item("Bloqueado")) Then
+                    If IsDBNull(tablas.Tables(0).Rows(0).Item("Bloqueado")) Then
                         'NO SE PUEDE CARGAR INFO
                     Else
-                        If CBool(DatosCliente.Tables(0).Rows(0).Item("Bloqueado")) Then
+                        If CBool(tablas.Tables(0).Rows(0).Item("Bloqueado")) Then
                             FrmMensaje_AceptarCancelar.Show("El cliente se encuetra bloqueado, no se permiten Transacciones al cliente seleccionado", "Información del Sistema", "Aceptar", "Cancelar")
                             Exit Sub
                         End If
                     End If
+                    'Guarda los datos devueltos desde memoria de los datos del cliente
+                    DatosCliente = tablas.Copy
 
 
                     ' Setting the prefix raises Cmb_Prefijo_TextChanged, which clears the cédula
