@@ -196,6 +196,36 @@ Public Class CobrosTests
         Assert.Equal(antesBloqueado, SaldoAFavor(Bloqueado))
     End Sub
 
+    ' Ana leaves 20 EUR in cash as an advance (notes counted in Frm_EfectivoOM_Anticipo): its line
+    ' takes the register's euro cash method and account, not the dollars'.
+    <Fact>
+    Public Sub UnAnticipoEnEurosTomaElEfectivoEnEuros()
+        Responder(Of Frm_EfectivoOM_Anticipo)(Sub(om)
+                                                  om.Btn_EuroM.PerformClick()
+                                                  om.Txt_Montous.Text = FormatNumber(20, 2)
+                                                  Invocar(om, "Txt_Montous_KeyDown", om.Txt_Montous, New KeyEventArgs(Keys.Enter))
+                                                  om.Btn_e20.PerformClick()
+                                                  om.Btn_Aceptar.PerformClick()
+                                              End Sub)
+        Responder(Of Frm_EfectivoOMSeriales)(Sub(e)
+                                                 e.Txt_serial.Text = "EB20202020"
+                                                 e.Btn_Agregar.PerformClick()
+                                                 e.Btn_Aceptar.PerformClick()
+                                             End Sub)
+        Responder(Of Frm_CargarAnticipo)(Sub(f)
+                                             Responder(Of Frm_Busqueda)(Sub(b) Elegir(b, "CodCliente", Ana))
+                                             f.Btn_BuscarCliente.PerformClick()
+                                             f.Btn_EfectivoOM.PerformClick()
+                                             f.Btn_Guardar.PerformClick()
+                                             f.Btn_Salir.PerformClick()
+                                         End Sub)
+        Opciones(Principal, Keys.F8)
+        Assert.Equal({"Anticipo guardado con exito"}, Mensajes)
+        Dim doc As String = TablaServidor("AnticiposHDR").Select($"CodCliente = '{Ana}'").Last()("NroDoc")
+        Dim linea As DataRow = TablaServidor("AnticiposLINE").Select($"NroDoc = '{doc}'").Single()
+        Assert.Equal({"Efectivo OM", "EUR", "EFEUR", "110103"}, {linea("TipoCobro"), linea("CodMoneda"), linea("CodFPago"), linea("CuentaSAP")}.Select(Function(v) CStr(v)))
+    End Sub
+
     ' Carla leaves 60 USD in advance and later pays her 40 USD invoice with it (Frm_PagoCred's
     ' "Anticipo Cliente", Frm_PagoAnticipoCliente): 20 USD stay in her favour.
     <Fact>
