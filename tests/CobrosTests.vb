@@ -100,6 +100,24 @@ Public Class CobrosTests
         Assert.Equal({"Debe seleccionar una factura para procesar el pago", "El monto ingresado es mayor a monto a pagar"}, Mensajes)
     End Sub
 
+    ' Luis owes nothing: a double click on the "Sel" header of his empty list ticks nothing and raises
+    ' no error (one raised is recorded among the messages).
+    <Fact>
+    Public Sub ElDobleClicEnSelSinFacturasNoDaError()
+        Responder(Of Frm_CobroFactura)(Sub(f)
+                                           Try
+                                               Buscar(f, Luis)
+                                               Invocar(f.Grd_Facturas, "OnColumnHeaderMouseDoubleClick", New DataGridViewCellMouseEventArgs(f.Grd_Facturas.Columns("Sel").Index, -1, 0, 0, New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0)))
+                                           Catch ex As Exception
+                                               Mensajes.Add(ex.GetBaseException().Message)
+                                           Finally
+                                               f.Btn_Cancelar.PerformClick()
+                                           End Try
+                                       End Sub)
+        Opciones(Principal, Keys.F5)
+        Assert.Empty(Mensajes)
+    End Sub
+
     ' Marta owes 20 USD (730 Bs) and pays 300 Bs in cash: the change button gives nothing back and
     ' the collection is refused as incomplete. 500 Bs more pay it with 70 Bs over, which Frm_Vueltos
     ' offers as change and gives in cash: the invoice is paid and the change recorded.

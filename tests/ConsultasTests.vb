@@ -270,6 +270,31 @@ Public Class ConsultasTests
         Assert.All(nuevos, Sub(t) Assert.Contains(t, impreso))
     End Sub
 
+    ' A donation of 100,00 Bs, which the rate doesn't divide evenly: the line's list price is that
+    ' amount (in USD, the amount over the rate) and its exempt amount is the amount it charges.
+    <Fact>
+    Public Sub ElDonativoLlevaSuMontoComoPrecioDeListaYExento()
+        Donar = True
+        Dim donativo As DataRow = Nothing
+        EnUi(Sub()
+                 Cliente("26101010")
+                 Principal.txt_barra.Text = "A0004"
+                 Principal.Txt_barra_KeyDown(Principal.txt_barra, New KeyEventArgs(Keys.Enter))
+             End Sub)
+        Contestar(Of Frm_Donaciones)(Sub(d)
+                                         d.Txt_Monto.Text = FormatNumber(100, 2)
+                                         d.Btn_Confirmar.PerformClick()
+                                     End Sub)
+        Contestar(Of Frm_Pago)(Sub(p) donativo = Principal.DatosFactura.Tables("LINE").Select("Donativo").Single())
+        EnUi(Sub()
+                 Invocar(Principal, "Frm_Main_KeyDown", Principal, New KeyEventArgs(Keys.F6))
+                 Invocar(Principal, "Frm_Main_KeyDown", Principal, New KeyEventArgs(Keys.F3))
+             End Sub)
+        Assert.True(donativo IsNot Nothing, String.Join("|", Mensajes))
+        Assert.Equal({100D, 100D, 100D}, {CDec(donativo("TotalLinea")), CDec(donativo("PrecioDeLista")), CDec(donativo("Exento"))})
+        Assert.Equal(Math.Round(100D / CDec(donativo("TasaUSD")), 4), Math.Round(CDec(donativo("PrecioDeListaUsd")), 4))
+    End Sub
+
     ' The register's voucher printer (Cajas.ImpresoraVoucher, read once at the start).
     Private Shared Sub Voucher(tipo As String)
         ConfigCaja.GetType().GetProperty("TipoImpresoraVoucher").SetValue(ConfigCaja, tipo)
