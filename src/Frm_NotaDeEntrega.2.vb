@@ -276,16 +276,21 @@ Partial Public Class Frm_NotaDeEntrega
         Try
             Dim dts As New DataSet
             dts = Ws.GetCaja_AlmacenPredeterminado(ConfigCaja.CodCaja)
-            ' With no default warehouse the form closes. Exceptions in this lookup are ignored,
-            ' and CodAlmacenDefault keeps the value it already held.
+            ' With no default warehouse, or when it cannot be read, a message is shown, the form
+            ' is closed and Load stops here.
             If dts.Tables(0).Rows.Count > 0 Then
                 CodAlmacenDefault = dts.Tables(0).Rows(0).Item("CodigoAlmacen").ToString
             Else
                 FrmMensaje_SoloAceptar.Show("Error al cargar el almacen preterminado, esta caja no posee almacen predeterminado", "Información del Sistema")
                 Me.Close()
                 Me.Dispose()
+                Exit Sub
             End If
         Catch ex As Exception
+            FrmMensaje_SoloAceptar.Show("Error al cargar el almacen preterminado: " & ex.Message, "Información del Sistema")
+            Me.Close()
+            Me.Dispose()
+            Exit Sub
         End Try
         Almacen.CargarAlmacen(CodAlmacenDefault)
 
