@@ -259,8 +259,13 @@ Partial Public Class Frm_NotaDebito
                 My.Forms.FrmMensaje_SoloAceptar.Show("Error al cargar el almacen preterminado, esta caja no posee almacen predeterminado", "Información del Sistema")
                 Close()
                 MyBase.Dispose()
+                Exit Sub
             End If
         Catch ex As Exception
+            My.Forms.FrmMensaje_SoloAceptar.Show("Error al cargar el almacen preterminado: " & ex.Message, "Información del Sistema")
+            Close()
+            MyBase.Dispose()
+            Exit Sub
         End Try
         Me.Almacen.CargarAlmacen(Globales.CodAlmacenDefault)
         Cmb_Alm.SelectedValue = Me.Almacen.CodigoAlmacen
