@@ -537,7 +537,7 @@ AgregarLineaNueva:
 
 
                         SumaNotaEntrega()
-                        Indice = grd_articulos.Rows.Count - 1
+                        Indice = If(IndiceAReincertar = -1, grd_articulos.Rows.Count - 1, IndiceAReincertar)
                         UltimoIndiceGrdAgregadoModificado = Indice
                         ' RFID is passed by reference and tells the caller a line was added or
                         ' merged.
