@@ -165,6 +165,56 @@ Public Class DocumentosTests
         Assert.True(TablaServidor("CotizacionHDR").Select($"NumFactura = '{numero}'").Single()("Procesada"))
     End Sub
 
+    ' A store with price lists, switching them on a change of customer: a quote moved to the wholesale
+    ' list (2) before its line was added goes to another customer, who has no list of his own; its line
+    ' is repriced on the store's list, which becomes the quote's.
+    <Fact>
+    Public Sub LaCotizacionPasaALaListaDeLaTiendaConUnClienteSinLista()
+        Dim p As Frm_Main = IniciarCaja()
+        Dim antes = {GCodListaPrecioActual, GListaPrecioActual}, cambiar As Boolean = ConfigPOS.ActListaPrecioEnCambioCliente, listasTienda As Boolean = ConfigPOS.ListaPrecio.ManejaListasdePrecios
+        Dim listas As New List(Of String), precios As New List(Of Decimal)
+        Dim cliente As Action(Of Frm_Cotizacion, String) = Sub(c, cedula)
+                                                                 c.Txt_cedula.Text = cedula
+                                                                 Tecla(c, "Txt_cedula_KeyDown", Keys.Enter, c.Txt_cedula)
+                                                                 Invocar(c, "Txt_cedula_Leave", c.Txt_cedula, EventArgs.Empty)
+                                                             End Sub
+        Dim linea As Action(Of Frm_Cotizacion) = Sub(c)
+                                                     Dim l As DataRow = c.DatosCotizacion.Tables("LINE").Rows(0)
+                                                     listas.Add(CStr(l("CodigoListaPrecio")) & "/" & GCodListaPrecioActual)
+                                                     precios.Add(Math.Round(CDec(l("PrecioUSD")), 2))
+                                                 End Sub
+        ConfigPOS.ActListaPrecioEnCambioCliente = True
+        ConfigPOS.ListaPrecio.ManejaListasdePrecios = True
+        Try
+            Opcion(Of Frm_Cotizacion)(p, Keys.F9, Sub(c)
+                                                      cliente(c, "20111222")
+                                                      Responder(Of Frm_Autorizacion)(Sub(a)
+                                                                                         a.Txt_con.Text = "9999"
+                                                                                         a.Btn_Aceptar.PerformClick()
+                                                                                     End Sub)
+                                                      Responder(Of Frm_Busqueda)(Sub(b)
+                                                                                     b.Grd_Busqueda.CurrentCell = b.Grd_Busqueda.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("CodigoListaPrecio").Value) = "2").Cells(0)
+                                                                                     b.Btn_Aceptar.PerformClick()
+                                                                                 End Sub)
+                                                      c.Btn_CambiarListaPrecios.PerformClick()
+                                                      c.txt_barra.Text = "7591234500011"
+                                                      Tecla(c, "txt_barra_KeyDown", Keys.Enter, c.txt_barra)
+                                                      linea(c)
+                                                      cliente(c, "20333444")
+                                                      linea(c)
+                                                      Tecla(c, "Frm_Cotizacion_KeyDown", Keys.Escape)
+                                                  End Sub)
+        Finally
+            ConfigPOS.ActListaPrecioEnCambioCliente = cambiar
+            ConfigPOS.ListaPrecio.ManejaListasdePrecios = listasTienda
+            GCodListaPrecioActual = antes(0)
+            GListaPrecioActual = antes(1)
+        End Try
+        Dim tienda As String = ConfigPOS.ListaPrecio.CodListaPrecioSap
+        Assert.True(String.Join(" ", listas) = $"2/2 {tienda}/{tienda}", String.Join(" ", listas) & " | " & String.Join("|", Mensajes))
+        Assert.Equal({1.1D, 1.2D}, precios.ToArray())
+    End Sub
+
     ' A delivery order or a quote with no article, or with no customer, is refused with the program's
     ' messages; a quote number that doesn't exist selects nothing to load.
     <Fact>
