@@ -147,6 +147,79 @@ Public Class EventosTests
         Assert.True(p.Enabled)
     End Sub
 
+    ' A sale paid in part with a dollar note (its serial typed) and the rest in Bs cash: the X count's
+    ' foreign-currency link opens Frm_ListaMov with the turn's payments in other currencies, and its
+    ' two totals add up their amounts in Bs and in the currency.
+    <Fact>
+    Public Sub ElDetalleDeMonedaExtranjeraDelArqueoXSumaSusPagos()
+        Dim p As Frm_Main = IniciarCaja()
+        Pagos2Tests.SinDonativoNiCopias()
+        Responder(Of Frm_EfectivoOM)(Sub(om)
+                                         om.Txt_Montous.Text = FormatNumber(1, 2)
+                                         Tecla(om, "Txt_Montous_KeyDown", Keys.Enter, om.Txt_Montous)
+                                         om.Btn_d1.PerformClick()
+                                         om.Btn_Aceptar.PerformClick()
+                                     End Sub)
+        Responder(Of Frm_EfectivoOMSeriales)(Sub(s)
+                                                 s.Txt_serial.Text = "OM" & Now.ToString("HHmmss")
+                                                 s.Btn_Agregar.PerformClick()
+                                                 s.Btn_Aceptar.PerformClick()
+                                             End Sub)
+        Responder(Of ReportsLaunch)(Sub(r) r.Close())
+        Responder(Of Frm_Pago)(Sub(f)
+                                   f.Btn_EfectivoOM.PerformClick()
+                                   f.Btn_Efectivo.PerformClick()
+                                   f.Btn_Agregar.PerformClick()
+                                   Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
+                                   If f.Visible Then f.Btn_Cancelar.PerformClick()
+                               End Sub)
+        Dim numero As String = ""
+        EnUi(Sub()
+                 p.Reiniciar()
+                 p.txt_cedula.Text = "12345678"
+                 Invocar(p, "Txt_cedula_KeyDown", p.txt_cedula, New KeyEventArgs(Keys.Enter))
+                 p.txt_barra.Text = "7591234500011"
+                 Invocar(p, "Txt_barra_KeyDown", p.txt_barra, New KeyEventArgs(Keys.Enter))
+                 numero = p.Lbl_NroFactura.Text
+                 Dim modelo = ConfigCaja.ModeloImpresora, auto = ConfigPOS.ImprimirDocAuto
+                 ConfigCaja.ModeloImpresora = "PrinterX"
+                 ConfigPOS.ImprimirDocAuto = False
+                 Try
+                     Invocar(p, "Frm_Main_KeyDown", p, New KeyEventArgs(Keys.F6))
+                 Finally
+                     ConfigCaja.ModeloImpresora = modelo
+                     ConfigPOS.ImprimirDocAuto = auto
+                 End Try
+             End Sub)
+        Assert.True(Pagos2Tests.Lineas(numero).Count(Function(l) CStr(l("TipoCobro")) = "Efectivo OM") = 1, String.Join("|", Mensajes))
+        Dim filas As Integer, montos As Decimal, montosOM As Decimal, total As String = "", totalOM As String = ""
+        EnUi(Sub()
+                 QuitarCargaDe(EVSAZA.My.MyProject.Forms.Frm_ArqueoCaja_X)
+                 Supervisor()
+                 Responder(Of Frm_ArqueoCaja_X)(Sub(x)
+                                                    Invocar(x, "CargarTrasLicencia")
+                                                    Responder(Of Frm_ListaMov)(Sub(l)
+                                                                                   Dim t As DataTable = l.Data_Auditoria.DataSource
+                                                                                   filas = t.Rows.Count
+                                                                                   montos = t.Rows.Cast(Of DataRow)().Sum(Function(r) CDec(r("Monto")))
+                                                                                   montosOM = t.Rows.Cast(Of DataRow)().Sum(Function(r) CDec(r("MontoUsd")))
+                                                                                   total = l.txt_total.Text
+                                                                                   totalOM = l.txt_totalOM.Text
+                                                                                   l.Close()
+                                                                               End Sub)
+                                                    Invocar(x.Lnk_OM, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(x.Lnk_OM.Links(0)))
+                                                    Tecla(x, "Frm_ArqueoCaja_X_KeyDown", Keys.Escape)
+                                                End Sub)
+                 Responder(Of Frm_Opciones)(Sub(o)
+                                                Tecla(o, "Frm_Opciones_KeyDown", Keys.F11)
+                                                If o.Visible Then o.btn_cancelar.PerformClick()
+                                            End Sub)
+                 p.btn_opciones.PerformClick()
+             End Sub)
+        Assert.True(filas > 0 AndAlso montos > 0 AndAlso montosOM > 0, $"{filas} {montos} {montosOM} | " & String.Join("|", Mensajes))
+        Assert.Equal({Math.Round(montos, 2), Math.Round(montosOM, 2)}, {Decimal.Parse(total, Ve), Decimal.Parse(totalOM, Ve)})
+    End Sub
+
     ' A sale paid in USD notes: Enter takes the amount, the 10 and 5 dollar buttons (their serials
     ' typed) add up what is paid; the change screen's euro button turns the change into euros; the
     ' delivery note prints as a ticket on the PDF printer.
