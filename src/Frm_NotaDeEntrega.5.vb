@@ -171,6 +171,7 @@ Partial Public Class Frm_NotaDeEntrega
                                         End If
 
                                     Else
+                                        Globales.Autenticado = False
                                         Return False
                                     End If
                                 Else
@@ -257,7 +258,7 @@ Partial Public Class Frm_NotaDeEntrega
             Else
 
                 'Si no tiene permitido facturar en negativo
-                If Globales.ExistenciaPOS.Tables("ExistenciaPOS").Rows.Count > 0 Then
+                If Globales.ExistenciaPOS.Tables("ExistenciaPOS").Rows.Count >= 0 Then
 
 
                     Dim Exist_Disponible As Decimal
