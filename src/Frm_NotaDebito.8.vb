@@ -183,6 +183,7 @@ Partial Public Class Frm_NotaDebito
                                             Globales.DeleteExist = True
                                         End If
                                     Else
+                                        Globales.Autenticado = False
                                         Return False
                                     End If
                                 Else
@@ -266,7 +267,7 @@ Partial Public Class Frm_NotaDebito
                 ' Errors in this branch are turned into Resp_Error and a False result instead of
                 ' reaching the outer handler.
                 Try
-                    If DatosExistencia.Tables("ExistenciaPOS").Rows.Count > 0 Then
+                    If DatosExistencia.Tables("ExistenciaPOS").Rows.Count >= 0 Then
                         For Each art As DataRow In DtLinesConsolidado.Rows
                             Articurticulo = Globales.Ws.GetArticuloServicio(art("CodArticulo"))
                             If Not Articurticulo Then
