@@ -164,15 +164,13 @@ Partial Public Class Frm_NotaDeEntrega
                 End If
 
                 If FilaLinea("PorcImpuesto") > 0 Then
-                    FilaLinea("TotalLinea") = Precio * FilaLinea("Cantidad")
+                    FilaLinea("TotalLinea") = FilaLinea("Precio") * FilaLinea("Cantidad")
                     ' Tax is charged on the line total minus the discount.
                     FilaLinea("MontoImpuesto") = (((FilaLinea("TotalLinea") - MontoDesc) * FilaLinea("PorcImpuesto")) / 100)
                 Else
-                    FilaLinea("Exento") = Precio * FilaLinea("Cantidad")
-                    FilaLinea("TotalLinea") = (Precio * FilaLinea("Cantidad"))
+                    FilaLinea("Exento") = FilaLinea("Precio") * FilaLinea("Cantidad")
+                    FilaLinea("TotalLinea") = (FilaLinea("Precio") * FilaLinea("Cantidad"))
                 End If
-                ' Only the first matching row is updated on each pass.
-                Exit For
             Next
         Next
 
