@@ -276,15 +276,12 @@ Partial Public Class Frm_NotaDebito
                     End If
                     'ACTULIZAR TOTAL DE LA LINEA
                     If drow.Item("PorcImpuesto") > 0 Then
-                        drow.Item("TotalLinea") = Precio * drow.Item("Cantidad")
+                        drow.Item("TotalLinea") = drow.Item("Precio") * drow.Item("Cantidad")
                         drow.Item("MontoImpuesto") = (drow.Item("TotalLinea") - MontoDescuento) * drow.Item("PorcImpuesto") / 100
                     Else
-                        drow.Item("Exento") = Precio * drow.Item("Cantidad")
-                        drow.Item("TotalLinea") = Precio * drow.Item("Cantidad")
+                        drow.Item("Exento") = drow.Item("Precio") * drow.Item("Cantidad")
+                        drow.Item("TotalLinea") = drow.Item("Precio") * drow.Item("Cantidad")
                     End If
-                    ' Only the first non-combo row with this article is repriced on each pass of
-                    ' the outer loop.
-                    Exit For
                 Next
             Next
         End With
