@@ -604,6 +604,56 @@ Public Class VentasTests
         Assert.Equal({"ALMACEN2", "Zona industrial, El Vigía"}, {h("CodDireccion"), h("DireccionDespacho")})
     End Sub
 
+    ' The same article on two lines (one from each warehouse): the sale's price list changed with
+    ' Ctrl+L reprices both lines, and the total follows.
+    <Fact>
+    Public Sub LaListaDeLaVentaRepreciaCadaLineaDelMismoArticulo()
+        EVSAZA.Globales.ConfigPOS.ListaPrecio.ManejaListasdePrecios = True
+        Try
+            EnUi(Sub()
+                     P.Btn_CambiarListaPrecios.Visible = True
+                     P.Btn_CambiarListaPrecios.Enabled = True
+                     Cliente("12345678")
+                     Articulo("A0001")
+                     Autorizar("9999")
+                     Invocar(P, "Cmb_Alm_Click", P.Cmb_Alm, EventArgs.Empty)
+                     P.Cmb_Alm.SelectedValue = "02"
+                     Articulo("A0001")
+                     Tecla(Keys.F12)
+                     Autorizar("9999")
+                     Buscar("mayor")
+                     Tecla(Keys.Control Or Keys.L)
+                     P.Cmb_Alm.SelectedValue = "01"
+                     P.Btn_CambiarListaPrecios.Visible = False
+                     P.Btn_CambiarListaPrecios.Enabled = False
+                 End Sub)
+        Finally
+            EVSAZA.Globales.ConfigPOS.ListaPrecio.ManejaListasdePrecios = False
+        End Try
+        Assert.Equal({"¿Desea actualizar los precios de los artículos ya agregados?"}, Mensajes)
+        Assert.Equal({"A0001:01:2:1,10", "A0001:02:2:1,10"}, Lineas.Select(Function(l) $"{l("CodArticulo")}:{l("CodigoAlmacen")}:{l("CodigoListaPrecio")}:{CDec(l("PrecioUsd")).ToString("N2", Globalization.CultureInfo.GetCultureInfo("es-VE"))}"))
+        ' 2 x 1,10 + 16%.
+        Assert.Equal(2.55D, Monto(P.Txt_TotalUSD.Text))
+    End Sub
+
+    ' In a store where the customer's e-mail is mandatory, F6 for a customer with none is refused
+    ' with the program's message, and the screen's keys (KeyPreview) work again afterwards.
+    <Fact>
+    Public Sub SinElCorreoObligatorioLaVentaNoSeProcesaYLasTeclasSiguen()
+        EVSAZA.Globales.ConfigPOS.EmailObligatorio = True
+        Try
+            EnUi(Sub()
+                     Cliente("12345678")
+                     Articulo("A0001")
+                     Tecla(Keys.F6)
+                 End Sub)
+        Finally
+            EVSAZA.Globales.ConfigPOS.EmailObligatorio = False
+        End Try
+        Assert.Equal({"El cliente no posee un correo electronico registrado"}, Mensajes)
+        Assert.True(P.KeyPreview)
+    End Sub
+
     ' F6 checks the sale and opens Frm_Pago with its totals in Bs and USD.
     <Fact>
     Public Sub ProcesarAbreElPagoConLosTotalesDeLaVenta()
