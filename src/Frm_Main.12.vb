@@ -601,13 +601,13 @@ SeguirConElProceso:
                     End If
                     SumaFactura()
                     ' Weighable lines with a promotion other than "05" get their promotion
-                    ' recalculated for the weight. This relies on the last grid row being the line
-                    ' just added.
+                    ' recalculated for the weight, on the grid row of the line just added or
+                    ' re-inserted.
                     If UCase(DatosArticulos.Tables(0).Rows(0)("Pesable")) <> "NO" Then
                         If GTienePromocion <> "" Then
                             If GTienePromocion <> "05" Then
                                 Dim AgregandoNuevaLinea As Boolean = False
-                                Dim index As Integer = grd_articulos.RowCount
+                                Dim index As Integer = If(IndiceAReincertar = -1, grd_articulos.RowCount, IndiceAReincertar + 1)
                                 Dim ObjPromociones = New Promociones
 
                                 ObjPromociones.RecalcularPromocionXCambioCantidad(GTienePromocion, Peso, DatosFactura, grd_articulos.Rows(index - 1), 0, Me, AgregandoNuevaLinea)
@@ -617,9 +617,8 @@ SeguirConElProceso:
                         End If
                     End If
 
-                    ' The new line is taken to be the last grid row, for highlighting and the
-                    ' display.
-                    IndiceGrdAgregadoModificado = grd_articulos.Rows.Count - 1
+                    ' The new or re-inserted line's grid row, for highlighting and the display.
+                    IndiceGrdAgregadoModificado = If(IndiceAReincertar = -1, grd_articulos.Rows.Count - 1, IndiceAReincertar)
                     UltimoIndiceGrdAgregadoModificado = IndiceGrdAgregadoModificado
                     RFID = True
                     GoTo Saltar
