@@ -147,8 +147,12 @@ Namespace Global.CrystalDecisions.Windows.Forms
             End Set
         End Property
 
+        ' The text is set again only when the report's text changed: Windows Forms calls Refresh on
+        ' every change of Enabled (each modal dialog shown), and laying out a long report each time
+        ' stalls the dialog.
         Public Overrides Sub Refresh()
-            Text = If(Fuente Is Nothing, "", Fuente.ToString().Replace(vbLf, vbCrLf))
+            Dim Nuevo As String = If(Fuente Is Nothing, "", Fuente.ToString().Replace(vbLf, vbCrLf))
+            If Text <> Nuevo Then Text = Nuevo
             MyBase.Refresh()
         End Sub
     End Class
