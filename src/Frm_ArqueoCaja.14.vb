@@ -302,11 +302,12 @@ Partial Public Class Frm_ArqueoCaja
                 Lnk_IGTF.Location = New Point(Lnk_IGTF.Left, Lnk_IGTF.Top - 50)
 
                 ' Other withholdings move up 50 px, two rows, or 75 px when advances are hidden too.
-                Txt_OtrasRetenciones.Location = New Point(Txt_OtrasRetenciones.Left, Txt_OtrasRetenciones.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 50, 75))
-                Txt_OtrasRetenciones1.Location = New Point(Txt_OtrasRetenciones1.Left, Txt_OtrasRetenciones1.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 50, 75))
-                Txt_OtrasRetenciones2.Location = New Point(Txt_OtrasRetenciones2.Left, Txt_OtrasRetenciones2.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 50, 75))
-                Lbl_OtrasRetenciones.Location = New Point(Lbl_OtrasRetenciones.Left, Lbl_OtrasRetenciones.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 50, 75))
-                Lnk_OtrasRetenciones.Location = New Point(Lnk_OtrasRetenciones.Left, Lnk_OtrasRetenciones.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 50, 75))
+                Dim Subida As Integer = If(ConfigPOS.Modulos.ManejaSaldoAfavor, 50, 75)
+                Txt_OtrasRetenciones.Location = New Point(Txt_OtrasRetenciones.Left, Txt_OtrasRetenciones.Top - Subida)
+                Txt_OtrasRetenciones1.Location = New Point(Txt_OtrasRetenciones1.Left, Txt_OtrasRetenciones1.Top - Subida)
+                Txt_OtrasRetenciones2.Location = New Point(Txt_OtrasRetenciones2.Left, Txt_OtrasRetenciones2.Top - Subida)
+                Lbl_OtrasRetenciones.Location = New Point(Lbl_OtrasRetenciones.Left, Lbl_OtrasRetenciones.Top - Subida)
+                Lnk_OtrasRetenciones.Location = New Point(Lnk_OtrasRetenciones.Left, Lnk_OtrasRetenciones.Top - Subida)
             Else
 
 
@@ -399,11 +400,12 @@ Partial Public Class Frm_ArqueoCaja
                 Lbl_IGTF.Location = New Point(Lbl_IGTF.Left, Lbl_IGTF.Top - 25)
                 Lnk_IGTF.Location = New Point(Lnk_IGTF.Left, Lnk_IGTF.Top - 25)
 
-                Txt_OtrasRetenciones.Location = New Point(Txt_OtrasRetenciones.Left, Txt_OtrasRetenciones.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 25, 50))
-                Txt_OtrasRetenciones1.Location = New Point(Txt_OtrasRetenciones1.Left, Txt_OtrasRetenciones1.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 25, 50))
-                Txt_OtrasRetenciones2.Location = New Point(Txt_OtrasRetenciones2.Left, Txt_OtrasRetenciones2.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 25, 50))
-                Lbl_OtrasRetenciones.Location = New Point(Lbl_OtrasRetenciones.Left, Lbl_OtrasRetenciones.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 25, 50))
-                Lnk_OtrasRetenciones.Location = New Point(Lnk_OtrasRetenciones.Left, Lnk_OtrasRetenciones.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 25, 50))
+                Dim Subida As Integer = If(ConfigPOS.Modulos.ManejaSaldoAfavor, 25, 50)
+                Txt_OtrasRetenciones.Location = New Point(Txt_OtrasRetenciones.Left, Txt_OtrasRetenciones.Top - Subida)
+                Txt_OtrasRetenciones1.Location = New Point(Txt_OtrasRetenciones1.Left, Txt_OtrasRetenciones1.Top - Subida)
+                Txt_OtrasRetenciones2.Location = New Point(Txt_OtrasRetenciones2.Left, Txt_OtrasRetenciones2.Top - Subida)
+                Lbl_OtrasRetenciones.Location = New Point(Lbl_OtrasRetenciones.Left, Lbl_OtrasRetenciones.Top - Subida)
+                Lnk_OtrasRetenciones.Location = New Point(Lnk_OtrasRetenciones.Left, Lnk_OtrasRetenciones.Top - Subida)
             Else
 
                 ' With both IGTF and pesos shown, these rows move only when the advance row is

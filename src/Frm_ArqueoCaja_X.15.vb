@@ -291,13 +291,14 @@ Partial Public Class Frm_ArqueoCaja_X
                 Txt_IGTF.Location = New Point(Txt_IGTF.Left + 2000, Txt_IGTF.Top)
                 Txt_IGTF1.Location = New Point(Txt_IGTF1.Left + 1700, Txt_IGTF1.Top)
                 Txt_IGTF2.Location = New Point(Txt_IGTF2.Left + 1500, Txt_IGTF2.Top)
-                Lbl_IGTF.Location = New Point(Lbl_IGTF.Left, Lbl_IGTF.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 50, 75))
-                Lnk_IGTF.Location = New Point(Lnk_IGTF.Left, Lnk_IGTF.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 50, 75))
-                Txt_OtrasRetenciones.Location = New Point(Txt_OtrasRetenciones.Left, Txt_OtrasRetenciones.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 50, 75))
-                Txt_OtrasRetenciones1.Location = New Point(Txt_OtrasRetenciones1.Left, Txt_OtrasRetenciones1.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 50, 75))
-                Txt_OtrasRetenciones2.Location = New Point(Txt_OtrasRetenciones2.Left, Txt_OtrasRetenciones2.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 50, 75))
-                Lbl_OtrasRetenciones.Location = New Point(Lbl_OtrasRetenciones.Left, Lbl_OtrasRetenciones.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 50, 75))
-                Lnk_OtrasRetenciones.Location = New Point(Lnk_OtrasRetenciones.Left, Lnk_OtrasRetenciones.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 50, 75))
+                Dim Subida As Integer = If(ConfigPOS.Modulos.ManejaSaldoAfavor, 50, 75)
+                Lbl_IGTF.Location = New Point(Lbl_IGTF.Left, Lbl_IGTF.Top - Subida)
+                Lnk_IGTF.Location = New Point(Lnk_IGTF.Left, Lnk_IGTF.Top - Subida)
+                Txt_OtrasRetenciones.Location = New Point(Txt_OtrasRetenciones.Left, Txt_OtrasRetenciones.Top - Subida)
+                Txt_OtrasRetenciones1.Location = New Point(Txt_OtrasRetenciones1.Left, Txt_OtrasRetenciones1.Top - Subida)
+                Txt_OtrasRetenciones2.Location = New Point(Txt_OtrasRetenciones2.Left, Txt_OtrasRetenciones2.Top - Subida)
+                Lbl_OtrasRetenciones.Location = New Point(Lbl_OtrasRetenciones.Left, Lbl_OtrasRetenciones.Top - Subida)
+                Lnk_OtrasRetenciones.Location = New Point(Lnk_OtrasRetenciones.Left, Lnk_OtrasRetenciones.Top - Subida)
             Else
                 'Recuperamos las posiciones originales de las retenciones si existen
                 If ConfigPOS.Modulos.ManejaSaldoAfavor = True Then
@@ -383,13 +384,14 @@ Partial Public Class Frm_ArqueoCaja_X
                 Txt_IGTF.Location = New Point(Txt_IGTF.Left + 2000, Txt_IGTF.Top)
                 Txt_IGTF1.Location = New Point(Txt_IGTF1.Left + 1700, Txt_IGTF1.Top)
                 Txt_IGTF2.Location = New Point(Txt_IGTF2.Left + 1500, Txt_IGTF2.Top)
-                Lbl_IGTF.Location = New Point(Lbl_IGTF.Left, Lbl_IGTF.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 25, 50))
-                Lnk_IGTF.Location = New Point(Lnk_IGTF.Left, Lnk_IGTF.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 25, 50))
-                Txt_OtrasRetenciones.Location = New Point(Txt_OtrasRetenciones.Left, Txt_OtrasRetenciones.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 25, 50))
-                Txt_OtrasRetenciones1.Location = New Point(Txt_OtrasRetenciones1.Left, Txt_OtrasRetenciones1.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 25, 50))
-                Txt_OtrasRetenciones2.Location = New Point(Txt_OtrasRetenciones2.Left, Txt_OtrasRetenciones2.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 25, 50))
-                Lbl_OtrasRetenciones.Location = New Point(Lbl_OtrasRetenciones.Left, Lbl_OtrasRetenciones.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 25, 50))
-                Lnk_OtrasRetenciones.Location = New Point(Lnk_OtrasRetenciones.Left, Lnk_OtrasRetenciones.Top - If(ConfigPOS.Modulos.ManejaSaldoAfavor, 25, 50))
+                Dim Subida As Integer = If(ConfigPOS.Modulos.ManejaSaldoAfavor, 25, 50)
+                Lbl_IGTF.Location = New Point(Lbl_IGTF.Left, Lbl_IGTF.Top - Subida)
+                Lnk_IGTF.Location = New Point(Lnk_IGTF.Left, Lnk_IGTF.Top - Subida)
+                Txt_OtrasRetenciones.Location = New Point(Txt_OtrasRetenciones.Left, Txt_OtrasRetenciones.Top - Subida)
+                Txt_OtrasRetenciones1.Location = New Point(Txt_OtrasRetenciones1.Left, Txt_OtrasRetenciones1.Top - Subida)
+                Txt_OtrasRetenciones2.Location = New Point(Txt_OtrasRetenciones2.Left, Txt_OtrasRetenciones2.Top - Subida)
+                Lbl_OtrasRetenciones.Location = New Point(Lbl_OtrasRetenciones.Left, Lbl_OtrasRetenciones.Top - Subida)
+                Lnk_OtrasRetenciones.Location = New Point(Lnk_OtrasRetenciones.Left, Lnk_OtrasRetenciones.Top - Subida)
             Else
                 'Recuperamos las posiciones originales de las retenciones si existen
                 If ConfigPOS.Modulos.ManejaSaldoAfavor = False Then
