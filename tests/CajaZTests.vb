@@ -48,7 +48,10 @@ Public Class CajaZTests
         Assert.Equal({"AbrirCajonDinero"}, CajaTests.Comandos().Skip(antes))
         Assert.Contains("Cierre de caja ejecutado satisfactoriamente", Mensajes)
 
+        ' The windows earlier tests left open are let go (all but the main windows, whose disposal ends the
+        ' program): a dialog shown from another thread disables and enables each of them across threads.
         CajaTests.Reiniciar()
+        EnUi(Sub() Application.OpenForms.Cast(Of Form)().Where(Function(f) TypeOf f IsNot Frm_Main).ToList().ForEach(Sub(f) f.Dispose()))
         principal = IniciarCaja()
         codigo = CodApertura : antes = CajaTests.Comandos().Length
         Limpiar()
