@@ -158,7 +158,7 @@ Public Class Frm_MontoAplicarPromoFormaPago
 
                         Txt_TotalAplicado.Text = FormatNumber(CDec(Txt_TotalOriginal.Text) - (CDec(Txt_TotalOriginal.Text) * (PorcRebajeRealAplicada)), 2)
 
-                        Txt_TotalAplicadoUsd.Text = FormatNumber(CDec(Txt_TotalOriginalUsd.Text) - (CDec(Txt_TotalOriginalUsd.Text) * PorcRebajeRealAplicada), 2)
+                        Txt_TotalAplicadoUsd.Text = FormatNumber(CDec(Globales.RemCurSymbol(Txt_TotalOriginalUsd.Text)) - (CDec(Globales.RemCurSymbol(Txt_TotalOriginalUsd.Text)) * PorcRebajeRealAplicada), 2)
                     End If
                 Else
                     ' Non-numeric text resets the other currency field to zero.
@@ -188,7 +188,7 @@ Public Class Frm_MontoAplicarPromoFormaPago
 
                         Txt_TotalAplicado.Text = FormatNumber(CDec(Txt_TotalOriginal.Text) - (CDec(Txt_TotalOriginal.Text) * (PorcRebajeRealAplicada)), 2)
 
-                        Txt_TotalAplicadoUsd.Text = FormatNumber(CDec(Txt_TotalOriginalUsd.Text) - (CDec(Txt_TotalOriginalUsd.Text) * PorcRebajeRealAplicada), 2)
+                        Txt_TotalAplicadoUsd.Text = FormatNumber(CDec(Globales.RemCurSymbol(Txt_TotalOriginalUsd.Text)) - (CDec(Globales.RemCurSymbol(Txt_TotalOriginalUsd.Text)) * PorcRebajeRealAplicada), 2)
                     End If
                 Else
                     Txt_MontoAplicarUsd.Text = FormatNumber(0, 2)
