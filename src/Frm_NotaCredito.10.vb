@@ -8,7 +8,7 @@ Partial Public Class Frm_NotaCredito
     ''' MontoAFavorUSD also builds an advance receipt for the customer's balance.
     ''' </summary>
     Private Function GuardarNotaCredito(MontoAFavorUSD As Decimal, MontoAFavor As Decimal, ByVal Anulado As Boolean) As Boolean
-        ' The save call may take up to 300000 ms (5 minutes). Both exit paths put it back to
+        ' The save call may take up to 300000 ms (5 minutes). Every exit path puts it back to
         ' 100000.
         Ws.Timeout = 300000
         Dim Respuesta As New DataSet
@@ -182,7 +182,18 @@ Partial Public Class Frm_NotaCredito
                     DsReciboGenerado.Tables("LINE").Rows.Add(Detalle)
 
                 Catch ex As Exception
+                    Try
+                        CerrarSplashRobusto()
+                    Catch
+                    End Try
+                    Ws.Timeout = 100000
+                    Btn_guardar.Enabled = True
+                    Btn_borrar.Enabled = True
+                    Btn_Cancelar.Enabled = True
 
+                    FrmMensaje_SoloAceptar.Show("Error al guardar Nota de credito", "Información del Sistema")
+                    MsgBox(ex.Message)
+                    Return False
                 End Try
 
             Else
