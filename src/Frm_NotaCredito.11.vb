@@ -106,6 +106,8 @@ Partial Public Class Frm_NotaCredito
                             If cantidadFaltante > DRLotes("CantidadDisponible") And cont <> DatosArticulosConLote.Tables(0).Rows.Count Then
                                 CantidadDevolverPorLote = DRLotes("CantidadDisponible")
                                 cantidadFaltante = cantidadFaltante - DRLotes("CantidadDisponible")
+                            Else
+                                cantidadFaltante = 0
                             End If
 
                             'Verifica si el codigo del lote ya esta registrado en la tabla temporal
@@ -147,9 +149,9 @@ Partial Public Class Frm_NotaCredito
                             DrUsado("Lote") = DRLotes("Lote")
                             DrUsado("CodArticulo") = DR("CodArticulo")
                             DrUsado("CodAlmacen") = DR("CodigoAlmacen")
-                            ' The used quantity is stored multiplied by ArtFactorUM, so it is in
-                            ' the same unit as CantidadXUndMed.
-                            DrUsado("Cantidad") = CantidadDevolverPorLote * DR("ArtFactorUM")
+                            ' The used quantity is stored in the same unit as
+                            ' CantidadDisponible.
+                            DrUsado("Cantidad") = CantidadDevolverPorLote
                             DrUsado("NroLineaFactura") = DRLotes("NroLineaFactura")
                             DLU.Rows.Add(DrUsado)
                         Else
@@ -194,7 +196,7 @@ Partial Public Class Frm_NotaCredito
                         DrNvo("Lote") = dr2("Lote")
                         DrNvo("CodArticulo") = dr2("CodArticulo")
                         DrNvo("CodAlmacen") = DR("CodigoAlmacen")
-                        DrNvo("Cantidad") = dr2("Cantidad") * DR("ArtFactorUM")
+                        DrNvo("Cantidad") = dr2("Cantidad")
                         DrNvo("NroLineaFactura") = dr2("NroLineaDocBase")
 
                         DLU.Rows.Add(DrNvo)
@@ -205,13 +207,12 @@ Partial Public Class Frm_NotaCredito
             Next
 
             Try
-                ' An exception thrown inside ValidarLotes is swallowed, and the function then
-                ' returns "0".
+                ' An exception thrown inside ValidarLotes returns its message.
                 If Not ValidarLotes() Then
                     Return "-1"
                 End If
             Catch ex As Exception
-
+                Return ex.Message
             End Try
 
             Return "0"
