@@ -115,9 +115,9 @@ Partial Public Class Frm_NotaCredito
                         drUbicacionesUsadas("CodUbicacion") = itemUbicaciones("CodUbicacion")
                         drUbicacionesUsadas("CodArticulo") = itemLine("CodArticulo")
                         drUbicacionesUsadas("CodAlmacen") = itemLine("CodigoAlmacen")
-                        ' The used amount is stored as quantity times ArtFactorUM, and later lines
-                        ' subtract it from CantidadDisponible in that unit.
-                        drUbicacionesUsadas("Cantidad") = CantidadAMover * itemLine("ArtFactorUM")
+                        ' The used amount is stored in line units, the same unit as CantidadDisponible,
+                        ' and later lines subtract it from CantidadDisponible in that unit.
+                        drUbicacionesUsadas("Cantidad") = CantidadAMover
                         drUbicacionesUsadas("NroLineaFactura") = itemUbicaciones("NroLineaFactura")
                         dtUbicacionesUsadas.Rows.Add(drUbicacionesUsadas)
                     Next
@@ -153,7 +153,7 @@ Partial Public Class Frm_NotaCredito
                         drUbicacionesUsadas("CodUbicacion") = itemUbicaciones("CodUbicacion")
                         drUbicacionesUsadas("CodArticulo") = itemUbicaciones("CodArticulo")
                         drUbicacionesUsadas("CodAlmacen") = itemLine("CodigoAlmacen")
-                        drUbicacionesUsadas("Cantidad") = itemUbicaciones("Cantidad") * itemLine("ArtFactorUM")
+                        drUbicacionesUsadas("Cantidad") = itemUbicaciones("Cantidad")
                         drUbicacionesUsadas("NroLineaFactura") = itemUbicaciones("NroLineaDocBase")
                         dtUbicacionesUsadas.Rows.Add(drUbicacionesUsadas)
                     Next
