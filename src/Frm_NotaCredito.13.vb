@@ -108,6 +108,8 @@ Partial Public Class Frm_NotaCredito
                         Frm_SerialesNC.NumFactura = DatosNotaCredito.Tables("HDR").Rows.Item(0)("FacturaAfectada")
                         Frm_SerialesNC.CodigoCajaFactura = DatosNotaCredito.Tables("HDR").Rows.Item(0)("CodCajaFactAfectada")
                         Frm_SerialesNC.CodigoAperturaFactura = DatosNotaCredito.Tables("HDR").Rows.Item(0)("CodAperturaFactAfectada")
+                        Frm_SerialesNC.DtSeriales.Clear()
+                        Frm_SerialesNC.DtSeriales.Merge(dtSerials)
                     End If
 
                     ' Serials are counted again after the dialog, so codes captured there are
