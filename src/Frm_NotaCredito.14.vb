@@ -13,7 +13,7 @@ Partial Public Class Frm_NotaCredito
         Dim rows() As DataRow
         ' The same scanned text is matched against both the item code and the barcode, so either
         ' one finds the invoice line.
-        rows = DatosFactura.Tables("LINE").Select(String.Format("(CodArticulo = '{0}' or CodBarra = '{1}')", txt_barra.Text, txt_barra.Text))
+        rows = DatosFactura.Tables("LINE").Select(String.Format("(CodArticulo = '{0}' or CodBarra = '{1}')", txt_barra.Text.Replace("'", "''"), txt_barra.Text.Replace("'", "''")))
         Dim index As Integer
         Dim CodArticulo As String = ""
         'Validar si trajo algo 
@@ -24,7 +24,7 @@ Partial Public Class Frm_NotaCredito
                 Dim rowsNC As DataRow()
                 ' Only invoice lines with units still to return are kept: those where Cantidad is
                 ' greater than CantidadPiezasDevueltas.
-                Dim rowsPendientes As DataRow() = DatosFactura.Tables("LINE").Select(String.Format("(CodArticulo = '{0}' or CodBarra = '{1}') and Cantidad > CantidadPiezasDevueltas", txt_barra.Text, txt_barra.Text))
+                Dim rowsPendientes As DataRow() = DatosFactura.Tables("LINE").Select(String.Format("(CodArticulo = '{0}' or CodBarra = '{1}') and Cantidad > CantidadPiezasDevueltas", txt_barra.Text.Replace("'", "''"), txt_barra.Text.Replace("'", "''")))
                 ' If no line has units left, the first match is used.
                 If rowsPendientes.Length > 0 Then
                     If rowsPendientes.Length > 1 Then
@@ -78,7 +78,7 @@ Partial Public Class Frm_NotaCredito
                             UMVenta = DatosFactura.Tables("LINE").Rows(index)("ArtUMVenta")
                         End If
                     Else
-                        index = DatosFactura.Tables("LINE").Rows.IndexOf(rows.First)
+                        index = DatosFactura.Tables("LINE").Rows.IndexOf(rowsPendientes.First)
                         CodArticulo = DatosFactura.Tables("LINE").Rows(index)("CodArticulo")
                         CodigoAlmacen = DatosFactura.Tables("LINE").Rows(index)("CodigoAlmacen")
                         CodCombo = DatosFactura.Tables("LINE").Rows(index)("CodCombo")
