@@ -146,7 +146,6 @@ Partial Public Class Frm_NotaCredito
                     rowNota("CodRetISLR") = ListaDT.First()("CodRetISLR")
                     rowNota("AplicaRRMM") = ListaDT.First()("AplicaRRMM")
                     rowNota("CodRetRRMM") = ListaDT.First()("CodRetRRMM")
-                    rowNota("CodRetRRMM") = ""
                     rowNota("RequiereUbicacion") = ListaDT.First()("RequiereUbicacion")
                     rowNota("Donativo") = ListaDT.First()("Donativo")
                     rowNota("CodDonativo") = ListaDT.First()("CodDonativo")
