@@ -279,11 +279,10 @@ Partial Public Class Frm_NotaCredito
         'se obtiene la cantidad facturada de cada componente y se resta la cantidad que la nota la devolucion
         If RegistrosCombos.Length > 0 Then
             For Each row As DataRow In RegistrosCombos
-                ' The loop runs from the remaining quantity down to 0 inclusive, so it makes
-                ' remaining + 1 calls. For example, Cantidad 3 with 1 piece returned gives 2, 1,
-                ' 0, which is three calls. A remaining of 0 still makes one call, and a negative
-                ' remaining makes none.
-                For index As Object = row("Cantidad") - row("CantidadPiezasDevueltas") To 0 Step -1
+                ' The loop runs from the remaining quantity down to 1 inclusive, so it makes
+                ' one call per remaining piece. For example, Cantidad 3 with 1 piece returned
+                ' gives 2, 1, which is two calls. A remaining of 0 or less makes none.
+                For index As Object = row("Cantidad") - row("CantidadPiezasDevueltas") To 1 Step -1
                     BuscarArticulosFactura(row("CodArticulo"), row("CodigoAlmacen"), row("CodCombo"), row("Serial"), row("Imei"), row("NumLineas"), row("ArtUMVenta"))
                 Next
             Next
@@ -419,6 +418,8 @@ Partial Public Class Frm_NotaCredito
                     End If
                 Next
             Catch ex As Exception
+                SumaNotaCredito()
+                FrmMensaje_SoloAceptar.Show("No se pudo eliminar la línea: " & ex.Message, "Información de sistema")
             End Try
         ElseIf Cbo_TipoNotaCredito.Text = "Financiera" Then
             ' Any exception, such as no current grid row, ends the removal with no message and no
