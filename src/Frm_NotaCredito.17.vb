@@ -387,9 +387,11 @@ Partial Public Class Frm_NotaCredito
             Select Case colName
 
                 Case "CodArticulo"
-                    g.DrawString(row.Cells("CodArticulo").Value?.ToString(),
-                                 New Font(familiaFuente, 9.0!, FontStyle.Bold), brushCodigo,
-                                 e.CellBounds.Left + 6, e.CellBounds.Top + 15)
+                    Using fuenteCodigo As New Font(familiaFuente, 9.0!, FontStyle.Bold)
+                        g.DrawString(row.Cells("CodArticulo").Value?.ToString(),
+                                     fuenteCodigo, brushCodigo,
+                                     e.CellBounds.Left + 6, e.CellBounds.Top + 15)
+                    End Using
                     e.Handled = True
 
                 Case "Descripcion"
@@ -397,9 +399,9 @@ Partial Public Class Frm_NotaCredito
                     Dim descripcion As String = row.Cells("Descripcion").Value?.ToString()
 
                     ' Fuentes y tamaños   
-                    Dim fontTitulo As New Font(familiaFuente, 10.0!, FontStyle.Bold)
-                    Dim fontSmall As New Font(familiaFuente, 9.0!)
-                    Dim fontBarra As New Font(familiaFuente, 10.0!)
+                    Using fontTitulo As New Font(familiaFuente, 10.0!, FontStyle.Bold),
+                          fontSmall As New Font(familiaFuente, 9.0!),
+                          fontBarra As New Font(familiaFuente, 10.0!)
 
                     ' --- CALCULAR ANCHO Y POSICIÓN VERTICAL ---
                     Dim maxWidth = e.CellBounds.Width - 10
@@ -413,7 +415,7 @@ Partial Public Class Frm_NotaCredito
                     Dim rectNombre As New Rectangle(e.CellBounds.Left + 5, startY + 2, maxWidth, 22)
 
                     ' --- FORMATO PARA RECORTAR TEXTO ---
-                    Dim stringFormatTrim As New StringFormat() With {
+                    Using stringFormatTrim As New StringFormat() With {
         .Trimming = StringTrimming.EllipsisCharacter,
         .FormatFlags = StringFormatFlags.NoWrap
     }
@@ -429,6 +431,8 @@ Partial Public Class Frm_NotaCredito
                     ' --- CÓDIGO DE BARRAS ---
                     g.DrawString(row.Cells("CodBarra").Value?.ToString(), fontBarra, brushBarra,
                                  e.CellBounds.Left + 5, startY + 36)
+                    End Using
+                    End Using
 
                     e.Handled = True
 
