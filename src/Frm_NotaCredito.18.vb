@@ -366,6 +366,7 @@ Partial Public Class Frm_NotaCredito
                 End If
             End If
         Catch ex As Exception
+            FrmMensaje_SoloAceptar.Show(ex.Message, "Informacion del Sistema")
 
         End Try
     End Sub
