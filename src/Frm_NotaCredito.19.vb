@@ -162,9 +162,9 @@ Partial Public Class Frm_NotaCredito
         NumLineaFact = grd_articulos.Rows(Fila_Seleccionada).Cells("NumLineaFacturaAfectada").Value
 
 
-        ' Lots are filtered by article code only, not by line number. ImportRow copies them, so
+        ' Lots are filtered by article code and credit-note line number. ImportRow copies them, so
         ' the dialog works on a separate table.
-        Dim Arr_Lotes() As DataRow = DatosNotaCredito.Tables("LOTES").Select($"CodArticulo='{grd_articulos.Item("CodArticulo", Fila_Seleccionada).Value}'")
+        Dim Arr_Lotes() As DataRow = DatosNotaCredito.Tables("LOTES").Select($"CodArticulo='{grd_articulos.Item("CodArticulo", Fila_Seleccionada).Value}' and NroLineaNotaCred = {grd_articulos.Rows(Fila_Seleccionada).Cells("NumLineas").Value}")
         If Arr_Lotes.Count > 0 Then
             For Each Lote As DataRow In Arr_Lotes
                 DtLotes.ImportRow(Lote)
