@@ -71,8 +71,8 @@ Partial Public Class Frm_NotaCredito
                 If grd_articulos.Rows(I).Cells("CodCombo").Value <> "COMBO" Then TotalCantidad += grd_articulos.Rows(I).Cells("Cantidad").Value
             End If
 
-            grd_articulos.Rows(I).Cells("VistaTotalLineaConImp").Value = grd_articulos.Rows(I).Cells("TotalLineaDespDesc").Value + (grd_articulos.Rows(I).Cells("Montoimpuesto").Value)
-            grd_articulos.Rows(I).Cells("VistaTotalLineaConImpUsd").Value = grd_articulos.Rows(I).Cells("TotalLineaDespDescUsd").Value + (grd_articulos.Rows(I).Cells("IVAUSD").Value)
+            grd_articulos.Rows(I).Cells("VistaTotalLineaConImp").Value = grd_articulos.Rows(I).Cells("TotalDespDescuentos").Value + (grd_articulos.Rows(I).Cells("Montoimpuesto").Value)
+            grd_articulos.Rows(I).Cells("VistaTotalLineaConImpUsd").Value = grd_articulos.Rows(I).Cells("TotalDespDescuentosUsd").Value + (grd_articulos.Rows(I).Cells("IVAUSD").Value)
 
         Next
 
@@ -200,6 +200,11 @@ Partial Public Class Frm_NotaCredito
             Else
                 Txt_Total.Text = (CDec(RemCurSymbol(Txt_subtotal.Text)) - CDec(RemCurSymbol(Txt_Descuento.Text))) + MontoIva - If(ConfigPOS.SumaRetencionEnPago, 0D, TotalRetencion)
                 Txt_TotalUSD.Text = (CDec(RemCurSymbol(Txt_subtotalUSD.Text)) - CDec(RemCurSymbol(Txt_DescuentoUSD.Text))) + MontoIvaUsd - If(ConfigPOS.SumaRetencionEnPago, 0D, TotalRetencion_Usd)
+                Txt_BaseIGTF.Text = 0D.ToString("C2", Globales.VenezuelaFormat)
+                Txt_IGTF.Text = 0D.ToString("C2", Globales.VenezuelaFormat)
+                Txt_IGTF_USD.Text = String.Format("{0}{1}", CultureInfo.GetCultureInfo("en-US").NumberFormat.CurrencySymbol, FormatNumber(0, 2))
+                Txt_TotalIGTF.Text = Txt_Total.Text
+                Txt_TotalIGTF_USD.Text = Txt_TotalUSD.Text
             End If
 
             Txt_Total.Text = FormatNumber(CDec(RemCurSymbol(Txt_Total.Text)), 2)
