@@ -44,7 +44,7 @@ Partial Public Class Frm_NotaCredito
                         ' The taxable base of a line is TotalLinea minus its three discounts. For
                         ' example, 100.00 with discounts of 5.00, 2.00 and 3.00 gives 90.00. A
                         ' null in any of these columns makes Field(Of Decimal) throw, and the
-                        ' empty Catch then ends the handler without opening the dialog.
+                        ' Catch then reports the error without opening the dialog.
                         Return c.Field(Of Decimal)("TotalLinea") - (c.Field(Of Decimal)("MontoDescuento") + c.Field(Of Decimal)("MontoDescuentoFidel") + c.Field(Of Decimal)("MontoDescuentoFormPago"))
 
                     End Function)
@@ -126,7 +126,7 @@ Partial Public Class Frm_NotaCredito
             Frm_InfoImpuestos.Lbl_BaseGravableUsd.Text = (GravableFacturaCredito / ConfigPOS.TasaCambio.TasaUsd).ToString("C2", GetCultureInfo("en-US"))
             ' The dollar figures divide the bolívar amounts by the current TasaUsd. For example,
             ' 3,650.00 at a rate of 36.50 shows $100.00. A TasaUsd of zero throws
-            ' DivideByZeroException, which the Catch swallows, so no dialog appears.
+            ' DivideByZeroException, which the Catch reports, so no dialog appears.
             Frm_InfoImpuestos.Lbl_IvaGravableUsd.Text = (IvaGravableFacturaCredito / ConfigPOS.TasaCambio.TasaUsd).ToString("C2", GetCultureInfo("en-US"))
 
             Frm_InfoImpuestos.Lbl_BaseReducidoUsd.Text = (ReducidoFacturaCredito / ConfigPOS.TasaCambio.TasaUsd).ToString("C2", GetCultureInfo("en-US"))
@@ -147,6 +147,7 @@ Partial Public Class Frm_NotaCredito
                 Frm_InfoImpuestos.BringToFront()
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
