@@ -101,7 +101,7 @@ Partial Public Class Frm_NotaCredito
         DatosFactura = Ws.GetTablasFacturasByCodigoNC(Factura, Caja, Codapertura)
         ' The age limit applies only when DiasVigenciaNotaCredito is on, and it reads FechaFactura
         ' from the first HDR row.
-        If ConfigPOS.Modulos.NotaCredito.DiasVigenciaNotaCredito Then
+        If ConfigPOS.Modulos.NotaCredito.DiasVigenciaNotaCredito AndAlso DatosFactura.Tables.Count > 0 AndAlso DatosFactura.Tables("HDR").Rows.Count > 0 Then
             Dim DifDias As Integer
             ' DifDias counts both the invoice day and today. With CantDiasVigenciaNC = 30, an
             ' invoice dated 29 days ago gives 29 + 1 = 30 and passes, while one dated 30 days ago
