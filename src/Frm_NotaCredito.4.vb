@@ -240,7 +240,6 @@ Partial Public Class Frm_NotaCredito
                     DataRL("CodRetISLR") = DatosFactura.Tables("LINE").Rows(PosPreFactura)("CodRetISLR")
                     DataRL("AplicaRRMM") = DatosFactura.Tables("LINE").Rows(PosPreFactura)("AplicaRRMM")
                     DataRL("CodRetRRMM") = DatosFactura.Tables("LINE").Rows(PosPreFactura)("CodRetRRMM")
-                    DataRL("CodRetRRMM") = ""
                     DataRL("RequiereUbicacion") = DatosFactura.Tables("LINE").Rows(PosPreFactura)("RequiereUbicacion")
                     DataRL("Donativo") = DatosFactura.Tables("LINE").Rows(PosPreFactura)("Donativo")
                     DataRL("CodDonativo") = DatosFactura.Tables("LINE").Rows(PosPreFactura)("CodDonativo")
