@@ -386,6 +386,13 @@ Partial Public Class Frm_NotaCredito
                                 Exit Sub
                             End If
                         Else
+                            Try
+                                CerrarSplashRobusto()
+                            Catch
+                            End Try
+                            Btn_guardar.Enabled = True
+                            Btn_borrar.Enabled = True
+                            Btn_Cancelar.Enabled = True
                             Exit Sub
                         End If
                     Catch ex As Exception
