@@ -416,6 +416,7 @@ Partial Public Class Frm_NotaCredito
                                 Globales.CerrarSplashRobusto()
                             Catch
                             End Try
+                            Btn_guardar.Enabled = True
                             Return False
                         End If
                     Else
@@ -437,6 +438,9 @@ Partial Public Class Frm_NotaCredito
                         Globales.CerrarSplashRobusto()
                     Catch
                     End Try
+                    Btn_guardar.Enabled = True
+                    Btn_borrar.Enabled = True
+                    Btn_Cancelar.Enabled = True
                     FrmMensaje_SoloAceptar.Show("Error abriendo puerto: " & Globales.ConfigCaja.PuertoImpresora & " por favor verifique", msg_app_error)
                     Return False
                 End If
@@ -805,15 +809,15 @@ Partial Public Class Frm_NotaCredito
                             End If
                         Else
                             'Error en envío FE
-                            Dim MsjErrorEnvioFE As String = "No se puede resolver el nombre remoto: 'api-test.novusfactura.net'"
+                            Dim MsjErrorEnvioFE As String = "No se puede resolver el nombre remoto:"
                             Dim ErrorDeConexion As Boolean = False
                             Dim drNvFe_err As DataRow
 
                             ' Every error row is scanned. A single row containing the
                             ' name-resolution text marks the failure as a connection problem. Like
-                            ' with "*" on both sides works as a substring test. The text names one
-                            ' specific host, so the same failure against any other host is
-                            ' reported as a plain error.
+                            ' with "*" on both sides works as a substring test. The text matches
+                            ' only the prefix, so a name-resolution failure for any host counts
+                            ' as a connection problem.
                             For Each drNvFe_err In dtrespfe.Rows()
                                 If drNvFe_err("ERROR").ToString Like "*" & MsjErrorEnvioFE & "*" Then
                                     ErrorDeConexion = True
@@ -952,6 +956,13 @@ Partial Public Class Frm_NotaCredito
                                         Return False
                                     End If
                                 Else
+                                    Try
+                                        Globales.CerrarSplashRobusto()
+                                    Catch
+                                    End Try
+                                    Btn_guardar.Enabled = True
+                                    Btn_borrar.Enabled = True
+                                    Btn_Cancelar.Enabled = True
                                     FrmMensaje_SoloAceptar.Show(dt.Tables("Error").Rows(0)("message"), "Información del Sitema")
                                     Return False
                                 End If
@@ -1003,6 +1014,13 @@ Partial Public Class Frm_NotaCredito
 
                             ' This line is reached only when no error row was a connection
                             ' failure.
+                            Try
+                                Globales.CerrarSplashRobusto()
+                            Catch
+                            End Try
+                            Btn_guardar.Enabled = True
+                            Btn_borrar.Enabled = True
+                            Btn_Cancelar.Enabled = True
                             FrmMensaje_SoloAceptar.Show(dt.Tables("Error").Rows(0)("message"), "Información del Sitema")
                             Return False
                         End If
