@@ -60,6 +60,8 @@ Partial Public Class Frm_NotaCredito
             End If
 
         Catch ex As Exception
+            FrmMensaje_SoloAceptar.Show(ex.ToString, "Información del Sistema")
+            Return False
         End Try
 
 
