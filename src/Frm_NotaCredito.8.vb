@@ -97,10 +97,10 @@ Partial Public Class Frm_NotaCredito
 
                     If MontoSinAplicar < TotalFactura And MontoSinAplicar > 0 Then
 
-                        ' For a partial note, the refund is only what exceeds the part of the
-                        ' invoice already paid. With an invoice of 1000 and 400 unapplied, 600 is
+                        ' For a partial note, the refund is only what exceeds the unapplied
+                        ' amount. With an invoice of 1000 and 400 unapplied, 600 is
                         ' paid, so a note of 700 gives 700 - 400 = 300.
-                        If DatosNotaCredito.Tables("HDR").Rows(0)("Total") > (TotalFactura - MontoSinAplicar) Then
+                        If DatosNotaCredito.Tables("HDR").Rows(0)("Total") > MontoSinAplicar Then
                             Dim SaldoFavor As Decimal = CDec(DatosNotaCredito.Tables("HDR").Rows(0)("Total") - MontoSinAplicar)
                             Dim SaldoFavorUSD As Decimal = CDec((DatosNotaCredito.Tables("HDR").Rows(0)("Total") / DatosFactura.Tables("HDR").Rows(0)("TasaUsd")) - MontoSinAplicarUSD)
                             MontoAFavor = SaldoFavor
@@ -128,8 +128,8 @@ Partial Public Class Frm_NotaCredito
                 ElseIf Cbo_TipoNotaCredito.Text = "Financiera" Then
                     If MontoSinAplicar < TotalFactura And MontoSinAplicar > 0 Then
 
-                        ' A financial note compares against the unapplied amount itself, not
-                        ' against the paid part as the partial case does.
+                        ' A financial note compares against the unapplied amount itself, as
+                        ' the partial case does.
                         If DatosNotaCredito.Tables("HDR").Rows(0)("Total") > MontoSinAplicar Then
                             Dim SaldoFavor As Decimal = CDec(DatosNotaCredito.Tables("HDR").Rows(0)("Total") - MontoSinAplicar)
                             Dim SaldoFavorUSD As Decimal = CDec((DatosNotaCredito.Tables("HDR").Rows(0)("Total") / DatosFactura.Tables("HDR").Rows(0)("TasaUsd")) - MontoSinAplicarUSD)
@@ -214,8 +214,8 @@ Partial Public Class Frm_NotaCredito
                 If Resp = 1 Then
                     Dim TieneAcceso As Boolean = Ws.HasAccessFRONT(Usuario, "FRONT_Devolver_Almacen_Garantia")
                     If Not TieneAcceso Then
-                        ' If the authorization form already exists, it is only brought to the
-                        ' front and is not shown modally.
+                        ' If the authorization form already exists, it is hidden and then
+                        ' shown again modally.
                         If Not Frm_Autorizacion.Created Then
                             Frm_Autorizacion.StartPosition = FormStartPosition.CenterScreen
                             Frm_Autorizacion.Caso = "DEVOLVER A ALMACEN GARANTIA"
@@ -225,7 +225,8 @@ Partial Public Class Frm_NotaCredito
                         Else
                             Frm_Autorizacion.Caso = "DEVOLVER A ALMACEN GARANTIA"
                             Frm_Autorizacion.lbl_Permiso.Text = "DEVOLVER A ALMACEN GARANTIA"
-                            Frm_Autorizacion.BringToFront()
+                            Frm_Autorizacion.Hide()
+                            Frm_Autorizacion.ShowDialog()
                             Frm_Autorizacion.TopMost = True
                         End If
 
