@@ -13,7 +13,7 @@ Partial Public Class Frm_NotaCredito
                 If FrmMensaje_AceptarCancelar.Show("¿Desea realizar el reintegro de dinero al cliente?", "Información del Sistema", "Aceptar", "Cancelar") = Windows.Forms.DialogResult.OK Then
 
                     ' The first use configures the refund form and shows it modally. Later uses
-                    ' only refresh its fields and bring it to the front.
+                    ' refresh its fields and show it modally again.
                     If Frm_Reintegro.Created = False Then
                         Frm_Reintegro.StartPosition = FormStartPosition.CenterScreen
                         Frm_Reintegro.TopMost = True
@@ -61,7 +61,7 @@ Partial Public Class Frm_NotaCredito
                         Frm_Reintegro.Txt_RestanUSD.Text = FormatNumber((DatosNotaCredito.Tables("HDR").Rows(0).Item("MontoAplicable") + CDec(DatosNotaCredito.Tables("HDR").Rows(0).Item("MontoIGTF"))) / DatosNotaCredito.Tables("HDR").Rows(0).Item("TasaUsdFact"), 2)
                         Frm_Reintegro.txt_usd.Text = FormatNumber(DatosNotaCredito.Tables("HDR").Rows(0).Item("MontoAplicableUSD") + (CDec(DatosNotaCredito.Tables("HDR").Rows(0).Item("MontoIGTF")) / DatosNotaCredito.Tables("HDR").Rows(0).Item("TasaUsdFact")), 2)
                         Frm_Reintegro.TopMost = True
-                        Frm_Reintegro.BringToFront()
+                        Frm_Reintegro.ShowDialog()
                     End If
 
                     ' If the refund was not confirmed, the refund data collected so far is cleared
