@@ -360,7 +360,8 @@ Partial Public Class Frm_NotaDeEntrega
 
         Catch ex As Exception
             ' Rows removed before a failure stay removed. Totals are recomputed from what remains,
-            ' the promotion flag is reset, and the error is not shown.
+            ' the promotion flag is reset, and the error is shown to the user.
+            FrmMensaje_SoloAceptar.Show(ex.Message, "Información del Sistema")
             SumaNotaEntrega()
             txt_barra.Focus()
             GRecalculoPromo = False
@@ -421,8 +422,9 @@ Partial Public Class Frm_NotaDeEntrega
                 Select Case ConfigBalanza.CodModeloBalanza
 
                     Case "2", "3"
-                        ' SerialPort accepts a new PortName only while it is closed. On an open
-                        ' port it raises InvalidOperationException, which the handler below shows.
+                        ' SerialPort accepts a new PortName only while it is closed, so an open
+                        ' port is closed first and opened again below.
+                        If Me.PuertotCOM_Balanza2.IsOpen Then Me.PuertotCOM_Balanza2.Close()
                         Me.PuertotCOM_Balanza2.PortName = Globales.ConfigCaja.PuertoBal 'Puerto serial configurado para perifericos como la balanza
                         Me.PuertotCOM_Balanza2.BaudRate = Globales.ConfigBalanza.BaudRate
                         Me.PuertotCOM_Balanza2.Parity = Globales.ConfigBalanza.Parity
