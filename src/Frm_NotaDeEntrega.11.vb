@@ -372,11 +372,13 @@ Partial Public Class Frm_NotaDeEntrega
                 Case "CodArticulo"
                     ' Solo mostrar código de artículo
                     Dim codArt = row.Cells("CodArticulo").Value?.ToString()
-                    g.DrawString(codArt,
-                                 New Font(fontFamily, 9, FontStyle.Bold),
-                                 brushSubrayadoDescuento,
-                                 e.CellBounds.Left + 6,
-                                 e.CellBounds.Top + 15)
+                    Using fuenteCodArt As New Font(fontFamily, 9, FontStyle.Bold)
+                        g.DrawString(codArt,
+                                     fuenteCodArt,
+                                     brushSubrayadoDescuento,
+                                     e.CellBounds.Left + 6,
+                                     e.CellBounds.Top + 15)
+                    End Using
                     e.Handled = True
                     g.SmoothingMode = savedSmoothingMode
                     g.TextRenderingHint = savedTextRenderingHint
@@ -394,28 +396,35 @@ Partial Public Class Frm_NotaDeEntrega
                     ' at Top - 2, Top + 14 and Top + 32.
                     Dim alturaTotal As Integer = CInt(e.CellBounds.Top + ((e.CellBounds.Height - cellCenter) / 2))
 
-                    Dim format1 As New StringFormat With {
-                        .Trimming = StringTrimming.EllipsisCharacter,
-                        .FormatFlags = StringFormatFlags.NoWrap
-                    }
-                    g.DrawString(Descripcion, fuentePrincipal, brushTextoPrincipal,
-                         New Rectangle(e.CellBounds.Left + 5, alturaTotal + 2, anchoTexto, 22), format1)
+                    Using fuentePrincipal
+                        Using format1 As New StringFormat With {
+                            .Trimming = StringTrimming.EllipsisCharacter,
+                            .FormatFlags = StringFormatFlags.NoWrap
+                        }
+                            g.DrawString(Descripcion, fuentePrincipal, brushTextoPrincipal,
+                                 New Rectangle(e.CellBounds.Left + 5, alturaTotal + 2, anchoTexto, 22), format1)
+                        End Using
+                    End Using
 
                     'DibujaArtUMVenta
                     Dim ArtUMVenta = row.Cells("ArtUMVenta").Value?.ToString()
-                    g.DrawString(ArtUMVenta,
-                         New Font(fontFamily, 9),
-                         brushTextoSecundario,
-                         e.CellBounds.Left + 5,
-                        alturaTotal + 18)
+                    Using fuenteUMVenta As New Font(fontFamily, 9)
+                        g.DrawString(ArtUMVenta,
+                             fuenteUMVenta,
+                             brushTextoSecundario,
+                             e.CellBounds.Left + 5,
+                            alturaTotal + 18)
+                    End Using
 
                     'DibujaCodBarra
                     Dim CodBarra = row.Cells("CodBarra").Value?.ToString()
-                    g.DrawString(CodBarra,
-                         New Font(fontFamily, 10),
-                         brushCodBarra,
-                         e.CellBounds.Left + 5,
-                         alturaTotal + 36)
+                    Using fuenteCodBarra As New Font(fontFamily, 10)
+                        g.DrawString(CodBarra,
+                             fuenteCodBarra,
+                             brushCodBarra,
+                             e.CellBounds.Left + 5,
+                             alturaTotal + 36)
+                    End Using
 
                     e.Handled = True
                     g.SmoothingMode = savedSmoothingMode
