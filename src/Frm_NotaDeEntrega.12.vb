@@ -153,7 +153,7 @@ Partial Public Class Frm_NotaDeEntrega
                             Frm_ArtAlternativos.CodAlmacen = grd_articulos.Rows(Fila).Cells("CodigoAlmacen").Value
                             Frm_ArtAlternativos.Lbl_CodCombo.Text = Caso
                             Frm_ArtAlternativos.Txt_Descripcion.Text = grd_articulos.Rows(Fila).Cells("Descripcion").Value
-                            Frm_ArtAlternativos.Lbl_CodArt.Text = Caso
+                            Frm_ArtAlternativos.Lbl_CodArt.Text = CodArticulo
                             Frm_ArtAlternativos.CodListaArtAlt = grd_articulos.Rows(Fila).Cells("CodListaArtAlt").Value
                             Frm_ArtAlternativos.cantidad = CDec(grd_articulos.Rows(Fila).Cells("Cantidad").Value)
                             ' CInt throws when NumLineas is not whole-number text, which ends the
@@ -173,7 +173,7 @@ Partial Public Class Frm_NotaDeEntrega
                             Frm_ArtAlternativos.CodAlmacen = grd_articulos.Rows(Fila).Cells("CodigoAlmacen").Value
                             Frm_ArtAlternativos.Lbl_CodCombo.Text = Caso
                             Frm_ArtAlternativos.Txt_Descripcion.Text = grd_articulos.Rows(Fila).Cells("Descripcion").Value
-                            Frm_ArtAlternativos.Lbl_CodArt.Text = Caso
+                            Frm_ArtAlternativos.Lbl_CodArt.Text = CodArticulo
 
                         End If
 
