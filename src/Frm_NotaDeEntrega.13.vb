@@ -214,6 +214,7 @@ Partial Public Class Frm_NotaDeEntrega
         Formulario.TopMost = True
         Formulario.txt_filtro.Focus()
         Formulario.ShowDialog()
+        Formulario.Dispose()
 
 
     End Sub
