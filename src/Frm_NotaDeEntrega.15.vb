@@ -131,11 +131,12 @@ Partial Public Class Frm_NotaDeEntrega
                 Descuentos = 0
                 DescUsd = 0
             Next
-            ' Any exception in the loop ends it and is ignored. The totals below still add up
-            ' whatever the rows hold at that point.
+            ' Any exception in the loop ends it. The error is shown and the totals below are not
+            ' summed from rows left part way.
             DatosNotaEntrega.AcceptChanges()
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message, Me.Text, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Warning)
+            Exit Sub
         End Try
 
         Dim descuentosArticulos As Decimal = 0
