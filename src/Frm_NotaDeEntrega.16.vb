@@ -62,12 +62,12 @@ Partial Public Class Frm_NotaDeEntrega
                         Dim Total_IvaRetenido As Decimal = 0
 
 
-                        ' This sums every LINE row carrying this code, whether or not AplicaISLR
-                        ' is set. Each line is price (4 decimals) × quantity (3 decimals) minus
+                        ' This sums every LINE row carrying this code that has AplicaISLR
+                        ' set. Each line is price (4 decimals) × quantity (3 decimals) minus
                         ' its discounts rounded to 2 decimals; loyalty and payment-form discounts
                         ' are added together before that rounding.
                         Total_BaseImponible = Aggregate c In DatosNotaEntrega.Tables("LINE")
-                                              Where c.Field(Of String)("CodRetISLR") = retCod
+                                              Where c.Field(Of String)("CodRetISLR") = retCod AndAlso c.Field(Of Boolean)("AplicaISLR")
                                               Into Sum((Math.Round(c.Field(Of Decimal)("Precio"), 4) * Math.Round(c.Field(Of Decimal)("Cantidad"), 3)) - (Math.Round(c.Field(Of Decimal)("MontoDescuento"), 2) + Math.Round(c.Field(Of Decimal)("MontoDescuentoFidel") + c.Field(Of Decimal)("MontoDescuentoFormPago"), 2)))
 
                         ' Only the first returned row supplies the percentages and limits.
@@ -118,7 +118,7 @@ Partial Public Class Frm_NotaDeEntrega
                         Dim Total_Base As Decimal = 0
 
                         Total_Base = Aggregate c In DatosNotaEntrega.Tables("LINE")
-                                     Where c.Field(Of String)("CodRetRRMM") = retCod
+                                     Where c.Field(Of String)("CodRetRRMM") = retCod AndAlso c.Field(Of Boolean)("AplicaRRMM")
                                      Into Sum((Math.Round(c.Field(Of Decimal)("Precio"), 4) * Math.Round(c.Field(Of Decimal)("Cantidad"), 3)) - (Math.Round(c.Field(Of Decimal)("MontoDescuento"), 2) + Math.Round(c.Field(Of Decimal)("MontoDescuentoFidel") + c.Field(Of Decimal)("MontoDescuentoFormPago"), 2)))
 
                         ' The municipal withholding is the base times Porcentaje, with no minimum
@@ -211,7 +211,7 @@ Partial Public Class Frm_NotaDeEntrega
                 End If
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
