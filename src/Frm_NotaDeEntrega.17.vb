@@ -24,8 +24,8 @@ Partial Public Class Frm_NotaDeEntrega
 
             ' A tax base is the line total minus all three discounts. For example, TotalLinea 100
             ' with discounts 5, 2 and 3 gives a base of 90. A tax code with no rows sums to 0. A
-            ' null in any of these columns throws, and the empty Catch then ends the handler
-            ' without showing the dialog.
+            ' null in any of these columns throws, and the Catch then shows the error and ends the
+            ' handler without showing the dialog.
             MontoExentas = DetallesDev.AsEnumerable.Where(Function(c) c.Field(Of String)("CodImpuesto") = ConfigPOS.ImpresoraFiscal.CodImp_E).Sum(Function(c) c.Field(Of Decimal)("TotalLinea") -
             (c.Field(Of Decimal)("MontoDescuento") + c.Field(Of Decimal)("MontoDescuentoFidel") + c.Field(Of Decimal)("MontoDescuentoFormPago")))
 
@@ -81,6 +81,7 @@ Partial Public Class Frm_NotaDeEntrega
             End If
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Información de sistema", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
