@@ -327,6 +327,7 @@ Partial Public Class Frm_NotaDeEntrega
                                 _frmNumero.txt_filtro.SelectAll()
                                 _frmNumero.txt_filtro.Focus()
                                 _frmNumero.ShowDialog()
+                                _frmNumero.Dispose()
                             Else
                                 _frmNumero.BringToFront()
                                 _frmNumero.TopMost = True
