@@ -145,7 +145,7 @@ Partial Public Class Frm_NotaDeEntrega
                 EvaluarCombo = False
             Else
                 ' Each call on an existing combo adds 1 to the header quantity. If no header row
-                ' matches, First throws and the Catch below only clears Txt_Barra.
+                ' matches, First throws and the Catch below reports the error and clears Txt_Barra.
                 If AumentaCantCombo Then
                     ArrayDatosCombo = DatosNotaEntrega.Tables("LINE").Select("CodArticulo = '" & CodigoCombo & "' and CodCombo = 'COMBO'")
                     ArrayDatosCombo.First()("Cantidad") += 1
@@ -175,12 +175,12 @@ Partial Public Class Frm_NotaDeEntrega
 
                     ' A zero tax rate puts the whole local amount in Exento and leaves both tax
                     ' amounts at 0. Otherwise tax is computed in both currencies: Precio 100,
-                    ' Cantidad 3 and 16% give MontoIva 48.
+                    ' FactorUM 1, Cantidad 3 and 16% give MontoIva 48.
                     If DatosArticulos.Tables(0).Rows(0)("PorcImpuesto") = 0 Then
-                        Exento = (Precio * Cantidad)
+                        Exento = (Precio * DatosArticulos.Tables(0).Rows(0)("FactorUM") * Cantidad)
                     Else
-                        MontoIvaUSD = ((PrecioUSD * Cantidad) * (DatosArticulos.Tables(0).Rows(0)("PorcImpuesto") / 100))
-                        MontoIva = ((Precio * Cantidad) * (DatosArticulos.Tables(0).Rows(0)("PorcImpuesto") / 100))
+                        MontoIvaUSD = ((PrecioUSD * DatosArticulos.Tables(0).Rows(0)("FactorUM") * Cantidad) * (DatosArticulos.Tables(0).Rows(0)("PorcImpuesto") / 100))
+                        MontoIva = ((Precio * DatosArticulos.Tables(0).Rows(0)("FactorUM") * Cantidad) * (DatosArticulos.Tables(0).Rows(0)("PorcImpuesto") / 100))
                     End If
                     codImpuesto = DatosArticulos.Tables(0).Rows(0)("Impuesto")
                     porcImp = DatosArticulos.Tables(0).Rows(0)("PorcImpuesto")
@@ -423,6 +423,7 @@ Partial Public Class Frm_NotaDeEntrega
             ' IdxGrid is still -1 here when the merge found no matching row.
             Call PintarCeldasEspeciales(IdxGrid)
         Catch ex As Exception
+            Call FrmMensaje_SoloAceptar.Show(ex.Message, "Información de sistema")
             Txt_Barra.Text = ""
         End Try
 
