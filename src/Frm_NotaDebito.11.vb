@@ -180,7 +180,7 @@ Partial Public Class Frm_NotaDebito
                     txt_barra.Text = ""
                     txt_barra.Focus()
                     Exit Sub
-                ElseIf DatosArticulos.Tables(1).Rows.Count > 0 Then
+                ElseIf DatosArticulos.Tables(1).Rows.Count > 0 OrElse Not CBool(DatosArticulos.Tables(0).Rows(0).Item("ArtInv")) OrElse Globales.ConfigPOS.FacturarNegativo Then
                     GoTo Sumar
 
                 Else
@@ -372,10 +372,10 @@ Sumar:
         ' Zero-tax articles put their whole total before tax into Exento. Otherwise tax is charged
         ' on (price − discount) × quantity. Example: 2.50, 0.25, qty 2, 16% gives 0.72 USD.
         If DatosArticulos.Tables(0).Rows(0).Item("PorcImpuesto") = 0 Then
-            TotalPreNeto = PrecioUsd * Cantidad 'TotalNetoSinIVA
+            TotalPreNeto = PrecioUsd * Cantidad * DatosArticulos.Tables(0).Rows(0).Item("FactorUM") 'TotalNetoSinIVA
             Exento = CDec(FormatNumber(TotalPreNeto * Globales.ConfigPOS.TasaCambio.TasaUsd, 2))
         Else
-            MontoImpuestoUsd = ((PrecioUsd * Cantidad - DescuentoUsd * Cantidad) * (DatosArticulos.Tables(0).Rows(0).Item("PorcImpuesto") / 100))
+            MontoImpuestoUsd = ((PrecioUsd * Cantidad - DescuentoUsd * Cantidad) * DatosArticulos.Tables(0).Rows(0).Item("FactorUM") * (DatosArticulos.Tables(0).Rows(0).Item("PorcImpuesto") / 100))
             MontoImpuesto = CDec(FormatNumber(MontoImpuestoUsd * Globales.ConfigPOS.TasaCambio.TasaUsd, 2))
         End If
 
@@ -488,7 +488,7 @@ Sumar:
 
             SumaNotaDebito()
 
-            indice = grd_articulos.Rows.Count - 1
+            indice = If(IndiceAReincertar = -1, grd_articulos.Rows.Count - 1, IndiceAReincertar)
             UltimoIndiceGrdAgregadoModificado = indice
 
             '18/11/2023
