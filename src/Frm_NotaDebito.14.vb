@@ -136,7 +136,7 @@ Partial Public Class Frm_NotaDebito
                 If AumentaCantCombo = True Then
 
                     ' Raises the header's quantity by one per call; if no header row exists, First
-                    ' throws and the Catch only clears the barcode box.
+                    ' throws and the Catch clears the barcode box and shows the error.
                     Dim dtrp = DatosNotaDebito.Tables("LINE").Select("CodArticulo = '" & CodigoCombo & "' and CodCombo = 'COMBO'")
                     Dim dtr = dtrp.First
                     dtr("Cantidad") += 1
@@ -174,13 +174,13 @@ Partial Public Class Frm_NotaDebito
                 ' non-numeric value throws and ends in the Catch below.
                 If DatosArticulos.Tables(0).Rows(0).Item("PorcImpuesto") = 0 Then
                     ImpuestoArt = 0
-                    BaseImpuesto = (PrecioUnt_UM * Cantidad)
+                    BaseImpuesto = (PrecioUnt_UM * DatosArticulos.Tables(0).Rows(0).Item("FactorUM") * Cantidad)
                 Else
                     ' Example at 16% for a quantity of 2: dollars 2.50 × 2 × 0.16 = 0.80, local
                     ' 91.25 × 2 × 0.16 = 29.20. On this branch BaseImpuesto stays 0, so the line's
                     ' Exento is 0.
-                    ImpuestoUsd = (PrecioUsd_UM * Cantidad) * (DatosArticulos.Tables(0).Rows(0).Item("PorcImpuesto") / 100)
-                    ImpuestoArt = (PrecioUnt_UM * Cantidad) * (DatosArticulos.Tables(0).Rows(0).Item("PorcImpuesto") / 100)
+                    ImpuestoUsd = (PrecioUsd_UM * DatosArticulos.Tables(0).Rows(0).Item("FactorUM") * Cantidad) * (DatosArticulos.Tables(0).Rows(0).Item("PorcImpuesto") / 100)
+                    ImpuestoArt = (PrecioUnt_UM * DatosArticulos.Tables(0).Rows(0).Item("FactorUM") * Cantidad) * (DatosArticulos.Tables(0).Rows(0).Item("PorcImpuesto") / 100)
 
                 End If
 
@@ -427,6 +427,7 @@ Partial Public Class Frm_NotaDebito
 
         Catch ex As Exception
             txt_barra.Text = ""
+            FrmMensaje_SoloAceptar.Show(ex.Message, "Información de sistema")
         End Try
         ' The printer-limit and empty-lookup exits return before reaching this reset.
         Peso = 0
