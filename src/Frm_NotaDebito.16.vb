@@ -394,17 +394,19 @@ Partial Public Class Frm_NotaDebito
             ' B. Pintar Contenido
             Select Case NombreCol
                 Case "CodArticulo"
-                    CeldaPintar.DrawString(filaPintar.Cells("CodArticulo").Value?.ToString,
-                        New Font(FuenteEstandar, 9, FontStyle.Bold),
-                        brushBarrasSec,
-                        e.CellBounds.Left + 6,
-                        e.CellBounds.Top + 15)
+                    Using fontCodigo As New Font(FuenteEstandar, 9, FontStyle.Bold)
+                        CeldaPintar.DrawString(filaPintar.Cells("CodArticulo").Value?.ToString,
+                            fontCodigo,
+                            brushBarrasSec,
+                            e.CellBounds.Left + 6,
+                            e.CellBounds.Top + 15)
+                    End Using
                     e.Handled = True
 
                 Case "Descripcion"
                     CeldaPintar.SmoothingMode = SmoothingMode.AntiAlias
                     Dim txtDescripcion As String = filaPintar.Cells("Descripcion").Value?.ToString
-                    Dim fontDescripcion As New Font(FuenteEstandar, 10, FontStyle.Bold)
+                    Using fontDescripcion As New Font(FuenteEstandar, 10, FontStyle.Bold), fontUM As New Font(FuenteEstandar, 9), fontBarra As New Font(FuenteEstandar, 10)
                     ' This allows 5 pixels of padding on each side of the description.
                     Dim widthDisponible As Integer = e.CellBounds.Width - 10
 
@@ -417,7 +419,7 @@ Partial Public Class Frm_NotaDebito
                     Dim topCentrado As Integer = e.CellBounds.Top + ((e.CellBounds.Height - alturaEstimadaBloque) \ 2)
 
                     ' Configuramos el formato de String para que corte con "..." (Ellipsis) si se excede
-                    Dim sfDescripcion As New StringFormat() With {
+                    Using sfDescripcion As New StringFormat() With {
                         .Trimming = StringTrimming.EllipsisCharacter,
                         .FormatFlags = StringFormatFlags.NoWrap
                     }
@@ -425,20 +427,22 @@ Partial Public Class Frm_NotaDebito
                     ' 1. Dibuja la Descripción principal (Nombre)
                     CeldaPintar.DrawString(txtDescripcion, fontDescripcion, brushCodigoPrin,
                         New Rectangle(e.CellBounds.Left + 5, topCentrado + 2, widthDisponible, 22), sfDescripcion)
+                    End Using
 
                     ' 2. Dibuja la Unidad de Medida
                     CeldaPintar.DrawString(filaPintar.Cells("ArtUMVenta").Value?.ToString,
-                        New Font(FuenteEstandar, 9),
+                        fontUM,
                         brushReferencia,
                         e.CellBounds.Left + 5,
                         topCentrado + 18)
 
                     ' 3. Dibuja el Código de Barras (abajo)
                     CeldaPintar.DrawString(filaPintar.Cells("CodBarra").Value?.ToString,
-                        New Font(FuenteEstandar, 10),
+                        fontBarra,
                         brushBarrasPrin,
                         e.CellBounds.Left + 5,
                         topCentrado + 36)
+                    End Using
 
                     e.Handled = True
 
@@ -447,7 +451,7 @@ Partial Public Class Frm_NotaDebito
                      "MontoImpuesto", "MontoImpuestoUSD", "TotalLinea",
                      "TotalLineaUSD", "VistaTotalLineaConImpUsd", "VistaTotalLineaConImp"
                     ' Configuración de alineación a la derecha para numéricos
-                    Dim sfRight As New StringFormat()
+                    Using sfRight As New StringFormat()
                     sfRight.Alignment = StringAlignment.Far
                     sfRight.LineAlignment = StringAlignment.Center
 
@@ -480,6 +484,7 @@ Partial Public Class Frm_NotaDebito
                         ' shown as 5.00%.
                         Dim textoMostrar As String = valorCelda.ToString(formatoCadena) + If(NombreCol = "PorcDescuento", "%", "")
                         CeldaPintar.DrawString(textoMostrar, fontNumeros, colorTexto, rectCelda, sfRight)
+                    End Using
                     End Using
                     e.Handled = True
 
@@ -531,11 +536,12 @@ Partial Public Class Frm_NotaDebito
                     CeldaPintar.FillRectangle(colorBadge, rectBadge)
 
                     ' Dibuja el texto centrado en el badge
-                    Dim sfBadgeCenter As New StringFormat()
+                    Using sfBadgeCenter As New StringFormat()
                     sfBadgeCenter.Alignment = StringAlignment.Center
                     sfBadgeCenter.LineAlignment = StringAlignment.Center
                     Using fBadge As New Font(FuenteEstandar, 7.5, FontStyle.Bold)
                         CeldaPintar.DrawString(textoBadge, fBadge, textoBrush, rectBadge, sfBadgeCenter)
+                    End Using
                     End Using
 
                     e.Handled = True
