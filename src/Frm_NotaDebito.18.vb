@@ -1025,7 +1025,7 @@ Partial Public Class Frm_NotaDebito
             End If
 
         Catch ex As Exception
-
+            FrmMensaje_SoloAceptar.Show(ex.Message, "Informacion del Sistema")
         End Try
     End Sub
 
