@@ -153,6 +153,7 @@ Partial Public Class Frm_NotaDebito
                 End If
             End If
         Catch ex As Exception
+            FrmMensaje_SoloAceptar.Show(ex.Message, "Información de sistema")
         End Try
 
     End Sub
