@@ -83,6 +83,7 @@ Partial Public Class Frm_NotaDebito
             End If
 
         Catch ex As Exception
+            FrmMensaje_SoloAceptar.Show(ex.Message, "Información de sistema")
         End Try
     End Sub
 
