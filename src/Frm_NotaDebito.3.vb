@@ -258,6 +258,7 @@ Partial Public Class Frm_NotaDebito
             drCabecera("TasaCOPDocBase") = DatosFactura.Tables("HDR").Rows(0)("TasaCOP")
             drCabecera("CodCajaDocBase") = DatosFactura.Tables("HDR").Rows(0)("CodCaja")
             drCabecera("CodAperturaDocBase") = DatosFactura.Tables("HDR").Rows(0)("CodApertura")
+            ' The invoice keeps its fiscal printer's serial in Error, where the credit note reads it too.
             drCabecera("SerialImpresoraDocBase") = DatosFactura.Tables("HDR").Rows(0)("Error")
             drCabecera("NoFiscal") = DatosFactura.Tables("HDR").Rows(0)("NoFiscal")
 
@@ -311,7 +312,7 @@ Partial Public Class Frm_NotaDebito
 
             grd_articulos.DataSource = DatosNotaDebito.Tables("LINE")
         Catch ex As Exception
-            FrmMensaje_SoloAceptar.Show("Error cargando datos de la factura", "Información de sistema")
+            FrmMensaje_SoloAceptar.Show("Error cargando datos de la factura: " & ex.Message, "Información de sistema")
         End Try
     End Sub
 
