@@ -126,6 +126,7 @@ Partial Public Class Frm_NotaDebito
                 Select Case UCase(ConfigCaja.ModeloImpresora)
                     Case UCase("Desarrollos PNP")
 
+                        RestaurarBotonesNotaDebito()
                         FrmMensaje_SoloAceptar.Show("Esta opción no se encuentra disponible para esta impresora", "Informacion del sistema")
                         Exit Sub
 
@@ -241,19 +242,23 @@ Partial Public Class Frm_NotaDebito
                                 Exit Sub
                             End If
                         Else
+                            RestaurarBotonesNotaDebito()
                             FrmMensaje_SoloAceptar.Show("Esta opción no se encuentra disponible para esta impresora", "Informacion del sistema")
                             Exit Sub
                         End If
 
                     Case UCase("VMAX") 'Impresora VMAX
+                        RestaurarBotonesNotaDebito()
                         FrmMensaje_SoloAceptar.Show("Esta opción no se encuentra disponible para esta impresora", "Informacion del sistema")
                         Exit Sub
 
                     Case UCase("TORBEVO")
+                        RestaurarBotonesNotaDebito()
                         FrmMensaje_SoloAceptar.Show("Esta opción no se encuentra disponible para esta impresora", "Informacion del sistema")
                         Exit Sub
 
                     Case UCase("BemaTech")
+                        RestaurarBotonesNotaDebito()
                         FrmMensaje_SoloAceptar.Show("Esta opción no se encuentra disponible para esta impresora", "Informacion del sistema")
                         Exit Sub
 
@@ -274,7 +279,7 @@ Partial Public Class Frm_NotaDebito
                             'testeado ok Provisional AEG
                             '----------------------------------------------------------------------------------------
                             If ConfigPOS.AutoImprimirCopiaDocFiscal = True Then
-                                If ImpresionAEG.ValidarStatus() = False Then
+                                If ImpresionAEG.ValidarStatus() = True Then
                                     Call ImpresionAEG.ReImprimirNotaDebitoAEG(-1)
                                 End If
                             End If
@@ -312,10 +317,12 @@ Partial Public Class Frm_NotaDebito
 
                         End If
                     Case UCase("Ticket")
+                        RestaurarBotonesNotaDebito()
                         FrmMensaje_SoloAceptar.Show("Esta opción no se encuentra disponible para esta impresora", "Informacion del sistema")
                         Exit Sub
 
                     Case UCase("PrinterX")
+                        RestaurarBotonesNotaDebito()
                         FrmMensaje_SoloAceptar.Show("Esta opción no se encuentra disponible para esta impresora", "Informacion del sistema")
 
                     ' Each pass asks the web service for the next control number. If that number
@@ -745,6 +752,7 @@ Partial Public Class Frm_NotaDebito
                     ' nothing printed or stored.
                     Case Else
 
+                        RestaurarBotonesNotaDebito()
                         FrmMensaje_SoloAceptar.Show("No se ha encontrado un tipo de impresora Valida", "Informacion del sistema")
                         Exit Sub
                 End Select
@@ -765,5 +773,14 @@ Partial Public Class Frm_NotaDebito
         End If
     End Sub
 
+    Private Sub RestaurarBotonesNotaDebito()
+        Try
+            CerrarSplashRobusto()
+        Catch
+        End Try
+        Btn_guardar.Enabled = True
+        Btn_borrar.Enabled = True
+        Btn_Cancelar.Enabled = True
+    End Sub
 
 End Class
