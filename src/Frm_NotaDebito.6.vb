@@ -68,7 +68,7 @@ Partial Public Class Frm_NotaDebito
                     End If
 
                 Catch ex As Exception
-
+                    Throw
                 End Try
 
 
@@ -79,7 +79,7 @@ Partial Public Class Frm_NotaDebito
                         Exit Sub
                     End If
                 Catch ex As Exception
-
+                    Throw
                 End Try
 
 
@@ -95,7 +95,7 @@ Partial Public Class Frm_NotaDebito
                         End If
                     End If
                 Catch ex As Exception
-
+                    Throw
                 End Try
 
                 ' Lot validation is skipped for FIFO and LIFO. The comparison is upper-cased, so
@@ -109,7 +109,7 @@ Partial Public Class Frm_NotaDebito
                             Exit Sub
                         End If
                     Catch ex As Exception
-
+                        Throw
                     End Try
 
                 End If
@@ -121,7 +121,7 @@ Partial Public Class Frm_NotaDebito
                             Exit Sub
                         End If
                     Catch ex As Exception
-
+                        Throw
                     End Try
                 End If
 
@@ -151,7 +151,7 @@ Partial Public Class Frm_NotaDebito
                     Exit Sub
                 End If
             Catch ex As Exception
-                ' Any exception from the sums, header or save restores all three buttons and shows
+                ' Any exception from the sums, header, validations or save restores all three buttons and shows
                 ' the full exception text.
                 Try : CerrarSplashRobusto() : Catch : End Try
                 Btn_guardar.Enabled = True
