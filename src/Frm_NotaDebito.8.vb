@@ -40,9 +40,9 @@ Partial Public Class Frm_NotaDebito
                                                               Where row.Field(Of String)("CodArticulo") = Linea.Item("CodArticulo") And row.Field(Of String)("CodigoAlmacen") = Linea.Item("CodigoAlmacen")
                                                               Select row.Field(Of Decimal)("TotalCantidadXUndMed")).Sum()
 
-                    Linea.Item("Cantidad") = newCantidad
-                    Linea.Item("TotalCantidadXUndMed") = newTotalCantidadXUndMed
                     DtLinesConsolidado.ImportRow(Linea)
+                    DtLinesConsolidado.Rows(DtLinesConsolidado.Rows.Count - 1).Item("Cantidad") = newCantidad
+                    DtLinesConsolidado.Rows(DtLinesConsolidado.Rows.Count - 1).Item("TotalCantidadXUndMed") = newTotalCantidadXUndMed
                 End If
             Next
 
@@ -58,6 +58,7 @@ Partial Public Class Frm_NotaDebito
             ' When negative billing is allowed, shortfalls can go on after confirmation or
             ' approval and are audited. Otherwise any shortfall blocks the note outright.
             If Globales.ConfigPOS.FacturarNegativo = True Then
+                Globales.Autenticado = False
                 For I = 0 To DtLinesConsolidado.Rows.Count - 1 Step 1
                     ' Every lot-tracked article needs at least one lot row for its article and
                     ' warehouse. All offenders are listed together before returning.
