@@ -534,10 +534,10 @@ Partial Public Class Frm_NotaDebito
 
                         End If
 
-                        ' mostrarVentana can only be False when there is exactly one row, so this
-                        ' branch means more than one result. A single result that doesn't match
-                        ' exactly is also added directly by the Else branch.
-                        If response.Tables(0).Rows.Count > 1 AndAlso mostrarVentana Then
+                        ' mostrarVentana is False only for a single exactly matching row, so this
+                        ' branch covers several results and a single result that doesn't match
+                        ' exactly. Only the exact single match is added directly by the Else branch.
+                        If mostrarVentana Then
 
                             Dim FilBusqueda As New Frm_Busqueda
 
