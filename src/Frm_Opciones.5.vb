@@ -334,6 +334,7 @@ Partial Public Class Frm_Opciones
 
         If Not Acceso_Cierre_Eleccion Then
 
+            Autorizado = False
             If Not Frm_Autorizacion.Created Then
                 Frm_Autorizacion.StartPosition = FormStartPosition.CenterScreen
                 Frm_Autorizacion.Caso = "CORTE X"
@@ -382,6 +383,7 @@ Partial Public Class Frm_Opciones
 
         If Not Acceso_Cierre_Eleccion Then
 
+            Autorizado = False
             If Not Frm_Autorizacion.Created Then
                 Frm_Autorizacion.StartPosition = FormStartPosition.CenterScreen
                 Frm_Autorizacion.Caso = "CORTE Z"
