@@ -274,10 +274,11 @@ Partial Public Class Frm_Opciones
     Private Sub Btn_Calculadora_Click(sender As Object, e As EventArgs) Handles Btn_Calculadora.Click
         ' The calculator runs as a separate process and is not waited on, so the options window
         ' stays usable.
-        Dim proceso = New Process()
+        Using proceso As New Process()
         proceso.StartInfo.FileName = "calc.exe"
         proceso.StartInfo.Arguments = "" ' argument
         proceso.Start()
+        End Using
     End Sub
 
     Private Sub Btn_Visor_Click(sender As Object, e As EventArgs) Handles Btn_Visor.Click
