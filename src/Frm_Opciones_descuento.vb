@@ -580,7 +580,7 @@ Public Class Frm_Opciones_descuento
         Catch ex As Exception
             ' Any failure above lands here, including text that CDec cannot parse, and leaves the
             ' form open. Rows already written in a total loop stay written.
-            FrmMensaje_AceptarCancelar.Show("", "Información del Sistema", "Aceptar", "Cancelar")
+            FrmMensaje_SoloAceptar.Show(ex.Message, "Información del Sistema")
         End Try
     End Sub
 #End Region
