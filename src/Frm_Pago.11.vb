@@ -280,6 +280,11 @@ Partial Public Class Frm_Pago
                                         Case "M"
                                             Dim nTransacSitef As String = LineItemCobro("NTransaccion")
                                             If Not ConfirmarCasheaMegasoft(CuotaInicialMerchant, nTransacSitef) Then
+                                                If UCase(ConfigPOS.IGTF.CobrarIGTF) = "N" Then 'Eliminar IGTF assumido si no se guardo la factura, para intentar guardarla en reintento
+                                                    EliminarIGTFasumido()
+                                                End If
+                                                Btn_guardar.Enabled = True
+                                                KeyPreview = True 'se reactiva la captura de eventos de teclado, ya que desde el main al hacer el llamado con el boton por nota de entrega, se pone en true
                                                 Exit Sub
                                             End If
 
@@ -292,6 +297,11 @@ Partial Public Class Frm_Pago
                                                 Continue For
                                             End If
                                             If Not ConfirmarCasheaSitef(CuotaInicialMerchant, LineItemCobro("MontoUSD"), nTransacSitef, nTarjetaSitef) Then
+                                                If UCase(ConfigPOS.IGTF.CobrarIGTF) = "N" Then 'Eliminar IGTF assumido si no se guardo la factura, para intentar guardarla en reintento
+                                                    EliminarIGTFasumido()
+                                                End If
+                                                Btn_guardar.Enabled = True
+                                                KeyPreview = True 'se reactiva la captura de eventos de teclado, ya que desde el main al hacer el llamado con el boton por nota de entrega, se pone en true
                                                 Exit Sub
                                             Else
                                                 ' The Sitef line is marked with the form's
@@ -305,6 +315,11 @@ Partial Public Class Frm_Pago
                                             Dim nTransacInsta As String = LineItemCobro("NTransaccion")
                                             Dim RifTrasnferencia As String = LineItemCobro("RifTrasnferencia")
                                             If Not ConfirmarCasheaInstaPago(CuotaInicialMerchant, LineItemCobro("MontoUSD"), nTransacInsta, RifTrasnferencia) Then
+                                                If UCase(ConfigPOS.IGTF.CobrarIGTF) = "N" Then 'Eliminar IGTF assumido si no se guardo la factura, para intentar guardarla en reintento
+                                                    EliminarIGTFasumido()
+                                                End If
+                                                Btn_guardar.Enabled = True
+                                                KeyPreview = True 'se reactiva la captura de eventos de teclado, ya que desde el main al hacer el llamado con el boton por nota de entrega, se pone en true
                                                 Exit Sub
                                             End If
 
