@@ -10,6 +10,7 @@ Partial Public Class Frm_Pago
             KeyPreview = True
         Else
             Try
+                Dim CasheaConfirmado As Boolean = False
                 ' VERIFICAR SI HUBO PAGO DE REINTEGRO DE EFECTIVO
                 If (Not VerificarReintegro()) Then
                     KeyPreview = True
@@ -20,9 +21,9 @@ Partial Public Class Frm_Pago
                     Case "F" 'Documento Fiscales
                         ' OBTENEMOS UN NUMERO ANTES DE REGISTRAR
 ObtenerCorrelativoFiscal:
-                        ' Retry target for the fiscal print path. Jumping back here re-runs every
-                        ' later step: the progress splash, PrepararDataAGuardar and the Cashea
-                        ' confirmation loop.
+                        ' Retry target for the fiscal print path. Jumping back here re-runs the
+                        ' later steps such as the progress splash and PrepararDataAGuardar; the
+                        ' Cashea confirmation loop runs only once.
                         ObtenerCorrelativoFiscalImpresora()
                     Case "R" 'Documento Imprmibles
                 End Select
@@ -34,6 +35,11 @@ ObtenerCorrelativoFiscal:
                 ' sale uses FacturaManual.
                 NumFactura = If(Frm_Main.Chk_NotaEntrega.Checked, Frm_Main.Lbl_NumFactFiscal.Text, FacturaManual)
                 If PrepararDataAGuardar(NumFactura, True) = False Then
+                    Try
+                        CerrarSplashRobusto()
+                    Catch
+                    End Try
+                    Btn_guardar.Enabled = True
                     KeyPreview = True
                     Exit Sub
                 End If
@@ -41,7 +47,7 @@ ObtenerCorrelativoFiscal:
                 '*******************************************************************************************
                 '*********************** CASHEA ************************************************************
 
-                If ValidarCasheaPorPasarelaDePago = True Then
+                If ValidarCasheaPorPasarelaDePago = True AndAlso Not CasheaConfirmado Then
 
                     'SI LA DATA DEL POS SE VALIDO EL PAGO DE CASHEA Y EL PAGO ES POR PASARELA HAY QUE CONFIRMARLO
 
@@ -63,6 +69,8 @@ ObtenerCorrelativoFiscal:
 
                                 Dim NTransaccionCashea As String = CStr(rowCashea.Item("NTransaccion"))
                                 If Not ConfirmarCasheaMegasoft(CuotaInicialMerchant, NTransaccionCashea) Then
+                                    Btn_guardar.Enabled = True
+                                    KeyPreview = True
                                     Exit Sub
                                 End If
 
@@ -86,6 +94,8 @@ ObtenerCorrelativoFiscal:
 
                                 Else
                                     'ocurrio un problema con la confirmacion (No se pudo confirmar el pago)
+                                    Btn_guardar.Enabled = True
+                                    KeyPreview = True
                                     Exit Sub
 
                                 End If
@@ -98,12 +108,15 @@ ObtenerCorrelativoFiscal:
                                 Dim RifTrasnferencia As String = CStr(rowCashea.Item("RifTrasnferencia"))
 
                                 If ConfirmarCasheaInstaPago(CuotaInicialMerchant, CDec(rowCashea.Item("MontoUSD")), NTransaccionCashea, RifTrasnferencia) = False Then
+                                    Btn_guardar.Enabled = True
+                                    KeyPreview = True
                                     Exit Sub
                                 End If
 
                         End Select
 
                     Next
+                    CasheaConfirmado = True
 
                 End If
 
@@ -302,6 +315,7 @@ ObtenerCorrelativoFiscal:
                                     Catch
                                     End Try
                                     Btn_guardar.Enabled = True
+                                    KeyPreview = True
                                     Exit Sub
                                 End If
 
