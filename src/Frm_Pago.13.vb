@@ -639,8 +639,9 @@ Reimprimir1:
                                 CerrarSplashRobusto()
                             Catch ex As Exception
                             End Try
-                            ' This failed-save exit returns without re-enabling the save button or
-                            ' KeyPreview.
+                            ' This failed-save exit re-enables the save button and KeyPreview.
+                            Me.Btn_guardar.Enabled = True
+                            Me.KeyPreview = True
                             Return False
                         End If
                     Else
@@ -654,6 +655,8 @@ Reimprimir1:
                         RetornoMsg = ImpresionBemaTech.Analisa_RetornoImpresora
                         FrmMensaje_SoloAceptar.Show(String.Format("Error imprimiendo factura fiscal. Error: {0}, por favor verifique", RetornoMsg), "Información del Sistema")
                         ImpresionBemaTech.CerrarPuertoBemaTech()
+                        Me.Btn_guardar.Enabled = True
+                        Me.KeyPreview = True
                         Return False
                     End If
                 Else
@@ -665,6 +668,8 @@ Reimprimir1:
                     Catch ex As Exception
                     End Try
                     FrmMensaje_SoloAceptar.Show("Error abriendo puerto: " & ConfigCaja.PuertoImpresora & " por favor verifique", msg_app_error)
+                    Me.Btn_guardar.Enabled = True
+                    Me.KeyPreview = True
                     Return False
                 End If
 
@@ -686,7 +691,7 @@ Reimprimir1:
 Siguiente2:
                         FacturaImpresa = True
                         If ConfigPOS.AutoImprimirCopiaDocFiscal Then
-                            If ImpresionAEG.ValidarStatus() = False Then
+                            If ImpresionAEG.ValidarStatus() = True Then
                                 ImpresionAEG.ReImprimirFacturaAEG(-1)
                             End If
 
@@ -989,6 +994,15 @@ Reimprimir2:
                             If ContiuarEmisionNcontrol Then
                                 ContiuarEmisionNcontrol = False
                             Else
+                                If UCase(ConfigPOS.IGTF.CobrarIGTF) = "N" Then
+                                    EliminarIGTFasumido()
+                                End If
+                                Try
+                                    CerrarSplashRobusto()
+                                Catch ex As Exception
+                                End Try
+                                Me.Btn_guardar.Enabled = True
+                                Me.KeyPreview = True
                                 Return False
                             End If
 
