@@ -160,6 +160,8 @@ Partial Public Class Frm_Pago
                     ' 19.995 collected passes.
                     If DiferenciaCobrado > 0.009 Then
                         FrmMensaje_SoloAceptar.Show($"El monto en otras monedas del cobro debe ser igual o mayor a ${Globales.montoAPagarPromocionUSD} para cubrir el monto de la promoción", "Información de sistema")
+                        Btn_guardar.Enabled = True
+                        Me.KeyPreview = True
                         Return False
                     End If
                 End If
@@ -245,6 +247,7 @@ Partial Public Class Frm_Pago
                         ' save.
                         If CodCondicionDeCreditoProfit = "" Then
                             FrmMensaje_SoloAceptar.Show("Debe agregar una Condicion a Credito", "Información del Sistema")
+                            Btn_guardar.Enabled = True
                             Me.KeyPreview = True
                             Return False
                         End If
@@ -258,7 +261,10 @@ Partial Public Class Frm_Pago
 
             Return True
         Catch ex As Exception
-            ' Any unexpected exception rejects the save without a message.
+            ' Any unexpected exception rejects the save and shows its message.
+            FrmMensaje_SoloAceptar.Show(ex.Message, "Información del Sistema")
+            Btn_guardar.Enabled = True
+            Me.KeyPreview = True
             Return False
         End Try
     End Function
