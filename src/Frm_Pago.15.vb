@@ -109,6 +109,7 @@ Partial Public Class Frm_Pago
             End If
             Return True
         Catch ex As Exception
+            FrmMensaje_SoloAceptar.Show("Error al verificar el reintegro: " & ex.Message, "Información del Sistema")
             Return False
         End Try
     End Function
