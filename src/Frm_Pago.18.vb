@@ -39,6 +39,7 @@ Partial Public Class Frm_Pago
             ' Blocks until the print form closes. The function returns True whatever happened
             ' during printing.
             Frm_NotaEntrega.ShowDialog()
+            Frm_NotaEntrega.Dispose()
 
         Else
             Dim Frm_Factura As New Frm_PrintDocTicket
@@ -60,6 +61,7 @@ Partial Public Class Frm_Pago
             Dim screenBoundsF As Rectangle = System.Windows.Forms.Screen.GetWorkingArea(Frm_Main)
             Frm_Factura.Location = New Point(screenBoundsF.Left - 5, screenBoundsF.Bottom - Frm_Factura.Height)
             Frm_Factura.ShowDialog()
+            Frm_Factura.Dispose()
         End If
 
         Return True
@@ -89,6 +91,7 @@ Partial Public Class Frm_Pago
             Dim screenBoundsNE As Rectangle = System.Windows.Forms.Screen.GetWorkingArea(Frm_Main)
             Frm_NotaEntrega.Location = New Point(screenBoundsNE.Left - 5, screenBoundsNE.Bottom - Frm_NotaEntrega.Height)
             Frm_NotaEntrega.ShowDialog()
+            Frm_NotaEntrega.Dispose()
 
         Else
             Dim Frm_Factura As New Frm_PrintDocTicket
@@ -110,6 +113,7 @@ Partial Public Class Frm_Pago
             Dim screenBoundsF As Rectangle = System.Windows.Forms.Screen.GetWorkingArea(Frm_Main)
             Frm_Factura.Location = New Point(screenBoundsF.Left - 5, screenBoundsF.Bottom - Frm_Factura.Height)
             Frm_Factura.ShowDialog()
+            Frm_Factura.Dispose()
         End If
 
         Return True
@@ -128,6 +132,7 @@ Partial Public Class Frm_Pago
         Dim screenBoundsF As Rectangle = System.Windows.Forms.Screen.GetWorkingArea(Frm_Main)
         Frm_OD.Location = New Point(screenBoundsF.Left - 5, screenBoundsF.Bottom - Frm_OD.Height)
         Frm_OD.ShowDialog()
+        Frm_OD.Dispose()
         Return True
     End Function
 
