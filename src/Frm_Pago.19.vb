@@ -58,6 +58,8 @@ Partial Public Class Frm_Pago
             Lbl_FormaPago.Text = "IGTF"
             lblfp.Text = "IGTF"
             If ValidarIGTF(TipoCuenta, FormaPagoIGTF) = False Then
+                Lbl_FormaPago.Text = FormaPagoIGTF
+                lblfp.Text = TipoCuenta
                 Me.KeyPreview = True
                 Exit Sub
             End If
@@ -66,6 +68,10 @@ Partial Public Class Frm_Pago
         ' text. The box is then refilled with the remaining amount.
         If Not IsNumeric(Txt_Monto.Text) Then
             FrmMensaje_SoloAceptar.Show("Debe colocar un monto válido", "Información del Sistema")
+            If lblfp.Text = "IGTF" AndAlso TipoCuenta <> "" Then
+                Lbl_FormaPago.Text = FormaPagoIGTF
+                lblfp.Text = TipoCuenta
+            End If
             Txt_Monto.Text = FormatNumber(Txt_Restan.Text, 2)
             Txt_Monto.Focus()
             Me.KeyPreview = True
@@ -145,7 +151,7 @@ Salto:
 
             If Txt_Lote.Text.Trim() = "" Then
                 FrmMensaje_SoloAceptar.Show("Debe colocar un número de lote", "Información del Sistema")
-                Txt_NroTransaccion.Focus()
+                Txt_Lote.Focus()
                 Me.KeyPreview = True
                 Exit Sub
             End If
@@ -456,7 +462,7 @@ Salto:
                 Dim Dif = MontoUs - CDec(Txt_Restan.Text) * TasaUs / ConfigPOS.TasaCambio.TasaUsd
                 If (Dif) > 0 Then
                     CantidadDolares = MontoUs - Dif
-                    ValorVueltoDolar = (CantidadDolares * -1) * ConfigPOS.TasaCambio.TasaUsd / TasaUs
+                    ValorVueltoDolar = Dif * ConfigPOS.TasaCambio.TasaUsd / TasaUs
                 ElseIf Dif < 0 AndAlso (Dif * -1) < 0.01D Then
                     'si deja debiendo menos de 0.01 no se muestra la opcond cobrar vuelto
                     MontoUs = MontoUs + Dif * -1
@@ -1320,8 +1326,8 @@ AgregarLinea:
                 ' MontoApagarUSD is the USD suggestion left by the previous call. Handing over
                 ' exactly that amount counts as paying everything Restan showed.
                 If MontoTransferenciaOM = MontoApagarUSD Then
-                    Txt_Restan.Text = CDec(Txt_aPagar.Text) - ((((CDec(Txt_Restan.Text) / TasaUs)) * ConfigPOS.TasaCambio.TasaUsd) + CDec(Txt_Pagado.Text))
                     Txt_Pagado.Text = FormatNumber((((CDec(Txt_Restan.Text) / TasaUs)) * ConfigPOS.TasaCambio.TasaUsd) + CDec(Txt_Pagado.Text), 2)
+                    Txt_Restan.Text = CDec(Txt_aPagar.Text) - CDec(Txt_Pagado.Text)
                     Txt_Restan.Text = FormatNumber(Txt_Restan.Text, 2)
                 Else
                     ' Restan is computed from Pagado before this payment is added, so this line
@@ -1525,7 +1531,7 @@ AgregarLinea:
                     Txt_Monto.Enabled = True
                 End If
             Else
-                If CStr(Txt_Pagado.Text) >= CStr(Txt_aPagar.Text) Then
+                If CDec(Txt_Pagado.Text) >= CDec(Txt_aPagar.Text) Then
                     Txt_Monto.Enabled = False
                 Else
                     Txt_Monto.Enabled = True
