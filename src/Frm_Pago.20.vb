@@ -227,7 +227,7 @@ Partial Public Class Frm_Pago
                                     ' The sum includes the line just added, so the pending tax
                                     ' below already deducts it.
                                     For igtf As Integer = 0 To Cobros.Tables("LINE").Rows.Count - 1
-                                        If Cobros.Tables("LINE").Rows(igtf)("TipoCobro") = "IGTF" Then
+                                        If Cobros.Tables("LINE").Rows(igtf).RowState <> DataRowState.Deleted AndAlso Cobros.Tables("LINE").Rows(igtf)("TipoCobro") = "IGTF" Then
                                             Montoigtf = Montoigtf + Cobros.Tables("LINE").Rows(igtf)("Monto")
                                         End If
                                     Next
