@@ -146,6 +146,7 @@ Partial Public Class Frm_Pago
     ''' exception, returns False.
     ''' </summary>
     Private Function ObtenerCasheaMegasoft(ByRef MontoUsd As Decimal, ByRef CodigoBanco As String, ByRef cuentaSAP As String, ByRef CodigoCuentaBancariaProfit As String, ByRef CodigoTarjetaProfit As String, ByRef CodigoBancoFPagoProfit As String, ByRef CodigoCajaProfit As String, ByRef FormaPagoProfit As String) As Boolean
+        Dim ordenCreada As String = Nothing
         Try
             Dim datosCasheaMerchant As New Dictionary(Of String, Object)
             datosCasheaMerchant.Add("accion", "creacionCashea")
@@ -157,8 +158,8 @@ Partial Public Class Frm_Pago
             ' characters throws and ends in False.
             datosCasheaMerchant.Add("cedula", Frm_Main.txt_cedula.Text.Substring(2))
 
-            ' Key preview stays off during the terminal call and is turned back on in the failure
-            ' branches.
+            ' Key preview stays off during the terminal call and is turned back on before the
+            ' function returns.
             Me.KeyPreview = False
             Try
                 If TecladoTactilManager.EsDispositivoTactilSinTeclado() AndAlso Not ConfigCaja.SuprimirTecladoVirtual Then
@@ -196,6 +197,7 @@ Partial Public Class Frm_Pago
 
                 ' Both "00" and "0" count as approval here.
                 If resultadoMerchant("codRespuesta") = "00" Or resultadoMerchant("codRespuesta") = "0" Then
+                    ordenCreada = resultadoMerchant("numSeqOrden")
                     'Imprimiendo Copia
                     If resultadoMerchant("existeCopiaVoucher") Then
                         ' The last four characters of the voucher name are replaced with "a.txt"
@@ -237,6 +239,7 @@ Partial Public Class Frm_Pago
                     Txt_NroTransaccion.Text = idOrden
                     Dim codigoAfiliacion As String = resultadoMerchant("codigoAfiliacion")
                     ObtenerInfoCuentaContableCasheaMegasof(codigoAfiliacion, CodigoBanco, cuentaSAP, CodigoCuentaBancariaProfit, CodigoTarjetaProfit, CodigoBancoFPagoProfit, CodigoCajaProfit, FormaPagoProfit)
+                    Me.KeyPreview = True
                     Return True
                 Else
                     Me.KeyPreview = True
@@ -250,6 +253,11 @@ Partial Public Class Frm_Pago
                 Return False
             End If
         Catch ex As Exception
+            Me.KeyPreview = True
+            FrmMensaje_SoloAceptar.Show(ex.Message, "Información del Sistema")
+            If ordenCreada IsNot Nothing Then
+                AnularCasheaMegasoft(ordenCreada)
+            End If
             Return False
         End Try
     End Function
@@ -301,7 +309,7 @@ Partial Public Class Frm_Pago
     End Sub
 
     ''' <summary>
-    ''' This cancels a Megasoft Cashea order by its sequence number. All exceptions are swallowed.
+    ''' This cancels a Megasoft Cashea order by its sequence number. Exceptions are shown to the cashier.
     ''' </summary>
     Private Sub AnularCasheaMegasoft(numSeqOrden As String)
         Try
@@ -326,6 +334,7 @@ Partial Public Class Frm_Pago
                 Exit Sub
             End If
         Catch ex As Exception
+            FrmMensaje_SoloAceptar.Show($"Error cancelando orden Cashea: {vbCrLf}{ex.Message}", "Información del Sistema")
         End Try
     End Sub
 
@@ -336,9 +345,8 @@ Partial Public Class Frm_Pago
         Try
             Dim datosCasheaMerchant As New Dictionary(Of String, Object)
             datosCasheaMerchant.Add("accion", "confirmacionCashea")
-            ' Only commas are stripped here, so the decimal mark is kept. This differs from
-            ' creation, where both separators are removed.
-            datosCasheaMerchant.Add("montoTransaccion", FormatNumber(monto, 2, , , ).Replace(",", ""))
+            ' Both separators are stripped, as at creation, so the amount is sent as hundredths.
+            datosCasheaMerchant.Add("montoTransaccion", FormatNumber(monto, 2, , , ).Replace(",", "").Replace(".", ""))
             datosCasheaMerchant.Add("idOrden", numSeqOrden)
 
             ' Ejecutar la llamada API y guardar la respuesta
@@ -366,7 +374,7 @@ Partial Public Class Frm_Pago
     End Function
 
     ''' <summary>
-    ''' This cancels a Sitef Cashea order by uuid. Every error is swallowed, including a non-numeric
+    ''' This cancels a Sitef Cashea order by uuid. Every error is shown, including a non-numeric
     ''' branch code that makes CInt throw.
     ''' </summary>
     Private Sub AnularCasheaSitef(NumOrden As String, Cedula As String)
@@ -394,6 +402,7 @@ Partial Public Class Frm_Pago
                 Exit Sub
             End If
         Catch ex As Exception
+            FrmMensaje_SoloAceptar.Show($"Error cancelando orden Cashea: {vbCrLf}{ex.Message}", "Información del Sistema")
         End Try
     End Sub
 
