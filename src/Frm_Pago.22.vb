@@ -33,11 +33,12 @@ Partial Public Class Frm_Pago
                 FrmMensaje_SoloAceptar.Show($"No se ha obtenido una respuesta satisfactoria de la API de InstaPago.{vbCrLf}Respuesta: {Result.Mensaje}", "Información del Sistema")
             End If
         Catch ex As Exception
+            FrmMensaje_SoloAceptar.Show(ex.Message, "Información del Sistema")
         End Try
     End Sub
     ''' <summary>
     ''' Returns True only when the gateway confirms the order. Failures and exceptions are shown to
-    ''' the cashier and give False, with no voucher printed.
+    ''' the cashier; they give False, with no voucher printed, unless the gateway already confirmed the order.
     ''' </summary>
     Private Function ConfirmarCasheaInstaPago(ByVal MontoInicial As Decimal, ByVal MontoFinanciado As Decimal, ByVal NumOrden As String, ByVal Cedula As String) As Boolean
         ConfirmarCasheaInstaPago = False
@@ -49,6 +50,7 @@ Partial Public Class Frm_Pago
             Dim Result = Globales.InstPgo.Cashea.ConfirmarOrden(NumOrden, FormatNumber(MontoInicial, 2).Replace(".", "").Replace(",", "."), FormatNumber(ComisionCasheaInstaPago, 2).Replace(".", "").Replace(",", "."), Frm_Main.Lbl_NumFactFiscal.Text)
             If Result.EjecucionCorrecta Then
                 FrmMensaje_SoloAceptar.Show("Orden Cashea Confirmada correctamente.", "Información del Sistema")
+                Try
                 Dim impresion As String
 
                 ' The Decimal amounts pass through String parameters, and FormatNumber parses them
@@ -61,6 +63,9 @@ Partial Public Class Frm_Pago
                     impresion = CrearTicketCasheaInstaPago(True, NumOrden, MontoFinanciado, MontoInicial)
                     Globales.ImprimirVoucherInstaPago(impresion)
                 End If
+                Catch exImp As Exception
+                    FrmMensaje_SoloAceptar.Show(exImp.Message, "Información del Sistema")
+                End Try
                 Return True
             Else
                 FrmMensaje_SoloAceptar.Show($"No se ha obtenido una respuesta satisfactoria de la API de InstaPago.{vbCrLf}Respuesta: {Result.ToString}", "Información del Sistema")
