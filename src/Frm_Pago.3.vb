@@ -159,11 +159,6 @@ Partial Public Class Frm_Pago
         End If
 
 
-        If e.Alt And e.KeyCode = Keys.A Then
-            Btn_Efectivo.PerformClick()
-        End If
-
-
         ' This fires for any key pressed while Ctrl and Alt are both held, not for one specific
         ' letter.
         If e.Control And e.Alt Then
