@@ -37,6 +37,8 @@ Partial Public Class Frm_Pago
                                     Frm_Autorizacion.Caso = "ELIMINAR VUELTOS COBRO"
                                     Frm_Autorizacion.lbl_Permiso.Text = "ELIMINA VUELTOS REGISTRADOS"
                                     Frm_Autorizacion.TopMost = True
+                                    Frm_Autorizacion.Hide()
+                                    Frm_Autorizacion.ShowDialog()
                                 End If
                                 ' Without approval nothing is cleared or restored and the payments
                                 ' stay as they are.
@@ -94,6 +96,7 @@ Partial Public Class Frm_Pago
             Frm_Main.SumaFactura()
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Información de sistema", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
 
