@@ -295,6 +295,7 @@ Partial Public Class Frm_Pago
                     f.ShowDialog()
                     f.TopMost = True
                     f.txt_filtro.Focus()
+                    f.Dispose()
 
                 ' Customer advance payments have no wholesale-key check, and they use
                 ' Btn_PagoNotaCredito as their checked button.
@@ -1552,8 +1553,8 @@ Partial Public Class Frm_Pago
                     Txt_Lote.Enabled = False
                     Btn_Banco.Enabled = False
                     Lbl_Banco.Text = "-"
-                    Txt_Monto.Focus()
-                    Txt_Monto.SelectAll()
+                    Txt_Usd.Focus()
+                    Txt_Usd.SelectAll()
 
                 ' This uses the same field layout and dialog as e-commerce, under
                 ' FRONT_OtrasFormasDePago.
