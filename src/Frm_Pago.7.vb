@@ -86,6 +86,8 @@ Partial Public Class Frm_Pago
             Frm_Autorizacion.PermisoSolicitado = "FRONT_FormaPago_ListaPrecioMayoristas"
             Frm_Autorizacion.lbl_Permiso.Text = "APLICAR FORMA DE PAGO CON LISTA DE PRECIOS MAYORISTA"
             Frm_Autorizacion.TopMost = True
+            Frm_Autorizacion.Hide()
+            Frm_Autorizacion.ShowDialog()
         End If
 
         If Not Autorizado Then
