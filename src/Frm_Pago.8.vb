@@ -118,7 +118,7 @@ Partial Public Class Frm_Pago
                                                                                            resultadoMerchant.Item("montoCriptomoneda").ToString()
                                                            )
                 Catch ex As Exception
-
+                    ErrorLog($"Error registrando respuesta de megasoft {Date.Now.ToString("dd/MM/yyyy HH:mm:ss")}: {ex.Message}{vbCrLf}{vbCrLf}Detalles:{vbCrLf}{ex.ToString}{vbCrLf}--------------")
                 End Try
 
                 ' Only "00" and "0" count as approval. Any other code returns False with no
@@ -255,8 +255,8 @@ Partial Public Class Frm_Pago
                             Lbl_FormaPago.Text = tipoProductoAA
                         End If
 
-                        ' Card types " " and "Z" are not treated as cards.
-                        If (tipoTarjetaAA <> " " And tipoTarjetaAA <> "Z") Then
+                        ' Card types "", " " and "Z" are not treated as cards.
+                        If (tipoTarjetaAA <> "" And tipoTarjetaAA <> " " And tipoTarjetaAA <> "Z") Then
                             '------ Verificación para botones de tarjeta ------
                             If Btn_TarjetaOM.Checked And ValidarPogoPorPasarelaDePago Then
                                 TipoFPago = Btn_TarjetaOM.Text
@@ -277,7 +277,7 @@ Partial Public Class Frm_Pago
                         End If
                     End If
 
-                    ComentarioUSD = ""
+                    If lblfp.Text = "IGTF" OrElse Not (tipoProductoAA = "PETRO" Or tipoProductoAA = "CRIPTOMONEDA") Then ComentarioUSD = ""
                     If descrMonedaAA = "USD" Then ComentarioUSD = "DOLARES"
                     If descrMonedaAA = "EUR" Then ComentarioUSD = "EUROS"
 
