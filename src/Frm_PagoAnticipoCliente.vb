@@ -99,7 +99,7 @@ Public Class Frm_PagoAnticipoCliente
             Exit Sub
         End If
         Dim MontoAnticipoUsd As Decimal = Me.CalculaMontoAnticipoUSD()
-        If CDec(Txt_Montous.Text) + MontoAnticipoUsd > CDec(Txt_SaldoUSD.Text) Then
+        If CDec(Txt_Montous.Text) + MontoAnticipoUsd > CDec(Txt_SaldoUSD.Text) + MontoAnticipoUsd Then
             FrmMensaje_SoloAceptar.Show("El monto ingresado debe ser menor al saldo disponible", "Información del Sistema")
             Exit Sub
         End If
