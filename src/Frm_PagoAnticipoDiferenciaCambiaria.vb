@@ -88,7 +88,7 @@ Public Class Frm_PagoAnticipoDiferenciaCambiaria
         End If
         ' Resp=monto actual de diferencial cambiario
         Dim Resp = CalculaMonto()
-        If CType(Txt_MontoBs.Text, Decimal) + Resp > CType(Txt_SaldoBs.Text, Decimal) Then
+        If CType(Txt_MontoBs.Text, Decimal) > CType(Txt_SaldoBs.Text, Decimal) Then
             FrmMensaje_SoloAceptar.Show("El monto ingresado debe ser menor al saldo disponible", "Información del Sistema")
             Exit Sub
         End If
