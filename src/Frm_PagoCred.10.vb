@@ -498,7 +498,7 @@ Partial Public Class Frm_PagoCred
                         ' grid's current row, so grid row j must show table row j.
                         If AplicaIGTFNC Then
                             For j As Integer = Cobros.Tables("LINE").Rows.Count - 1 To 0 Step -1
-                                If Cobros.Tables("LINE").Rows(j).Item("TipoCobro") = "IGTF" And Cobros.Tables("LINE").Rows(j).Item("NTransaccion") <> "" Then
+                                If j < Cobros.Tables("LINE").Rows.Count AndAlso Cobros.Tables("LINE").Rows(j).Item("TipoCobro") = "IGTF" AndAlso Cobros.Tables("LINE").Rows(j).Item("NTransaccion") <> "" Then
                                     Grd_Pagos.ClearSelection()
                                     Grd_Pagos.CurrentCell = Grd_Pagos.Rows(j).Cells("TipoCobro")
                                     Grd_Pagos.CurrentCell.Selected = True
