@@ -265,6 +265,11 @@ Partial Public Class Frm_PagoCred
                 If Frm_CobroFactura.DatosCliente.Tables(0).Rows(0).Item("Fidelizacion") = True Then
                     ' A False result stops the save before anything is sent to the service.
                     If CalcularPuntosFidelizacion(PuntosFidelizacionGanados, PuntosFidelizacionMontoDRporPuntos) = False Then
+                        Try
+                            Globales.CerrarSplashRobusto()
+                        Catch
+                        End Try
+                        Btn_guardar.Enabled = True
                         KeyPreview = True
                         Exit Sub
                     End If
@@ -345,8 +350,8 @@ Partial Public Class Frm_PagoCred
             DatosAnticipo.Clear()
             If Globales.ConfigPOS.Modulos.ManejaSaldoAfavor Then
 
-                ' Any failure in this block is swallowed, and the save continues with whatever
-                ' advance rows were already added.
+                ' Any failure in this block stops the save before anything is sent to the
+                ' service.
                 Try
                     'Generar recibo de anticipo de clientes por cambio vuelto en USD
                     Dim DsSaldoFavor As New DataSet
@@ -378,8 +383,8 @@ Partial Public Class Frm_PagoCred
                     'de no existir registro cambio el saldo es cero.
                     If CantidadRegVuelto > 0 Then
 
-                        ' The service must return at least one balance row, or this throws into
-                        ' the empty handler. The balance is updated in place so that a credit
+                        ' The service must return at least one balance row, or this throws and
+                        ' the save stops. The balance is updated in place so that a credit
                         ' receipt created later starts from the reduced figure.
                         SaldoAnteriorUSD = DsSaldoFavor.Tables(0).Rows(0)("SaldoaFavorUSD")
                         SaldoNuevoUSD = SaldoAnteriorUSD - IgtfTransaccion
@@ -544,7 +549,7 @@ Partial Public Class Frm_PagoCred
                         End If
                     End If
                 Catch ex As Exception
-
+                    Throw
                 End Try
 
             End If
