@@ -46,8 +46,6 @@ Partial Public Class Frm_PagoCred
                 If CDec(Txt_Pagado.Text) >= CDec(Txt_aPagar.Text) And CDec(Txt_IGTF.Text) > 0 Then
                     FormaPagoIGTF = Lbl_FormaPago.Text
                     aliasFormadePago = lblfp.Text
-                    Lbl_FormaPago.Text = "IGTF"
-                    lblfp.Text = "IGTF"
 
                     If Not ValidarIGTF(aliasFormadePago, FormaPagoIGTF) Then
                         Me.KeyPreview = True
@@ -124,7 +122,7 @@ Partial Public Class Frm_PagoCred
 
                     If Txt_Lote.Text.Trim = "" Then
                         FrmMensaje_SoloAceptar.Show("Debe colocar un número de lote", "Información del Sistema")
-                        Txt_NroTransaccion.Focus()
+                        Txt_Lote.Focus()
                         Me.KeyPreview = True
                         Exit Sub
                     End If
@@ -159,6 +157,11 @@ Partial Public Class Frm_PagoCred
                             Exit Sub
                         End If
                     End If
+                End If
+
+                If CDec(Txt_Pagado.Text) >= CDec(Txt_aPagar.Text) And CDec(Txt_IGTF.Text) > 0 Then
+                    Lbl_FormaPago.Text = "IGTF"
+                    lblfp.Text = "IGTF"
                 End If
 
                 If Lbl_Banco.Text = "-" Or Not Btn_Banco.Enabled Then
@@ -418,7 +421,7 @@ Partial Public Class Frm_PagoCred
                         If DiferenciaxPagar > 0 Then
 
                             MontoUsIGTF = MontoUs - DiferenciaxPagar
-                            ValorVueltoDolar = ((MontoUsIGTF * (-1)) * ConfigPOS.TasaCambio.TasaUsd) / TasaUs
+                            ValorVueltoDolar = (DiferenciaxPagar * ConfigPOS.TasaCambio.TasaUsd) / TasaUs
                         ElseIf DiferenciaxPagar < 0 Then
 
                             If (DiferenciaxPagar * -1) < 0.01D Then
