@@ -316,14 +316,14 @@ Partial Public Class Frm_PagoCred
                                 Txt_Monto.Enabled = False
                             End If
                         Else
-                            If Txt_Pagado.Text < Txt_aPagar.Text Then
+                            If CDec(Txt_Pagado.Text) < CDec(Txt_aPagar.Text) Then
                                 Txt_Monto.Enabled = True
                             Else
                                 Txt_Monto.Enabled = False
                             End If
                         End If
                     Else
-                        If Txt_Pagado.Text < Txt_aPagar.Text Then
+                        If CDec(Txt_Pagado.Text) < CDec(Txt_aPagar.Text) Then
                             Txt_Monto.Enabled = True
                         Else
                             Txt_Monto.Enabled = False
