@@ -138,6 +138,7 @@ Partial Public Class Frm_PagoCred
     ''' declined, the gateway cannot be reached or any error occurs.
     ''' </summary>
     Private Function ObtenerCasheaMegasoft(ByRef MontoUsd As Decimal, ByRef CodigoBanco As String, ByRef cuentaSAP As String, ByRef CodigoCuentaBancariaProfit As String, ByRef CodigoTarjetaProfit As String, ByRef CodigoBancoFPagoProfit As String, ByRef CodigoCajaProfit As String, ByRef FormaPagoProfit As String) As Boolean
+        Dim numSeqAprobada As String = ""
         Try
 
             Dim datos As New Dictionary(Of String, Object)
@@ -151,7 +152,7 @@ Partial Public Class Frm_PagoCred
 
 
             ' This stops the form's key handlers from reacting while the gateway has the user's
-            ' input. It is turned back on only on the declined and no-connection paths, so after
+            ' input. It is turned back on on the declined, no-connection and error paths, so after
             ' an approval it stays off.
             KeyPreview = False
 
@@ -190,6 +191,7 @@ Partial Public Class Frm_PagoCred
                 End Try
                 ' Both "00" and "0" are accepted as approval.
                 If resultadoMerchant.Item("codRespuesta") = "00" Or resultadoMerchant.Item("codRespuesta") = "0" Then
+                    numSeqAprobada = resultadoMerchant.Item("numSeqOrden")
                     If resultadoMerchant.Item("existeCopiaVoucher") Then
                         ' The copy voucher file is the original name with its last four characters
                         ' replaced: "v123.txt" becomes "v123a.txt".
@@ -243,6 +245,11 @@ Partial Public Class Frm_PagoCred
 
 
         Catch ex As Exception
+            FrmMensaje_SoloAceptar.Show(ex.Message, "Información del Sistema")
+            If numSeqAprobada <> "" Then
+                AnularCasheaMegasoft(numSeqAprobada)
+            End If
+            KeyPreview = True
             Return False
         End Try
     End Function
@@ -297,7 +304,7 @@ Partial Public Class Frm_PagoCred
     End Sub
 
     ''' <summary>
-    ''' Cancels a Megasoft order by its sequence number. Errors are swallowed and no result is
+    ''' Cancels a Megasoft order by its sequence number. Errors are shown and no result is
     ''' returned.
     ''' </summary>
     Private Sub AnularCasheaMegasoft(ByVal numSeqOrden As String)
@@ -320,7 +327,7 @@ Partial Public Class Frm_PagoCred
                 Return
             End If
         Catch ex As Exception
-
+            FrmMensaje_SoloAceptar.Show(ex.Message, "Información del Sistema")
         End Try
     End Sub
 
@@ -330,9 +337,9 @@ Partial Public Class Frm_PagoCred
 
             Dim datos As New Dictionary(Of String, Object)
             datos.Add("accion", "confirmacionCashea")
-            ' Unlike the creation request, only the group separator is removed here, so the
-            ' decimal mark stays: 1234.5 goes out as "1234.50" in a culture that uses a dot.
-            datos.Add("montoTransaccion", FormatNumber(monto, 2).Replace(",", ""))
+            ' Like the creation request, both separators are stripped, so 1234.5 goes out as
+            ' "123450" whatever the culture.
+            datos.Add("montoTransaccion", FormatNumber(monto, 2).Replace(",", "").Replace(".", ""))
             datos.Add("idOrden", numSeqOrden)
 
             resultadoMerchant = Globales.ms.metodoCashea(datos)
@@ -365,7 +372,7 @@ Partial Public Class Frm_PagoCred
 
     ''' <summary>
     ''' Cancels a Sitef order. Success requires code 200, status "OK" and a data member. Any
-    ''' exception is swallowed.
+    ''' exception is shown.
     ''' </summary>
     Private Sub AnularCasheaSitef(ByVal NumOrden As String, ByVal Cedula As String)
         Try
@@ -391,7 +398,7 @@ Partial Public Class Frm_PagoCred
                 Exit Sub
             End If
         Catch ex As Exception
-
+            FrmMensaje_SoloAceptar.Show(ex.Message, "Información del Sistema")
         End Try
     End Sub
 
