@@ -19,7 +19,7 @@ Partial Public Class Frm_PagoCred
                 FrmMensaje_SoloAceptar.Show(String.Format("No se ha obtenido una respuesta satisfactoria de la API de InstaPago.{0}Respuesta: {1}", vbCrLf, ResultadoOperacion.Mensaje), "Información del Sistema")
             End If
         Catch ex As Exception
-
+            FrmMensaje_SoloAceptar.Show(ex.Message, "Información del Sistema")
         End Try
     End Sub
     ''' <summary>
@@ -37,12 +37,16 @@ Partial Public Class Frm_PagoCred
             If ResultadoOperacion.EjecucionCorrecta = True Then
                 FrmMensaje_SoloAceptar.Show(String.Format("Orden Cashea Confirmada correctamente."), "Información del Sistema")
                 ' The original is printed first; the copy is offered only after that.
-                Dim TicketCasheaInstaPago As String = CrearTicketCasheaInstaPago(False, NumOrden, MontoFinanciado, MontoInicial)
-                Globales.ImprimirVoucherInstaPago(TicketCasheaInstaPago)
-                If FrmMensaje_AceptarCancelar.Show(String.Format("¿Desea imprimir una copia del comprobante?"), "Información del Sistema", "Aceptar", "Cancelar") = Windows.Forms.DialogResult.OK Then
-                    TicketCasheaInstaPago = CrearTicketCasheaInstaPago(True, NumOrden, MontoFinanciado, MontoInicial)
+                Try
+                    Dim TicketCasheaInstaPago As String = CrearTicketCasheaInstaPago(False, NumOrden, MontoFinanciado, MontoInicial)
                     Globales.ImprimirVoucherInstaPago(TicketCasheaInstaPago)
-                End If
+                    If FrmMensaje_AceptarCancelar.Show(String.Format("¿Desea imprimir una copia del comprobante?"), "Información del Sistema", "Aceptar", "Cancelar") = Windows.Forms.DialogResult.OK Then
+                        TicketCasheaInstaPago = CrearTicketCasheaInstaPago(True, NumOrden, MontoFinanciado, MontoInicial)
+                        Globales.ImprimirVoucherInstaPago(TicketCasheaInstaPago)
+                    End If
+                Catch exImpresion As Exception
+                    FrmMensaje_SoloAceptar.Show(exImpresion.Message, "Información del Sistema")
+                End Try
 
                 Return True
             Else
