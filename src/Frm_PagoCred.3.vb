@@ -268,7 +268,6 @@ Partial Public Class Frm_PagoCred
                     Else
                         GeneraIgft = False
                     End If
-                    GeneraIgft = False
 
                 ElseIf UCase(ConfigPOS.IGTF.CobrarIGTF) = "N" Then
                     GeneraIgft = False
