@@ -113,8 +113,11 @@ Partial Public Class Frm_PagoCred
             Globales.MontoUsdOm = Nothing
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Información de sistema", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Me.KeyPreview = True
+            Exit Sub
         End Try
-        ' This runs after the Try block, so the form closes even if the cleanup above threw. Close
+        ' This runs only after the Try block completes without error. Close
         ' raises FormClosing, which may void a pending Cashea charge.
         Me.Close()
         Me.Dispose()
