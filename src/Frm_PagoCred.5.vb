@@ -277,6 +277,7 @@ Partial Public Class Frm_PagoCred
                     Buscar_Doc.Text = "Buscar nota de crédito" : Buscar_Doc.Lbl_Buscar.Text = "Número/Cliente"
                     Buscar_Doc.ShowDialog() : Buscar_Doc.TopMost = True
                     Buscar_Doc.txt_filtro.Focus()
+                    Buscar_Doc.Dispose()
                 Case "Anticipo Cliente"
                     Dim NivelAutorizado As Boolean = Ws.HasAccessFRONT(Usuario, "FRONT_AnticipoCliente")
                     If NivelAutorizado = False Then
@@ -1138,7 +1139,8 @@ Partial Public Class Frm_PagoCred
                         End If
                         DeseleccionarBtnsFPago()
                     Catch ex As Exception
-
+                        DeseleccionarBtnsFPago()
+                        FrmMensaje_SoloAceptar.Show("No fue posible abrir la forma de pago: " & ex.Message, "Información del Sistema")
                     End Try
                 Case "Cashea"
                     ' At most one Cashea line is allowed per payment. If the LINE table of Cobros
@@ -1304,7 +1306,8 @@ Partial Public Class Frm_PagoCred
                         End If
                         DeseleccionarBtnsFPago()
                     Catch ex As Exception
-
+                        DeseleccionarBtnsFPago()
+                        FrmMensaje_SoloAceptar.Show("No fue posible abrir la forma de pago: " & ex.Message, "Información del Sistema")
                     End Try
                 Case "Beneficio Corporativo"
                     Dim NivelAutorizado As Boolean = Ws.HasAccessFRONT(Usuario, "FRONT_BeneficioCorporativo")
@@ -1538,7 +1541,8 @@ Partial Public Class Frm_PagoCred
                         End If
                         DeseleccionarBtnsFPago()
                     Catch ex As Exception
-
+                        DeseleccionarBtnsFPago()
+                        FrmMensaje_SoloAceptar.Show("No fue posible abrir la forma de pago: " & ex.Message, "Información del Sistema")
                     End Try
 
                 Case "Otras Retenciones"
