@@ -203,7 +203,7 @@ Partial Public Class Frm_PagoCred
 
                             If Btn_TransferenciaOM.Checked Then
                                 If PagoTotalIGTFTransf AndAlso MontoZelleIGTF < CDec(Txt_Usd1.Text) Then
-                                    Txt_Monto.Text = (CDec(Txt_Monto.Text) * -1) - PagadoDolar
+                                    Txt_Monto.Text = CDec(Txt_Monto.Text)
                                 Else
                                     Txt_Monto.Text = CDec(Txt_Monto.Text) - PagadoDolar
                                 End If
@@ -327,6 +327,7 @@ Partial Public Class Frm_PagoCred
                 If Txt_NroTransaccion.Text.Trim = "" Then
                     FrmMensaje_SoloAceptar.Show("Debe colocar un número de transacción", "Información del Sistema")
                     Txt_NroTransaccion.Focus()
+                    KeyPreview = True
                     Exit Sub
                 End If
             End If
@@ -616,7 +617,7 @@ Partial Public Class Frm_PagoCred
                     ElseIf Frm_EfectivoOM.Btn_PesoM.Checked Then
                         TasaUs = ConfigPOS.TasaCambio.TasaPesos
 
-                        If Frm_EfectivoOM.PagoTotalIGTF OrElse (CDec(Frm_EfectivoOM.txt_Pagado.Text) * TasaUs > CDec(Txt_Restan.Text) And CDec(Txt_IGTF.Text) > 0) Then
+                        If Frm_EfectivoOM.PagoTotalIGTF OrElse (CDec(Frm_EfectivoOM.txt_Pagado.Text) * ConfigPOS.TasaCambio.TasaUsd / TasaUs > CDec(Txt_Restan.Text) And CDec(Txt_IGTF.Text) > 0) Then
 
                             DiferenciaPagoIGTF_OM = CDec(Frm_EfectivoOM.txt_Pagado.Text) - CDec(Frm_EfectivoOM.txt_aPagarIGTF.Text)
                             ' The peso excess becomes Bs through dollars: difference times TasaUsd
@@ -977,6 +978,7 @@ Partial Public Class Frm_PagoCred
                                             ' amounts are restored and nothing is added.
                                             Txt_Monto.Text = MontoApagarBS
                                             Txt_Usd.Text = MontoApagarUSD
+                                            KeyPreview = True
                                             Exit Sub
                                         End If
 
@@ -1391,6 +1393,7 @@ Partial Public Class Frm_PagoCred
                                               FormaPagoERP) Then
                                             Txt_Monto.Text = MontoApagarBS
                                             Txt_Usd.Text = MontoApagarUSD
+                                            KeyPreview = True
                                             Exit Sub
                                         End If
                                     Else
@@ -1410,6 +1413,7 @@ Partial Public Class Frm_PagoCred
                                                                                   CodigoBancoFPago, CodigoCajaERP, FormaPagoERP) Then
                                                             Txt_Monto.Text = MontoApagarBS
                                                             Txt_Usd.Text = MontoApagarUSD
+                                                            KeyPreview = True
                                                             Exit Sub
                                                         End If
 
@@ -1557,6 +1561,7 @@ Partial Public Class Frm_PagoCred
                                                                                          CodigoCuentaBancaria, CodigoTarjeta, CodigoBancoFPago, CodigoCajaERP, FormaPagoERP) Then
                                                                 ' When ObtenerCasheaMegasoft returns False, the add
                                                                 ' stops.
+                                                                KeyPreview = True
                                                                 Exit Sub
                                                             End If
 
@@ -1685,6 +1690,7 @@ Partial Public Class Frm_PagoCred
                                                                           FormaPagoERP) Then
                                                                         Txt_Monto.Text = MontoApagarBS
                                                                         Txt_Usd.Text = MontoApagarUSD
+                                                                        KeyPreview = True
                                                                         Exit Sub
                                                                     End If
                                                                 Case "S"
@@ -2328,13 +2334,13 @@ noexisteenel_grid:
             Catch ex As Exception
                 ' Failures after the line is added are logged under a separate label from the
                 ' outer handler, and the full exception text is shown to the user.
-                ErrorLog(String.Format("Error agregando forma de pago (calculo despues de agregar al grid){0}: {1}" & vbNewLine & "Sitio del error: {2}{3}" & vbNewLine & "Pila de llamadas (StackTrace): {4}{5}" & vbNewLine & "Detalles:{6}{7}{8}--------------", DateTime.Today.ToString("dd/MM/yyyy HH:mm:ss"), ex.Message, ex.TargetSite.ToString(), vbNewLine, ex.StackTrace, vbNewLine, vbNewLine, ex.ToString(), vbNewLine))
+                ErrorLog(String.Format("Error agregando forma de pago (calculo despues de agregar al grid){0}: {1}" & vbNewLine & "Sitio del error: {2}{3}" & vbNewLine & "Pila de llamadas (StackTrace): {4}{5}" & vbNewLine & "Detalles:{6}{7}{8}--------------", DateTime.Now.ToString("dd/MM/yyyy HH:mm:ss"), ex.Message, ex.TargetSite.ToString(), vbNewLine, ex.StackTrace, vbNewLine, vbNewLine, ex.ToString(), vbNewLine))
                 FrmMensaje_SoloAceptar.Show(ex.ToString, "Información de sistema")
                 KeyPreview = True
             End Try
 
         Catch ex As Exception
-            ErrorLog(String.Format("Error agregando forma de pago (proceso de antes de agragar al grid) {0}: {1}" & vbNewLine & "Sitio del error: {2}{3}" & vbNewLine & "Pila de llamadas (StackTrace): {4}{5}" & vbNewLine & "Detalles:{6}{7}{8}--------------", DateTime.Today.ToString("dd/MM/yyyy HH:mm:ss"), ex.Message, ex.TargetSite.ToString(), vbNewLine, ex.StackTrace, vbNewLine, vbNewLine, ex.ToString(), vbNewLine))
+            ErrorLog(String.Format("Error agregando forma de pago (proceso de antes de agragar al grid) {0}: {1}" & vbNewLine & "Sitio del error: {2}{3}" & vbNewLine & "Pila de llamadas (StackTrace): {4}{5}" & vbNewLine & "Detalles:{6}{7}{8}--------------", DateTime.Now.ToString("dd/MM/yyyy HH:mm:ss"), ex.Message, ex.TargetSite.ToString(), vbNewLine, ex.StackTrace, vbNewLine, vbNewLine, ex.ToString(), vbNewLine))
             FrmMensaje_SoloAceptar.Show(ex.ToString, "Información de sistema")
         End Try
 
