@@ -182,16 +182,16 @@ Partial Public Class Frm_PagoCred
                     ' With the USD option the terminal amount is in USD. At a rate of 36.50, 10.00
                     ' USD gives 365.00 Bs. Txt_Monto is capped at the remaining balance.
                     If ((Btn_MegaSoft.Checked = True) AndAlso ms.TrasfMerchantUsd) Then
-                        ' The text "15,50" becomes a Decimal by implicit conversion, so the comma
-                        ' is read as the decimal separator of the current culture.
-                        montoTransaccionCobro = (montoTotalConcadenar & "," & PrecioDecimal)
+                        ' The text "15.50" is parsed with the invariant culture, so the dot is
+                        ' always read as the decimal separator.
+                        montoTransaccionCobro = Decimal.Parse(montoTotalConcadenar & "." & PrecioDecimal, System.Globalization.CultureInfo.InvariantCulture)
                         MontoUsd = montoTransaccionCobro
                         MontoUs = montoTransaccionCobro
                         montoTransaccionCobro = montoTransaccionCobro * ConfigPOS.TasaCambio.TasaUsd
                         montoTransaccionCobroOriginal = Math.Min(montoTransaccionCobro, CDec(Txt_Restan.Text))
                         Txt_Monto.Text = FormatNumber(montoTransaccionCobroOriginal, 2)
                     Else
-                        montoTransaccionCobro = (montoTotalConcadenar & "," & PrecioDecimal)
+                        montoTransaccionCobro = Decimal.Parse(montoTotalConcadenar & "." & PrecioDecimal, System.Globalization.CultureInfo.InvariantCulture)
                         ' The Bs charge is capped at the remaining balance, but
                         ' montoTransaccionCobro keeps the full charged amount for the difference
                         ' and IGTF below.
@@ -393,7 +393,8 @@ Partial Public Class Frm_PagoCred
             End If
 
         Catch ex As Exception
-            ErrorLog(String.Format("Error procesando respuesta de megasoft {0}: {1}" & vbNewLine & "Sitio del error: {2}{3}" & vbNewLine & "Pila de llamadas (StackTrace): {4}{5}" & vbNewLine & "Detalles:{6}{7}{8}--------------", DateTime.Today.ToString("dd/MM/yyyy HH:mm:ss"), ex.Message, ex.TargetSite.ToString, vbNewLine, ex.StackTrace, vbNewLine, vbNewLine, ex.ToString, vbNewLine))
+            KeyPreview = True
+            ErrorLog(String.Format("Error procesando respuesta de megasoft {0}: {1}" & vbNewLine & "Sitio del error: {2}{3}" & vbNewLine & "Pila de llamadas (StackTrace): {4}{5}" & vbNewLine & "Detalles:{6}{7}{8}--------------", DateTime.Now.ToString("dd/MM/yyyy HH:mm:ss"), ex.Message, ex.TargetSite.ToString, vbNewLine, ex.StackTrace, vbNewLine, vbNewLine, ex.ToString, vbNewLine))
             FrmMensaje_SoloAceptar.Show(String.Format("Error procesando respuesta de megasoft.{1}{0}", ex.ToString, vbNewLine), "Información de sistema")
             Return False
         End Try
