@@ -246,9 +246,9 @@ Public Class Frm_PagoGiftCard
                 If ValidarSaldo() > 0 Then
 
                     ' The shown balance is SaldoActual minus what ValidarSaldo counts as used.
-                    ' That is the caller's rows for this card plus every row already in this
-                    ' form's grid. Example: SaldoActual 100, 30 in the caller and 20 in the grid
-                    ' gives 50.
+                    ' That is the caller's rows for this card plus this card's rows already in
+                    ' this form's grid. Example: SaldoActual 100, 30 in the caller and 20 in the
+                    ' grid gives 50.
                     Me.Txt_Saldo.Text = FormatNumber(CDec(DatosGiftCard.Tables(0).Rows(0)("SaldoActual")), -1, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault) - CDbl(saldousado)
                 End If
                 ' Remembering the code stops the Leave handler from looking the same card up a
@@ -272,15 +272,15 @@ Public Class Frm_PagoGiftCard
 
             If Caso = "1" Then
                 saldousado = Frm_Pago.Cobros.Tables(1).AsEnumerable().Where(Function(c) c.Field(Of String)("NTransaccion") = Txt_Codigo_Tarjeta.Text).Sum(Function(c) c.Field(Of Decimal)("MontoUSD"))
-                saldousado += CobrosGiftCard.Tables(0).AsEnumerable().Sum(Function(c) c.Field(Of Decimal)("MontoUSD"))
+                saldousado += CobrosGiftCard.Tables(0).AsEnumerable().Where(Function(c) Convert.ToString(c("CodTarjeta")) = Txt_Codigo_Tarjeta.Text).Sum(Function(c) c.Field(Of Decimal)("MontoUSD"))
 
             ElseIf Caso = "2" Then
                 saldousado = Frm_PagoCred.Cobros.Tables(1).AsEnumerable().Where(Function(c) c.Field(Of String)("NTransaccion") = Txt_Codigo_Tarjeta.Text).Sum(Function(c) c.Field(Of Decimal)("MontoUSD"))
-                saldousado += CobrosGiftCard.Tables(0).AsEnumerable().Sum(Function(c) c.Field(Of Decimal)("MontoUSD"))
+                saldousado += CobrosGiftCard.Tables(0).AsEnumerable().Where(Function(c) Convert.ToString(c("CodTarjeta")) = Txt_Codigo_Tarjeta.Text).Sum(Function(c) c.Field(Of Decimal)("MontoUSD"))
 
             ElseIf Caso = "3" Then
                 saldousado = Frm_CargarAnticipo.DatosAnticipo.Tables("LINE").AsEnumerable().Where(Function(c) c.Field(Of String)("NroTransaccion") = Txt_Codigo_Tarjeta.Text).Sum(Function(c) c.Field(Of Decimal)("MontoUSD"))
-                saldousado += CobrosGiftCard.Tables(0).AsEnumerable().Sum(Function(c) c.Field(Of Decimal)("MontoUSD"))
+                saldousado += CobrosGiftCard.Tables(0).AsEnumerable().Where(Function(c) Convert.ToString(c("CodTarjeta")) = Txt_Codigo_Tarjeta.Text).Sum(Function(c) c.Field(Of Decimal)("MontoUSD"))
 
             End If
 
@@ -564,7 +564,7 @@ Public Class Frm_PagoGiftCard
 
 
         Catch ex As Exception
-
+            FrmMensaje_SoloAceptar.Show(ex.Message, "Información del Sistema")
         End Try
     End Sub
 
@@ -601,7 +601,7 @@ Public Class Frm_PagoGiftCard
             If Txt_Codigo_Tarjeta.Text <> lastCodeValidated Then
                 BuscaTarjeta(Txt_Codigo_Tarjeta.Text)
 
-                If CDec(Txt_Saldo.Text) = 0 Then
+                If Len(Trim(Txt_Saldo.Text)) = 0 OrElse CDec(Txt_Saldo.Text) = 0 Then
                     Txt_Codigo_Tarjeta.Focus()
                 Else
                     Txt_Monto.Focus()
