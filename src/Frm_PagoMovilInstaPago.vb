@@ -65,7 +65,7 @@ Public Class Frm_PagoMovilInstaPago
                 End If
 
             Case "2" '//pago de credito
-                MontoRestante = Frm_Pago.Txt_Monto.Text
+                MontoRestante = Frm_PagoCred.Txt_Monto.Text
                 Txt_monto.Text = Frm_PagoCred.Txt_Monto.Text
                 Txt_cedula.Text = Regex.Replace(DatosCliente.Tables(0).Rows(0).Item("RifCliente").ToString, "[^0-9]", "")
                 Cbo_Prefijo.SelectedItem = DatosCliente.Tables(0).Rows(0).Item("RifCliente").ToString.Substring(0, 1)
