@@ -46,6 +46,7 @@ Public Class Frm_PagoPtosFidelizacion
             End Select
 
         Catch ex As Exception
+            FrmMensaje_SoloAceptar.Show(ex.Message, "Informacion del Sistema")
         Finally
             ' The points box gets focus in Finally, so this happens even when the customer lookup
             ' fails.
@@ -98,7 +99,7 @@ Public Class Frm_PagoPtosFidelizacion
                         ElseIf PuntosAcumuladosCliente < PtosFidelizacionConsumidos Then
                             FrmMensaje_SoloAceptar.Show($"Puntos Insuficientes", "Informacion del Sistema")
                             Exit Sub
-                        ElseIf PuntosAcumuladosCliente < PtosFidelizacionConsumidosTotal Then
+                        ElseIf PuntosAcumuladosCliente + Frm_Pago.PuntosFidelidadFormaPago < PtosFidelizacionConsumidosTotal Then
                             FrmMensaje_SoloAceptar.Show($"Puntos Insuficientes", "Informacion del Sistema")
                             Exit Sub
                         End If
@@ -137,7 +138,7 @@ Public Class Frm_PagoPtosFidelizacion
                         ElseIf PuntosAcumuladosCliente < PtosFidelizacionConsumidos Then
                             FrmMensaje_SoloAceptar.Show($"Puntos Insuficientes", "Informacion del Sistema")
                             Exit Sub
-                        ElseIf PuntosAcumuladosCliente < PtosFidelizacionConsumidosTotal Then
+                        ElseIf PuntosAcumuladosCliente + Frm_PagoCred.PuntosFidelidadFormaPago < PtosFidelizacionConsumidosTotal Then
                             FrmMensaje_SoloAceptar.Show($"Puntos Insuficientes", "Informacion del Sistema")
                             Exit Sub
                         End If
@@ -159,7 +160,7 @@ Public Class Frm_PagoPtosFidelizacion
             Me.Close()
             Me.Dispose()
         Catch ex As Exception
-
+            FrmMensaje_SoloAceptar.Show(ex.Message, "Informacion del Sistema")
         End Try
 
     End Sub
