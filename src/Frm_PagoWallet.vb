@@ -22,6 +22,7 @@ Public Class Frm_PagoWallet
     Dim SaldoUsadoUsd As Decimal
     Public MontoReal As Decimal ' Monto del Pago que va a credito
     Dim CodigoWallet As String = ""
+    Private Shared ReadOnly GeneradorTransaccion As New Random()
     Private lastCodeValidated As String = ""
     ''' <summary>
     ''' Must be set before Load; only wallets of this customer are accepted.
@@ -472,6 +473,10 @@ Public Class Frm_PagoWallet
 
                 Txt_PagadoUsd.Text = CDec(Txt_PagadoUsd.Text) - Fila.Item("MontoUsd")
                 Txt_RestanUsd.Text = FormatNumber(CDec(Txt_APagarUsd.Text) - CDec(Txt_PagadoUsd.Text), 2)
+                If CStr(Fila.Item("CodWallet")) = CodigoWallet Then
+                    Txt_Saldo.Text = FormatNumber(CDec(Txt_Saldo.Text) + Fila.Item("Monto"), 2)
+                    Txt_SaldoUsd.Text = FormatNumber(CDec(Txt_SaldoUsd.Text) + Fila.Item("MontoUsd"), 2)
+                End If
                 CobrosWallet.Tables(0).Rows.Remove(Fila)
                 ' Only the first matching row is removed.
                 Exit For
@@ -560,6 +565,7 @@ Public Class Frm_PagoWallet
             Close()
             Me.Dispose()
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -590,16 +596,20 @@ Public Class Frm_PagoWallet
     ''' not query the wallet a second time.
     ''' </summary>
     Private Sub Txt_Codigo_Tarjeta_Leave(sender As Object, e As System.EventArgs) Handles Txt_Codigo_Wallet.Leave
-        If Len(Trim(Txt_Codigo_Wallet.Text)) > 0 Then
-            If Txt_Codigo_Wallet.Text <> lastCodeValidated Then
-                BuscaWallet(Txt_Codigo_Wallet.Text)
-                If CDec(Txt_Saldo.Text) = 0 Then
-                    Txt_Codigo_Wallet.Focus()
-                Else
-                    Txt_Monto.Focus()
+        Try
+            If Len(Trim(Txt_Codigo_Wallet.Text)) > 0 Then
+                If Txt_Codigo_Wallet.Text <> lastCodeValidated Then
+                    BuscaWallet(Txt_Codigo_Wallet.Text)
+                    If CDec(Txt_Saldo.Text) = 0 Then
+                        Txt_Codigo_Wallet.Focus()
+                    Else
+                        Txt_Monto.Focus()
+                    End If
                 End If
             End If
-        End If
+        Catch ex As Exception
+
+        End Try
     End Sub
 
     ''' <summary>
@@ -681,7 +691,7 @@ Public Class Frm_PagoWallet
                                              , fecha.ToString("dd") _
                                              , fecha.ToString("HH") _
                                              , fecha.ToString("mm"))
-            Dim generador As New Random()
+            Dim generador As Random = GeneradorTransaccion
             Dim disponible As New List(Of Integer)()
             ' Codes 48 to 57 are the characters "0" to "9".
             Dim caracterGenerado = 48
