@@ -112,7 +112,7 @@ Partial Public Class Frm_PrintDocTicket
                     Rows = Rows + Globales.ConfigTickera.PrinterInterlineBody
                     ' Mid is 1-based and returns an empty string when the start is past the end,
                     ' so short descriptions never reach here.
-                    e.Graphics.DrawString(Mid(CStr(DatosImpresion.Tables("LINE").Rows(i)("Descripcion")), 31, 60), PrintFontPayment, Brushes.Black, 10, Rows)
+                    e.Graphics.DrawString(Mid(CStr(DatosImpresion.Tables("LINE").Rows(i)("Descripcion")), 31, 30), PrintFontPayment, Brushes.Black, 10, Rows)
                 End If
                 If DatosImpresion.Tables("LINE").Rows(i)("Descripcion").ToString.Length > 60 Then
                     Rows = Rows + Globales.ConfigTickera.PrinterInterlineBody
@@ -164,7 +164,7 @@ Partial Public Class Frm_PrintDocTicket
             Rows = Rows + PrintFontPayment.SizeInPoints + 4
             ' The box starts at x=10 with width PrinterPaperWidth - 10, so its right edge sits at
             ' PrinterPaperWidth.
-            e.Graphics.DrawRectangle(New Pen(Brushes.Black, 1), 10, CInt(Rows), Globales.ConfigTickera.PrinterPaperWidth - 10, 150)
+            e.Graphics.DrawRectangle(Pens.Black, 10, CInt(Rows), Globales.ConfigTickera.PrinterPaperWidth - 10, 150)
             ' With the 6 pt small font each field step is 30 units. Four steps plus the one after
             ' "Firma:" make 150, the height of the box drawn above, so the 24 gap that follows
             ' starts below it.
@@ -172,13 +172,13 @@ Partial Public Class Frm_PrintDocTicket
             e.Graphics.DrawString("Nombre:", PrintFontSmaill, Brushes.Black, 12, Rows)
             ' Each signature line runs from x=70 to the box's right edge, one small-font height
             ' below the label.
-            e.Graphics.DrawLine(New Pen(Brushes.Black, 1), New Point(70, CInt(Rows + PrintFontSmaill.SizeInPoints)), New Point(Globales.ConfigTickera.PrinterPaperWidth - 10, CInt(Rows + PrintFontSmaill.SizeInPoints)))
+            e.Graphics.DrawLine(Pens.Black, New Point(70, CInt(Rows + PrintFontSmaill.SizeInPoints)), New Point(Globales.ConfigTickera.PrinterPaperWidth - 10, CInt(Rows + PrintFontSmaill.SizeInPoints)))
             Rows = Rows + (PrintFontSmaill.SizeInPoints * 5)
             e.Graphics.DrawString("Cedula:", PrintFontSmaill, Brushes.Black, 12, Rows)
-            e.Graphics.DrawLine(New Pen(Brushes.Black, 1), New Point(70, CInt(Rows + PrintFontSmaill.SizeInPoints)), New Point(Globales.ConfigTickera.PrinterPaperWidth - 10, CInt(Rows + PrintFontSmaill.SizeInPoints)))
+            e.Graphics.DrawLine(Pens.Black, New Point(70, CInt(Rows + PrintFontSmaill.SizeInPoints)), New Point(Globales.ConfigTickera.PrinterPaperWidth - 10, CInt(Rows + PrintFontSmaill.SizeInPoints)))
             Rows = Rows + (PrintFontSmaill.SizeInPoints * 5)
             e.Graphics.DrawString("Telefono:", PrintFontSmaill, Brushes.Black, 12, Rows)
-            e.Graphics.DrawLine(New Pen(Brushes.Black, 1), New Point(70, CInt(Rows + PrintFontSmaill.SizeInPoints)), New Point(Globales.ConfigTickera.PrinterPaperWidth - 10, CInt(Rows + PrintFontSmaill.SizeInPoints)))
+            e.Graphics.DrawLine(Pens.Black, New Point(70, CInt(Rows + PrintFontSmaill.SizeInPoints)), New Point(Globales.ConfigTickera.PrinterPaperWidth - 10, CInt(Rows + PrintFontSmaill.SizeInPoints)))
             Rows = Rows + (PrintFontSmaill.SizeInPoints * 5)
             e.Graphics.DrawString("Firma:", PrintFontSmaill, Brushes.Black, 12, Rows)
             Rows = Rows + (PrintFontSmaill.SizeInPoints * 5)
@@ -186,17 +186,17 @@ Partial Public Class Frm_PrintDocTicket
             e.Graphics.DrawString("ENTREGADO POR", PrintFontPayment, Brushes.Black, 75, Rows)
             Rows = Rows + PrintFontPayment.SizeInPoints + 4
             ' The 90 height matches three 30-unit steps: Nombre, Firma and the step after it.
-            e.Graphics.DrawRectangle(New Pen(Brushes.Black, 1), 10, CInt(Rows), Globales.ConfigTickera.PrinterPaperWidth - 10, 90)
+            e.Graphics.DrawRectangle(Pens.Black, 10, CInt(Rows), Globales.ConfigTickera.PrinterPaperWidth - 10, 90)
             Rows = Rows + (PrintFontSmaill.SizeInPoints * 5)
             e.Graphics.DrawString("Nombre:", PrintFontSmaill, Brushes.Black, 12, Rows)
-            e.Graphics.DrawLine(New Pen(Brushes.Black, 1), New Point(70, CInt(Rows + PrintFontSmaill.SizeInPoints)), New Point(Globales.ConfigTickera.PrinterPaperWidth - 10, CInt(Rows + PrintFontSmaill.SizeInPoints)))
+            e.Graphics.DrawLine(Pens.Black, New Point(70, CInt(Rows + PrintFontSmaill.SizeInPoints)), New Point(Globales.ConfigTickera.PrinterPaperWidth - 10, CInt(Rows + PrintFontSmaill.SizeInPoints)))
             Rows = Rows + (PrintFontSmaill.SizeInPoints * 5)
             e.Graphics.DrawString("Firma:", PrintFontSmaill, Brushes.Black, 12, Rows)
             Rows = Rows + (PrintFontSmaill.SizeInPoints * 5)
             Rows = Rows + 24
             e.Graphics.DrawString("ORDEN", PrintFontPayment, Brushes.Black, 100, Rows)
             Rows = Rows + PrintFontPayment.SizeInPoints + 4
-            e.Graphics.DrawRectangle(New Pen(Brushes.Black, 1), 10, CInt(Rows), Globales.ConfigTickera.PrinterPaperWidth - 10, 80)
+            e.Graphics.DrawRectangle(Pens.Black, 10, CInt(Rows), Globales.ConfigTickera.PrinterPaperWidth - 10, 80)
             Rows = Rows + (PrintFontSmaill.SizeInPoints * 2)
             e.Graphics.DrawString(" 1-Contamos con servicio de delivery y pickup,", PrintFontSmaill, Brushes.Black, 12, Rows)
             Rows = Rows + PrintFontSmaill.SizeInPoints + 4
@@ -204,6 +204,14 @@ Partial Public Class Frm_PrintDocTicket
             Rows = Rows + PrintFontSmaill.SizeInPoints + 4
             e.Graphics.DrawString(" nacional.", PrintFontSmaill, Brushes.Black, 12, Rows)
             Rows = Rows + PrintFontSmaill.SizeInPoints + 4
+            stringFormat.Dispose()
+            PrintFont.Dispose()
+            PrintFontTitle.Dispose()
+            PrintFontBody.Dispose()
+            PrintFontItalic.Dispose()
+            PrintFontBodyBold.Dispose()
+            PrintFontPayment.Dispose()
+            PrintFontSmaill.Dispose()
         Catch ex As Exception
 
         End Try
