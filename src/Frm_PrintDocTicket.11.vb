@@ -9,13 +9,19 @@ Partial Public Class Frm_PrintDocTicket
     ''' already drawn.
     ''' </summary>
     Private Sub PrintCotizacion_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintCotizacion.PrintPage
+        Dim LetraBold10 As Font = Nothing
+        Dim LetraHeader As Font = Nothing
+        Dim LetraBody As Font = Nothing
+        Dim LetraBodyItalic As Font = Nothing
+        Dim LetraBodyBold As Font = Nothing
+        Dim LetraFooter As Font = Nothing
         Try
-            Dim LetraBold10 As New Font("Lucida Console", 10, FontStyle.Bold)
-            Dim LetraHeader As New Font("Lucida Console", ConfigTickera.PrinterHeaderSizeFont, FontStyle.Bold)
-            Dim LetraBody As New Font("Lucida Console", ConfigTickera.PrinterBodySizeFont)
-            Dim LetraBodyItalic As New Font("Lucida Console", ConfigTickera.PrinterBodySizeFont, FontStyle.Italic)
-            Dim LetraBodyBold As New Font("Lucida Console", ConfigTickera.PrinterBodySizeFont, FontStyle.Bold)
-            Dim LetraFooter As New Font("Lucida Console", ConfigTickera.PrinterBodySizeFont)
+            LetraBold10 = New Font("Lucida Console", 10, FontStyle.Bold)
+            LetraHeader = New Font("Lucida Console", ConfigTickera.PrinterHeaderSizeFont, FontStyle.Bold)
+            LetraBody = New Font("Lucida Console", ConfigTickera.PrinterBodySizeFont)
+            LetraBodyItalic = New Font("Lucida Console", ConfigTickera.PrinterBodySizeFont, FontStyle.Italic)
+            LetraBodyBold = New Font("Lucida Console", ConfigTickera.PrinterBodySizeFont, FontStyle.Bold)
+            LetraFooter = New Font("Lucida Console", ConfigTickera.PrinterBodySizeFont)
 
             Dim margenSuperior As Double = e.MarginBounds.Top
             Dim topofpage As Integer = 0
@@ -150,8 +156,8 @@ Partial Public Class Frm_PrintDocTicket
             topofpage += ConfigTickera.PrinterInterlineHeader
 
 
-            ' A DBNull Direccion throws on conversion to String and ends the page here.
-            Dim DireccionCliente As String = DatosImpresion.Tables("HDR").Rows(0).Item("Direccion")
+            ' A DBNull Direccion is read as an empty string, so no address line is drawn.
+            Dim DireccionCliente As String = DatosImpresion.Tables("HDR").Rows(0).Item("Direccion").ToString()
             Dim Largo_Dir As Integer = DireccionCliente.Length
 
             ' The fixed limits of 40 and 90 choose one, two or three lines, but each slice length
@@ -300,20 +306,22 @@ Partial Public Class Frm_PrintDocTicket
             ' The QR content is fixed in config, not taken from this document.
             If ConfigTickera.ImprimirCodigoBarra Then
                 Try
-                    Dim qrCodeImage As Image
-                    Dim qrGenerator As New QRCoder.QRCodeGenerator()
-                    ' Error-correction level M lets the code still read with some print damage.
-                    Dim qrCodeData As QRCoder.QRCodeData = qrGenerator.CreateQrCode(ConfigTickera.ContenidoCodigoBarra, QRCoder.QRCodeGenerator.ECCLevel.M)
-                    Dim qrCode As New QRCoder.QRCode(qrCodeData)
-                    ' 6 pixels per module. The bitmap is then scaled into a 150x150 box, so the
-                    ' final size does not depend on this number.
-                    qrCodeImage = qrCode.GetGraphic(6)
-                    e.Graphics.DrawImage(qrCodeImage, 45, topofpage, 150, 150)
-                    ' Together with the 180 below, this leaves room for the 150-high code. If QR
-                    ' creation fails, nothing is advanced.
-                    topofpage += ConfigTickera.PrinterInterlineHeader
-                    topofpage += 180
-                    qrCodeImage.Dispose()
+                    Using qrGenerator As New QRCoder.QRCodeGenerator()
+                        ' Error-correction level M lets the code still read with some print damage.
+                        Using qrCodeData As QRCoder.QRCodeData = qrGenerator.CreateQrCode(ConfigTickera.ContenidoCodigoBarra, QRCoder.QRCodeGenerator.ECCLevel.M)
+                            Using qrCode As New QRCoder.QRCode(qrCodeData)
+                                ' 6 pixels per module. The bitmap is then scaled into a 150x150 box, so the
+                                ' final size does not depend on this number.
+                                Using qrCodeImage As Image = qrCode.GetGraphic(6)
+                                    e.Graphics.DrawImage(qrCodeImage, 45, topofpage, 150, 150)
+                                    ' Together with the 180 below, this leaves room for the 150-high code. If QR
+                                    ' creation fails, nothing is advanced.
+                                    topofpage += ConfigTickera.PrinterInterlineHeader
+                                    topofpage += 180
+                                End Using
+                            End Using
+                        End Using
+                    End Using
                 Catch ex As Exception
 
                 End Try
@@ -330,6 +338,13 @@ Partial Public Class Frm_PrintDocTicket
 
         Catch ex As Exception
 
+        Finally
+            If LetraBold10 IsNot Nothing Then LetraBold10.Dispose()
+            If LetraHeader IsNot Nothing Then LetraHeader.Dispose()
+            If LetraBody IsNot Nothing Then LetraBody.Dispose()
+            If LetraBodyItalic IsNot Nothing Then LetraBodyItalic.Dispose()
+            If LetraBodyBold IsNot Nothing Then LetraBodyBold.Dispose()
+            If LetraFooter IsNot Nothing Then LetraFooter.Dispose()
         End Try
     End Sub
 
