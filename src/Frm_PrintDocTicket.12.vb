@@ -9,13 +9,13 @@ Partial Public Class Frm_PrintDocTicket
     ''' single page and lines past the bottom edge are not carried over.
     ''' </summary>
     Private Sub PrintTicketGenericoTextoSaltoLinea_PrintPage(sender As Object, e As PrintPageEventArgs) Handles PrintTicketGenericoTextoSaltoLinea.PrintPage
+        Dim fntContenidoReportNegrita = New System.Drawing.Font("Lucida Console", 8, FontStyle.Bold)
+        Dim fntContenidoReportNegritaMini = New System.Drawing.Font("Lucida Console", 7, FontStyle.Bold)
+        Dim fntContenidoReportNormal = New System.Drawing.Font("Lucida Console", 6)
+        Dim fntContenidoReportCursiva = New System.Drawing.Font("Lucida Console", 6, FontStyle.Italic)
+        Dim fntContenidoReportNegritaMiniCursiva = New System.Drawing.Font("Lucida Console", 6, FontStyle.Bold)
+        Dim fntContenidoReportNormalCursiva = New System.Drawing.Font("Lucida Console", 6)
         Try
-            Dim fntContenidoReportNegrita = New System.Drawing.Font("Lucida Console", 8, FontStyle.Bold)
-            Dim fntContenidoReportNegritaMini = New System.Drawing.Font("Lucida Console", 7, FontStyle.Bold)
-            Dim fntContenidoReportNormal = New System.Drawing.Font("Lucida Console", 6)
-            Dim fntContenidoReportCursiva = New System.Drawing.Font("Lucida Console", 6, FontStyle.Italic)
-            Dim fntContenidoReportNegritaMiniCursiva = New System.Drawing.Font("Lucida Console", 6, FontStyle.Bold)
-            Dim fntContenidoReportNormalCursiva = New System.Drawing.Font("Lucida Console", 6)
             Dim yPos As Double = e.MarginBounds.Top
             Dim Contador As Integer = 0
             Dim n As Integer = 0
@@ -102,7 +102,14 @@ Partial Public Class Frm_PrintDocTicket
 
             ProgressBar1.Value = 90
         Catch ex As Exception
-
+            MessageBox.Show("Error: " & ex.Message)
+        Finally
+            fntContenidoReportNegrita.Dispose()
+            fntContenidoReportNegritaMini.Dispose()
+            fntContenidoReportNormal.Dispose()
+            fntContenidoReportCursiva.Dispose()
+            fntContenidoReportNegritaMiniCursiva.Dispose()
+            fntContenidoReportNormalCursiva.Dispose()
         End Try
     End Sub
 
