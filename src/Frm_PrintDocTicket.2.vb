@@ -15,12 +15,12 @@ Partial Public Class Frm_PrintDocTicket
         ' drawn.
         Try
 
-            Dim c_Font_Arial_Narrow As New Font("Arial Narrow", 9, FontStyle.Regular)
-            Dim c_Font_titulo As New Font("Arial Narrow", ConfigTickera.PrinterHeaderSizeFont, FontStyle.Bold)
-            Dim c_font_COM As New Font("Arial Narrow", 8, FontStyle.Regular)
-            Dim c_font_NDCF As New Font("Arial Narrow", 8, FontStyle.Regular)
-            Dim c_font_REF As New Font("Arial Narrow", 8, FontStyle.Regular)
-            Dim c_font_TOTAL As New Font("Arial Narrow", 10.5, FontStyle.Regular)
+            Using c_Font_Arial_Narrow As New Font("Arial Narrow", 9, FontStyle.Regular),
+                c_Font_titulo As New Font("Arial Narrow", ConfigTickera.PrinterHeaderSizeFont, FontStyle.Bold),
+                c_font_COM As New Font("Arial Narrow", 8, FontStyle.Regular),
+                c_font_NDCF As New Font("Arial Narrow", 8, FontStyle.Regular),
+                c_font_REF As New Font("Arial Narrow", 8, FontStyle.Regular),
+                c_font_TOTAL As New Font("Arial Narrow", 10.5, FontStyle.Regular)
 
             Dim Yt As Double = e.MarginBounds.Top
             Dim li_y As Integer = 0
@@ -496,8 +496,9 @@ Partial Public Class Frm_PrintDocTicket
             If Trim(ConfigTickera.PrinterSerial) <> "" Then
                 ' MH on the left and the serial on the right share one row.
                 If ConfigTickera.FormatoFiscal Then
-                    Dim cFont As New Font("Arial Narrow", 12, FontStyle.Italic)
-                    e.Graphics.DrawString("MH", cFont, Brushes.Black, Margen, li_y)
+                    Using cFont As New Font("Arial Narrow", 12, FontStyle.Italic)
+                        e.Graphics.DrawString("MH", cFont, Brushes.Black, Margen, li_y)
+                    End Using
                 End If
                 e.Graphics.DrawString(ConfigTickera.PrinterSerial, c_font_REF, Brushes.Black, PrinterWidth, li_y, sfRight)
                 li_y += ConfigTickera.PrinterInterlineBody
@@ -505,6 +506,7 @@ Partial Public Class Frm_PrintDocTicket
 
             ProgressBar1.Value = 90
 
+            End Using
         Catch ex As Exception
 
         End Try
