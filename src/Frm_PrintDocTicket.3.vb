@@ -10,16 +10,14 @@ Partial Public Class Frm_PrintDocTicket
     Private Sub PrintNotaCredito_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintNotaCredito.PrintPage
 
         Try
-            Dim _FontTitle As New Font("Arial Narrow", 9, FontStyle.Regular)
-            Dim FontHeader As New Font("Arial Narrow", Globales.ConfigTickera.PrinterHeaderSizeFont(), FontStyle.Bold)
-            Dim fontbody As New Font("Arial Narrow", 8, FontStyle.Regular)
-
-            Dim _Fontseria As New Font("Arial Narrow", 8, FontStyle.Regular)
-            Dim _FontLote As New Font("Arial Narrow", 8, FontStyle.Italic)
-            Dim _FontLOTELINE As New Font("Arial Narrow", 8, FontStyle.Bold)
-
-            Dim FontFactForma As New Font("Arial Narrow", 10.5!, FontStyle.Regular)
-            Dim FontBold As New Font("Arial Narrow", 10.5!, FontStyle.Regular)
+            Using _FontTitle As New Font("Arial Narrow", 9, FontStyle.Regular),
+                FontHeader As New Font("Arial Narrow", Globales.ConfigTickera.PrinterHeaderSizeFont(), FontStyle.Bold),
+                fontbody As New Font("Arial Narrow", 8, FontStyle.Regular),
+                _Fontseria As New Font("Arial Narrow", 8, FontStyle.Regular),
+                _FontLote As New Font("Arial Narrow", 8, FontStyle.Italic),
+                _FontLOTELINE As New Font("Arial Narrow", 8, FontStyle.Bold),
+                FontFactForma As New Font("Arial Narrow", 10.5!, FontStyle.Regular),
+                FontBold As New Font("Arial Narrow", 10.5!, FontStyle.Regular)
 
             ' Despite the name, this is the vertical cursor. It holds the top margin only long
             ' enough to compute linesPerPage.
@@ -233,12 +231,12 @@ Partial Public Class Frm_PrintDocTicket
             Dim Direccion As String = DatosImpresion.Tables("HDR").Rows(0)("Direccion")
 
 
-            ' Only a non-empty address prints. The 40-character threshold is fixed, while the cut
-            ' lengths come from configuration. Example: with both lengths 35, an 80-character
+            ' Only a non-empty address prints. The second line starts past the first cut length,
+            ' and the cut lengths come from configuration. Example: with both lengths 35, an 80-character
             ' address prints characters 1–35 and 36–70, and 71–80 are dropped.
             Select Case Direccion.Length
                 Case Is > 0
-                    If Direccion.Length <= 40 Then
+                    If Direccion.Length <= Globales.ConfigTickera.PrinterLongDirection1 Then
                         e.Graphics.DrawString("Direccion: " & Mid(Direccion, 1, (Globales.ConfigTickera.PrinterLongDirection1)).ToString, fontbody, Brushes.Black, leftMargin, pageHeight)
                         pageHeight = pageHeight + Globales.ConfigTickera.PrinterInterlineHeader()
                     Else
@@ -519,7 +517,9 @@ Partial Public Class Frm_PrintDocTicket
                         ' System.Drawing.Image.
                         Using skPng As SkiaSharp.SKData = skImg.Encode(SkiaSharp.SKEncodedImageFormat.Png, 100)
                             Using ms As IO.Stream = skPng.AsStream()
-                                barraImg = System.Drawing.Image.FromStream(ms)
+                                Using tmpImg As System.Drawing.Image = System.Drawing.Image.FromStream(ms)
+                                    barraImg = New System.Drawing.Bitmap(tmpImg)
+                                End Using
                             End Using
                         End Using
 
@@ -550,8 +550,9 @@ Partial Public Class Frm_PrintDocTicket
             If Trim(Globales.ConfigTickera.PrinterSerial) <> "" Then
 
                 If Globales.ConfigTickera.FormatoFiscal = True Then
-                    Dim fecha As New Font("Arial Narrow", 12, FontStyle.Italic)
-                    e.Graphics.DrawString("MH", fecha, Brushes.Black, leftMargin, pageHeight)
+                    Using fecha As New Font("Arial Narrow", 12, FontStyle.Italic)
+                        e.Graphics.DrawString("MH", fecha, Brushes.Black, leftMargin, pageHeight)
+                    End Using
                 End If
 
                 e.Graphics.DrawString(Globales.ConfigTickera.PrinterSerial(), _Fontseria, Brushes.Black, rightMargin, pageHeight, format_line_end)
@@ -560,6 +561,7 @@ Partial Public Class Frm_PrintDocTicket
 
 
             ProgressBar1.Value = 90
+            End Using
 
 
 
