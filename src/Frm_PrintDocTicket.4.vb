@@ -236,7 +236,7 @@ Partial Public Class Frm_PrintDocTicket
 
                 If DatosImpresion.Tables("LINE").Rows(iLinea)("Descripcion").ToString().Length > 30 Then
                     IAlturaCabecera = IAlturaCabecera + ConfigTickera.PrinterInterlineBody
-                    e.Graphics.DrawString(Mid(DatosImpresion.Tables("LINE").Rows(iLinea)("Descripcion"), 31, 60), FuenteTextoFooter, Brushes.Black, 10, IAlturaCabecera)
+                    e.Graphics.DrawString(Mid(DatosImpresion.Tables("LINE").Rows(iLinea)("Descripcion"), 31, 30), FuenteTextoFooter, Brushes.Black, 10, IAlturaCabecera)
                 End If
                 If DatosImpresion.Tables("LINE").Rows(iLinea)("Descripcion").ToString().Length > 60 Then
                     IAlturaCabecera = IAlturaCabecera + ConfigTickera.PrinterInterlineBody
@@ -280,6 +280,14 @@ Partial Public Class Frm_PrintDocTicket
             lens = len * FuenteTextoIt.SizeInPoints
             e.Graphics.DrawString(ConfigTickera.PrinterSerial, FuenteTextoIt, Brushes.Black, CDbl(ConfigTickera.PrinterPaperWidth) - lens + len, IAlturaCabecera + 10)
             ProgressBar1.Value = 90
+
+            fuente.Dispose()
+            FuenteEncabezado.Dispose()
+            FuenteTexto.Dispose()
+            FuenteTextoIt.Dispose()
+            FuenteTextoBol.Dispose()
+            FuenteTextoFooter.Dispose()
+            myformat.Dispose()
 
         Catch
         End Try
