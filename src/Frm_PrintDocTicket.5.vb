@@ -17,16 +17,20 @@ Partial Public Class Frm_PrintDocTicket
 
         ' Any exception stops drawing where it occurs. The page then prints with whatever was
         ' drawn up to that point.
+        Dim F113 As Font = Nothing, F116 As Font = Nothing, F96 As Font = Nothing
+        Dim F9 As Font = Nothing, F71 As Font = Nothing, F46 As Font = Nothing
+        Dim FormatoParaPalabrasEnter As StringFormat = Nothing
+        Dim ObjForma As StringFormat = Nothing
         Try
 
 
-            Dim F113 As New Font("Arial Narrow", 00009, FontStyle.Regular)
-            Dim F116 As New Font("Arial Narrow", ConfigTickera.PrinterHeaderSizeFont, FontStyle.Bold)
+            F113 = New Font("Arial Narrow", 00009, FontStyle.Regular)
+            F116 = New Font("Arial Narrow", ConfigTickera.PrinterHeaderSizeFont, FontStyle.Bold)
 
-            Dim F96 As New Font("Arial Narrow", 8, FontStyle.Regular)
-            Dim F9 As New Font("Arial Narrow", 8, FontStyle.Regular)
-            Dim F71 As New Font("Arial Narrow", 8, FontStyle.Regular)
-            Dim F46 As New Font("Arial Narrow", 10.5, FontStyle.Regular)
+            F96 = New Font("Arial Narrow", 8, FontStyle.Regular)
+            F9 = New Font("Arial Narrow", 8, FontStyle.Regular)
+            F71 = New Font("Arial Narrow", 8, FontStyle.Regular)
+            F46 = New Font("Arial Narrow", 10.5, FontStyle.Regular)
 
             'Defino las margenes y valores por defecto
             Dim topMargin As Double
@@ -61,7 +65,7 @@ Partial Public Class Frm_PrintDocTicket
             ' 278, and a width of 300 gives 298.
             Dim Der1 As Integer = Math.Max(ConfigTickera.PrinterPaperWidth, 280) - 2 ' Margen derecho para la impresión de productos
             Dim EspacioParaPalabraEnter As Single = Der1 - Izq1
-            Dim FormatoParaPalabrasEnter As New StringFormat With {.Alignment = StringAlignment.Far}
+            FormatoParaPalabrasEnter = New StringFormat With {.Alignment = StringAlignment.Far}
             Dim linea1 As String = "-"
             ' Adds dashes until one more would pass the usable width plus 9. With Izq1 4 and Der1
             ' 278, the limit is a text width of 283.
@@ -77,9 +81,9 @@ Partial Public Class Frm_PrintDocTicket
             DT_ComentariosImpresora.Rows(0)("Cajero") = DatosImpresion.Tables("HDR").Rows(0)("NombreVendedorPOS")
             DT_ComentariosImpresora.Rows(0)("Vendedor") = DatosImpresion.Tables("HDR").Rows(0)("NombreVendedorSAP")
             DT_ComentariosImpresora.Rows(0)("NroDoc") = DatosImpresion.Tables("HDR").Rows(0)("NumTicketFiscal")
-            ' Only TotalRetenciones is divided by TasaUSD; Total is added as it stands. For
-            ' example, Total 100, TotalRetenciones 36 and TasaUSD 36 give 101.
-            DT_ComentariosImpresora.Rows(0)("TotalDocUSD") = CDec(DatosImpresion.Tables("HDR").Rows(0)("Total") + (DatosImpresion.Tables("HDR").Rows(0)("TotalRetenciones") / DatosImpresion.Tables("HDR").Rows(0)("TasaUSD")))
+            ' Total plus TotalRetenciones is divided by TasaUSD. For example, Total 100,
+            ' TotalRetenciones 44 and TasaUSD 36 give 4.
+            DT_ComentariosImpresora.Rows(0)("TotalDocUSD") = CDec((DatosImpresion.Tables("HDR").Rows(0)("Total") + DatosImpresion.Tables("HDR").Rows(0)("TotalRetenciones")) / DatosImpresion.Tables("HDR").Rows(0)("TasaUSD"))
 
             Dim TCantArt As Decimal = 0
 
@@ -100,7 +104,7 @@ Partial Public Class Frm_PrintDocTicket
             'inicio del pie del renglón
             i = 15
 
-            Dim ObjForma As New StringFormat
+            ObjForma = New StringFormat
             ObjForma.Alignment = StringAlignment.Center
             ObjForma.Trimming = StringTrimming.Word
             ObjForma.FormatFlags = StringFormatFlags.NoClip
@@ -574,6 +578,9 @@ Image.FromFile(My.Application.Info.DirectoryPath & "\" & ConfigTickera.LogoTicke
 
             'imprimiendo codigo de barra
             If ConfigTickera.ImprimirCodigoBarra Then
+                Dim labelFont As SkiaSharp.SKFont = Nothing
+                Dim skImage As SkiaSharp.SKImage = Nothing
+                Dim bitmap As Image = Nothing
                 Try
                     ' Formatear el texto para el código de barra
                     Dim textoBarcode As String = String.Format(ConfigTickera.ContenidoCodigoBarra, data).Trim
@@ -588,7 +595,7 @@ Image.FromFile(My.Application.Info.DirectoryPath & "\" & ConfigTickera.LogoTicke
 
                         ' Configurar la fuente del texto
                         Dim labelTypeface = SKTypeface.FromFamilyName("Arial Narrow", SKFontStyleWeight.Normal, SKFontStyleWidth.Normal, SKFontStyleSlant.Upright)
-                        Dim labelFont = New SkiaSharp.SKFont(labelTypeface, 8, 1, 0)
+                        labelFont = New SkiaSharp.SKFont(labelTypeface, 8, 1, 0)
                         barcode.LabelFont = labelFont ' Establecer la fuente
 
                         ' Alineación del texto
@@ -599,13 +606,14 @@ Image.FromFile(My.Application.Info.DirectoryPath & "\" & ConfigTickera.LogoTicke
                         Dim barcodeHeight As Integer = 80 ' Altura mayor para mejor calidad en 203+ DPI
 
                         ' Generar un SKImage del código de barra
-                        Dim skImage = barcode.Encode(BarcodeStandard.Type.Code128, textoBarcode, SKColors.Black, SKColors.White, barcodeWidth, barcodeHeight)
+                        skImage = barcode.Encode(BarcodeStandard.Type.Code128, textoBarcode, SKColors.Black, SKColors.White, barcodeWidth, barcodeHeight)
 
                         ' Convertir SKImage a Bitmap para imprimir
-                        Dim bitmap As Image
                         Using imgData As SKData = skImage.Encode(SKEncodedImageFormat.Png, 100) ' Mayor calidad
                             Using stream = imgData.AsStream()
-                                bitmap = Image.FromStream(stream)
+                                Using imgStream As Image = Image.FromStream(stream)
+                                    bitmap = New System.Drawing.Bitmap(imgStream)
+                                End Using
                             End Using
                         End Using
 
@@ -630,6 +638,10 @@ Image.FromFile(My.Application.Info.DirectoryPath & "\" & ConfigTickera.LogoTicke
                     ' Barcode errors are only written to debug output, and the rest of the ticket
                     ' still prints.
                     System.Diagnostics.Debug.WriteLine("Error BarcodeLib: " & ex.Message)
+                Finally
+                    If bitmap IsNot Nothing Then bitmap.Dispose()
+                    If skImage IsNot Nothing Then skImage.Dispose()
+                    If labelFont IsNot Nothing Then labelFont.Dispose()
                 End Try
             End If
             'Imprimiendo el numero de serie #.
@@ -637,8 +649,9 @@ Image.FromFile(My.Application.Info.DirectoryPath & "\" & ConfigTickera.LogoTicke
 
                 ' "MH" is printed beside the serial only in fiscal format.
                 If ConfigTickera.FormatoFiscal Then
-                    Dim F125 As New Font("Arial Narrow", 12, FontStyle.Italic)
-                    e.Graphics.DrawString("MH", F125, Brushes.Black, Izq1, i)
+                    Using F125 As New Font("Arial Narrow", 12, FontStyle.Italic)
+                        e.Graphics.DrawString("MH", F125, Brushes.Black, Izq1, i)
+                    End Using
                 End If
 
                 e.Graphics.DrawString(ConfigTickera.PrinterSerial, F71, Brushes.Black, Der1, i, FormatoParaPalabrasEnter)
@@ -648,6 +661,10 @@ Image.FromFile(My.Application.Info.DirectoryPath & "\" & ConfigTickera.LogoTicke
             ProgressBar1.Value = 90
 
         Catch ex As Exception
+        Finally
+            For Each d As IDisposable In New IDisposable() {F113, F116, F96, F9, F71, F46, FormatoParaPalabrasEnter, ObjForma}
+                If d IsNot Nothing Then d.Dispose()
+            Next
         End Try
 
     End Sub
