@@ -10,15 +10,16 @@ Partial Public Class Frm_PrintDocTicket
     ''' </summary>
     Private Sub ReImpNotaEntrega_PrintPage(sender As Object, e As PrintPageEventArgs) Handles ReImpNotaEntrega.PrintPage, PrintNotaEntrega.PrintPage
 
+        Dim fuente_win As New Font("Lucida Console", 10, FontStyle.Bold)
+        Dim fuente_win_C As New Font("Lucida Console", ConfigTickera.PrinterHeaderSizeFont, FontStyle.Bold)
+        Dim fuente As New Font("Lucida Console", ConfigTickera.PrinterBodySizeFont)
+        Dim font_itl As New Font("Lucida Console", ConfigTickera.PrinterBodySizeFont, FontStyle.Italic)
+        Dim fuente_pb As New Font("Lucida Console", ConfigTickera.PrinterBodySizeFont, FontStyle.Bold)
+        Dim fuente_dat As New Font("Lucida Console", ConfigTickera.PrinterBodySizeFont)
+        Dim Coloca As New StringFormat()
         Try
             'Busco los datos para la impresoras
 
-            Dim fuente_win As New Font("Lucida Console", 10, FontStyle.Bold)
-            Dim fuente_win_C As New Font("Lucida Console", ConfigTickera.PrinterHeaderSizeFont, FontStyle.Bold)
-            Dim fuente As New Font("Lucida Console", ConfigTickera.PrinterBodySizeFont)
-            Dim font_itl As New Font("Lucida Console", ConfigTickera.PrinterBodySizeFont, FontStyle.Italic)
-            Dim fuente_pb As New Font("Lucida Console", ConfigTickera.PrinterBodySizeFont, FontStyle.Bold)
-            Dim fuente_dat As New Font("Lucida Console", ConfigTickera.PrinterBodySizeFont)
             Dim Posicion_Linea As Double = e.MarginBounds.Top
             ' Drawing starts at Y = 0, not at the margin top. Each row advances Y by one of the
             ' configured interline heights.
@@ -218,7 +219,6 @@ Partial Public Class Frm_PrintDocTicket
             Posicion_Y = Posicion_Y + ConfigTickera.PrinterInterlineHeader
             e.Graphics.DrawString("NOTA DE ENTREGA:", fuente, Brushes.Black, 10, Posicion_Y)
 
-            Dim Coloca As New StringFormat()
             Coloca.LineAlignment = StringAlignment.Near
             Coloca.Alignment = StringAlignment.Near
             myMsg = DatosImpresion.Tables("HDR").Rows(0).Item("NumTicketFiscal")
@@ -349,7 +349,15 @@ Partial Public Class Frm_PrintDocTicket
                                   (ConfigTickera.PrinterPaperWidth - apnt3 + nopc3), Posicion_Y + 10)
             ProgressBar1.Value = 90
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show("Error al imprimir: " & ex.Message)
+        Finally
+            fuente_win.Dispose()
+            fuente_win_C.Dispose()
+            fuente.Dispose()
+            font_itl.Dispose()
+            fuente_pb.Dispose()
+            fuente_dat.Dispose()
+            Coloca.Dispose()
         End Try
 
     End Sub
