@@ -8,16 +8,16 @@ Partial Public Class Frm_PrintDocTicket
     ''' <summary>
     ''' Draws the whole copy on one page. nEnc is the running y position. e.HasMorePages is never
     ''' set, so a long note runs off the paper instead of continuing on a new page. Any exception
-    ''' that reaches the outer Catch stops drawing silently and leaves whatever was already drawn.
+    ''' that reaches the outer Catch stops drawing, is shown to the user and leaves whatever was already drawn.
     ''' </summary>
     Private Sub ReImpNotaCreditoNF_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles ReImpNotaCreditoNF.PrintPage
         Try
-            Dim Font As New Font("Arial Narrow", 9, FontStyle.Regular)
-            Dim FontFooter As New Font("Arial Narrow", Globales.ConfigTickera.PrinterHeaderSizeFont, FontStyle.Bold)
-            Dim FontEnc As New Font("Arial Narrow", 8, FontStyle.Regular)
-            Dim FontTotal As New Font("Arial Narrow", 8, FontStyle.Regular)
-            Dim FontFooter2 As New Font("Arial Narrow", 8, FontStyle.Regular)
-            Dim FontFooter3 As New Font("Arial Narrow", 10.5, FontStyle.Regular)
+            Using Font As New Font("Arial Narrow", 9, FontStyle.Regular),
+                FontFooter As New Font("Arial Narrow", Globales.ConfigTickera.PrinterHeaderSizeFont, FontStyle.Bold),
+                FontEnc As New Font("Arial Narrow", 8, FontStyle.Regular),
+                FontTotal As New Font("Arial Narrow", 8, FontStyle.Regular),
+                FontFooter2 As New Font("Arial Narrow", 8, FontStyle.Regular),
+                FontFooter3 As New Font("Arial Narrow", 10.5, FontStyle.Regular)
             Dim nLines As Double = e.MarginBounds.Top
             Dim nEnc As Integer = 0
             Dim col As Integer = 0
@@ -494,7 +494,9 @@ Partial Public Class Frm_PrintDocTicket
                         Dim imgCodigoBarra As Image
                         Using skData = skImageCodigoBarra.Encode(SkiaSharp.SKEncodedImageFormat.Png, 100)
                             Using skStream = skData.AsStream()
-                                imgCodigoBarra = Image.FromStream(skStream)
+                                Using imgTemp = Image.FromStream(skStream)
+                                    imgCodigoBarra = New Bitmap(imgTemp)
+                                End Using
                             End Using
                         End Using
 
@@ -524,8 +526,9 @@ Partial Public Class Frm_PrintDocTicket
                 ' The "MH" mark appears only in fiscal format, while the serial prints in either
                 ' format when it is set.
                 If Globales.ConfigTickera.FormatoFiscal = True Then
-                    Dim FontSerial As New Font("Arial Narrow", 12, FontStyle.Italic)
-                    e.Graphics.DrawString("MH", FontSerial, Brushes.Black, posInicio, (nEnc))
+                    Using FontSerial As New Font("Arial Narrow", 12, FontStyle.Italic)
+                        e.Graphics.DrawString("MH", FontSerial, Brushes.Black, posInicio, (nEnc))
+                    End Using
                 End If
 
                 e.Graphics.DrawString(Globales.ConfigTickera.PrinterSerial, FontTotal, Brushes.Black, posFin, nEnc, FormatoDerecha)
@@ -535,7 +538,9 @@ Partial Public Class Frm_PrintDocTicket
 
             ' Reached only when the page was drawn without an exception.
             ProgressBar1.Value = 90
+            End Using
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Error de impresion", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 End Class
