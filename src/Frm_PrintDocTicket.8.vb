@@ -10,14 +10,21 @@ Partial Public Class Frm_PrintDocTicket
     ''' </summary>
     Private Sub ReImpNotaDevolucion_PrintPage(sender As Object, e As PrintPageEventArgs) Handles ReImpNotaDevolucion.PrintPage
 
+        Dim printFont_12 As Font = Nothing
+        Dim printFont_NOM_EMPRESA_COM As Font = Nothing
+        Dim printFont_Resto As Font = Nothing
+        Dim printFont_Italic As Font = Nothing
+        Dim printFont_Bold As Font = Nothing
+        Dim printFont_Media As Font = Nothing
+        Dim v_alineacionDerecha_CANTIDAD As StringFormat = Nothing
         Try
-            Dim printFont_12 As New Font("Lucida Console", 10, FontStyle.Bold)
+            printFont_12 = New Font("Lucida Console", 10, FontStyle.Bold)
 
-            Dim printFont_NOM_EMPRESA_COM As New Font("Lucida Console", ConfigTickera.PrinterHeaderSizeFont, FontStyle.Bold)
-            Dim printFont_Resto As New Font("Lucida Console", ConfigTickera.PrinterBodySizeFont)
-            Dim printFont_Italic As New Font("Lucida Console", ConfigTickera.PrinterBodySizeFont, FontStyle.Italic)
-            Dim printFont_Bold As New Font("Lucida Console", ConfigTickera.PrinterBodySizeFont, FontStyle.Bold)
-            Dim printFont_Media As New Font("Lucida Console", ConfigTickera.PrinterBodySizeFont)
+            printFont_NOM_EMPRESA_COM = New Font("Lucida Console", ConfigTickera.PrinterHeaderSizeFont, FontStyle.Bold)
+            printFont_Resto = New Font("Lucida Console", ConfigTickera.PrinterBodySizeFont)
+            printFont_Italic = New Font("Lucida Console", ConfigTickera.PrinterBodySizeFont, FontStyle.Italic)
+            printFont_Bold = New Font("Lucida Console", ConfigTickera.PrinterBodySizeFont, FontStyle.Bold)
+            printFont_Media = New Font("Lucida Console", ConfigTickera.PrinterBodySizeFont)
             Dim top As Double = e.MarginBounds.Top
             ' Vertical positions start at 0 from the page's top edge, not from the margin. Every
             ' row advances by a configured interline.
@@ -195,7 +202,7 @@ Partial Public Class Frm_PrintDocTicket
 
             e.Graphics.DrawString("DEVOLUCION:", printFont_Resto, System.Drawing.Brushes.Black, 10, arriba)
 
-            Dim v_alineacionDerecha_CANTIDAD As New StringFormat
+            v_alineacionDerecha_CANTIDAD = New StringFormat
             v_alineacionDerecha_CANTIDAD.LineAlignment = StringAlignment.Near
             v_alineacionDerecha_CANTIDAD.Alignment = StringAlignment.Near
 
@@ -280,7 +287,17 @@ Partial Public Class Frm_PrintDocTicket
             dc = ln * printFont_Italic.SizeInPoints
             e.Graphics.DrawString(ConfigTickera.PrinterSerial, printFont_Italic, System.Drawing.Brushes.Black, ConfigTickera.PrinterPaperWidth - dc + ln, arriba + 10)
             ProgressBar1.Value = 90
-        Catch
+        Catch ex As Exception
+            e.Cancel = True
+            System.Windows.Forms.MessageBox.Show("Error al imprimir: " & ex.Message)
+        Finally
+            If printFont_12 IsNot Nothing Then printFont_12.Dispose()
+            If printFont_NOM_EMPRESA_COM IsNot Nothing Then printFont_NOM_EMPRESA_COM.Dispose()
+            If printFont_Resto IsNot Nothing Then printFont_Resto.Dispose()
+            If printFont_Italic IsNot Nothing Then printFont_Italic.Dispose()
+            If printFont_Bold IsNot Nothing Then printFont_Bold.Dispose()
+            If printFont_Media IsNot Nothing Then printFont_Media.Dispose()
+            If v_alineacionDerecha_CANTIDAD IsNot Nothing Then v_alineacionDerecha_CANTIDAD.Dispose()
         End Try
     End Sub
 
