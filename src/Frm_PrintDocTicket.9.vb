@@ -13,13 +13,19 @@ Partial Public Class Frm_PrintDocTicket
     ''' 0 and grows by the configured interline after each row.
     ''' </summary>
     Private Sub PrintTicketSorteo_PrintPage(sender As Object, e As PrintPageEventArgs) Handles PrintTicketSorteo.PrintPage
+        Dim cdswLetraFormato3 As Font = Nothing
+        Dim cdswLetraFormato2L As Font = Nothing
+        Dim cdswLetraFormato2 As Font = Nothing
+        Dim cdswLetraFormato2Italic As Font = Nothing
+        Dim cdswLetraFormatoTitulo As Font = Nothing
+        Dim cdswLetraFotColum As Font = Nothing
         Try
-            Dim cdswLetraFormato3 = New Font("Lucida Console", 10, FontStyle.Bold)
-            Dim cdswLetraFormato2L = New Font("Lucida Console", Globales.ConfigTickera.PrinterHeaderSizeFont, FontStyle.Bold)
-            Dim cdswLetraFormato2 = New Font("Lucida Console", Globales.ConfigTickera.PrinterBodySizeFont)
-            Dim cdswLetraFormato2Italic = New Font("Lucida Console", Globales.ConfigTickera.PrinterBodySizeFont, FontStyle.Italic)
-            Dim cdswLetraFormatoTitulo = New Font("Lucida Console", Globales.ConfigTickera.PrinterBodySizeFont, FontStyle.Bold)
-            Dim cdswLetraFotColum = New Font("Lucida Console", Globales.ConfigTickera.PrinterBodySizeFont)
+            cdswLetraFormato3 = New Font("Lucida Console", 10, FontStyle.Bold)
+            cdswLetraFormato2L = New Font("Lucida Console", Globales.ConfigTickera.PrinterHeaderSizeFont, FontStyle.Bold)
+            cdswLetraFormato2 = New Font("Lucida Console", Globales.ConfigTickera.PrinterBodySizeFont)
+            cdswLetraFormato2Italic = New Font("Lucida Console", Globales.ConfigTickera.PrinterBodySizeFont, FontStyle.Italic)
+            cdswLetraFormatoTitulo = New Font("Lucida Console", Globales.ConfigTickera.PrinterBodySizeFont, FontStyle.Bold)
+            cdswLetraFotColum = New Font("Lucida Console", Globales.ConfigTickera.PrinterBodySizeFont)
 
             Dim count As Double = e.MarginBounds.Top
             Dim Line As Integer = 0
@@ -149,10 +155,10 @@ Partial Public Class Frm_PrintDocTicket
             Dim cadena As String = DatosImpresion.Tables("DatosSorteo").Rows(0).Item("Direccion")
             Dim longitud As Integer = cadena.Length
 
-            ' An empty address prints no "Dir." row. The 40 and 90 thresholds are fixed, but each
-            ' piece's length comes from PrinterLongDirection1 and PrinterLongDirection2.
+            ' An empty address prints no "Dir." row. The 40 (or less) and 90 thresholds pick the rows;
+            ' each piece's length comes from PrinterLongDirection1 and PrinterLongDirection2.
             If longitud > 0 Then
-                If longitud <= 40 Then
+                If longitud <= 40 AndAlso longitud <= Globales.ConfigTickera.PrinterLongDirection1 Then
                     e.Graphics.DrawString("Dir.: " & Mid(cadena, 1, Globales.ConfigTickera.PrinterLongDirection1).ToString(), cdswLetraFormato2, Brushes.Black, 10, Line)
                     Line = Line + Globales.ConfigTickera.PrinterInterlineHeader
                 ElseIf longitud <= 90 Then
@@ -189,7 +195,14 @@ Partial Public Class Frm_PrintDocTicket
 
             ProgressBar1.Value = 90
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
+        Finally
+            If cdswLetraFormato3 IsNot Nothing Then cdswLetraFormato3.Dispose()
+            If cdswLetraFormato2L IsNot Nothing Then cdswLetraFormato2L.Dispose()
+            If cdswLetraFormato2 IsNot Nothing Then cdswLetraFormato2.Dispose()
+            If cdswLetraFormato2Italic IsNot Nothing Then cdswLetraFormato2Italic.Dispose()
+            If cdswLetraFormatoTitulo IsNot Nothing Then cdswLetraFormatoTitulo.Dispose()
+            If cdswLetraFotColum IsNot Nothing Then cdswLetraFotColum.Dispose()
         End Try
 
     End Sub
