@@ -200,6 +200,13 @@ Partial Public Class Frm_PrintDocTicket
 
             Me.ProgressBar1.Value = 90
 
+            printFont3.Dispose()
+            printFont2BOLD.Dispose()
+            printFont2.Dispose()
+            printFont2Italic.Dispose()
+            printFontSerialesBOLD.Dispose()
+            printFontSeriales.Dispose()
+
 
         Catch ex As Exception
 
