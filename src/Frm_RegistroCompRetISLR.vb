@@ -64,7 +64,7 @@ Public Class Frm_RegistroCompRetISLR
             Exit Sub
         End If
 
-        If CDec(Txt_MontoComprobante.Text) <= 0 Then
+        If Not IsNumeric(Txt_MontoComprobante.Text) OrElse CDec(Txt_MontoComprobante.Text) <= 0 Then
             FrmMensaje_SoloAceptar.Show("El monto del comprobante de retención debe ser mayor a cero", "Información del Sistema")
             Txt_MontoComprobante.Focus()
             Exit Sub
