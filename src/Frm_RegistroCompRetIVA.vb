@@ -34,6 +34,7 @@ Public Class Frm_RegistroCompRetIVA
             m.Lbl_Buscar.Text = "Cédula/Nombre"
             m.txt_filtro.Focus()
             m.ShowDialog()
+            m.Dispose()
         End If
     End Sub
 
@@ -45,6 +46,7 @@ Public Class Frm_RegistroCompRetIVA
         m.Lbl_Buscar.Text = "Cédula/Nombre"
         m.txt_filtro.Focus()
         m.ShowDialog()
+        m.Dispose()
     End Sub
 
     Private Sub Btn_Aceptar_Click(sender As Object, e As EventArgs) Handles Btn_Aceptar.Click
@@ -66,7 +68,7 @@ Public Class Frm_RegistroCompRetIVA
             Exit Sub
         End If
 
-        If CDec(Txt_MontoComprobante.Text) <= 0 Then
+        If Not IsNumeric(Txt_MontoComprobante.Text) OrElse CDec(Txt_MontoComprobante.Text) <= 0 Then
             FrmMensaje_SoloAceptar.Show("El monto del comprobante de retención debe ser mayor a cero", "Información del Sistema")
             Txt_MontoComprobante.Focus()
             Exit Sub
@@ -109,7 +111,7 @@ Public Class Frm_RegistroCompRetIVA
             MontoSinAplicar = 0
         End If
 
-        Dim Resp = Globales.Ws.CreateComprobanteRetencionIVA(DrDocumento("NumDoc"), DrDocumento("TipoDoc"), Txt_NroComprobante.Text, DrDocumento("CodCaja"), DrDocumento("CodApertura"), Dt_Fecha.Value, CDec(Txt_MontoComprobante.Text), MontoSinAplicar, Globales.ConfigPOS.TasaCambio.TasaUsd, Globales.Usuario)
+        Dim Resp = Globales.Ws.CreateComprobanteRetencionIVA(DrDocumento("NumDoc"), DrDocumento("TipoDoc"), Txt_NroComprobante.Text.Trim(), DrDocumento("CodCaja"), DrDocumento("CodApertura"), Dt_Fecha.Value, CDec(Txt_MontoComprobante.Text), MontoSinAplicar, Globales.ConfigPOS.TasaCambio.TasaUsd, Globales.Usuario)
 
         ' Only the reply "0" counts as success; any other reply leaves the form open with its data
         ' for another try.
