@@ -66,7 +66,7 @@ Public Class Frm_ReimprimirReciboCobro
         grd_linea.Columns("CodigoVendedorPOS").Visible = True
 
         grd_linea.Columns("NroRecibo").HeaderText = "Nro. Recibo"
-        grd_linea.Columns("NumFactFiscal").HeaderText = "Nro. Recibo"
+        grd_linea.Columns("NumFactFiscal").HeaderText = "Nro. Factura"
         grd_linea.Columns("TotalDeudaUSD").HeaderText = "Deuda"
         grd_linea.Columns("TotalAbonadoUSD").HeaderText = "Monto Abonado"
         grd_linea.Columns("MontoSinAplicarUSD").HeaderText = "Monto Pendiente"
@@ -141,8 +141,8 @@ Public Class Frm_ReimprimirReciboCobro
 
     ''' <summary>
     ''' Reprints the receipt under the grid's current cell. On an empty or fully filtered grid
-    ''' CurrentCell is Nothing, and the outer Catch shows the error. Errors inside the inner Try are
-    ''' swallowed with no message.
+    ''' CurrentCell is Nothing, and the outer Catch shows the error. Errors inside the inner Try close
+    ''' the splash, re-enable the button and show a message.
     ''' </summary>
     Private Sub Btn_guardar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_guardar.Click
         Try
@@ -195,6 +195,12 @@ Public Class Frm_ReimprimirReciboCobro
                 Me.Close()
                 Me.Dispose()
             Catch ex As Exception
+                Try
+                    CerrarSplashRobusto()
+                Catch
+                End Try
+                Btn_guardar.Enabled = True
+                FrmMensaje_SoloAceptar.Show(ex.Message, "Información de sistema")
             End Try
         Catch
             FrmMensaje_SoloAceptar.Show(Err.Description, "Información de sistema")
