@@ -205,6 +205,10 @@ Public Class Frm_Reimprimir_despacho
                     ' CodCaja, CodApertura and NumDoc cells, so those columns must stay in the
                     ' grid.
                     msgerror = Ws.UpdateReimprimirDespacho(Grd_Facturas.Rows(intFila).Cells("NumDoc").Value, Grd_Facturas.Rows(intFila).Cells("CodCaja").Value, Grd_Facturas.Rows(intFila).Cells("CodApertura").Value, x.ToString(), Grd_Facturas.Rows(intFila).Cells("TipoDocumento").Value)
+                    If msgerror <> "0" Then
+                        FrmMensaje_SoloAceptar.Show(msgerror, "Información de sistema")
+                        Continue For
+                    End If
                     If ConfigPOS.EmiteOrdenDespacho = True Then
                         ' "FA" loads invoice print data. Any other TipoDocumento takes the
                         ' credit-note path.
@@ -258,7 +262,8 @@ Public Class Frm_Reimprimir_despacho
             dv.Table = DatosFactura.Tables(0)
             ' Single quotes are doubled so a quote typed in the box cannot end the RowFilter
             ' string early. An empty box gives '%%', which lists the rows again.
-            Dim filtro As String = txt_filtro.Text.Replace("'", "''")
+            ' Brackets, asterisks and percent signs are bracketed so they match literally.
+            Dim filtro As String = EscapeLikeValueWildcards(txt_filtro.Text)
             FilterGrid = "NumDoc Like '%" & filtro & "%' or Rif LIKE '%" & filtro & "%'"
 
             dv.RowFilter = FilterGrid
@@ -280,7 +285,8 @@ Public Class Frm_Reimprimir_despacho
 
     ''' <summary>
     ''' This handler also fires while the grid is being bound or refiltered, sometimes with no
-    ''' current cell. The empty catch then leaves the line grid as it was.
+    ''' current cell. The catch then leaves the line grid as it was; other failures empty the line
+    ''' grid and are reported.
     ''' </summary>
     Private Sub Grd_Facturas_SelectionChanged(sender As Object, e As EventArgs) Handles Grd_Facturas.SelectionChanged
         Try
@@ -288,14 +294,18 @@ Public Class Frm_Reimprimir_despacho
             If Not DatosFacturaLinea.Tables.Count = 0 Then
                 DatosFacturaLinea.Tables.Clear()
             End If
-            ClientePrecuenta = Grd_Facturas.Rows(intFila).Cells("NomCliente").Value
+            ClientePrecuenta = Convert.ToString(Grd_Facturas.Rows(intFila).Cells("NomCliente").Value)
 
             ' Lines are fetched with this register's ConfigCaja.CodCaja. The reprint call sends
             ' the row's CodCaja cell instead.
             DatosFacturaLinea = Ws.GetFacturaLineSeleccionReimpresionOrdenDespacho(Grd_Facturas.Rows(intFila).Cells("NumDoc").Value, ConfigCaja.CodCaja, Grd_Facturas.Rows(intFila).Cells("CodApertura").Value, Grd_Facturas.Rows(intFila).Cells("TipoDocumento").Value)
             grd_linea.DataSource = DatosFacturaLinea.Tables(0)
             Call darformatoLinea()
-        Catch
+        Catch ex As Exception
+            If Grd_Facturas.CurrentCell IsNot Nothing Then
+                grd_linea.DataSource = Nothing
+                MsgBox(ex.Message, MsgBoxStyle.Critical, msg_app_error)
+            End If
         End Try
     End Sub
 
@@ -321,7 +331,7 @@ Public Class Frm_Reimprimir_despacho
 
     ''' <summary>
     ''' Everything is drawn on one page because HasMorePages is never set. A failure partway through
-    ''' is swallowed by the empty catch and leaves a partial ticket with no message.
+    ''' is passed on, so it reaches the caller of Print.
     ''' </summary>
     Private Sub PrintDocument1_PrintPage(sender As Object, e As PrintPageEventArgs) Handles PrintDocument1.PrintPage
 
@@ -588,6 +598,7 @@ Public Class Frm_Reimprimir_despacho
             xsuma = dato6 * PrintFontFooter.SizeInPoints()
             e.Graphics.DrawString(ConfigTickera.PrinterSerial, PrintFontFooter, Brushes.Black, ConfigTickera.PrinterPaperWidth - xsuma + dato6, (lPos1 + 10))
         Catch ex As Exception
+            Throw
         End Try
     End Sub
 End Class
