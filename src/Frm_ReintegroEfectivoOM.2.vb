@@ -58,18 +58,18 @@ Partial Public Class Frm_ReintegroEfectivoOM
             Dim decimale As String
 
 
-            ' This string handling assumes a comma decimal separator and drops dots as group
-            ' separators. For example, 12,347 splits into "12" and "347", and Substring(2) gives
-            ' "7", so the result is 0,007.
-            punto = Globales.montousc
-            punto = Replace(punto, ".", "")
+            ' This string handling reads the amount in invariant form, with a dot decimal
+            ' separator. For example, 12.347 splits into "12" and "347", and Substring(2) gives
+            ' "7", so the result is 0.007.
+            punto = Convert.ToString(Globales.montousc, System.Globalization.CultureInfo.InvariantCulture)
+            punto = Replace(punto, ",", "")
             punto = Trim(punto)
 
-            separar = punto.Split(",")
+            separar = punto.Split(".")
 
             punto = separar(0)
             decimale = separar(1)
-            Me.DecimalesOM = "0" & ",00" & decimale.Substring(2)
+            Me.DecimalesOM = Decimal.Parse("0" & ".00" & decimale.Substring(2), System.Globalization.CultureInfo.InvariantCulture)
 
         End If
 
@@ -110,7 +110,7 @@ Partial Public Class Frm_ReintegroEfectivoOM
     Private Sub Btn_Aceptar_Click(sender As Object, e As EventArgs) Handles Btn_Aceptar.Click
         'Verificar si hay denominacion Aceptada
         Dim TotalBilletes As Decimal
-        ' Any exception in confirm is caught silently and the form stays open.
+        ' Any exception in confirm is reported and the form stays open.
         Try
             If ReIntegroOM.Tables(0).Rows.Count > 0 Then
                 For i = 0 To ReIntegroOM.Tables(0).Rows.Count - 1
@@ -175,7 +175,7 @@ Partial Public Class Frm_ReintegroEfectivoOM
                 Dim t2 As Decimal
                 t2 = Frm_Reintegro.Txt_Monto.Text / Frm_Reintegro.TasaCambioEUR_ReInt  'Tasa ReIntegro del Euro
 
-                Frm_Reintegro.Txt_Monto.Text = (Frm_Reintegro.TasaCambioEUR_ReInt * t2)
+                Frm_Reintegro.Txt_Monto.Text = CDec(txt_Pagado.Text) * Frm_Reintegro.TasaCambioEUR_ReInt
                 'Asignamos el monto ingresado en pesos
 
                 Dim montopesos As String
@@ -248,6 +248,7 @@ Partial Public Class Frm_ReintegroEfectivoOM
             Me.Close()
             Me.Dispose()
         Catch ex As Exception
+            FrmMensaje_SoloAceptar.Show(ex.Message, "Información de sistema")
         End Try
     End Sub
     ''' <summary>
@@ -313,6 +314,7 @@ Partial Public Class Frm_ReintegroEfectivoOM
 
         Catch
             FrmMensaje_SoloAceptar.Show(Err.Description, "Información de sistema")
+            Exit Sub
         End Try
 
         Me.txt_Pagado.Text = FormatNumber(Me.ValorUsd + CDec(Me.txt_Pagado.Text), 2)
