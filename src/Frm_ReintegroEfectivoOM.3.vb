@@ -15,13 +15,15 @@ Partial Public Class Frm_ReintegroEfectivoOM
             ' If no grid row is current, CurrentRow is Nothing and the error is shown by the
             ' Catch.
             Dim I As Integer = Grd_Pagos2.CurrentRow.Index
+            Dim Pos As Integer = ReIntegroOM.Tables("LINE").Select().Length
             ' Rows already marked Deleted are skipped because reading their fields throws. A row
-            ' is removed only when its Ncobro matches the selected grid row and its table position
-            ' equals that grid row's index.
+            ' is removed only when its Ncobro matches the selected grid row and its position among
+            ' the rows not deleted equals that grid row's index.
             For II = ReIntegroOM.Tables("LINE").Rows.Count - 1 To 0 Step -1
                 If Not (ReIntegroOM.Tables("LINE").Rows(II).RowState = DataRowState.Deleted) Then
+                    Pos -= 1
                     If ReIntegroOM.Tables("LINE").Rows(II).Item("Ncobro") = Grd_Pagos2.CurrentRow.Cells("Ncobro").Value Then
-                        If II = I Then
+                        If Pos = I Then
                             ' The bill's Denominacion comes off the paid total before the row is
                             ' deleted, and the remaining amount is recomputed from the new total.
                             Me.txt_Pagado.Text = FormatNumber(Me.txt_Pagado.Text - ReIntegroOM.Tables("LINE").Rows(II).Item("Denominacion"), 2)
@@ -77,8 +79,8 @@ Partial Public Class Frm_ReintegroEfectivoOM
     End Sub
     Function Existe(SERIAL As String) As Boolean
         For II = 0 To ReIntegroOM.Tables("LINE").Rows.Count - 1
-            ' Returns True on the first row whose SERIAL matches.
-            If ReIntegroOM.Tables("LINE").Rows(II).Item("SERIAL") = SERIAL Then Return (True)
+            ' Returns True on the first row not deleted whose SERIAL matches.
+            If ReIntegroOM.Tables("LINE").Rows(II).RowState <> DataRowState.Deleted AndAlso ReIntegroOM.Tables("LINE").Rows(II).Item("SERIAL") = SERIAL Then Return (True)
         Next
         Return (False)
     End Function
