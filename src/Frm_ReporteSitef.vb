@@ -198,7 +198,7 @@ Public Class Frm_ReporteSitef
             Grd_movimientos.Columns("transCode").Width = 100
             Grd_movimientos.Columns("transMsg").Width = 100
 
-            Grd_movimientos.Columns("dateTransaction").DefaultCellStyle.Format = "q"
+            Grd_movimientos.Columns("dateTransaction").DefaultCellStyle.Format = "G"
 
             ' The amount format only takes effect when the column holds numbers. It shows currency
             ' with two decimals in the Venezuelan format.
@@ -445,7 +445,7 @@ Public Class Frm_ReporteSitef
             ' Each property of data is one bank, and its name becomes Banco. A missing Cantidad or
             ' Totales section, or a missing key, falls back to 0. Key lookups are case-sensitive
             ' and must match exactly, including the spaces and "Bs" suffixes. An exception ends
-            ' the loop, and the table keeps the rows already added.
+            ' the loop and is passed on to the caller.
             For Each banco As JProperty In dataSection.Properties
                 Dim nombreBanco = banco.Name
                 Dim detallesBanco = banco.Value
@@ -472,7 +472,8 @@ Public Class Frm_ReporteSitef
             Next
 
         Catch ex As Exception
-            'Nothing, error en el api                
+            'error en el api
+            Throw
         End Try
         Return tabla
     End Function
