@@ -115,9 +115,6 @@ Public Class Frm_ReporteZelleSitef
             Grd_movimientos.Columns("destination_bank").Width = 160
             Grd_movimientos.Columns("amount").Width = 100
 
-            ' Each lookup of an absent column throws, and the empty Catch then skips every later
-            ' formatting line.
-            Grd_movimientos.Columns("dateTransaction").DefaultCellStyle.Format = "q"
             Grd_movimientos.Columns("amount").DefaultCellStyle.FormatProvider = USAFormat
             Grd_movimientos.Columns("amount").DefaultCellStyle.Format = "C2"
             Grd_movimientos.Columns("amount").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
