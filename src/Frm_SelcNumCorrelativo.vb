@@ -287,6 +287,7 @@ Public Class Frm_SelcNumCorrelativo
                                         Catch ex As Exception
 
                                         End Try
+                                        CerrarPuertoFHKA()
                                         My.Forms.FrmMensaje_SoloAceptar.Show("Reporte Z extraido correctamente", "Información del Sistema")
                                         Me.Close()
                                         Me.Dispose()
