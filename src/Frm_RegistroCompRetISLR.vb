@@ -26,6 +26,7 @@ Public Class Frm_RegistroCompRetISLR
                 .txt_filtro.Focus()
             End With
             FmBusqueda.ShowDialog()
+            FmBusqueda.Dispose()
         End If
     End Sub
 
@@ -40,6 +41,7 @@ Public Class Frm_RegistroCompRetISLR
         End With
         
         FmBusqueda.ShowDialog()
+        FmBusqueda.Dispose()
     End Sub
 
     Private Sub Btn_Aceptar_Click(sender As Object, e As EventArgs) Handles Btn_Aceptar.Click
@@ -108,7 +110,7 @@ Public Class Frm_RegistroCompRetISLR
         End If
 
         ' The full typed amount and the net are sent as separate values.
-        Dim Men As String = Ws.CreateComprobanteRetencionISLR(DrDocumento("NumDoc"), DrDocumento("TipoDoc"), Txt_NroComprobante.Text, DrDocumento("CodCaja"), DrDocumento("CodApertura"), Dt_fecha.Value, CDec(Txt_MontoComprobante.Text), NetoISLR, ConfigPOS.TasaCambio.TasaUsd, Usuario)
+        Dim Men As String = Ws.CreateComprobanteRetencionISLR(DrDocumento("NumDoc"), DrDocumento("TipoDoc"), Txt_NroComprobante.Text.Trim, DrDocumento("CodCaja"), DrDocumento("CodApertura"), Dt_fecha.Value, CDec(Txt_MontoComprobante.Text), NetoISLR, ConfigPOS.TasaCambio.TasaUsd, Usuario)
 
         ' The service answers "0" on success. Any other reply keeps the form open so the user can
         ' retry.
