@@ -31,6 +31,7 @@ Public Class Frm_RegistroCompRRMM
             Frm_b.Lbl_Buscar.Text = "Cédula/Nombre"
             Frm_b.txt_filtro.Focus()
             Frm_b.ShowDialog()
+            Frm_b.Dispose()
         End If
     End Sub
 
@@ -42,6 +43,7 @@ Public Class Frm_RegistroCompRRMM
         Frm_b.Lbl_Buscar.Text = "Cédula/Nombre"
         Frm_b.txt_filtro.Focus()
         Frm_b.ShowDialog()
+        Frm_b.Dispose()
     End Sub
 
     Private Sub Btn_Aceptar_Click(sender As Object, e As EventArgs) Handles Btn_Aceptar.Click
@@ -108,7 +110,7 @@ Public Class Frm_RegistroCompRRMM
             MontoAplicar = 0
         End If
 
-        Dim Resp As String = Ws.CreateComprobanteRetencionMunicipal(DrDocumento.Item("NumDoc"), DrDocumento.Item("TipoDoc"), Txt_NroComprobante.Text, DrDocumento.Item("CodCaja"), DrDocumento.Item("CodApertura"), Dt_fecha.Value, Txt_MontoComprobante.Text, MontoAplicar, ConfigPOS.TasaCambio.TasaUsd, Usuario)
+        Dim Resp As String = Ws.CreateComprobanteRetencionMunicipal(DrDocumento.Item("NumDoc"), DrDocumento.Item("TipoDoc"), Txt_NroComprobante.Text.Trim(), DrDocumento.Item("CodCaja"), DrDocumento.Item("CodApertura"), Dt_fecha.Value, Txt_MontoComprobante.Text, MontoAplicar, ConfigPOS.TasaCambio.TasaUsd, Usuario)
 
         ' Only "0" counts as success; any other reply keeps the form open so the user can retry.
         If Resp = "0" Then
