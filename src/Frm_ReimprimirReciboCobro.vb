@@ -221,9 +221,9 @@ Public Class Frm_ReimprimirReciboCobro
             Dim Filtro As String = String.Empty
             DatosFiltrados.Table = DatosReciboHDR.Tables(0)
 
-            ' Single quotes are doubled so a typed quote cannot break the RowFilter expression.
+            ' Quotes are doubled and *, %, [ and ] bracketed, so typed text cannot break the RowFilter.
             ' Typing "12" keeps receipts such as "0012" and "1203".
-            Filtro = "NroRecibo LIKE '%" & txt_filtro.Text.Replace("'", "''") & "%'"
+            Filtro = "NroRecibo LIKE '%" & EscapeLikeValueWildcards(txt_filtro.Text) & "%'"
             DatosFiltrados.RowFilter = Filtro
             ' Binding the DataView makes SelectionChanged fire, which reloads the detail grid for
             ' the first matching row.
