@@ -416,19 +416,19 @@ Partial Public Class Frm_ReintegroEfectivoOM
             ' the third decimal rounds up, e.g. 10.126 - 10.13 = -0.004.
             DecimalesOM = (montousc - FormatNumber(montousc, 2))
             If DecimalesOM < 0 Then
-                ' This parsing needs a culture with "," as the decimal separator and "." for
-                ' thousands. Dots are stripped, the digits after the comma are taken, and any past
-                ' the second are put after "0,00". For "10,126" that gives 0,006.
-                Dim CompletoString = CStr(montousc)
-                CompletoString = Replace(CompletoString, ".", "")
+                ' The amount is read in invariant form, with "." as the decimal separator. The
+                ' digits after the point are taken, and any past the second are put after "0.00".
+                ' For "10.126" that gives 0.006.
+                Dim CompletoString = Convert.ToString(montousc, Globalization.CultureInfo.InvariantCulture)
+                CompletoString = Replace(CompletoString, ",", "")
                 CompletoString = Trim(CompletoString)
                 Dim Result As String
                 Dim decimales As String
-                Dim strings() As String = CompletoString.Split(",")
+                Dim strings() As String = CompletoString.Split(".")
                 Result = strings(0)
                 decimales = strings(1)
 
-                DecimalesOM = CDec("0,00" + decimales.Substring(2))
+                DecimalesOM = Decimal.Parse("0.00" + decimales.Substring(2), Globalization.CultureInfo.InvariantCulture)
             End If
             Me.Txt_serial.Text = ""
 
@@ -468,14 +468,14 @@ Partial Public Class Frm_ReintegroEfectivoOM
 
             DecimalesOM = (montousc - FormatNumber(montousc, 2))
             If DecimalesOM < 0 Then
-                ' Same comma-separator parsing as for dollars: "12,345" gives DecimalesOM 0,005.
-                Dim Completo = CStr(montousc)
-                Completo = Replace(Completo, ".", "")
+                ' Same invariant parsing as for dollars: "12.345" gives DecimalesOM 0.005.
+                Dim Completo = Convert.ToString(montousc, Globalization.CultureInfo.InvariantCulture)
+                Completo = Replace(Completo, ",", "")
                 Completo = Trim(Completo)
                 Dim decimales As String
-                Dim strings() As String = Completo.Split(",")
+                Dim strings() As String = Completo.Split(".")
                 decimales = strings(1)
-                DecimalesOM = CDec("0,00" + decimales.Substring(2))
+                DecimalesOM = Decimal.Parse("0.00" + decimales.Substring(2), Globalization.CultureInfo.InvariantCulture)
             End If
             Me.Txt_serial.Text = ""
             Cbo_denominacion.SelectedIndex = 1
@@ -517,17 +517,17 @@ Partial Public Class Frm_ReintegroEfectivoOM
             If DecimalesOM < 0 Then
                 Dim Result2 As String
                 Dim decimales2 As String
-                Dim Completo = CStr(montousc)
-                Completo = Replace(Completo, ".", "")
+                Dim Completo = Convert.ToString(montousc, Globalization.CultureInfo.InvariantCulture)
+                Completo = Replace(Completo, ",", "")
                 Completo = Trim(Completo)
                 Dim Result As String
                 Dim decimales As String
-                Dim strings() As String = Completo.Split(",")
+                Dim strings() As String = Completo.Split(".")
                 Result = strings(0)
                 decimales = strings(1)
                 Result2 = strings(0)
                 decimales2 = strings(1)
-                DecimalesOM = CDec("0,00" + decimales2.Substring(2))
+                DecimalesOM = Decimal.Parse("0.00" + decimales2.Substring(2), Globalization.CultureInfo.InvariantCulture)
             End If
             Me.Txt_serial.Text = ""
             Cbo_denominacion.SelectedIndex = 2
