@@ -144,20 +144,19 @@ Partial Public Class Frm_EfectivoOM
         DecimalesOM = Convert.ToDouble(montoOMreal) - FormatNumber(montoOMreal, 2)
         If DecimalesOM < 0 Then
             Dim parte1, parte2, Entero, decimal1 As String
-            ' The string form is split on "," after "." is removed, so the current culture must
-            ' use a comma as the decimal separator. The amount must also have a fractional part
-            ' for W(1) to exist. For "12,3456", parte2 is "3456" and DecimalesOM becomes "0,00" &
-            ' "56".
-            Dim total2 As String = montoOMreal
-            total2 = Replace(total2, ".", "")
+            ' The invariant string form is split on ".", whatever the machine's culture. The
+            ' amount must also have a fractional part for W(1) to exist. For "12.3456", parte2 is
+            ' "3456" and DecimalesOM becomes "0.00" & "56".
+            Dim total2 As String = Convert.ToString(montoOMreal, Globalization.CultureInfo.InvariantCulture)
+            total2 = Replace(total2, ",", "")
             total2 = Trim(total2)
             Dim W() As String
-            W = total2.Split(",")
+            W = total2.Split(".")
             Entero = W(0)
             decimal1 = W(1)
             parte1 = W(0)
             parte2 = W(1)
-            DecimalesOM = "0,00" & parte2.Substring(2)
+            DecimalesOM = Decimal.Parse("0.00" & parte2.Substring(2), Globalization.CultureInfo.InvariantCulture)
         End If
         Me.Txt_serial.Text = ""
         EfectivoOM = Ws.GetTablasCobrosDenominacionUsByCodigo("")
