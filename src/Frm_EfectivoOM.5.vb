@@ -282,17 +282,16 @@ Partial Public Class Frm_EfectivoOM
         ' 0.0056.
         If DecimalesOM < 0 Then
             Dim nuevo, mon, mon1 As String
-            nuevo = montoOMreal
-            ' Both the Replace and the Split take "," as the decimal separator of the current
-            ' culture.
-            nuevo = Replace(nuevo, ".", "") ' se quita el punto de los decimales para montos mayores a 1000
+            nuevo = Convert.ToString(montoOMreal, Globalization.CultureInfo.InvariantCulture)
+            ' The invariant form has "." as the decimal separator, whatever the machine's culture.
+            nuevo = Replace(nuevo, ",", "")
             nuevo = Trim(nuevo)
-            Dim Decimales() As String = nuevo.Split(",")
+            Dim Decimales() As String = nuevo.Split(".")
             Dim Entero As String = Decimales(0)
             Dim div As String = Decimales(1)
             mon = Decimales(0)
             mon1 = Decimales(1)
-            DecimalesOM = "0,00" & mon1.Substring(2)
+            DecimalesOM = Decimal.Parse("0.00" & mon1.Substring(2), Globalization.CultureInfo.InvariantCulture)
         End If
 
         Txt_serial.Text = ""
@@ -369,10 +368,10 @@ Partial Public Class Frm_EfectivoOM
             Dim Decimales() As String = Nothing
             Dim Entero As String
             Dim div As String = "00"
-            nuevo = Globales.montousc
-            nuevo = Replace(nuevo, ".", "")
+            nuevo = Convert.ToString(Globales.montousc, Globalization.CultureInfo.InvariantCulture)
+            nuevo = Replace(nuevo, ",", "")
             nuevo = Trim(nuevo)
-            Decimales = nuevo.Split(",")
+            Decimales = nuevo.Split(".")
             Entero = Decimales(0)
             If Decimales.Count > 1 Then
                 div = Decimales(1)
@@ -380,7 +379,7 @@ Partial Public Class Frm_EfectivoOM
             End If
             mon = Decimales(0)
             mon1 = Decimales(1)
-            DecimalesOM = "0,00" & mon1.Substring(2)
+            DecimalesOM = Decimal.Parse("0.00" & mon1.Substring(2), Globalization.CultureInfo.InvariantCulture)
         End If
 
         Txt_serial.Text = ""
@@ -429,12 +428,12 @@ Partial Public Class Frm_EfectivoOM
         ' Same rebuilding of the digits past the second decimal, here from the peso amount.
         If DecimalesOM < 0 Then
             Dim nuevo, mon1 As String
-            nuevo = Globales.montousc
-            nuevo = Replace(nuevo, ".", "") ' se quita el punto de los decimales para montos mayores a 1000
+            nuevo = Convert.ToString(Globales.montousc, Globalization.CultureInfo.InvariantCulture)
+            nuevo = Replace(nuevo, ",", "")
             nuevo = Trim(nuevo)
-            Dim Decimales() As String = nuevo.Split(",")
+            Dim Decimales() As String = nuevo.Split(".")
             mon1 = Decimales(1)
-            DecimalesOM = "0,00" & mon1.Substring(2)
+            DecimalesOM = Decimal.Parse("0.00" & mon1.Substring(2), Globalization.CultureInfo.InvariantCulture)
         End If
         Txt_serial.Text = ""
         Dim MontoTe As Decimal
