@@ -47,15 +47,15 @@ Partial Public Class Frm_CashBackFidelEfectivoOM
         DecimalesOM = montousc - FormatNumber(montousc, 2)
         If DecimalesOM < 0 Then
             ' A negative residue is rebuilt from the digits past the second decimal; for example
-            ' 12,3456 gives 0,0056. This parsing expects "." for grouping and "," as the decimal
-            ' separator, and it needs a fractional part for Arr_Str(1).
-            Dim Str_Montous As String = montousc
-            Str_Montous = Replace(Str_Montous, ".", "")
+            ' 12.3456 gives 0.0056. The invariant form has "." as the decimal separator, whatever
+            ' the machine's culture, and it needs a fractional part for Arr_Str(1).
+            Dim Str_Montous As String = Convert.ToString(montousc, Globalization.CultureInfo.InvariantCulture)
+            Str_Montous = Replace(Str_Montous, ",", "")
             Str_Montous = Trim(Str_Montous)
-            Dim Arr_Str = Str_Montous.Split(",")
+            Dim Arr_Str = Str_Montous.Split(".")
             Dim Entero As String = Arr_Str(0)
             Dim Decimales As String = Arr_Str(1)
-            DecimalesOM = "0,00" & Decimales.Substring(2)
+            DecimalesOM = Decimal.Parse("0.00" & Decimales.Substring(2), Globalization.CultureInfo.InvariantCulture)
         End If
         Txt_serial.Text = ""
         DsBilletsOM = Ws.GetTablasCobrosDenominacionUsByCodigo("")
