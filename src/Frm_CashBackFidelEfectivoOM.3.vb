@@ -240,22 +240,21 @@ Partial Public Class Frm_CashBackFidelEfectivoOM
             Dim Parte As String() = Nothing
             Dim Centavos As String
 
-            strImporte = Globales.montousc
+            strImporte = Convert.ToString(Globales.montousc, Globalization.CultureInfo.InvariantCulture)
 
-            ' This assumes the current culture uses "." for grouping and "," for decimals.
-            ' Removing "." drops thousands separators before splitting at the comma.
-            strImporte = Replace(strImporte, ".", "")
+            ' The invariant form has "." as the decimal separator, whatever the machine's
+            ' culture, and no group separators.
+            strImporte = Replace(strImporte, ",", "")
             strImporte = Trim(strImporte)
-            Parte = strImporte.Split(",")
+            Parte = strImporte.Split(".")
             strPeso = Parte(0)
             Centavos = Parte(1)
 
             cop = Parte(0)
             pos = Parte(1)
             ' Because the value has 3 or more decimals here, Substring(2) is valid. It keeps the
-            ' digits after the second decimal. Example: "345" gives "5", so "0,005" becomes 0.005.
-            ' The CDec call also depends on "," being the decimal separator.
-            DecimalesOM = CDec("0,00" & pos.Substring(2))
+            ' digits after the second decimal. Example: "345" gives "5", so "0.005" becomes 0.005.
+            DecimalesOM = Decimal.Parse("0.00" & pos.Substring(2), Globalization.CultureInfo.InvariantCulture)
 
 
         End If
@@ -312,16 +311,16 @@ Partial Public Class Frm_CashBackFidelEfectivoOM
             Dim strImporte As String = ""
             Dim Parte As String() = Nothing
 
-            strImporte = Globales.montousc
+            strImporte = Convert.ToString(Globales.montousc, Globalization.CultureInfo.InvariantCulture)
 
-            ' This needs the "," decimal and "." grouping culture; Parte(1) is the fractional
+            ' The invariant form has "." as the decimal separator; Parte(1) is the fractional
             ' part.
-            strImporte = Replace(strImporte, ".", "")
+            strImporte = Replace(strImporte, ",", "")
             strImporte = Trim(strImporte)
-            Parte = strImporte.Split(",")
+            Parte = strImporte.Split(".")
             euro = Parte(1)
             ' This keeps the fraction beyond the second decimal. Example: "345" gives 0,005.
-            DecimalesOM = CDec("0,00" & euro.Substring(2))
+            DecimalesOM = Decimal.Parse("0.00" & euro.Substring(2), Globalization.CultureInfo.InvariantCulture)
 
 
         End If
@@ -371,18 +370,18 @@ Partial Public Class Frm_CashBackFidelEfectivoOM
             Dim Parte As String() = Nothing
             Dim Centavos As String
 
-            strImporte = Globales.montousc
+            strImporte = Convert.ToString(Globales.montousc, Globalization.CultureInfo.InvariantCulture)
 
-            ' This assumes "," is the decimal separator. Without a comma, Parte(1) would not
-            ' exist.
-            strImporte = Replace(strImporte, ".", "")
+            ' The invariant form has "." as the decimal separator. Without a fractional part,
+            ' Parte(1) would not exist.
+            strImporte = Replace(strImporte, ",", "")
             strImporte = Trim(strImporte)
-            Parte = strImporte.Split(",")
+            Parte = strImporte.Split(".")
             strPeso = Parte(0)
             Centavos = Parte(1)
 
-            ' Example: 7,125 gives Centavos "125", then "5", then 0,005.
-            DecimalesOM = CDec("0,00" & Centavos.Substring(2))
+            ' Example: 7.125 gives Centavos "125", then "5", then 0.005.
+            DecimalesOM = Decimal.Parse("0.00" & Centavos.Substring(2), Globalization.CultureInfo.InvariantCulture)
 
 
         End If
