@@ -67,13 +67,13 @@ Partial Public Class Frm_VueltoEfectivoOM
         ' DecimalesOM becomes 0,006. A third nonzero digit must exist for rounding up, so
         ' Substring(2) has text to take.
         If DecimalesOM < 0 Then
-            Dim CantidadFrmU As String = montousc
-            CantidadFrmU = Replace(CantidadFrmU, ".", "")
+            Dim CantidadFrmU As String = Convert.ToString(montousc, Globalization.CultureInfo.InvariantCulture)
+            CantidadFrmU = Replace(CantidadFrmU, ",", "")
             CantidadFrmU = Trim(CantidadFrmU)
-            Dim SeparadorU() As String = CantidadFrmU.Split(",")
+            Dim SeparadorU() As String = CantidadFrmU.Split(".")
             Dim EnteroFrmU As String = SeparadorU(0)
             Dim DecimalFrmU As String = SeparadorU(1)
-            DecimalesOM = "0,00" & DecimalFrmU.Substring(2)
+            DecimalesOM = Decimal.Parse("0.00" & DecimalFrmU.Substring(2), Globalization.CultureInfo.InvariantCulture)
         End If
 
         Txt_comentario.Text = ""
