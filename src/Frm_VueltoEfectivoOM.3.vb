@@ -433,18 +433,18 @@ Partial Public Class Frm_VueltoEfectivoOM
             Dim monto As String
             Dim Entero, Decimal2 As String
 
-            monto = montousc
-            monto = Replace(monto, ".", "")
+            monto = Convert.ToString(montousc, Globalization.CultureInfo.InvariantCulture)
+            monto = Replace(monto, ",", "")
             monto = Trim(monto)
             Dim montoSplit() As String
 
-            montoSplit = monto.Split(",")
+            montoSplit = monto.Split(".")
             Entero = montoSplit(0)
             Decimal2 = montoSplit(1)
 
             ' Drops the two cent digits and keeps the rest as a fraction. For "12,3456" Decimal2
             ' is "3456", Substring(2) is "56", and the result is 0,0056.
-            DecimalesOM = CDec("0,00" + Decimal2.Substring(2))
+            DecimalesOM = Decimal.Parse("0.00" + Decimal2.Substring(2), Globalization.CultureInfo.InvariantCulture)
         End If
         Me.Txt_comentario.Text = "DOLARES"
         Me.txt_serial.Text = ""
