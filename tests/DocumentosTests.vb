@@ -282,6 +282,34 @@ Public Class DocumentosTests
         Assert.Equal("20260100000123", TablaServidor("FacturaHDR").Select("NumFactura = 'F01-00000815'").Single()("Comprobante"))
     End Sub
 
+    ' Each voucher (F1 IVA, F2 ISLR, F3 municipal) accepted with its invoice and a full number but
+    ' its amount left empty is refused with the form's own message, and the form stays usable.
+    <Fact>
+    Public Sub ElComprobanteSinMontoSeRechazaConSuMensaje()
+        Dim p As Frm_Main = IniciarCaja()
+        SinMonto(Of Frm_RegistroCompRetIVA)(p, Keys.F1)
+        SinMonto(Of Frm_RegistroCompRetISLR)(p, Keys.F2)
+        SinMonto(Of Frm_RegistroCompRRMM)(p, Keys.F3)
+        Dim cero As String = "El monto del comprobante de retención debe ser mayor a cero"
+        Assert.Equal({cero, cero, cero}, Mensajes.ToArray())
+    End Sub
+
+    Private Shared Sub SinMonto(Of T As Form)(p As Frm_Main, k As Keys)
+        Opcion(Of Frm_OpcionesCompRetencion)(p, Keys.F4, Sub(o)
+                                                              Responder(Of T)(Sub(f)
+                                                                                  f.Controls.Find("Txt_NumFactura", True)(0).Text = "00000815"
+                                                                                  f.Controls.Find("Txt_NroComprobante", True)(0).Text = "20260100000126"
+                                                                                  f.Controls.Find("Txt_MontoComprobante", True)(0).Text = ""
+                                                                                  Try
+                                                                                      CType(f.Controls.Find("Btn_Aceptar", True)(0), Button).PerformClick()
+                                                                                  Finally
+                                                                                      CType(f.Controls.Find("Btn_Cancelar", True)(0), Button).PerformClick()
+                                                                                  End Try
+                                                                              End Sub)
+                                                              Tecla(o, "Frm_Opciones_KeyDown", k)
+                                                          End Sub)
+    End Sub
+
     ' The ERP's pending orders and quotes are imported ("Sincronizar Profit" in F5's list) through
     ' Profit 2K8 and 2K12 as parked sales of the register; one is recalled into the sale, paid and
     ' saved, and leaves the parked list. A second
