@@ -201,16 +201,50 @@ Public Class NotasTests
         Assert.Contains("VMAX", Desde(RegistroImpresoras, impreso))
     End Sub
 
+    ' A total credit note on a sale, refunded with a 5 EUR note (Frm_ReintegroEfectivoOM) and the
+    ' rest in cash: the euro line holds what the note is worth at the invoice's euro rate, not the
+    ' whole refund.
+    <Fact>
+    Public Sub ElReintegroEnEurosLlevaLoQueValeElBillete()
+        Caja()
+        Dim numero As String = Correlativo("NumActualNCPOS")
+        Dim factura As String = Vender("A0004")
+        EnCaja("VMAX", Sub()
+            Globales.ConfigCaja.PuertoImpresora = Path.GetTempFileName()
+            Luego(Of Frm_ReintegroEfectivoOM)(Sub(om)
+                om.Btn_EuroM.PerformClick()
+                om.Btn_e5.PerformClick()
+                om.Btn_Aceptar.PerformClick()
+            End Sub)
+            Luego(Of Frm_Reintegro)(Sub(r)
+                r.Btn_EfectivoOM.PerformClick()
+                r.Btn_Efectivo.PerformClick()
+                r.Btn_Agregar.PerformClick()
+                r.Btn_Aceptar.PerformClick()
+            End Sub)
+            Abrir(Of Frm_NotaCredito)(Keys.F3, Sub(nc)
+                nc.Cbo_TipoNotaCredito.SelectedIndex = 1
+                ElegirFactura(nc.txt_factura, factura)
+                Tecla(nc, Keys.F2)
+            End Sub)
+        End Sub)
+        Dim reintegro As DataRow = Fila("ReintegrosHDR", $"NumNotaCredito = '{numero}'")
+        Assert.True(reintegro IsNot Nothing, String.Join("|", Mensajes))
+        Dim euros As DataRow = Fila("ReintegrosLINE", $"NroReintegro = '{reintegro("NroReintegro")}' AND CodMoneda = 'EUR'")
+        Assert.True(euros IsNot Nothing, String.Join("|", Mensajes))
+        Assert.Equal(5D, CDec(euros("MontoOM")))
+    End Sub
+
     ' A sale of two articles paid in cash through Frm_Pago (Frm_Main F6, F2) and printed on the free
     ' form, saved as the payments job saves it: its invoice number.
-    Private Shared Function Vender() As String
+    Private Shared Function Vender(Optional articulo As String = "A0002") As String
         Dim numero As String = ""
         EnUi(AddressOf Principal.Reiniciar)
         EnCaja("FormaLibre", Sub()
             Dim auto As Boolean = Globales.ConfigPOS.ImprimirDocAuto
             Globales.ConfigPOS.ImprimirDocAuto = False
             Escribir(Principal.txt_cedula, "12345678")
-            Escribir(Principal.txt_barra, "A0002")
+            Escribir(Principal.txt_barra, articulo)
             Escribir(Principal.txt_barra, "A0001")
             numero = Principal.Lbl_NroFactura.Text
             Responder(Of ReportsLaunch)(Sub(r) r.Close())
