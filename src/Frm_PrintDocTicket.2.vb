@@ -164,13 +164,13 @@ Partial Public Class Frm_PrintDocTicket
             li_y += ConfigTickera.PrinterInterlineHeader
 
             Dim dir1 As String = DatosImpresion.Tables("HDR").Rows(0).Item("Direccion")
-            ' The 40-character threshold is fixed and does not follow PrinterLongDirection1. Mid
+            ' The 40-character threshold drops to PrinterLongDirection1 when that is less. Mid
             ' is 1-based. Example: with both lengths at 40, characters 1-40 go on the first line
             ' and 41-80 on the second. Anything beyond that is not printed.
             Select Case dir1.Length
                 Case 0
 
-                Case Is <= 40
+                Case Is <= Math.Min(40, ConfigTickera.PrinterLongDirection1)
 
                     e.Graphics.DrawString("Direccion: " & Mid(dir1, 1, ConfigTickera.PrinterLongDirection1).ToString, c_font_COM, Brushes.Black, Margen, li_y)
                     li_y += ConfigTickera.PrinterInterlineHeader
