@@ -118,13 +118,13 @@ Partial Public Class Frm_PrintDocTicket
             e.Graphics.DrawString("C.I/R.I.F: " & DatosImpresion.Tables("HDR").Rows(0)("CodCliente"), FuenteTexto, Brushes.Black, 10, IAlturaCabecera)
             IAlturaCabecera = IAlturaCabecera + ConfigTickera.PrinterInterlineHeader
 
-            ' Wrap thresholds of 40 and 90 characters are fixed, while the slice widths come from
+            ' Wrap thresholds are 40 (or less) and 90 characters, while the slice widths come from
             ' PrinterLongDirection1 and PrinterLongDirection2. Mid returns only the characters
             ' that exist, so a short tail prints short. An empty address prints no line.
             Dim strDireccion As String = DatosImpresion.Tables("HDR").Rows(0)("Direccion")
             Dim j As Integer = strDireccion.Length
             If j > 0 Then
-                If j <= 40 Then
+                If j <= Math.Min(40, ConfigTickera.PrinterLongDirection1) Then
                     e.Graphics.DrawString("Dir.: " + Mid(strDireccion, 1, ConfigTickera.PrinterLongDirection1).ToString, FuenteTexto, Brushes.Black, 10, IAlturaCabecera)
                     IAlturaCabecera = IAlturaCabecera + ConfigTickera.PrinterInterlineHeader
                 ElseIf j <= 90 Then
