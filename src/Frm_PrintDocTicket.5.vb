@@ -234,11 +234,11 @@ Image.FromFile(My.Application.Info.DirectoryPath & "\" & ConfigTickera.LogoTicke
             Dim longitud As Integer = direccion.Length
 
             If longitud > 0 Then
-                ' The 40 here is fixed, but the cut points come from PrinterLongDirection1 and
+                ' Up to 40 (or less) is one line; the cut points come from PrinterLongDirection1 and
                 ' PrinterLongDirection2. With both set to 40, characters 1 to 40 and 41 to 80
                 ' print and the rest is dropped. A short address prints only its first
                 ' PrinterLongDirection1 characters.
-                If longitud <= 40 Then
+                If longitud <= Math.Min(40, ConfigTickera.PrinterLongDirection1) Then
                     e.Graphics.DrawString("Direccion: " & Microsoft.VisualBasic.Mid(direccion, 1, ConfigTickera.PrinterLongDirection1).ToString, F9, Brushes.Black, Izq1, i)
                     i = i + ConfigTickera.PrinterInterlineHeader
                 Else
