@@ -127,17 +127,17 @@ Partial Public Class Frm_PrintDocTicket
 
             Posicion_Y = Posicion_Y + ConfigTickera.PrinterInterlineHeader
             Dim MyDireccion As String = DatosImpresion.Tables("HDR").Rows(0).Item("Direccion")
-            ' Address rows follow fixed length bands (1 to 40, 41 to 90, above 90), while the
+            ' Address rows follow length bands (1 to 40 or less, to 90, above 90), while the
             ' chunk sizes come from PrinterLongDirection1 and 2. Example: with 40 and 50, a
             ' 120-character address prints characters 1 to 40, 41 to 90 and 91 to 120. An empty
             ' address draws nothing and does not advance Y.
             Select Case MyDireccion.Length
 
-                Case 1 To 40
+                Case 1 To Math.Min(40, ConfigTickera.PrinterLongDirection1)
                     e.Graphics.DrawString("Dir.: " & Mid(MyDireccion, 1, ConfigTickera.PrinterLongDirection1).ToString(), fuente, Brushes.Black, 10, Posicion_Y)
                     Posicion_Y = Posicion_Y + ConfigTickera.PrinterInterlineHeader
 
-                Case 41 To 90
+                Case 1 To 90
                     e.Graphics.DrawString("Dir.: " & Mid(MyDireccion, 1, ConfigTickera.PrinterLongDirection1).ToString(), fuente, Brushes.Black, 10, Posicion_Y)
                     Posicion_Y = Posicion_Y + ConfigTickera.PrinterInterlineHeader
                     e.Graphics.DrawString(Mid(MyDireccion, ConfigTickera.PrinterLongDirection1 + 1, ConfigTickera.PrinterLongDirection2).ToString(), fuente, Brushes.Black, 10, Posicion_Y)
