@@ -204,15 +204,15 @@ Partial Public Class Frm_PrintDocTicket
             e.Graphics.DrawString("RAZON SOCIAL: " & DatosImpresion.Tables("HDR").Rows(0)("NomCliente"), FontEnc, Brushes.Black, posInicio, (nEnc))
             nEnc = nEnc + Globales.ConfigTickera.PrinterInterlineHeader
             Dim Direccion2 As String = DatosImpresion.Tables("HDR").Rows(0)("Direccion")
-            ' An empty address prints nothing. Up to 40 characters prints one line cut at
+            ' An empty address prints nothing. Up to 40 characters (or less) prints one line cut at
             ' PrinterLongDirection1. Longer addresses get a second line of at most
             ' PrinterLongDirection2 characters, and anything past both is dropped. A DBNull
             ' address cannot convert to String and ends the page.
             Select Case Direccion2.Length
-                Case 1 To 40
+                Case 1 To Math.Min(40, Globales.ConfigTickera.PrinterLongDirection1)
                     e.Graphics.DrawString("Direccion: " & Mid(Direccion2, 1, Globales.ConfigTickera.PrinterLongDirection1).ToString(), FontEnc, Brushes.Black, posInicio, (nEnc))
                     nEnc = nEnc + Globales.ConfigTickera.PrinterInterlineHeader
-                Case Is > 40
+                Case Is > 0
                     e.Graphics.DrawString("Direccion: " & Mid(Direccion2, 1, Globales.ConfigTickera.PrinterLongDirection1).ToString(), FontEnc, Brushes.Black, posInicio, (nEnc))
                     nEnc = nEnc + Globales.ConfigTickera.PrinterInterlineHeader
                     e.Graphics.DrawString(Mid(Direccion2, Globales.ConfigTickera.PrinterLongDirection1 + 1, Globales.ConfigTickera.PrinterLongDirection2).ToString(), FontEnc, Brushes.Black, posInicio, (nEnc))
