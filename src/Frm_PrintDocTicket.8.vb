@@ -120,13 +120,13 @@ Partial Public Class Frm_PrintDocTicket
             arriba = arriba + ConfigTickera.PrinterInterlineHeader
 
             Dim Direcci1 As String = CType(DatosImpresion.Tables("HDR").Rows(0).Item("Direccion"), String)
-            ' The address wraps into one, two or three lines, chosen by the fixed limits 40 and
+            ' The address wraps into one, two or three lines, chosen by the limits 40 (or less) and
             ' 90. The chunk sizes come from the configuration. Mid returns "" past the end of the
             ' text, and an empty address prints no line.
             Select Case Direcci1.Length
                 Case Is > 0
                     Select Case Direcci1.Length
-                        Case Is <= 40
+                        Case Is <= Math.Min(40, ConfigTickera.PrinterLongDirection1)
                             e.Graphics.DrawString("Dir.: " & Mid(Direcci1, 1, ConfigTickera.PrinterLongDirection1).ToString(), printFont_Resto, System.Drawing.Brushes.Black, 10, arriba)
                             arriba = arriba + ConfigTickera.PrinterInterlineHeader
                         Case Is <= 90
