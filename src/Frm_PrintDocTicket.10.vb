@@ -55,10 +55,10 @@ Partial Public Class Frm_PrintDocTicket
             Dim sDireccion As String = CStr(DatosImpresion.Tables("HDR").Rows(0).Item("Direccion"))
             Dim iLen As Integer = sDireccion.Length
             If iLen > 0 Then
-                ' The 40 and 90 thresholds choose one, two or three address lines, but the slice
+                ' The 40 (or less) and 90 thresholds choose one to three address lines, but the slice
                 ' widths come from PrinterLongDirection1 and PrinterLongDirection2. Keep both in
                 ' step when either changes.
-                If iLen <= 40 Then
+                If iLen <= Math.Min(40, Globales.ConfigTickera.PrinterLongDirection1) Then
                     e.Graphics.DrawString("Dir.: " & Mid(sDireccion, 1, Globales.ConfigTickera.PrinterLongDirection1).ToString, PrintFontBody, Brushes.Black, 10, Rows)
                     Rows = Rows + Globales.ConfigTickera.PrinterInterlineHeader
                 ElseIf iLen <= 90 Then
