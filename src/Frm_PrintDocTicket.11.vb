@@ -160,11 +160,11 @@ Partial Public Class Frm_PrintDocTicket
             Dim DireccionCliente As String = DatosImpresion.Tables("HDR").Rows(0).Item("Direccion").ToString()
             Dim Largo_Dir As Integer = DireccionCliente.Length
 
-            ' The fixed limits of 40 and 90 choose one, two or three lines, but each slice length
+            ' The limits of 40 (or less) and 90 choose one, two or three lines, but each slice length
             ' comes from config. Characters past PrinterLongDirection1 + 2*PrinterLongDirection2
             ' are never printed. Mid returns an empty string when the start is past the end.
             If Largo_Dir > 0 Then
-                If Largo_Dir <= 40 Then
+                If Largo_Dir <= Math.Min(40, ConfigTickera.PrinterLongDirection1) Then
                     e.Graphics.DrawString("Dir.: " & Mid(DireccionCliente, 1, ConfigTickera.PrinterLongDirection1).ToString, LetraBody, Brushes.Black, 10, topofpage)
                     topofpage += ConfigTickera.PrinterInterlineHeader
                 Else
