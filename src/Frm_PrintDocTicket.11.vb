@@ -54,9 +54,9 @@ Partial Public Class Frm_PrintDocTicket
             DT_ComentariosImpresora.Rows(0).Item("Cajero") = DatosImpresion.Tables("HDR").Rows(0).Item("NombreVendedorPOS")
             DT_ComentariosImpresora.Rows(0).Item("Vendedor") = DatosImpresion.Tables("HDR").Rows(0).Item("NombreVendedorSAP")
             DT_ComentariosImpresora.Rows(0).Item("NroDoc") = DatosImpresion.Tables("HDR").Rows(0).Item("NumTicketFiscal")
-            ' TotalRetenciones is in local currency and is turned into USD by dividing by TasaUSD.
+            ' Total and TotalRetenciones are in local currency; their sum is divided by TasaUSD.
             ' A zero TasaUSD throws here and ends the page before anything is drawn.
-            DT_ComentariosImpresora.Rows(0).Item("TotalDocUSD") = CDec(DatosImpresion.Tables("HDR").Rows(0).Item("Total") + (DatosImpresion.Tables("HDR").Rows(0).Item("TotalRetenciones") / DatosImpresion.Tables("HDR").Rows(0).Item("TasaUSD")))
+            DT_ComentariosImpresora.Rows(0).Item("TotalDocUSD") = CDec((DatosImpresion.Tables("HDR").Rows(0).Item("Total") + DatosImpresion.Tables("HDR").Rows(0).Item("TotalRetenciones")) / DatosImpresion.Tables("HDR").Rows(0).Item("TasaUSD"))
 
             Dim Cantidad As Decimal = 0D
             ' Non-measurable items count by their quantity, and measurable items (ArtMedible)
