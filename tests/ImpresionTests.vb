@@ -84,6 +84,28 @@ Public Class ImpresionTests
         End Try
     End Sub
 
+    ' The invoice reprinted on the ticket printer gives its comment lines its total in USD (the Bs
+    ' total over the rate: 249,81 / 36,50) and, with a first address cut under 40, prints the rest of
+    ' the address ("Calle 5, Caracas" cut after 10) on a second line.
+    <Fact>
+    Public Sub LaFacturaReimpresaEnTicketDaSuTotalEnDolaresYSuDireccionEntera()
+        Dim principal = IniciarCaja()
+        Dim comentario = ConfigTickera.PrinterCommentLineHDR1, corte = ConfigTickera.PrinterLongDirection1
+        Try
+            Dim momento = PdfsHechos()
+            Modelo("Ticket")
+            ConfigTickera.PrinterCommentLineHDR1 = "USD {8:0.00}" ' DT_ComentariosImpresora's TotalDocUSD
+            ConfigTickera.PrinterLongDirection1 = 10
+            Reimprimir(principal, "FACT", "09000090")
+            Dim ticket = PdfDesde(momento)
+            Assert.True(Text.RegularExpressions.Regex.IsMatch(ticket, "USD 6[.,]84") AndAlso Text.RegularExpressions.Regex.IsMatch(ticket, "(?m)^ *aracas *$"), String.Join("|", Mensajes) & vbLf & ticket)
+        Finally
+            ConfigTickera.PrinterCommentLineHDR1 = comentario
+            ConfigTickera.PrinterLongDirection1 = corte
+            EnUi(Sub() principal.Correlativo())
+        End Try
+    End Sub
+
     ' A collection receipt (Alt+E in the options) reprints its report with its own invoices.
     <Fact>
     Public Sub ElReciboDeCobroSeReimprime()
