@@ -106,6 +106,34 @@ Public Class ImpresionTests
         End Try
     End Sub
 
+    ' A dispatch order printed on the ticket printer (Frm_Pago's ImprimirOrdenDespachoTickera, as
+    ' a sale with TipoOrdenDespacho "T" prints it) wraps a 70-character description after 30 and 60
+    ' characters: each part prints once.
+    <Fact>
+    Public Sub LaOrdenDeDespachoEnTicketNoRepiteLaDescripcion()
+        IniciarCaja()
+        Dim datos As New DataSet()
+        Dim hdr = datos.Tables.Add("HDR"), linea = datos.Tables.Add("LINE")
+        For Each c In {"NumFactura", "CodCliente", "NomCliente", "Direccion", "CodigoVendedorSAP"}
+            hdr.Columns.Add(c)
+        Next
+        hdr.Columns.Add("FechaFactura", GetType(Date))
+        hdr.Rows.Add("A01-00000099", "V12345678", "Pedro González", "Calle 5, Caracas", "V01", Today)
+        For Each c In {"CodigoAlmacen", "CodArticulo", "CodBarra", "Descripcion"}
+            linea.Columns.Add(c)
+        Next
+        linea.Columns.Add("Cantidad", GetType(Decimal))
+        linea.Rows.Add("ALM1", "A0001", "7591234500011", String.Concat(Enumerable.Range(1, 7).Select(Function(k) $"PARTE{k}----")), 1D)
+        Dim momento = PdfsHechos()
+        EnUi(Sub()
+                 Using pago As New Frm_Pago
+                     pago.ImprimirOrdenDespachoTickera(datos)
+                 End Using
+             End Sub)
+        Dim ticket = PdfDesde(momento)
+        Assert.True(ticket.Contains("PARTE4") AndAlso Split(ticket, "PARTE7").Length = 2, String.Join("|", Mensajes) & vbLf & ticket)
+    End Sub
+
     ' A collection receipt (Alt+E in the options) reprints its report with its own invoices.
     <Fact>
     Public Sub ElReciboDeCobroSeReimprime()
