@@ -280,7 +280,7 @@ Partial Public Class Frm_PagoCred
                 If Txt_Lote.Text.Trim = "" Then
                     FrmMensaje_SoloAceptar.Show("Debe colocar un número de lote", "Información del Sistema")
                     KeyPreview = True
-                    Txt_NroTransaccion.Focus()
+                    Txt_Lote.Focus()
                     Exit Sub
                 End If
 
