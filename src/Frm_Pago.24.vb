@@ -169,7 +169,7 @@ Partial Public Class Frm_Pago
 
                             If Btn_TransferenciaOM.Checked Then
                                 If PagoTotalIGTFTransf AndAlso MontoZelleIGTF < CDec(Txt_Usd1.Text) Then
-                                    Txt_Monto.Text = (CDec(Txt_Monto.Text) * -1) - PagadoDolar
+                                    Txt_Monto.Text = CDec(Txt_Monto.Text)
                                 Else
                                     Txt_Monto.Text = CDec(Txt_Monto.Text) - PagadoDolar
                                 End If
@@ -238,7 +238,7 @@ Partial Public Class Frm_Pago
                 If Txt_Lote.Text.Trim = "" Then
                     FrmMensaje_SoloAceptar.Show("Debe colocar un número de lote", "Información del Sistema")
                     KeyPreview = True
-                    Txt_NroTransaccion.Focus()
+                    Txt_Lote.Focus()
                     Exit Sub
                 End If
 
@@ -281,6 +281,7 @@ Partial Public Class Frm_Pago
                 If Txt_NroTransaccion.Text.Trim = "" Then
                     FrmMensaje_SoloAceptar.Show("Debe colocar un número de transacción", "Información del Sistema")
                     Txt_NroTransaccion.Focus()
+                    KeyPreview = True
                     Exit Sub
                 End If
             End If
@@ -529,7 +530,7 @@ Partial Public Class Frm_Pago
                     ElseIf Frm_EfectivoOM.Btn_PesoM.Checked Then
                         TasaUs = ConfigPOS.TasaCambio.TasaPesos
 
-                        If Frm_EfectivoOM.PagoTotalIGTF OrElse (CDec(Frm_EfectivoOM.txt_Pagado.Text) * TasaUs > CDec(Txt_Restan.Text) And CDec(Txt_IGTF.Text) > 0) Then
+                        If Frm_EfectivoOM.PagoTotalIGTF OrElse (CDec(Frm_EfectivoOM.txt_Pagado.Text) * ConfigPOS.TasaCambio.TasaUsd / TasaUs > CDec(Txt_Restan.Text) And CDec(Txt_IGTF.Text) > 0) Then
 
                             DiferenciaPagoIGTF_OM = CDec(Frm_EfectivoOM.txt_Pagado.Text) - CDec(Frm_EfectivoOM.txt_aPagarIGTF.Text)
                             PagadoDolar = (DiferenciaPagoIGTF_OM * ConfigPOS.TasaCambio.TasaUsd) / TasaUs
@@ -841,6 +842,7 @@ Partial Public Class Frm_Pago
                                                                   FormaPagoERP) Then
                                             Txt_Monto.Text = MontoApagarBS
                                             Txt_Usd.Text = MontoApagarUSD
+                                            KeyPreview = True
                                             Exit Sub
                                         End If
 
@@ -1223,6 +1225,7 @@ Partial Public Class Frm_Pago
                                               FormaPagoERP) Then
                                             Txt_Monto.Text = MontoApagarBS
                                             Txt_Usd.Text = MontoApagarUSD
+                                            KeyPreview = True
                                             Exit Sub
                                         End If
                                     Else
@@ -1239,6 +1242,7 @@ Partial Public Class Frm_Pago
                                                                                   CodigoBancoFPago, CodigoCajaERP, FormaPagoERP) Then
                                                             Txt_Monto.Text = MontoApagarBS
                                                             Txt_Usd.Text = MontoApagarUSD
+                                                            KeyPreview = True
                                                             Exit Sub
                                                         End If
 
@@ -1379,6 +1383,7 @@ Partial Public Class Frm_Pago
 
                                                             If Not ObtenerCasheaMegasoft(MontoUSD, CuentaSapBanco, CodCtaSapIgtf,
                                                                                          CodigoCuentaBancaria, CodigoTarjeta, CodigoBancoFPago, CodigoCajaERP, FormaPagoERP) Then
+                                                                KeyPreview = True
                                                                 Exit Sub
                                                             End If
 
@@ -1501,6 +1506,7 @@ Partial Public Class Frm_Pago
                                                                           FormaPagoERP) Then
                                                                         Txt_Monto.Text = MontoApagarBS
                                                                         Txt_Usd.Text = MontoApagarUSD
+                                                                        KeyPreview = True
                                                                         Exit Sub
                                                                     End If
                                                                 Case "S"
@@ -2022,13 +2028,13 @@ noexisteenel_grid:
                 End If
 
             Catch ex As Exception
-                ErrorLog(String.Format("Error agregando forma de pago (calculo despues de agregar al grid){0}: {1}" & vbNewLine & "Sitio del error: {2}{3}" & vbNewLine & "Pila de llamadas (StackTrace): {4}{5}" & vbNewLine & "Detalles:{6}{7}{8}--------------", DateTime.Today.ToString("dd/MM/yyyy HH:mm:ss"), ex.Message, ex.TargetSite.ToString(), vbNewLine, ex.StackTrace, vbNewLine, vbNewLine, ex.ToString(), vbNewLine))
+                ErrorLog(String.Format("Error agregando forma de pago (calculo despues de agregar al grid){0}: {1}" & vbNewLine & "Sitio del error: {2}{3}" & vbNewLine & "Pila de llamadas (StackTrace): {4}{5}" & vbNewLine & "Detalles:{6}{7}{8}--------------", DateTime.Now.ToString("dd/MM/yyyy HH:mm:ss"), ex.Message, ex.TargetSite.ToString(), vbNewLine, ex.StackTrace, vbNewLine, vbNewLine, ex.ToString(), vbNewLine))
                 FrmMensaje_SoloAceptar.Show(ex.ToString, "Información de sistema")
                 KeyPreview = True
             End Try
 
         Catch ex As Exception
-            ErrorLog(String.Format("Error agregando forma de pago (proceso de antes de agragar al grid) {0}: {1}" & vbNewLine & "Sitio del error: {2}{3}" & vbNewLine & "Pila de llamadas (StackTrace): {4}{5}" & vbNewLine & "Detalles:{6}{7}{8}--------------", DateTime.Today.ToString("dd/MM/yyyy HH:mm:ss"), ex.Message, ex.TargetSite.ToString(), vbNewLine, ex.StackTrace, vbNewLine, vbNewLine, ex.ToString(), vbNewLine))
+            ErrorLog(String.Format("Error agregando forma de pago (proceso de antes de agragar al grid) {0}: {1}" & vbNewLine & "Sitio del error: {2}{3}" & vbNewLine & "Pila de llamadas (StackTrace): {4}{5}" & vbNewLine & "Detalles:{6}{7}{8}--------------", DateTime.Now.ToString("dd/MM/yyyy HH:mm:ss"), ex.Message, ex.TargetSite.ToString(), vbNewLine, ex.StackTrace, vbNewLine, vbNewLine, ex.ToString(), vbNewLine))
             FrmMensaje_SoloAceptar.Show(ex.ToString, "Información de sistema")
         End Try
 
