@@ -442,7 +442,7 @@ Partial Public Class Frm_Pago
                         ' remove rows.
                         If AplicaIGTFNC Then
                             For indexNC As Integer = Cobros.Tables("LINE").Rows.Count - 1 To 0 Step -1
-                                If Cobros.Tables("LINE").Rows(indexNC).Item("TipoCobro") = "IGTF" And Cobros.Tables("LINE").Rows(indexNC).Item("NTransaccion") <> "" Then
+                                If indexNC < Cobros.Tables("LINE").Rows.Count AndAlso Cobros.Tables("LINE").Rows(indexNC).Item("TipoCobro") = "IGTF" AndAlso Cobros.Tables("LINE").Rows(indexNC).Item("NTransaccion") <> "" Then
                                     Grd_Pagos.ClearSelection()
                                     Grd_Pagos.CurrentCell = Grd_Pagos.Rows(indexNC).Cells("TipoCobro")
                                     Grd_Pagos.CurrentCell.Selected = True
