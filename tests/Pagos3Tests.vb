@@ -107,6 +107,33 @@ Public Class Pagos3Tests
         Dim h As DataRow = TablaServidor("AnticiposHIST").Select($"NumDoc = '{numero}'").Single()
         Assert.Equal({-2D, 2D}, {CDec(h("MontoUSD")), CDec(h("SaldoAnteriorUSD")) - CDec(h("SaldoUSD"))})
     End Sub
+
+    ' The customer's advance pays a sale in two equal parts, each half of its balance in
+    ' Frm_PagoAnticipoCliente: the second part is what the form still shows, and it is taken; the rest
+    ' in cash, and the sale takes the whole balance off the customer's balance history.
+    <Fact>
+    Public Sub ElAnticipoPagaUnaVentaEnDosPartes()
+        Dim saldo As Decimal = TablaServidor("AnticiposHIST").Select("CodCliente = 'V12345678'").Sum(Function(r) CDec(r("MontoUSD")))
+        Dim parte As Decimal = Math.Floor(saldo * 50) / 100
+        For i As Integer = 1 To 2
+            Responder(Of Frm_PagoAnticipoCliente)(Sub(a)
+                                                      a.Txt_Montous.Text = FormatNumber(parte, 2)
+                                                      a.Btn_Aceptar.PerformClick()
+                                                      If a.Visible Then a.Btn_Cancelar.PerformClick()
+                                                  End Sub)
+        Next
+        Dim numero As String = Vender(4, Sub(f)
+                                             f.Btn_PagoNotaCredito.PerformClick()
+                                             EVSAZA.My.MyProject.Forms.Frm_PagoAnticipoCliente = Nothing
+                                             f.Btn_PagoNotaCredito.PerformClick()
+                                             f.Btn_Efectivo.PerformClick()
+                                             f.Btn_Agregar.PerformClick()
+                                             Pagos2Tests.Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
+                                         End Sub)
+        Dim anticipo As Decimal = Pagos2Tests.Lineas(numero).Where(Function(x) CStr(x("TipoCobro")) = "Anticipo Cliente").Sum(Function(x) CDec(x("MontoUsd")))
+        Assert.True(Math.Round(anticipo, 2) = 2 * parte, String.Join("|", Mensajes))
+        Assert.Equal(-2 * parte, Math.Round(CDec(TablaServidor("AnticiposHIST").Select($"NumDoc = '{numero}'").Single()("MontoUSD")), 2))
+    End Sub
     ' A register that takes online orders: the sale of order EC-1001 opens Frm_Pago with the order's
     ' waiting payments already added (GetPagosEsperaEcommerce), and F2 saves them with the invoice.
     <Fact>
