@@ -121,6 +121,30 @@ Public Class Pagos4Tests
         Assert.Equal(2, Mensajes.Where(Function(m) m.StartsWith("Saldo insuficiente")).Count())
     End Sub
 
+    ' Customer V26303030 pays half of his points twice in one sale, each with the supervisor's token:
+    ' the second half is what Frm_PagoPtosFidelizacion still shows, and it is taken; the invoice spends
+    ' both.
+    <Fact>
+    Public Sub DosPagosConPuntosEnUnaVentaGastanLoQueQueda()
+        Dim antes As Decimal = Puntos(), parte As Decimal = Math.Floor(antes / 2)
+        For i As Integer = 1 To 2
+            VentasTests.Autorizar("9999")
+            Responder(Of Frm_PagoPtosFidelizacion)(Sub(p)
+                                                       p.Txt_PtosAGastar.Focus()
+                                                       p.Txt_PtosAGastar.Text = CStr(parte)
+                                                       p.btn_aplicar.PerformClick()
+                                                       If p.Visible Then p.Btn_Cancelar.PerformClick()
+                                                   End Sub)
+        Next
+        Dim numero As String = Vender("26303030", 4, Sub(f)
+                                                         f.Btn_PuntosFidelidad.PerformClick()
+                                                         f.Btn_PuntosFidelidad.PerformClick()
+                                                         Cerrar(f)
+                                                     End Sub)
+        Dim gastados = TablaServidor("FacturaHDR").Select($"NumFactura = '{numero}'").Select(Function(h) CDec(h("PuntosFidelizacionGastados")))
+        Assert.True(gastados.SequenceEqual({2 * parte}), String.Join("|", Mensajes.Concat(gastados.Select(Function(g) g.ToString()))))
+    End Sub
+
     ' With the MegaSoft terminal taking dollar transfers (ms.TrasfMerchantUsd, the terminal at
     ' .../megasoft/usd), Frm_TransfInternacionalMegasoft asks the dollars: 66,60 USD are declined with
     ' the terminal's answer, 2 USD are approved and saved in Bs as a transfer in dollars.
