@@ -145,6 +145,34 @@ Public Class Pagos4Tests
         Assert.True(gastados.SequenceEqual({2 * parte}), String.Join("|", Mensajes.Concat(gastados.Select(Function(g) g.ToString()))))
     End Sub
 
+    ' Wallet W-3001 is charged 1 USD in Frm_PagoWallet, the charge is removed, and the wallet's whole
+    ' balance is charged: the form takes it and shows nothing left.
+    <Fact>
+    Public Sub QuitarUnCargoDeLaWalletLeDevuelveSuSaldo()
+        Dim wallet As Decimal = CDec(TablaServidor("Wallets").Select("CodWallet = 'W-3001'").Single()("SaldoUsd"))
+        Dim queda As Decimal = -1
+        Responder(Of Frm_PagoWallet)(Sub(w)
+                                         w.Txt_Codigo_Wallet.Text = "W-3001"
+                                         Invocar(w, "Txt_Codigo_Tarjeta_KeyDown", w.Txt_Codigo_Wallet, New KeyEventArgs(Keys.Enter))
+                                         For Each usd In {1D, wallet}
+                                             w.Txt_MontoUsd.Text = FormatNumber(usd, 2)
+                                             w.Txt_Monto.Text = FormatNumber(usd * 36.5D, 2)
+                                             w.Btn_Agregar.PerformClick()
+                                             If usd = 1D Then
+                                                 w.Grd_Wallet.CurrentCell = w.Grd_Wallet.Rows(0).Cells("CodWallet")
+                                                 w.Btn_Eliminar.PerformClick()
+                                             End If
+                                         Next
+                                         queda = CDec(w.Txt_SaldoUsd.Text)
+                                         w.Btn_Cancelar.PerformClick()
+                                     End Sub)
+        Vender("12345678", 15, Sub(f)
+                                   f.Btn_Wallet.PerformClick()
+                                   Cerrar(f)
+                               End Sub)
+        Assert.True(queda = 0D, String.Join("|", Mensajes.Concat({queda.ToString()})))
+    End Sub
+
     ' With the MegaSoft terminal taking dollar transfers (ms.TrasfMerchantUsd, the terminal at
     ' .../megasoft/usd), Frm_TransfInternacionalMegasoft asks the dollars: 66,60 USD are declined with
     ' the terminal's answer, 2 USD are approved and saved in Bs as a transfer in dollars.
