@@ -250,6 +250,7 @@ Partial Public Class Frm_Pago
                         Dim resultadoCorrelativo As String = Ws.UpdateCorrelativoCajaFactura(ConfigCaja.CodCaja, Frm_Main.Lbl_NroFactura.Text, Frm_Main.Lbl_NumFactFiscal.Text, False)
                         Frm_Main.Correlativo()
                     End If
+                    Dim CasheaConfirmado As Boolean = False
                     ' The loop repeats only through Continue Do, when a failed fiscal print allows
                     ' a retry. Every other path leaves by Exit Sub or the Exit Do below, so each
                     ' pass fetches a new fiscal correlative first.
@@ -261,7 +262,7 @@ Partial Public Class Frm_Pago
                         Btn_guardar.Enabled = False
                         If PrepararDataAGuardar(Frm_Main.Lbl_NumFactFiscal.Text, False) Then
 
-                            If ValidarCasheaPorPasarelaDePago Then
+                            If ValidarCasheaPorPasarelaDePago AndAlso Not CasheaConfirmado Then
                                 'Cashea
                                 Try
                                     ' Splash-closing errors are swallowed so they cannot abort the
@@ -326,6 +327,7 @@ Partial Public Class Frm_Pago
                                     End Select
 
                                 Next
+                                CasheaConfirmado = True
 
                             End If
 
