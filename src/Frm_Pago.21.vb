@@ -445,10 +445,11 @@ Partial Public Class Frm_Pago
             Dim resultadoConfirmarCasheaMerchant = stf.MetodoPagoElectronico("Auth/cashea-v2/procesar-completo", JsonConvert.SerializeObject(parametrosCuotaInicial))
 
             If resultadoConfirmarCasheaMerchant.ContainsKey("code") AndAlso CInt(resultadoConfirmarCasheaMerchant("code")) = 200 AndAlso resultadoConfirmarCasheaMerchant("status") = "OK" AndAlso resultadoConfirmarCasheaMerchant.ContainsKey("data") Then
-                ' The flag is set before any ticket is printed. If printing throws, the Catch
-                ' returns False while the flag stays True.
+                ' The flag is set before any ticket is printed. A failed print is shown and still
+                ' gives True, as the order is already confirmed.
                 CuotaInicialCasheaConfirmada = True
                 FrmMensaje_SoloAceptar.Show($"Orden Cashea Confirmada correctamente.", "Información del Sistema")
+                Try
 
                 Dim TextoCasheaTicket = CrearTicketCasheaSitef(False, NumOrden, MontoFinanciado, MontoInicial)
                 ' "S" prints at once, while "P" asks first. Any other value prints nothing, and
@@ -473,6 +474,9 @@ Partial Public Class Frm_Pago
                             End If
                         End If
                 End Select
+                Catch exImp As Exception
+                    FrmMensaje_SoloAceptar.Show(exImp.Message, "Información del Sistema")
+                End Try
                 Return True
             Else
                 FrmMensaje_SoloAceptar.Show($"No se ha obtenido una respuesta satisfactoria de la API de Sitef.{vbCrLf}Respuesta: {resultadoConfirmarCasheaMerchant.ToString()}", "Información del Sistema")
