@@ -1313,6 +1313,7 @@ Public Class Frm_Reimprimir
 
 
             Frm_Print_Doc.ShowDialog()
+            Frm_Print_Doc.Dispose()
 
         Else
             Dim Frm_Print_Doc = New Frm_PrintDocTicket
@@ -1330,6 +1331,7 @@ Public Class Frm_Reimprimir
 
 
             Frm_Print_Doc.ShowDialog()
+            Frm_Print_Doc.Dispose()
 
         End If
 
