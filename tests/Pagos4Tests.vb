@@ -309,4 +309,27 @@ Public Class Pagos4Tests
         d.Txt_NroTransaccion.Text = referencia
         d.Btn_Aceptar.PerformClick()
     End Sub
+    ' With IGTF on, 20.000 COP in a fast payment for one article (50,82 Bs and 1,52 Bs of IGTF): the
+    ' change offered is the surplus, 130,16 Bs, and the IGTF line is saved with that change.
+    <Fact>
+    Public Sub ElPagoRapidoEnPesosGuardaSuVuelto()
+        Dim empresa As Boolean = EVSAZA.Globales.ConfigEmpresa.IGTF, caja As Boolean = EVSAZA.Globales.ConfigCaja.IGTFCaja
+        EVSAZA.Globales.ConfigEmpresa.IGTF = True
+        IgtfCaja(True)
+        Dim vuelto As Decimal
+        Responder(Of Frm_PagoRapidoOM)(Sub(r)
+                                           r.Btn_PesoM.PerformClick()
+                                           r.Txt_Monto.Text = FormatNumber(20000, 2)
+                                           r.Btn_Aceptar.PerformClick()
+                                       End Sub)
+        Pagos2Tests.VueltoEnEfectivo(Sub(m) vuelto = m)
+        Dim numero As String = Vender("12345678", 1, Sub(f)
+                                                         f.Btn_PagoRapidoOM.PerformClick()
+                                                         Pagos2Tests.Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
+                                                     End Sub)
+        EVSAZA.Globales.ConfigEmpresa.IGTF = empresa
+        IgtfCaja(caja)
+        Dim igtf As DataRow = Pagos2Tests.Lineas(numero).Single(Function(x) CStr(x("TipoCobro")) = "IGTF")
+        Assert.Equal({130.16D, 130.16D}, {vuelto, Math.Round(CDec(igtf("MontoCambio")), 2)})
+    End Sub
 End Class
