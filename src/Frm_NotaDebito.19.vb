@@ -186,6 +186,7 @@ Partial Public Class Frm_NotaDebito
         ObjBusquedas.TopMost = True
         CType(ObjBusquedas.txt_filtro, Control).Focus()
         ObjBusquedas.ShowDialog()
+        ObjBusquedas.Dispose()
 
 
     End Sub
