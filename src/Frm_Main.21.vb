@@ -91,6 +91,7 @@ Partial Public Class Frm_Main
         Formulario.TopMost = True
         Formulario.txt_filtro.Focus()
         Formulario.ShowDialog()
+        Formulario.Dispose()
     End Sub
 
     ''' <summary>
