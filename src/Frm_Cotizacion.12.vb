@@ -199,6 +199,7 @@ Partial Public Class Frm_Cotizacion
         Frm.txt_filtro.Focus()
 
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Public Sub ActualizarPreciosPorLista(ByVal ListaPrecio As String)
