@@ -61,6 +61,7 @@ Partial Public Class Frm_NotaDebito
                         If ConfigPOS.VentArticSerializado = True Or ConfigPOS.VentArticIMEI = True Then If ValidarSerialesAsignados() = False Then KeyPreview = True : Exit Sub
                     End If
                 Catch
+                    Throw
                 End Try
 
 
@@ -69,6 +70,7 @@ Partial Public Class Frm_NotaDebito
                     Dim msg As String = ""
                     If ValidarArticulosDeVentaControlada(msg) = False Then KeyPreview = True : Exit Sub
                 Catch
+                    Throw
                 End Try
                 '-----------------------------------------------------------------------
                 Try
@@ -81,6 +83,7 @@ Partial Public Class Frm_NotaDebito
                     End If
 
                 Catch
+                    Throw
                 End Try
                 '-----------------------------------------------------------------------
                 If ConfigPOS.MetodoGestionInv.ToUpper = "FIFO" Or ConfigPOS.MetodoGestionInv.ToUpper = "LIFO" Then
@@ -94,6 +97,7 @@ Partial Public Class Frm_NotaDebito
                             Exit Sub
                         End If
                     Catch
+                        Throw
                     End Try
                 End If
                 '-----------------------------------------------------------------------
@@ -106,6 +110,7 @@ Partial Public Class Frm_NotaDebito
                         End If
 
                     Catch
+                        Throw
                     End Try
                 End If
                 '-------------------------------------------------------------------------
