@@ -331,9 +331,9 @@ Partial Public Class Frm_Main
                             End If
                         End If
 
-                        ' More results than one always open the picker, because _Busq is only
-                        ' cleared when there is exactly one result.
-                        If ds1.Tables(0).Rows.Count > 1 AndAlso _Busq = True Then
+                        ' The picker opens for more than one result and for a single result that
+                        ' doesn't match exactly, as _Busq is only cleared for an exact single match.
+                        If _Busq = True Then
                             Dim Buscador As New Frm_Busqueda
                             Buscador.StartPosition = FormStartPosition.CenterScreen
                             Buscador.Caso = "BUSCAR_PRODUCTO_FILTRO_DINAMICO_MAIN"
