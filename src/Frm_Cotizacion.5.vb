@@ -264,9 +264,9 @@ Partial Public Class Frm_Cotizacion
                                 MostrarBusquedaDinamica = False
                             End If
                         End If
-                        ' The dialog opens only when there is more than one match. A single match,
-                        ' exact or not, is added using its article code.
-                        If DtsProductos.Tables(0).Rows.Count > 1 AndAlso MostrarBusquedaDinamica Then
+                        ' The dialog opens unless there is a single exact match, which is added
+                        ' using its article code.
+                        If MostrarBusquedaDinamica Then
                             Dim F As New Frm_Busqueda
                             F.StartPosition = FormStartPosition.CenterScreen
                             F.Caso = "BUSCAR_PRODUCTO_FILTRO_DINAMICO_COTIZACION"
