@@ -380,9 +380,9 @@ Partial Public Class Frm_NotaDeEntrega
                                         mas_atributos = False
                                     End If
                                 End If
-                                ' The picker opens only when more than one article matches. A
-                                ' single match, exact or not, is loaded directly below.
-                                If Not DatosArt.Tables(0).Rows.Count <= 1 AndAlso mas_atributos Then
+                                ' The picker opens unless a single article matches exactly,
+                                ' which is loaded directly below.
+                                If mas_atributos Then
                                     Dim Frmbusqueda As New Frm_Busqueda
                                     With Frmbusqueda
                                         .StartPosition = FormStartPosition.CenterScreen
