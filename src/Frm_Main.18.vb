@@ -148,7 +148,7 @@ Partial Public Class Frm_Main
 
                 Case "Cantidad", "Precio", "PrecioUSD", "PorcDescuento", "MontoImpuesto", "IVAUSD", "TotalLinea", "TotalLineaUSD", "VistaTotalLineaConImpUsd", "VistaTotalLineaConImp"
                     ' Alinear a la derecha para valores numéricos
-                    Dim sf As New StringFormat() With {
+                    Using sf As New StringFormat() With {
                         .Alignment = StringAlignment.Far,
                         .LineAlignment = StringAlignment.Center
                     }
@@ -184,6 +184,7 @@ Partial Public Class Frm_Main
                         Dim textoValor As String = valor.ToString(formato) & If(columnName = "PorcDescuento", "%", "")
 
                         g.DrawString(textoValor, fontValor, brushValor, recorte, sf)
+                    End Using
                     End Using
 
                     e.Handled = True
@@ -221,13 +222,14 @@ Partial Public Class Frm_Main
 
                     g.FillRectangle(BrushFondo, badgeRect)
 
-                    Dim sf As New StringFormat() With {
+                    Using sf As New StringFormat() With {
                         .Alignment = StringAlignment.Center,
                         .LineAlignment = StringAlignment.Center
                     }
 
                     Using fontBadge As New Font("Segoe UI", 7.5, FontStyle.Bold)
                         g.DrawString(textoAPintar, fontBadge, BrushTextoDibujo, badgeRect, sf)
+                    End Using
                     End Using
 
                     e.Handled = True
