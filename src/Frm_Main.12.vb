@@ -219,9 +219,9 @@ Partial Public Class Frm_Main
                 Exit Sub
             End If
 
-            ' The second table holds stock per warehouse. With no rows there, the product is
-            ' reported as having no stock.
-            If DatosArticulos.Tables(1).Rows.Count > 0 Then
+            ' The second table holds stock per warehouse. With no rows there, an inventory article
+            ' is reported as having no stock, unless negative billing is allowed.
+            If DatosArticulos.Tables(1).Rows.Count > 0 OrElse Not CBool(DatosArticulos.Tables(0).Rows(0)("ArtInv")) OrElse ConfigPOS.FacturarNegativo Then
 VerificarExistencia:
                 'VERIFICACION DE EXISTENCIA
                 If DatosArticulos.Tables(0).Rows(0)("ArtInv") Then
