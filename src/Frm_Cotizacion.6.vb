@@ -198,9 +198,9 @@ Prueba:
                     Exit Sub
                 End If
 
-                ' Rows in the second table are required; without them the item is rejected for
-                ' lack of stock.
-                If DatosArticulos.Tables(1).Rows.Count > 0 Then
+                ' Without rows in the second table, an inventory article is rejected for lack of
+                ' stock, unless negative billing is allowed.
+                If DatosArticulos.Tables(1).Rows.Count > 0 OrElse Not CBool(DatosArticulos.Tables(0).Rows(0)("ArtInv")) OrElse ConfigPOS.FacturarNegativo Then
 Continuar:
                     If DatosArticulos.Tables(0).Rows(0)("ArtInv") Then
 
