@@ -355,6 +355,48 @@ Public Class NotasTests
         Assert.Contains(numero, texto)
     End Sub
 
+    ' In a store that sells by units of measure, a debit note charges article A0007 by the box of
+    ' 12 and by the unit (Frm_UndMedAltSelect2): its stock is checked on the two lines together,
+    ' and each line is saved with its own quantity.
+    <Fact>
+    Public Sub UnaNotaDeDebitoConUnArticuloEnDosUnidadesGuardaCadaLinea()
+        Caja()
+        Dim numero As String = Correlativo("NumActualNotaDebitoPOS")
+        Dim pos = EVSAZA.Globales.ConfigPOS
+        pos.VentaPorUndMed = True
+        pos.PreguntarUndMedAgregar = True
+        Dim unidad As Action(Of String) = Sub(um) Luego(Of Frm_UndMedAltSelect2)(Sub(u)
+                                                                                 u.Cbo_UndMed.SelectedValue = um
+                                                                                 u.Btn_Aceptar.PerformClick()
+                                                                             End Sub)
+        Try
+            EnCaja("FormaLibre", Sub()
+                Abrir(Of Frm_NotaDebito)(Keys.Alt Or Keys.H, Sub(nd)
+                    nd.Cbo_TipoNotaDebito.SelectedIndex = 0
+                    ElegirFacturaND(nd, "901")
+                    nd.Cbo_MotivosNDebito.SelectedIndex = 0
+                    unidad("CJ12")
+                    Escribir(nd.txt_barra, "A0007")
+                    unidad("UND")
+                    Escribir(nd.txt_barra, "A0007")
+                    Luego(Of Frm_SelcNumCorrelativo)(Sub(c) c.Btn_Aceptar.PerformClick())
+                    Luego(Of Frm_SelectorMonedaFormaLibre)(Sub(m)
+                        m.Cbo_Moneda.SelectedIndex = 1
+                        m.Btn_Aceptar.PerformClick()
+                    End Sub)
+                    Tecla(nd, Keys.F2)
+                End Sub)
+            End Sub)
+        Finally
+            pos.VentaPorUndMed = False
+            pos.PreguntarUndMedAgregar = False
+        End Try
+        Dim porCaja As DataRow = Fila("NotaDebitoLINE", $"NumNota = '{numero}' AND ArtUMVenta = 'CJ12'")
+        Dim porUnidad As DataRow = Fila("NotaDebitoLINE", $"NumNota = '{numero}' AND ArtUMVenta = 'UND'")
+        Assert.True(porCaja IsNot Nothing AndAlso porUnidad IsNot Nothing, String.Join("|", Mensajes))
+        Assert.Equal({1D, 12D, 1D, 1D}, {CDec(porCaja("Cantidad")), CDec(porCaja("TotalCantidadXUndMed")), CDec(porUnidad("Cantidad")), CDec(porUnidad("TotalCantidadXUndMed"))})
+    End Sub
+
     ' A manual debit note (Ctrl+M, F12): authorised by the supervisor, numbered by hand and saved
     ' unprinted under that number.
     <Fact>
