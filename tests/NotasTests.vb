@@ -397,6 +397,26 @@ Public Class NotasTests
         Assert.Equal({1D, 12D, 1D, 1D}, {CDec(porCaja("Cantidad")), CDec(porCaja("TotalCantidadXUndMed")), CDec(porUnidad("Cantidad")), CDec(porUnidad("TotalCantidadXUndMed"))})
     End Sub
 
+    ' A debit note refused on a printer model the code doesn't print it on (VMAX) leaves the
+    ' form's save, clear and cancel buttons usable.
+    <Fact>
+    Public Sub UnaNotaDeDebitoRechazadaPorLaImpresoraDejaLosBotonesActivos()
+        Caja()
+        Dim botones As Boolean() = {}
+        EnCaja("VMAX", Sub()
+            Abrir(Of Frm_NotaDebito)(Keys.Alt Or Keys.H, Sub(nd)
+                nd.Cbo_TipoNotaDebito.SelectedIndex = 0
+                ElegirFacturaND(nd, "901")
+                nd.Cbo_MotivosNDebito.SelectedIndex = 0
+                Escribir(nd.txt_barra, "A0004")
+                Tecla(nd, Keys.F2)
+                botones = {nd.Btn_guardar.Enabled, nd.Btn_borrar.Enabled, nd.Btn_Cancelar.Enabled}
+                nd.Close()
+            End Sub)
+        End Sub)
+        Assert.Equal({True, True, True}, botones)
+    End Sub
+
     ' A manual debit note (Ctrl+M, F12): authorised by the supervisor, numbered by hand and saved
     ' unprinted under that number.
     <Fact>
