@@ -46,8 +46,11 @@ Partial Public Class Frm_NotaDeEntrega
                 DatosArticulos.Tables(0).Rows(0).Item("FactorUM") = 1
             Else
                 If VerificarUnidadMedidaAlternativa(UndMed) = False Then
+                    Peso = 0
+                    MontoPeso = False
                     txt_barra.Text = ""
                     txt_barra.Focus()
+                    Exit Sub
                 End If
             End If
             GoTo SkipStep
@@ -168,8 +171,11 @@ Refrescar:
                 Else
                     If VerificarUnidadMedidaAlternativa(UndMed) = False Then
 
+                        Peso = 0
+                        MontoPeso = False
                         txt_barra.Text = ""
                         txt_barra.Focus()
+                        Exit Sub
                     End If
                 End If
 
