@@ -655,7 +655,7 @@ RestoDatosNoAgregar:
                     txt_barra.Focus()
                 End If
             Else
-                If Codigo.StartsWith(Globales.ConfigBalanza.CodInicio) Then
+                If Codigo.StartsWith(Globales.ConfigBalanza.CodInicio) AndAlso Codigo <> Codigo1 Then
                     Codigo = Codigo1
                     GoTo Refrescar
                 Else
