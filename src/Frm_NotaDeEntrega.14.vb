@@ -103,7 +103,7 @@ Partial Public Class Frm_NotaDeEntrega
                 ' 116.00 at 16% gives a net of 100.00.
                 If CType(R.Tables(0).Rows.Item(0).Item("PrecioFijo"), Boolean) = True Then
 
-                    Precio = CType(DatosArticulos.Tables(0).Rows.Item(0).Item("Precio"), Decimal)
+                    Precio = CType(R.Tables(0).Rows.Item(0).Item("Precio"), Decimal)
                     PrecioUSD = FormatNumber(Precio / ConfigPOS.TasaCambio.TasaUsd, 2)
 
                     PrecioLineaIva = CType(Precio + (Precio * (FilaLinea("PorcImpuesto") / 100)), Decimal)
@@ -122,8 +122,8 @@ Partial Public Class Frm_NotaDeEntrega
                     ' Otherwise the USD price leads. For example, 10.00 USD at 16% with a rate of
                     ' 36 gives a gross of 11.60 USD, which is 417.60 local, and a net of 360.00
                     ' local.
-                    PrecioUSD = CType(DatosArticulos.Tables(0).Rows.Item(0).Item("PrecioUsd"), Decimal)
-                    Precio = CType(FormatNumber(DatosArticulos.Tables(0).Rows.Item(0).Item("PrecioUsd") * ConfigPOS.TasaCambio.TasaUsd, 2), Decimal)
+                    PrecioUSD = CType(R.Tables(0).Rows.Item(0).Item("PrecioUsd"), Decimal)
+                    Precio = CType(FormatNumber(R.Tables(0).Rows.Item(0).Item("PrecioUsd") * ConfigPOS.TasaCambio.TasaUsd, 2), Decimal)
 
                     PrecioLineaIvaUSD = CType(PrecioUSD + (PrecioUSD * (FilaLinea("PorcImpuesto") / 100)), Decimal)
                     PrecioLineaIva = PrecioLineaIvaUSD * ConfigPOS.TasaCambio.TasaUsd
