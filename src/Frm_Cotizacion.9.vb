@@ -193,10 +193,10 @@ Partial Public Class Frm_Cotizacion
             Else
                 Select Case ConfigBalanza.CodModeloBalanza
                     Case "2", "3"
-                        ' PortName and the other settings are assigned before the IsOpen check.
-                        ' SerialPort refuses a PortName change on an open port, so this path
-                        ' expects the port to be closed; otherwise the catch shows the exception.
+                        ' SerialPort refuses a PortName change on an open port, so an open port
+                        ' is closed first and opened again below.
                         With PuertotCOM_Balanza2
+                            If .IsOpen Then .Close()
                             .PortName = ConfigCaja.PuertoBal
                             .BaudRate = Globales.ConfigBalanza.BaudRate
                             .Parity = Globales.ConfigBalanza.Parity
