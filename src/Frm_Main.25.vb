@@ -162,7 +162,7 @@ Partial Public Class Frm_Main
 
     ''' <summary>
     ''' Fills the discount breakdown in USD when swithBS is on, and in local currency otherwise. Any
-    ''' exception is swallowed, and then the window does not open.
+    ''' exception is shown, and then the window does not open.
     ''' </summary>
     Private Sub Label8_Click(sender As Object, e As EventArgs) Handles Label8.Click
         Try
@@ -204,6 +204,7 @@ Partial Public Class Frm_Main
                 End If
             End If
         Catch ex As Exception
+            FrmMensaje_SoloAceptar.Show(ex.Message, "Información del Sistema")
         End Try
     End Sub
 
