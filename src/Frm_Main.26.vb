@@ -108,7 +108,7 @@ Partial Public Class Frm_Main
             End If
 
         Catch ex As Exception
-
+            FrmMensaje_SoloAceptar.Show(ex.Message, "Información del Sistema")
         End Try
     End Sub
 
