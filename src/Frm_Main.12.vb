@@ -45,9 +45,12 @@ Partial Public Class Frm_Main
                 DatosArticulos.Tables(0).Rows(0)("FactorUM") = 1
             Else
                 If Not VerificarUnidadMedidaAlternativa(UndMed) Then
+                    Peso = 0
+                    MontoPeso = False
                     txt_barra.Text = ""
                     txt_barra.Focus()
                     GCodListaPrecioActual = CodListaPrecioAnterior
+                    Exit Sub
                 End If
             End If
 
@@ -188,9 +191,12 @@ Partial Public Class Frm_Main
                         DatosArticulos.Tables(0).Rows(0)("FactorUM") = 1
                     Else
                         If Not VerificarUnidadMedidaAlternativa(UndMed) Then
+                            Peso = 0
+                            MontoPeso = False
                             txt_barra.Text = ""
                             txt_barra.Focus()
                             GCodListaPrecioActual = CodListaPrecioAnterior
+                            Exit Sub
                         End If
                     End If
 
