@@ -49,8 +49,11 @@ Partial Public Class Frm_Cotizacion
                 DatosArticulos.Tables(0).Rows(0)("FactorUM") = 1
             Else
                 If VerificarUnidadMedidaAlternativa(UndMed) = False Then
+                    Peso = 0
+                    MontoPeso = False
                     txt_barra.Text = ""
                     txt_barra.Focus()
+                    Exit Sub
                 End If
             End If
             GoTo Continuar
@@ -169,11 +172,13 @@ Prueba:
                     UndMed = DatosArticulos.Tables(0).Rows(0)("UMVenta")
                     DatosArticulos.Tables(0).Rows(0)("FactorUM") = 1
                 Else
-                    ' A failed alternative unit only clears the barcode box, and processing
-                    ' continues.
+                    ' A failed alternative unit clears the barcode box and ends the scan.
                     If VerificarUnidadMedidaAlternativa(UndMed) = False Then
+                        Peso = 0
+                        MontoPeso = False
                         txt_barra.Text = ""
                         txt_barra.Focus()
+                        Exit Sub
                     End If
                 End If
 
