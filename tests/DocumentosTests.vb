@@ -238,6 +238,30 @@ Public Class DocumentosTests
         Assert.Equal(0, p.DatosFactura.Tables("LINE").Rows.Count)
     End Sub
 
+    ' In a store that sells by units of measure, a delivery order's article of a group with a box of 12
+    ' asks its unit as it is added (Frm_UndMedAltSelect2); the cashier cancels the choice, and the
+    ' article is not added.
+    <Fact>
+    Public Sub LaOrdenDeEntregaNoAgregaElArticuloSiSeCancelaSuUnidad()
+        Dim p As Frm_Main = IniciarCaja()
+        Dim lineas As Integer = -1
+        ConfigPOS.VentaPorUndMed = True
+        ConfigPOS.PreguntarUndMedAgregar = True
+        Try
+            Opcion(Of Frm_NotaDeEntrega)(p, Keys.Alt Or Keys.K, Sub(n)
+                                                                     Responder(Of Frm_UndMedAltSelect2)(Sub(u) u.Btn_Cancelar.PerformClick())
+                                                                     Llenar(n, "20111222", "7591234500073")
+                                                                     lineas = n.DatosNotaEntrega.Tables("LINE").Rows.Count
+                                                                     Tecla(n, "Frm_NotaDeEntrega_KeyDown", Keys.Escape)
+                                                                 End Sub)
+        Finally
+            ConfigPOS.VentaPorUndMed = False
+            ConfigPOS.PreguntarUndMedAgregar = False
+        End Try
+        Assert.True(lineas = 0, lineas & " | " & String.Join("|", Mensajes))
+        Assert.Empty(Mensajes)
+    End Sub
+
     ' F7, F4 and the voucher's key (F1 IVA, F2 ISLR, F3 municipal): the invoice is chosen in the search,
     ' the voucher's number typed and accepted; revisar first accepts the empty form, then an empty and a
     ' short number and a wrong amount.
