@@ -370,6 +370,28 @@ Public Class VentasTests
         Assert.Empty(Mensajes)
     End Sub
 
+    ' The same store: the cashier cancels the unit asked as the article is added, and the sale takes
+    ' no line.
+    <Fact>
+    Public Sub ElArticuloNoSeAgregaSiSeCancelaSuUnidadDeMedida()
+        Dim pos = EVSAZA.Globales.ConfigPOS
+        pos.VentaPorUndMed = True
+        pos.PreguntarUndMedAgregar = True
+        Try
+            EnUi(Sub()
+                     Cliente("12345678")
+                     Responder(Of Frm_UndMedAltSelect2)(Sub(u) u.Btn_Cancelar.PerformClick())
+                     Articulo("A0007")
+                 End Sub)
+        Finally
+            pos.VentaPorUndMed = False
+            pos.PreguntarUndMedAgregar = False
+        End Try
+        Assert.Empty(Lineas)
+        Assert.True(P.Enabled)
+        Assert.Empty(Mensajes)
+    End Sub
+
     ' In a store with an alternate rate (here 40,00), Label21 applies it with the supervisor's
     ' authorisation and reprices the sale in Bs.
     <Fact>
