@@ -162,11 +162,10 @@ Partial Public Class Frm_Main
                         grd_articulos.Rows(i).Cells("IvaUSD").Value = grd_articulos.Rows(i).Cells("TotalDespDescuentosUsd").Value * (grd_articulos.Rows(i).Cells("Porcimpuesto").Value / 100)
 
                     End If
-                    ' The displayed line total adds tax to the amount after the item discount
-                    ' only. Loyalty and payment-method discounts are not subtracted in these view
-                    ' values.
-                    grd_articulos.Rows(i).Cells("VistaTotalLineaConImp").Value = grd_articulos.Rows(i).Cells("TotalLineaDespDesc").Value + grd_articulos.Rows(i).Cells("Montoimpuesto").Value
-                    grd_articulos.Rows(i).Cells("VistaTotalLineaConImpUsd").Value = grd_articulos.Rows(i).Cells("TotalLineaDespDescUsd").Value + grd_articulos.Rows(i).Cells("IvaUSD").Value
+                    ' The displayed line total adds tax to the amount after all three discounts,
+                    ' the same amount the tax was charged on.
+                    grd_articulos.Rows(i).Cells("VistaTotalLineaConImp").Value = grd_articulos.Rows(i).Cells("TotalDespDescuentos").Value + grd_articulos.Rows(i).Cells("Montoimpuesto").Value
+                    grd_articulos.Rows(i).Cells("VistaTotalLineaConImpUsd").Value = grd_articulos.Rows(i).Cells("TotalDespDescuentosUsd").Value + grd_articulos.Rows(i).Cells("IvaUSD").Value
 
                     If grd_articulos.Rows(i).Cells("PorcImpuesto").Value = 0 Then
                         ' For exempt rows, Exento ends up as the rounded TotalLinea.
