@@ -104,10 +104,10 @@ Partial Public Class Frm_Cotizacion
                     Grd_Articulos.Rows(i).Cells("IvaUSD").Value = Grd_Articulos.Rows(i).Cells("TotalDespDescuentosUsd").Value * (Grd_Articulos.Rows(i).Cells("Porcimpuesto").Value / 100)
                 End If
 
-                ' The shown line total adds the tax to the amount after the line discount only.
-                ' Loyalty and payment-method discounts are not subtracted in this column.
-                Grd_Articulos.Rows(i).Cells("VistaTotalLineaConImp").Value = Grd_Articulos.Rows(i).Cells("TotalLineaDespDesc").Value + Grd_Articulos.Rows(i).Cells("Montoimpuesto").Value
-                Grd_Articulos.Rows(i).Cells("VistaTotalLineaConImpUsd").Value = Grd_Articulos.Rows(i).Cells("TotalLineaDespDescUsd").Value + Grd_Articulos.Rows(i).Cells("IvaUSD").Value
+                ' The shown line total adds the tax to the amount after all three discounts, the
+                ' same amount the tax was charged on.
+                Grd_Articulos.Rows(i).Cells("VistaTotalLineaConImp").Value = Grd_Articulos.Rows(i).Cells("TotalDespDescuentos").Value + Grd_Articulos.Rows(i).Cells("Montoimpuesto").Value
+                Grd_Articulos.Rows(i).Cells("VistaTotalLineaConImpUsd").Value = Grd_Articulos.Rows(i).Cells("TotalDespDescuentosUsd").Value + Grd_Articulos.Rows(i).Cells("IvaUSD").Value
 
                 If Grd_Articulos.Rows(i).Cells("PorcImpuesto").Value = 0 Then
                     Grd_Articulos.Rows(i).Cells("Exento").Value = Grd_Articulos.Rows(i).Cells("TotalLinea").Value
