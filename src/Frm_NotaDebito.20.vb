@@ -177,10 +177,10 @@ Partial Public Class Frm_NotaDebito
                 grd_articulos.Rows(w).Cells("MontoImpuestoUSD").Value = 0
             End If
 
-            ' The shown line total adds the tax to TotalLineaDespDesc, the total after the first
-            ' discount only.
-            grd_articulos.Rows(w).Cells("VistaTotalLineaConImp").Value = grd_articulos.Rows(w).Cells("TotalLineaDespDesc").Value + grd_articulos.Rows(w).Cells("Montoimpuesto").Value
-            grd_articulos.Rows(w).Cells("VistaTotalLineaConImpUsd").Value = grd_articulos.Rows(w).Cells("TotalLineaDespDescUsd").Value + grd_articulos.Rows(w).Cells("MontoImpuestoUSD").Value
+            ' The shown line total adds the tax to TotalDespDescuentos, the total after all
+            ' discounts, on which the tax was charged.
+            grd_articulos.Rows(w).Cells("VistaTotalLineaConImp").Value = grd_articulos.Rows(w).Cells("TotalDespDescuentos").Value + grd_articulos.Rows(w).Cells("Montoimpuesto").Value
+            grd_articulos.Rows(w).Cells("VistaTotalLineaConImpUsd").Value = grd_articulos.Rows(w).Cells("TotalDespDescuentosUsd").Value + grd_articulos.Rows(w).Cells("MontoImpuestoUSD").Value
 
 
         Next
