@@ -235,6 +235,45 @@ Public Class NotasTests
         Assert.Equal(5D, CDec(euros("MontoOM")))
     End Sub
 
+    ' A partial credit note for one piece of an article its invoice line sold in two lots, the first
+    ' with enough left: the FIFO assignment takes the piece from that lot alone and the note is saved.
+    <Fact>
+    Public Sub UnaNotaDeCreditoParcialTomaElLoteDelPrimeroQueAlcanza()
+        Caja()
+        AceptarCajas()
+        CambiarServidor(Sub(ds)
+            ' Invoice 911: 902's header and its line of lots, three pieces in lots of 2 and 1.
+            Dim h As DataRow = ds.Tables("FacturaHDR").NewRow(), l As DataRow = ds.Tables("FacturaLINE").NewRow()
+            h.ItemArray = ds.Tables("FacturaHDR").Select("NumFactura = 'F01-00000902'")(0).ItemArray
+            l.ItemArray = ds.Tables("FacturaLINE").Select("NumFactura = 'F01-00000902' AND NumLineas = 3")(0).ItemArray
+            h("NumFactura") = "F01-00000911" : h("NumTicketFiscal") = "00000911"
+            l("NumFactura") = "F01-00000911" : l("Cantidad") = 3 : l("CantidadPiezasDevueltas") = 0 : l("Devolucion") = False
+            ds.Tables("FacturaHDR").Rows.Add(h)
+            ds.Tables("FacturaLINE").Rows.Add(l)
+            For Each lote In {"L-2612|2", "L-2701|1"}
+                Dim r As DataRow = ds.Tables("FacturaLOTES").NewRow()
+                r("NumFactura") = "F01-00000911" : r("CodCaja") = "01" : r("CodArticulo") = "A0003" : r("NroLineaFactura") = 3
+                r("Lote") = lote.Split("|"c)(0) : r("Cantidad") = lote.Split("|"c)(1)
+                ds.Tables("FacturaLOTES").Rows.Add(r)
+            Next
+        End Sub)
+        Dim numero As String = Correlativo("NumActualNCPOS")
+        EnCaja("PrinterX", Sub()
+            Responder(Of FrmMensaje_AceptarCancelar)(Sub(m) m.Btn_Cancelar.PerformClick())
+            Abrir(Of Frm_NotaCredito)(Keys.F3, Sub(nc)
+                nc.Cbo_TipoNotaCredito.SelectedIndex = 0
+                ElegirFactura(nc.txt_factura, "911")
+                Escribir(nc.txt_barra, "A0003")
+                Tecla(nc, Keys.F2)
+                If nc.Visible Then nc.Close()
+            End Sub)
+        End Sub)
+        Assert.True(Fila("NotaCreditoHDR", $"NumNota = '{numero}'") IsNot Nothing, String.Join("|", Mensajes))
+        Dim lotes As DataRow() = TablaServidor("NotaCreditoLOTES").Select($"NumNota = '{numero}'")
+        Assert.Equal({"L-2612"}, lotes.Select(Function(r) CStr(r("Lote"))))
+        Assert.Equal(1D, CDec(lotes(0)("Cantidad")))
+    End Sub
+
     ' A sale of two articles paid in cash through Frm_Pago (Frm_Main F6, F2) and printed on the free
     ' form, saved as the payments job saves it: its invoice number.
     Private Shared Function Vender(Optional articulo As String = "A0002") As String
