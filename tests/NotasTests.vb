@@ -274,6 +274,39 @@ Public Class NotasTests
         Assert.Equal(1D, CDec(lotes(0)("Cantidad")))
     End Sub
 
+    ' A partial credit note on a credit invoice of which 100 is still unpaid, for more than that
+    ' and less than the part paid: the unpaid 100 is cancelled and the rest is the customer's
+    ' balance in favour (refund declined).
+    <Fact>
+    Public Sub UnaNotaDeCreditoParcialSobreUnaFacturaACreditoDejaElExcesoAFavor()
+        Caja()
+        AceptarCajas()
+        CambiarServidor(Sub(ds)
+            ' Invoice 912: 901's header on credit with 100 unpaid, and its line of one A0003.
+            Dim h As DataRow = ds.Tables("FacturaHDR").NewRow(), l As DataRow = ds.Tables("FacturaLINE").NewRow()
+            h.ItemArray = ds.Tables("FacturaHDR").Select("NumFactura = 'F01-00000901'")(0).ItemArray
+            l.ItemArray = ds.Tables("FacturaLINE").Select("NumFactura = 'F01-00000901' AND NumLineas = 3")(0).ItemArray
+            h("NumFactura") = "F01-00000912" : h("NumTicketFiscal") = "00000912" : h("SaldoFinancieroDisponible") = DBNull.Value
+            h("FacturaACredito") = True : h("MontoSinAplicar") = 100D : h("MontoSinAplicarUSD") = 100D / 36.5D
+            l("NumFactura") = "F01-00000912" : l("CantidadPiezasDevueltas") = 0 : l("Devolucion") = False
+            ds.Tables("FacturaHDR").Rows.Add(h)
+            ds.Tables("FacturaLINE").Rows.Add(l)
+        End Sub)
+        Dim numero As String = Correlativo("NumActualNCPOS")
+        EnCaja("PrinterX", Sub()
+            Responder(Of FrmMensaje_AceptarCancelar)(Sub(m) m.Btn_Cancelar.PerformClick())
+            Abrir(Of Frm_NotaCredito)(Keys.F3, Sub(nc)
+                nc.Cbo_TipoNotaCredito.SelectedIndex = 0
+                ElegirFactura(nc.txt_factura, "912")
+                Escribir(nc.txt_barra, "A0003")
+                Tecla(nc, Keys.F2)
+            End Sub)
+        End Sub)
+        Dim nota As DataRow = Fila("NotaCreditoHDR", $"NumNota = '{numero}'")
+        Assert.True(nota IsNot Nothing, String.Join("|", Mensajes))
+        Assert.Equal(Math.Round(127.75D * 1.16D - 100D, 2), Math.Round(CDec(nota("MontoAplicable")), 2))
+    End Sub
+
     ' A sale of two articles paid in cash through Frm_Pago (Frm_Main F6, F2) and printed on the free
     ' form, saved as the payments job saves it: its invoice number.
     Private Shared Function Vender(Optional articulo As String = "A0002") As String
