@@ -246,7 +246,7 @@ Partial Public Class Frm_Main
                 ' Aqui no se toca
             Else
                 ' Serial/IMEI checks are skipped under the MIXTO and DESPACHO models. An exception
-                ' inside this block is swallowed, so processing continues.
+                ' inside this block stops the sale with its message.
                 If ConfigPOS.VentArticSerializado = True Or ConfigPOS.VentArticIMEI = True Then
                     Dim ValidarSerialIMEI = True
                     If Globales.DatosDocRecuperado.Rows.Count > 0 Then
@@ -265,7 +265,9 @@ Partial Public Class Frm_Main
             End If
 
         Catch ex As Exception
-
+            FrmMensaje_SoloAceptar.Show(ex.ToString, "Información del Sistema")
+            Me.KeyPreview = True
+            Exit Sub
         End Try
 
         Try
