@@ -307,6 +307,42 @@ Public Class NotasTests
         Assert.Equal(Math.Round(127.75D * 1.16D - 100D, 2), Math.Round(CDec(nota("MontoAplicable")), 2))
     End Sub
 
+    ' A partial credit note for an article the invoice sold on two lines, the first already
+    ' returned in full by an earlier note: the scanned piece goes back on the second line.
+    <Fact>
+    Public Sub UnaNotaDeCreditoParcialDevuelveLaLineaQueTienePendiente()
+        Caja()
+        AceptarCajas()
+        CambiarServidor(Sub(ds)
+            ' Invoice 913: 901's header and two lines of four A0001, the first all returned.
+            Dim h As DataRow = ds.Tables("FacturaHDR").NewRow()
+            h.ItemArray = ds.Tables("FacturaHDR").Select("NumFactura = 'F01-00000901'")(0).ItemArray
+            h("NumFactura") = "F01-00000913" : h("NumTicketFiscal") = "00000913" : h("SaldoFinancieroDisponible") = DBNull.Value
+            ds.Tables("FacturaHDR").Rows.Add(h)
+            For Each linea In {1, 2}
+                Dim l As DataRow = ds.Tables("FacturaLINE").NewRow()
+                l.ItemArray = ds.Tables("FacturaLINE").Select("NumFactura = 'F01-00000901' AND NumLineas = 1")(0).ItemArray
+                l("NumFactura") = "F01-00000913" : l("NumLineas") = linea
+                l("CantidadPiezasDevueltas") = If(linea = 1, 4, 0) : l("Devolucion") = (linea = 1)
+                ds.Tables("FacturaLINE").Rows.Add(l)
+            Next
+        End Sub)
+        Dim numero As String = Correlativo("NumActualNCPOS")
+        EnCaja("PrinterX", Sub()
+            Responder(Of FrmMensaje_AceptarCancelar)(Sub(m) m.Btn_Cancelar.PerformClick())
+            Abrir(Of Frm_NotaCredito)(Keys.F3, Sub(nc)
+                nc.Cbo_TipoNotaCredito.SelectedIndex = 0
+                ElegirFactura(nc.txt_factura, "913")
+                Escribir(nc.txt_barra, "A0001")
+                Tecla(nc, Keys.F2)
+                If nc.Visible Then nc.Close()
+            End Sub)
+        End Sub)
+        Assert.True(Fila("NotaCreditoHDR", $"NumNota = '{numero}'") IsNot Nothing, String.Join("|", Mensajes))
+        Assert.Equal(2, CInt(Fila("NotaCreditoLINE", $"NumNota = '{numero}'")("NumLineaFacturaAfectada")))
+        Assert.Equal(1D, CDec(Fila("FacturaLINE", "NumFactura = 'F01-00000913' AND NumLineas = 2")("CantidadPiezasDevueltas")))
+    End Sub
+
     ' A sale of two articles paid in cash through Frm_Pago (Frm_Main F6, F2) and printed on the free
     ' form, saved as the payments job saves it: its invoice number.
     Private Shared Function Vender(Optional articulo As String = "A0002") As String
