@@ -16,8 +16,7 @@ Partial Public Class Frm_NotaDeEntrega
     ''' </summary>
     Private Sub ModificarCeldaSeleccionada()
 
-        ' Any exception in any branch lands in the Catch below, which does nothing, so the method
-        ' just ends with focus wherever it was.
+        ' Any exception in any branch lands in the Catch below, which shows its message.
         Try
             ' Clear the authorization flag before any branch runs, so an approval left over from
             ' an earlier edit cannot open a protected editor now.
@@ -906,7 +905,7 @@ Partial Public Class Frm_NotaDeEntrega
                 End If
             End If
         Catch ex As Exception
-
+            FrmMensaje_SoloAceptar.Show(ex.Message, "Informacion del Sistema")
         End Try
 
     End Sub
