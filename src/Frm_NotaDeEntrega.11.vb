@@ -452,13 +452,14 @@ Partial Public Class Frm_NotaDeEntrega
                     ' Keeps 8 px clear on each side of the right-aligned number.
                     cellRect.Inflate(-padding, 0)
 
-                    Dim numFormatToDraw As StringFormat = New StringFormat With {
+                    Using numFormatToDraw As StringFormat = New StringFormat With {
                         .Alignment = StringAlignment.Far,
                         .LineAlignment = StringAlignment.Center
                     }
 
                     Using numFont As New Font(fontFamily, 9, FontStyle.Bold)
                         g.DrawString(numText & If(columnName = "PorcDescuento", "%", ""), numFont, brushVariable, cellRect, numFormatToDraw)
+                    End Using
                     End Using
                     e.Handled = True
                     g.SmoothingMode = savedSmoothingMode
@@ -509,13 +510,14 @@ Partial Public Class Frm_NotaDeEntrega
                     g.FillRectangle(cajaBackColor, boxRect)
 
                     'Dibuja el texto del Picker
-                    Dim sfBox As New StringFormat With {
+                    Using sfBox As New StringFormat With {
                       .Alignment = StringAlignment.Center,
                       .LineAlignment = StringAlignment.Center
                     }
 
                     Using fontBox As New Font(fontFamily, 7.5F, FontStyle.Bold)
                         g.DrawString(textoBox, fontBox, textoColor, boxRect, sfBox)
+                    End Using
                     End Using
 
                     e.Handled = True
