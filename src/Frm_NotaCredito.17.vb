@@ -453,7 +453,7 @@ Partial Public Class Frm_NotaCredito
                     Dim cellValue As Decimal = If(IsDBNull(row.Cells(colName).Value), 0D, CDec(row.Cells(colName).Value))
 
                     ' --- CONFIGURAR EL STRING FORMAT (El secreto es la alineación) ---
-                    Dim fmt As New StringFormat() With {
+                    Using fmt As New StringFormat() With {
         .Alignment = StringAlignment.Far, ' Lo inclina hacia la derecha
         .LineAlignment = StringAlignment.Center
     }
@@ -473,6 +473,7 @@ Partial Public Class Frm_NotaCredito
                         ' value in 79 px, right-aligned and centered vertically.
                         newRectangle.Inflate(-8, 0)
                         g.DrawString(valor, fuenteValor, fontColor, newRectangle, fmt)
+                    End Using
                     End Using
                     e.Handled = True
 
@@ -524,13 +525,14 @@ Partial Public Class Frm_NotaCredito
 
                     g.FillRectangle(brushFondo, rectBadge)
 
-                    Dim formatoEstado As New StringFormat() With {
+                    Using formatoEstado As New StringFormat() With {
         .Alignment = StringAlignment.Center,
         .LineAlignment = StringAlignment.Center
     }
 
                     Using fuenteEstado As New Font(familiaFuente, 7.5!, FontStyle.Bold)
                         g.DrawString(textoEstado, fuenteEstado, brushTexto, rectBadge, formatoEstado)
+                    End Using
                     End Using
 
                     e.Handled = True
