@@ -103,7 +103,8 @@ Partial Public Class Frm_NotaDeEntrega
 
 
         Catch ex As Exception
-
+            FrmMensaje_SoloAceptar.Show(ex.Message, "Información del Sistema")
+            Exit Sub
         End Try
 
         Try
@@ -118,7 +119,8 @@ Partial Public Class Frm_NotaDeEntrega
             End If
 
         Catch ex As Exception
-
+            FrmMensaje_SoloAceptar.Show(ex.Message, "Información del Sistema")
+            Exit Sub
         End Try
 
 
@@ -134,7 +136,8 @@ Partial Public Class Frm_NotaDeEntrega
                 End If
 
             Catch ex As Exception
-
+                FrmMensaje_SoloAceptar.Show(ex.Message, "Información del Sistema")
+                Exit Sub
             End Try
 
         End If
@@ -149,7 +152,8 @@ Partial Public Class Frm_NotaDeEntrega
                 End If
 
             Catch ex As Exception
-
+                FrmMensaje_SoloAceptar.Show(ex.Message, "Información del Sistema")
+                Exit Sub
             End Try
 
         End If
