@@ -284,6 +284,7 @@ Partial Public Class Frm_NotaDebito
                 ' Abrir el puerto usando el código existente para otras balanzas
                 Select Case Globales.ConfigBalanza.CodModeloBalanza
                     Case "2", "3"
+                        If PuertotCOM_Balanza2.IsOpen Then PuertotCOM_Balanza2.Close()
                         PuertotCOM_Balanza2.PortName = Globales.ConfigCaja.PuertoBal
                         PuertotCOM_Balanza2.BaudRate = Globales.ConfigBalanza.BaudRate
                         PuertotCOM_Balanza2.Parity = Globales.ConfigBalanza.Parity
