@@ -160,7 +160,7 @@ Partial Public Class Frm_NotaDebito
                             Frm_ArtAlternativos.CodAlmacen = CStr(grd_articulos.Rows(fila).Cells("CodigoAlmacen").Value)
                             Frm_ArtAlternativos.Lbl_CodCombo.Text = Combo
                             Frm_ArtAlternativos.Txt_Descripcion.Text = grd_articulos.Rows(fila).Cells("Descripcion").Value
-                            Frm_ArtAlternativos.Lbl_CodArt.Text = Combo
+                            Frm_ArtAlternativos.Lbl_CodArt.Text = CodArt
                             Frm_ArtAlternativos.CodListaArtAlt = grd_articulos.Rows(fila).Cells("CodListaArtAlt").Value
                             ' The line quantity and line number go to the dialog along with the
                             ' combo and component rows collected above.
@@ -181,7 +181,7 @@ Partial Public Class Frm_NotaDebito
                             Frm_ArtAlternativos.CodAlmacen = CStr(grd_articulos.Rows(fila).Cells("CodigoAlmacen").Value)
                             Frm_ArtAlternativos.Lbl_CodCombo.Text = Combo
                             Frm_ArtAlternativos.Txt_Descripcion.Text = grd_articulos.Rows(fila).Cells("Descripcion").Value
-                            Frm_ArtAlternativos.Lbl_CodArt.Text = Combo
+                            Frm_ArtAlternativos.Lbl_CodArt.Text = CodArt
                         End If
 
                     Else
