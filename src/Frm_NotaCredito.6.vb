@@ -634,6 +634,7 @@ Partial Public Class Frm_NotaCredito
                                 FrmNcontrol.txt_filtro.SelectAll()
                                 FrmNcontrol.txt_filtro.Focus()
                                 FrmNcontrol.ShowDialog()
+                                FrmNcontrol.Dispose()
                             Else
                                 FrmNcontrol.BringToFront()
 
