@@ -364,6 +364,7 @@ Partial Public Class Frm_NotaDebito
                                         jj.txt_filtro.SelectAll()
                                         jj.txt_filtro.Focus()
                                         jj.ShowDialog()
+                                        jj.Dispose()
                                     Else
                                         jj.BringToFront()
                                         jj.TopMost = True
@@ -552,7 +553,7 @@ Partial Public Class Frm_NotaDebito
                                     End If
                                 Else
 
-                                    Dim valEnviarADefault As String = "No se puede resolver el nombre remoto: 'api-test.novusfactura.net'"
+                                    Dim valEnviarADefault As String = "No se puede resolver el nombre remoto:"
                                     Dim HuboErorConexion As Boolean = False
                                     ' Only a connection failure is detected, by a substring match
                                     ' of the ERROR column of every row. One matching row is
