@@ -69,7 +69,7 @@ Partial Public Class Frm_NotaCredito
                             ' loyalty and payment-form discounts are rounded together. Example:
                             ' 10.12345 x 2.0004 becomes 10.1235 x 2.000 = 20.247, and subtracting
                             ' 1.00 and 0.50 leaves 18.747.
-                            MontoBase = (From c In DatosNotaCredito.Tables("LINE") Where c.Field(Of String)("CodRetISLR") = Data.ToString Select CDec(Math.Round(c.Field(Of Decimal)("Precio"), 4) * Math.Round(c.Field(Of Decimal)("Cantidad"), 3)) - (Math.Round(c.Field(Of Decimal)("MontoDescuento"), 2) + Math.Round((c.Field(Of Decimal)("MontoDescuentoFidel") + c.Field(Of Decimal)("MontoDescuentoFormPago")), 2))).Sum()
+                            MontoBase = (From c In DatosNotaCredito.Tables("LINE") Where c.Field(Of String)("CodRetISLR") = Data.ToString AndAlso c.Field(Of Boolean)("AplicaISLR") Select CDec(Math.Round(c.Field(Of Decimal)("Precio"), 4) * Math.Round(c.Field(Of Decimal)("Cantidad"), 3)) - (Math.Round(c.Field(Of Decimal)("MontoDescuento"), 2) + Math.Round((c.Field(Of Decimal)("MontoDescuentoFidel") + c.Field(Of Decimal)("MontoDescuentoFormPago")), 2))).Sum()
                             ' Only part of the base is taxable. Example: base 1000 at
                             ' PorcBaseImponible 90 gives 900, and at Porcentaje 3 that gives 27.
                             MontoBase2 = MontoBase * (Ds.Tables(0).Rows(0)("PorcBaseImponible") / 100)
@@ -108,7 +108,7 @@ Partial Public Class Frm_NotaCredito
                         If Ds.Tables(0).Rows.Count > 0 Then
                             Dim MontoBase As Decimal
                             MontoBase = 0
-                            MontoBase = (From c In DatosNotaCredito.Tables("LINE") Where c.Field(Of String)("CodRetRRMM") = Data.ToString Select CDec(Math.Round(c.Field(Of Decimal)("Precio"), 4) * Math.Round(c.Field(Of Decimal)("Cantidad"), 3)) - (Math.Round(c.Field(Of Decimal)("MontoDescuento"), 2) + Math.Round((c.Field(Of Decimal)("MontoDescuentoFidel") + c.Field(Of Decimal)("MontoDescuentoFormPago")), 2))).Sum()
+                            MontoBase = (From c In DatosNotaCredito.Tables("LINE") Where c.Field(Of String)("CodRetRRMM") = Data.ToString AndAlso c.Field(Of Boolean)("AplicaRRMM") Select CDec(Math.Round(c.Field(Of Decimal)("Precio"), 4) * Math.Round(c.Field(Of Decimal)("Cantidad"), 3)) - (Math.Round(c.Field(Of Decimal)("MontoDescuento"), 2) + Math.Round((c.Field(Of Decimal)("MontoDescuentoFidel") + c.Field(Of Decimal)("MontoDescuentoFormPago")), 2))).Sum()
 
                             MontoRetencionRRMM += FormatNumber((MontoBase * (Ds.Tables(0).Rows(0)("Porcentaje") / 100)), 2)
                             MontoRetencionRRMM_Usd = FormatNumber((MontoRetencionRRMM / Globales.ConfigPOS.TasaCambio.TasaUsd), 2)
@@ -181,7 +181,7 @@ Partial Public Class Frm_NotaCredito
             End If
 
         Catch ex As Exception
-
+            FrmMensaje_SoloAceptar.Show(ex.Message, "Información del Sistema")
         End Try
 
     End Sub
