@@ -53,7 +53,7 @@ Partial Public Class Frm_NotaDebito
 
                             ' Totalizar la base imponible aplicando descuentos
                             TotalBaseRetencion = (From c In DatosNotaDebito.Tables("LINE")
-                                                  Where c("CodRetISLR") = codigo
+                                                  Where c("CodRetISLR") = codigo AndAlso c.Field(Of Boolean)("AplicaISLR")
                                                   Select
                                                       Math.Round(c.Field(Of Decimal)("Precio"), 4) * Math.Round(c.Field(Of Decimal)("Cantidad"), 3) -
                                                       (Math.Round(c.Field(Of Decimal)("MontoDescuento"), 2) +
@@ -97,7 +97,7 @@ Partial Public Class Frm_NotaDebito
 
                             ' Totalizar la base imponible aplicando descuentos
                             BaseImponible = (From c In DatosNotaDebito.Tables("LINE")
-                                             Where c("CodRetRRMM") = codigo
+                                             Where c("CodRetRRMM") = codigo AndAlso c.Field(Of Boolean)("AplicaRRMM")
                                              Select
                                                  Math.Round(c.Field(Of Decimal)("Precio"), 4) * Math.Round(c.Field(Of Decimal)("Cantidad"), 3) -
                                                  (Math.Round(c.Field(Of Decimal)("MontoDescuento"), 2) +
