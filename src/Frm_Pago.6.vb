@@ -1220,7 +1220,8 @@ Partial Public Class Frm_Pago
                         End If
                         DeseleccionarBtnsFPago()
                     Catch ex As Exception
-
+                        DeseleccionarBtnsFPago()
+                        FrmMensaje_SoloAceptar.Show("No fue posible abrir la forma de pago: " & ex.Message, "Información del Sistema")
                     End Try
 
                 Case "Cashea"
@@ -1404,7 +1405,8 @@ Partial Public Class Frm_Pago
                         End If
                         DeseleccionarBtnsFPago()
                     Catch ex As Exception
-
+                        DeseleccionarBtnsFPago()
+                        FrmMensaje_SoloAceptar.Show("No fue posible abrir la forma de pago: " & ex.Message, "Información del Sistema")
                     End Try
 
                 ' Corporate benefit takes only the Txt_Monto amount, and no dialog opens.
@@ -1699,7 +1701,8 @@ Partial Public Class Frm_Pago
                         End If
                         DeseleccionarBtnsFPago()
                     Catch ex As Exception
-
+                        DeseleccionarBtnsFPago()
+                        FrmMensaje_SoloAceptar.Show("No fue posible abrir la forma de pago: " & ex.Message, "Información del Sistema")
                     End Try
 
                 ' Other withholdings change only the bank and the focus. The amount, dollar and
