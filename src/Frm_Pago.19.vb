@@ -50,16 +50,12 @@ Partial Public Class Frm_Pago
         End If
         ' Once Pagado reaches aPagar while IGTF is still owed, this payment is the IGTF itself.
         ' The chosen method is kept in FormaPagoIGTF and TipoCuenta, and both labels become
-        ' "IGTF". From here on, lblfp.Text = "IGTF" selects the IGTF lookup, the account at
-        ' PosicionIGTF and the CodFPagoIGTF column.
+        ' "IGTF" once the checks below pass. From then on, lblfp.Text = "IGTF" selects the IGTF
+        ' lookup, the account at PosicionIGTF and the CodFPagoIGTF column.
         If CDec(Txt_Pagado.Text) >= CDec(Txt_aPagar.Text) And CDec(Txt_IGTF.Text) > 0 Then
             FormaPagoIGTF = Lbl_FormaPago.Text
             TipoCuenta = lblfp.Text
-            Lbl_FormaPago.Text = "IGTF"
-            lblfp.Text = "IGTF"
             If ValidarIGTF(TipoCuenta, FormaPagoIGTF) = False Then
-                Lbl_FormaPago.Text = FormaPagoIGTF
-                lblfp.Text = TipoCuenta
                 Me.KeyPreview = True
                 Exit Sub
             End If
@@ -68,10 +64,6 @@ Partial Public Class Frm_Pago
         ' text. The box is then refilled with the remaining amount.
         If Not IsNumeric(Txt_Monto.Text) Then
             FrmMensaje_SoloAceptar.Show("Debe colocar un monto válido", "Información del Sistema")
-            If lblfp.Text = "IGTF" AndAlso TipoCuenta <> "" Then
-                Lbl_FormaPago.Text = FormaPagoIGTF
-                lblfp.Text = TipoCuenta
-            End If
             Txt_Monto.Text = FormatNumber(Txt_Restan.Text, 2)
             Txt_Monto.Focus()
             Me.KeyPreview = True
@@ -190,6 +182,10 @@ Salto:
                 End If
             End If
 
+        End If
+        If CDec(Txt_Pagado.Text) >= CDec(Txt_aPagar.Text) And CDec(Txt_IGTF.Text) > 0 Then
+            Lbl_FormaPago.Text = "IGTF"
+            lblfp.Text = "IGTF"
         End If
         Dim CodBanco As String = ""
         ' CodBanco stays empty when no bank is chosen, when the bank button is disabled, or when
