@@ -969,6 +969,7 @@ Reimprimir2:
                                 Frm.txt_filtro.SelectAll()
                                 Frm.txt_filtro.Focus()
                                 Frm.ShowDialog()
+                                Frm.Dispose()
                             Else
                                 Frm.BringToFront()
                                 Frm.TopMost = True
@@ -1249,7 +1250,7 @@ Reimprimir2:
                             ' A failure is treated as a connection problem only when some ERROR
                             ' text contains this name-resolution message. Like with "*" on both
                             ' sides matches it anywhere in the text, with any prefix or suffix.
-                            Dim WrongTextException As String = "No se puede resolver el nombre remoto: 'api-test.novusfactura.net'"
+                            Dim WrongTextException As String = "No se puede resolver el nombre remoto:"
                             Dim BanError As Boolean = False
 
                             For Each FilaConexError As DataRow In Ret_DT.Rows
