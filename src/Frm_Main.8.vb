@@ -277,7 +277,9 @@ Partial Public Class Frm_Main
                 Exit Sub
             End If
         Catch ex As Exception
-
+            FrmMensaje_SoloAceptar.Show(ex.ToString, "Información del Sistema")
+            Me.KeyPreview = True
+            Exit Sub
         End Try
 
         '---------VALIDACION DE REPARTIDOR--------------------------
@@ -409,7 +411,9 @@ Partial Public Class Frm_Main
                 End If
 
             Catch ex As Exception
-
+                FrmMensaje_SoloAceptar.Show(ex.ToString, "Información del Sistema")
+                Me.KeyPreview = True
+                Exit Sub
             End Try
         End If
 
@@ -431,7 +435,9 @@ Partial Public Class Frm_Main
                 End If
 
             Catch ex As Exception
-
+                FrmMensaje_SoloAceptar.Show(ex.ToString, "Información del Sistema")
+                Me.KeyPreview = True
+                Exit Sub
             End Try
         End If
 
