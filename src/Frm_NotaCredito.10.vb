@@ -182,14 +182,8 @@ Partial Public Class Frm_NotaCredito
                     DsReciboGenerado.Tables("LINE").Rows.Add(Detalle)
 
                 Catch ex As Exception
-                    Try
-                        CerrarSplashRobusto()
-                    Catch
-                    End Try
+                    RestaurarBotonesNotaCredito()
                     Ws.Timeout = 100000
-                    Btn_guardar.Enabled = True
-                    Btn_borrar.Enabled = True
-                    Btn_Cancelar.Enabled = True
 
                     FrmMensaje_SoloAceptar.Show("Error al guardar Nota de credito", "Información del Sistema")
                     MsgBox(ex.Message)

@@ -386,13 +386,7 @@ Partial Public Class Frm_NotaCredito
                                 Exit Sub
                             End If
                         Else
-                            Try
-                                CerrarSplashRobusto()
-                            Catch
-                            End Try
-                            Btn_guardar.Enabled = True
-                            Btn_borrar.Enabled = True
-                            Btn_Cancelar.Enabled = True
+                            RestaurarBotonesNotaCredito()
                             Exit Sub
                         End If
                     Catch ex As Exception
@@ -432,5 +426,15 @@ Partial Public Class Frm_NotaCredito
             Exit Sub
         End Try
 
+    End Sub
+
+    Private Sub RestaurarBotonesNotaCredito()
+        Try
+            CerrarSplashRobusto()
+        Catch
+        End Try
+        Btn_guardar.Enabled = True
+        Btn_borrar.Enabled = True
+        Btn_Cancelar.Enabled = True
     End Sub
 End Class

@@ -957,13 +957,7 @@ Partial Public Class Frm_NotaCredito
                                         Return False
                                     End If
                                 Else
-                                    Try
-                                        Globales.CerrarSplashRobusto()
-                                    Catch
-                                    End Try
-                                    Btn_guardar.Enabled = True
-                                    Btn_borrar.Enabled = True
-                                    Btn_Cancelar.Enabled = True
+                                    RestaurarBotonesNotaCredito()
                                     FrmMensaje_SoloAceptar.Show(dt.Tables("Error").Rows(0)("message"), "Información del Sitema")
                                     Return False
                                 End If
@@ -1015,13 +1009,7 @@ Partial Public Class Frm_NotaCredito
 
                             ' This line is reached only when no error row was a connection
                             ' failure.
-                            Try
-                                Globales.CerrarSplashRobusto()
-                            Catch
-                            End Try
-                            Btn_guardar.Enabled = True
-                            Btn_borrar.Enabled = True
-                            Btn_Cancelar.Enabled = True
+                            RestaurarBotonesNotaCredito()
                             FrmMensaje_SoloAceptar.Show(dt.Tables("Error").Rows(0)("message"), "Información del Sitema")
                             Return False
                         End If
