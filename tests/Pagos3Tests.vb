@@ -122,7 +122,9 @@ Public Class Pagos3Tests
                                                       If a.Visible Then a.Btn_Cancelar.PerformClick()
                                                   End Sub)
         Next
-        Dim numero As String = Vender(4, Sub(f)
+        ' One more article (43.80 Bs, over 1 USD) per dollar of balance keeps the sale above both parts,
+        ' whatever advances earlier tests left the customer.
+        Dim numero As String = Vender(4 + CInt(Math.Ceiling(saldo)), Sub(f)
                                              f.Btn_PagoNotaCredito.PerformClick()
                                              EVSAZA.My.MyProject.Forms.Frm_PagoAnticipoCliente = Nothing
                                              f.Btn_PagoNotaCredito.PerformClick()
