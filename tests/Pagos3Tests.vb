@@ -113,8 +113,16 @@ Public Class Pagos3Tests
     ' in cash, and the sale takes the whole balance off the customer's balance history.
     <Fact>
     Public Sub ElAnticipoPagaUnaVentaEnDosPartes()
+        ' Earlier tests move the customer's advances: one history row brings his balance back to the seed's
+        ' 5 USD, so both halves fit the 4-article sale.
         Dim saldo As Decimal = TablaServidor("AnticiposHIST").Select("CodCliente = 'V12345678'").Sum(Function(r) CDec(r("MontoUSD")))
-        Dim parte As Decimal = Math.Floor(saldo * 50) / 100
+        If saldo <> 5D Then CambiarServidor(Sub(ds)
+                                                Dim h As DataTable = ds.Tables("AnticiposHIST"), r As DataRow = h.NewRow()
+                                                r.ItemArray = h.Select("CodCliente = 'V12345678'")(0).ItemArray
+                                                r("NumDoc") = "RA02-00000099" : r("MontoUSD") = 5D - saldo
+                                                h.Rows.Add(r)
+                                            End Sub)
+        Dim parte As Decimal = 2.5D
         For i As Integer = 1 To 2
             Responder(Of Frm_PagoAnticipoCliente)(Sub(a)
                                                       a.Txt_Montous.Text = FormatNumber(parte, 2)
@@ -122,9 +130,7 @@ Public Class Pagos3Tests
                                                       If a.Visible Then a.Btn_Cancelar.PerformClick()
                                                   End Sub)
         Next
-        ' One more article (43.80 Bs, over 1 USD) per dollar of balance keeps the sale above both parts,
-        ' whatever advances earlier tests left the customer.
-        Dim numero As String = Vender(4 + CInt(Math.Ceiling(saldo)), Sub(f)
+        Dim numero As String = Vender(4, Sub(f)
                                              f.Btn_PagoNotaCredito.PerformClick()
                                              EVSAZA.My.MyProject.Forms.Frm_PagoAnticipoCliente = Nothing
                                              f.Btn_PagoNotaCredito.PerformClick()
