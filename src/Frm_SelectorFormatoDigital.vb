@@ -15,15 +15,16 @@ Public Class Frm_SelectorFormatoDigital
 
     ''' <summary>
     ''' Shows the dialog modally, then copies the shared result into the terminal settings. The
-    ''' shared fields are never reset, so the values from an earlier accepted call carry over if
-    ''' this one closes without accepting.
+    ''' accept flag is reset before each call, and the settings are only updated when this call
+    ''' is accepted.
     ''' </summary>
     Public Shadows Function Show(ByRef Moneda As String) As Integer
         SelectorFormatoDigital = New Frm_SelectorFormatoDigital
         SelectorFormatoDigital.TopMost = True
         SelectorFormatoDigital.StartPosition = FormStartPosition.CenterScreen
+        IdBoton = 0
         SelectorFormatoDigital.ShowDialog()
-        Globales.ConfigPOS.FormatoDigital = ValorFormato
+        If IdBoton = 1 Then Globales.ConfigPOS.FormatoDigital = ValorFormato
         Return IdBoton
     End Function
 
@@ -36,8 +37,8 @@ Public Class Frm_SelectorFormatoDigital
         Cbo_Formato.ValueMember = "id"
         Cbo_Formato.DropDownStyle = ComboBoxStyle.DropDownList
         ' DropDownList has no empty entry, so index 0 preselects the first format. With an empty
-        ' table this assignment throws.
-        Cbo_Formato.SelectedIndex = 0
+        ' table nothing is preselected.
+        If Tabla.Rows.Count > 0 Then Cbo_Formato.SelectedIndex = 0
     End Sub
 
     Private Sub Btn_Aceptar_Click(sender As Object, e As EventArgs) Handles Btn_Aceptar.Click
