@@ -6,9 +6,11 @@ Public Class Frm_SelectorMonedaFormaLibre
     Private Shared SelectorMonedaFormaLibre As Frm_SelectorMonedaFormaLibre
     ''' <summary>
     ''' Opens a fresh modal instance rather than Me; the choice comes back through the Shared
-    ''' fields, which this call does not reset. Returns 1 once a currency is accepted.
+    ''' fields. Returns 1 once a currency is accepted; only then is Moneda changed, so a dialog
+    ''' closed without accepting leaves the caller's default.
     ''' </summary>
     Public Function Show(ByRef Moneda As String) As Integer
+        IdBoton = 0
 
         SelectorMonedaFormaLibre = New Frm_SelectorMonedaFormaLibre
 
@@ -16,7 +18,7 @@ Public Class Frm_SelectorMonedaFormaLibre
         SelectorMonedaFormaLibre.StartPosition = FormStartPosition.CenterScreen
         SelectorMonedaFormaLibre.ShowDialog()
 
-        Moneda = ValorMoneda
+        If IdBoton = 1 Then Moneda = ValorMoneda
 
         Return IdBoton
     End Function
