@@ -7,6 +7,7 @@ Imports System.IO
 Public Class Frm_SelectorProducto
     Public Caso As String = ""
     Dim DatosArticulos As New DataSet
+    Dim SeleccionUMCancelada As Boolean
     ''' <summary>
     ''' IdBoton is shared and is the dialog's result: 1 for Aceptar, 2 for Cancelar. A dialog closed
     ''' any other way returns the value left by the previous use.
@@ -189,12 +190,17 @@ Public Class Frm_SelectorProducto
                 End If
             End If
         Catch ex As Exception
-
+            MensajeLocal("Error al cargar los datos del artículo: " & ex.Message, 1)
         End Try
     End Sub
     Private Sub Btn_Aceptar_Click(sender As Object, e As EventArgs) Handles Btn_Aceptar.Click
 
         Dim UndMed As String = ""
+        If DatosArticulos.Tables.Count = 0 OrElse DatosArticulos.Tables(0).Rows.Count = 0 Then
+            MensajeLocal("No se encontraron datos del artículo", 1)
+            Txt_Cantidad.Focus()
+            Exit Sub
+        End If
         Select Case Caso
             Case "FACTURA"
                 ' The quantity checks are skipped only for a weighable item (Pesable other than
@@ -239,6 +245,7 @@ Public Class Frm_SelectorProducto
                 ' DatosArticulos with a freshly fetched DataSet. Combos skip it, so their UndMed
                 ' stays "".
                 If DatosArticulos.Tables(0).Rows(0).Item("NomGrpArticulo") <> "COMBO" Then VerificarSeleccionUM(UndMed)
+                If SeleccionUMCancelada Then Exit Sub
                 If DatosArticulos.Tables(0).Rows(0).Item("ArtInv") Then
                     Dim CantidadStock As Decimal = 0D
                     ' The stock is compared in base units. For example, 3 in a unit with FactorUM
@@ -413,6 +420,7 @@ Public Class Frm_SelectorProducto
                 End If
 
                 If DatosArticulos.Tables(0).Rows(0).Item("NomGrpArticulo") <> "COMBO" Then VerificarSeleccionUM(UndMed)
+                If SeleccionUMCancelada Then Exit Sub
                 If DatosArticulos.Tables(0).Rows(0).Item("ArtInv") Then
 
                 End If
@@ -512,6 +520,7 @@ Public Class Frm_SelectorProducto
                 End If
 
                 If DatosArticulos.Tables(0).Rows(0).Item("NomGrpArticulo") <> "COMBO" Then VerificarSeleccionUM(UndMed)
+                If SeleccionUMCancelada Then Exit Sub
                 If DatosArticulos.Tables(0).Rows(0).Item("ArtInv") Then
                     Dim CantidadStock As Decimal = 0D
                     CantidadStock = CDec(Txt_Cantidad.Text) * CDec(DatosArticulos.Tables(0).Rows(0).Item("FactorUM"))
@@ -656,6 +665,7 @@ Public Class Frm_SelectorProducto
                 End If
 
                 If DatosArticulos.Tables(0).Rows(0).Item("NomGrpArticulo") <> "COMBO" Then VerificarSeleccionUM(UndMed)
+                If SeleccionUMCancelada Then Exit Sub
                 If DatosArticulos.Tables(0).Rows(0).Item("ArtInv") Then
                     Dim CantidadStock As Decimal = 0D
                     CantidadStock = CDec(Txt_Cantidad.Text) * CDec(DatosArticulos.Tables(0).Rows(0).Item("FactorUM"))
@@ -892,9 +902,11 @@ Public Class Frm_SelectorProducto
 
         Using ms As New MemoryStream(imageBytes, 0, imageBytes.Length)
             ' Crear la imagen desde el stream
-            Dim imageResult As Image = Image.FromStream(ms, True)
+            Using imageOrigen As Image = Image.FromStream(ms, True)
+                Dim imageResult As Image = New Bitmap(imageOrigen)
 
-            Return imageResult
+                Return imageResult
+            End Using
         End Using
     End Function
     Private Sub CargarImagenRepositorio()
@@ -909,9 +921,10 @@ Public Class Frm_SelectorProducto
     ''' <summary>
     ''' This sets UndMed from UMVenta. When the article's group has more than one unit and
     ''' PreguntarUndMedAgregar is on, the user chooses first. If the user cancels, UndMed keeps its
-    ''' incoming value and FactorUM is not changed.
+    ''' incoming value, FactorUM is not changed and SeleccionUMCancelada stops the accept handler.
     ''' </summary>
     Private Sub VerificarSeleccionUM(ByRef UndMed As String)
+        SeleccionUMCancelada = False
         If ConfigPOS.VentaPorUndMed = False Then
             UndMed = DatosArticulos.Tables(0).Rows(0).Item("UMVenta")
             ' Forcing the factor to 1 makes the stock check compare the typed quantity as is.
@@ -928,6 +941,7 @@ Public Class Frm_SelectorProducto
                     If SeleccionarUndMed(DatosArticulos) Then
                         UndMed = DatosArticulos.Tables(0).Rows(0).Item("UMVenta")
                     Else
+                        SeleccionUMCancelada = True
                         Txt_Cantidad.Focus()
                         Exit Sub
                     End If
