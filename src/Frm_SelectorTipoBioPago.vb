@@ -10,6 +10,7 @@ Public Class Frm_SelectorTipoBioPago
     ''' Escape, 1 for manual, 2 for the gateway.
     ''' </summary>
     Public Overloads Function Show(ByVal Caso As Object) As Integer
+        IdBoton = 0
         nuevoTipoPagoMovil = New Frm_SelectorTipoBioPago
         nuevoTipoPagoMovil.Caso = Caso
         nuevoTipoPagoMovil.StartPosition = FormStartPosition.CenterScreen
