@@ -11,6 +11,7 @@ Public Class Frm_SelectorTipoCashea
     ''' payment gateway. Caso is kept as a String and chooses the audit text.
     ''' </summary>
     Public Overloads Function Show(ByVal Caso As Object) As Integer
+        IdBoton = 0
         nuevoTipoCashea = New Frm_SelectorTipoCashea()
         nuevoTipoCashea.Caso = Caso
         nuevoTipoCashea.StartPosition = FormStartPosition.CenterScreen
