@@ -3,6 +3,7 @@ Public Class Frm_SelectorTipoPagoMovil
     Private Shared nuevoTipoPagoMovil As Frm_SelectorTipoPagoMovil
     Private Shared IdBoton As Integer = 0
     Public Function Show(Caso As Object) As Integer
+        IdBoton = 0
         nuevoTipoPagoMovil = New Frm_SelectorTipoPagoMovil()
         nuevoTipoPagoMovil.Caso = CStr(Caso)
         nuevoTipoPagoMovil.StartPosition = FormStartPosition.CenterScreen
@@ -14,7 +15,7 @@ Public Class Frm_SelectorTipoPagoMovil
         nuevoTipoPagoMovil.Dispose()
 
         ' Returns 0 for Escape, 1 for manual and 2 for the payment gateway. IdBoton is Shared and
-        ' is not reset here, so any other exit returns the value left by an earlier call.
+        ' is reset at the start of each call, so any other exit returns 0.
         Return IdBoton
     End Function
 
