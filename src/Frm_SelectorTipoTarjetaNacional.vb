@@ -21,6 +21,7 @@ Public Class Frm_SelectorTipoTarjetaNacional
     ''' </summary>
     Public Shadows Function Show(ByVal Caso As Object) As Integer 'este es el tipo por defecto Object
 
+        IdBoton = 0
         nuevoTipoPagoMovil = New Frm_SelectorTipoTarjetaNacional
         nuevoTipoPagoMovil.Caso = Caso
         nuevoTipoPagoMovil.StartPosition = FormStartPosition.CenterScreen
