@@ -5,7 +5,7 @@ Public Class Frm_SelectorTipoTarjetaOM
     Public Caso As String
     ''' <summary>
     ''' Shared so the result outlives the disposed dialog: 0 for Escape, 1 for manual entry, 2 for
-    ''' the gateway. Show never resets it.
+    ''' the gateway. Show resets it to 0 before each dialog.
     ''' </summary>
     Private Shared IdBoton As Integer = 0
     Private Shared nuevoTipoPagoMovil As Frm_SelectorTipoTarjetaOM
@@ -16,6 +16,7 @@ Public Class Frm_SelectorTipoTarjetaOM
         nuevoTipoPagoMovil = New Frm_SelectorTipoTarjetaOM
         nuevoTipoPagoMovil.Caso = CStr(Caso)
         nuevoTipoPagoMovil.StartPosition = FormStartPosition.CenterScreen
+        IdBoton = 0
         nuevoTipoPagoMovil.ShowDialog()
         ' A form shown with ShowDialog is not disposed by Close, so it is disposed here.
         nuevoTipoPagoMovil.Dispose()
@@ -63,6 +64,8 @@ Public Class Frm_SelectorTipoTarjetaOM
                 Frm_Autorizacion.Caso = "APLICAR FORMA DE PAGO"
                 Frm_Autorizacion.lbl_Permiso.Text = "VALIDAR TARJETA OM MANUAL"
                 Frm_Autorizacion.TopMost = True
+                Frm_Autorizacion.Hide()
+                Frm_Autorizacion.ShowDialog()
             End If
 
             If Not Autorizado Then
