@@ -22,6 +22,7 @@ Public Class Frm_SelectorTipoTranferenciaInternacional
         nuevoTipoPagoMovil.Caso = Caso
 
         nuevoTipoPagoMovil.StartPosition = FormStartPosition.CenterScreen
+        IdBoton = 0
         nuevoTipoPagoMovil.ShowDialog()
         nuevoTipoPagoMovil.Dispose()
 
