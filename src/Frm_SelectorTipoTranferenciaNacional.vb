@@ -5,7 +5,7 @@ Public Class Frm_SelectorTipoTranferenciaNacional
     Private Shared nuevoTipoPagoMovil As Frm_SelectorTipoTranferenciaNacional
     ''' <summary>
     ''' Shared so that Show can still return the choice after the dialog instance is disposed: 0
-    ''' means cancelled with Escape, 1 manual, 2 payment gateway.
+    ''' means cancelled (Escape or closing the window), 1 manual, 2 payment gateway.
     ''' </summary>
     Private Shared IdBoton As Integer = 0
     ''' <summary>
@@ -13,6 +13,7 @@ Public Class Frm_SelectorTipoTranferenciaNacional
     ''' not through Me.
     ''' </summary>
     Public Overloads Function Show(ByVal Caso As Object) As Integer
+        IdBoton = 0
         nuevoTipoPagoMovil = New Frm_SelectorTipoTranferenciaNacional()
         nuevoTipoPagoMovil.Caso = Caso
         nuevoTipoPagoMovil.StartPosition = FormStartPosition.CenterScreen
