@@ -151,7 +151,7 @@ Public Class Frm_Seriales
 
     Private Sub Btn_Agregar_Click(sender As Object, e As EventArgs) Handles Btn_Agregar.Click
         If Txt_Serial.TextLength > 0 Then
-            AgregarSerial(Txt_Serial.Text, "")
+            AgregarSerial(IIf(ArtSerializado = True, Txt_Serial.Text, ""), IIf(ArtIMEI = True, Txt_Serial.Text, ""))
         Else
             FrmMensaje_SoloAceptar.Show("Por favor indique un número de serie", "Información de Sistema")
         End If
@@ -161,7 +161,7 @@ Public Class Frm_Seriales
         If e.KeyCode <> Keys.Enter Then Exit Sub
         If Txt_Serial.TextLength > 0 Then
             ' The typed text goes into the serial slot, the IMEI slot or both, depending on the
-            ' article flags. Btn_Agregar passes it only as a serial.
+            ' article flags. Btn_Agregar passes it the same way.
             AgregarSerial(IIf(ArtSerializado = True, Txt_Serial.Text, ""), IIf(ArtIMEI = True, Txt_Serial.Text, ""))
         Else
             FrmMensaje_SoloAceptar.Show("Por favor indique un número de serie", "Información de Sistema")
@@ -244,7 +244,7 @@ Public Class Frm_Seriales
 
 
             ' This is reached only when the serial lookup found nothing. IMEI is still the
-            ' argument as passed, which is the typed text when Enter was used.
+            ' argument as passed, which is the typed text.
             If Not Existe Then
                 SerialIMEI_Search = Ws.Buscar_IMEISerial_Articulo(Me.CodArticulo, IMEI)
                 If SerialIMEI_Search.Tables.Count > 0 Then
