@@ -99,7 +99,7 @@ Public Class Frm_SerialesNC
 
     Private Sub Btn_Agregar_Click(sender As Object, e As EventArgs) Handles Btn_Agregar.Click
         If Txt_Serial.TextLength > 0 Then
-            AgregarSerial(Txt_Serial.Text, "")
+            AgregarSerial(If(ArtSerializado = True, Txt_Serial.Text, ""), If(ArtIMEI = True, Txt_Serial.Text, ""))
         Else
             FrmMensaje_SoloAceptar.Show("Por favor indique un número de serie", "Información de Sistema")
             Exit Sub
@@ -110,7 +110,7 @@ Public Class Frm_SerialesNC
         If e.KeyCode = Keys.Enter Then
             If Txt_Serial.TextLength > 0 Then
                 ' Enter puts the typed text into Serial, IMEI or both according to the article
-                ' flags. The Agregar button always passes it as Serial.
+                ' flags. The Agregar button does the same.
                 AgregarSerial(If(ArtSerializado = True, Txt_Serial.Text, ""), If(ArtIMEI = True, Txt_Serial.Text, ""))
             Else
                 FrmMensaje_SoloAceptar.Show("Por favor indique un número de serie", "Información de Sistema")
@@ -137,18 +137,18 @@ Public Class Frm_SerialesNC
             ' Only invoice rows with Devuelto false match, so an item already returned cannot be
             ' entered again. False is formatted as the literal False, which the filter accepts as
             ' a boolean.
-            Dim Rows_Factura() As DataRow = Frm_NotaCredito.DatosFactura.Tables("SERIAL").Select(String.Format("CodArticulo='{0}' and Serial = '{1}' and Devuelto = {2}", CodArticulo, Serial, False))
+            Dim Rows_Factura() As DataRow = Frm_NotaCredito.DatosFactura.Tables("SERIAL").Select(String.Format("CodArticulo='{0}' and Serial = '{1}' and Devuelto = {2}", CodArticulo, EscaparFiltro(Serial), False))
             If Rows_Factura.Count > 0 Then
                 Encontrado = True
                 ' The paired value comes from the invoice, so the stored row always holds both
                 ' serial and IMEI.
                 IMEI = Rows_Factura.First()("IMEI")
 
-                rows = DtSeriales.Select(String.Format("Serial = '{0}'", Serial))
+                rows = DtSeriales.Select(String.Format("Serial = '{0}'", EscaparFiltro(Serial)))
                 ' Counts uses of this serial on other lines of the note. It blocks the serial only
                 ' when it is not already in this dialog's list. If it is in the list, the check at
                 ' the end rejects it.
-                CantModificacionIMEI = Frm_NotaCredito.DatosNotaCredito.Tables("SERIAL").Select(String.Format("CodArticulo='{0}' and Serial = '{1}' and NroLineaNotaCred <> {2}", CodArticulo, Serial, NLinea)).Count()
+                CantModificacionIMEI = Frm_NotaCredito.DatosNotaCredito.Tables("SERIAL").Select(String.Format("CodArticulo='{0}' and Serial = '{1}' and NroLineaNotaCred <> {2}", CodArticulo, EscaparFiltro(Serial), NLinea)).Count()
                 If rows.Count = 0 And CantModificacionIMEI > 0 Then
                     FrmMensaje_SoloAceptar.Show("El número de serie ya se encuentra agregado", "Información del sistema")
                     Txt_Serial.Text = ""
@@ -157,13 +157,13 @@ Public Class Frm_SerialesNC
             End If
             ' When the text did not match as a serial, it is tried as an IMEI.
             If Encontrado = False Then
-                Rows_Factura = Frm_NotaCredito.DatosFactura.Tables("SERIAL").Select(String.Format("CodArticulo='{0}' and IMEI = '{1}' and Devuelto = {2}", CodArticulo, IMEI, False))
+                Rows_Factura = Frm_NotaCredito.DatosFactura.Tables("SERIAL").Select(String.Format("CodArticulo='{0}' and IMEI = '{1}' and Devuelto = {2}", CodArticulo, EscaparFiltro(IMEI), False))
                 If Rows_Factura.Count > 0 Then
                     Encontrado = True
                     Serial = Rows_Factura.First()("Serial")
 
-                    rows = DtSeriales.Select(String.Format("IMEI = '{0}'", IMEI))
-                    CantModificacionSerial = Frm_NotaCredito.DatosNotaCredito.Tables("SERIAL").Select(String.Format("CodArticulo='{0}' and IMEI = '{1}' and NroLineaNotaCred <> {2}", CodArticulo, IMEI, NLinea)).Count
+                    rows = DtSeriales.Select(String.Format("IMEI = '{0}'", EscaparFiltro(IMEI)))
+                    CantModificacionSerial = Frm_NotaCredito.DatosNotaCredito.Tables("SERIAL").Select(String.Format("CodArticulo='{0}' and IMEI = '{1}' and NroLineaNotaCred <> {2}", CodArticulo, EscaparFiltro(IMEI), NLinea)).Count
                     If rows.Count = 0 And CantModificacionSerial > 0 Then
                         FrmMensaje_SoloAceptar.Show("El número de serie ya se encuentra agregado", "Información del sistema")
                         Txt_Serial.Text = ""
@@ -178,7 +178,7 @@ Public Class Frm_SerialesNC
                 Exit Sub
             End If
         ElseIf (ArtSerializado = True And ArtIMEI = False) Then
-            Dim Rows_Factura() As DataRow = Frm_NotaCredito.DatosFactura.Tables("SERIAL").Select(String.Format("CodArticulo='{0}' and Serial = '{1}' and Devuelto = {2}", CodArticulo, Serial, False))
+            Dim Rows_Factura() As DataRow = Frm_NotaCredito.DatosFactura.Tables("SERIAL").Select(String.Format("CodArticulo='{0}' and Serial = '{1}' and Devuelto = {2}", CodArticulo, EscaparFiltro(Serial), False))
             If Rows_Factura.Count > 0 Then
                 IMEI = Rows_Factura.First()("IMEI")
             Else
@@ -186,15 +186,15 @@ Public Class Frm_SerialesNC
                 Txt_Serial.Text = ""
                 Exit Sub
             End If
-            rows = DtSeriales.Select(String.Format("Serial = '{0}'", Serial))
-            Dim CantModificacionSerial As Integer = Frm_NotaCredito.DatosNotaCredito.Tables("SERIAL").Select(String.Format("CodArticulo='{0}' and Serial = '{1}' and NroLineaNotaCred <> {2}", CodArticulo, Serial, NLinea)).Count()
+            rows = DtSeriales.Select(String.Format("Serial = '{0}'", EscaparFiltro(Serial)))
+            Dim CantModificacionSerial As Integer = Frm_NotaCredito.DatosNotaCredito.Tables("SERIAL").Select(String.Format("CodArticulo='{0}' and Serial = '{1}' and NroLineaNotaCred <> {2}", CodArticulo, EscaparFiltro(Serial), NLinea)).Count()
             If rows.Count = 0 And CantModificacionSerial > 0 Then
                 FrmMensaje_SoloAceptar.Show("El número de serie ya se encuentra agregado", "Información del sistema")
                 Txt_Serial.Text = ""
                 Exit Sub
             End If
         Else
-            Dim Rows_Factura() As DataRow = Frm_NotaCredito.DatosFactura.Tables("SERIAL").Select(String.Format("CodArticulo='{0}' and IMEI = '{1}' and Devuelto = {2}", CodArticulo, IMEI, False))
+            Dim Rows_Factura() As DataRow = Frm_NotaCredito.DatosFactura.Tables("SERIAL").Select(String.Format("CodArticulo='{0}' and IMEI = '{1}' and Devuelto = {2}", CodArticulo, EscaparFiltro(IMEI), False))
             If Rows_Factura.Count > 0 Then
                 Serial = Rows_Factura.First()("Serial")
             Else
@@ -203,8 +203,8 @@ Public Class Frm_SerialesNC
                 Exit Sub
             End If
 
-            rows = DtSeriales.Select(String.Format("IMEI = '{0}'", IMEI))
-            Dim CantModificacionSerial As Integer = Frm_NotaCredito.DatosNotaCredito.Tables("SERIAL").Select(String.Format("CodArticulo='{0}' and IMEI = '{1}' and NroLineaNotaCred <> {2}", CodArticulo, IMEI, NLinea)).Count()
+            rows = DtSeriales.Select(String.Format("IMEI = '{0}'", EscaparFiltro(IMEI)))
+            Dim CantModificacionSerial As Integer = Frm_NotaCredito.DatosNotaCredito.Tables("SERIAL").Select(String.Format("CodArticulo='{0}' and IMEI = '{1}' and NroLineaNotaCred <> {2}", CodArticulo, EscaparFiltro(IMEI), NLinea)).Count()
             If rows.Count = 0 And CantModificacionSerial > 0 Then
                 FrmMensaje_SoloAceptar.Show("El número de serie ya se encuentra agregado", "Información del sistema")
                 Txt_Serial.Text = ""
@@ -322,4 +322,9 @@ Public Class Frm_SerialesNC
         Me.Close()
         Me.Dispose()
     End Sub
+
+    Private Function EscaparFiltro(ByVal Valor As String) As String
+        If Valor Is Nothing Then Return Valor
+        Return Valor.Replace("'", "''")
+    End Function
 End Class
