@@ -206,6 +206,7 @@ Public Class Frm_SerialesNotaDebito
                                 Txt_Serial.Text = ""
                                 Exit Sub
                             End If
+                            SerialValido = True
                         End If
                     End If
 
@@ -370,7 +371,7 @@ Public Class Frm_SerialesNotaDebito
             DtSeriales.AcceptChanges()
 
         Catch ex As Exception
-
+            FrmMensaje_SoloAceptar.Show("Error al eliminar: " & ex.Message, "Información del sistema")
         End Try
     End Sub
 
