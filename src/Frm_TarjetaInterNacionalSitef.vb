@@ -160,7 +160,7 @@ Public Class Frm_TarjetaInterNacionalSitef
                         If .Item("resultado").ToString.Trim.ToUpper = "Transaccion aprobada".ToUpper Then
                             ' Ticket lines are separated by LF alone and are converted to CRLF for
                             ' printing.
-                            Dim ImpresionVoucher As String = .Item("Ticket").ToString.Replace(vbLf, vbCrLf)
+                            Dim ImpresionVoucher As String = Convert.ToString(.Item("Ticket")).Replace(vbLf, vbCrLf)
 
                             ' "S" always prints the voucher and then offers a copy. "P" asks
                             ' before the voucher and before the copy. Any other setting prints
@@ -196,7 +196,7 @@ Public Class Frm_TarjetaInterNacionalSitef
                                        FormatNumber(CType(Me.Txt_monto.Text, Decimal) / ConfigPOS.TasaCambio.TasaUsd, -1)
                                     )
                                     Frm_Pago.Txt_NroTransaccion.Text = .Item("NrOperac").ToString
-                                    Frm_Pago.Txt_Lote.Text = .Item("Lote").ToString
+                                    Frm_Pago.Txt_Lote.Text = Convert.ToString(.Item("Lote"))
                                     Frm_Pago.Lbl_Banco.Text = "MERCANTIL"
                                     ' The caller's add button runs only after its fields are
                                     ' filled, and before this dialog closes.
@@ -209,14 +209,14 @@ Public Class Frm_TarjetaInterNacionalSitef
                                        FormatNumber(CType(Me.Txt_monto.Text, Decimal) / ConfigPOS.TasaCambio.TasaUsd, -1)
                                     )
                                     Frm_PagoCred.Txt_NroTransaccion.Text = .Item("NrOperac").ToString
-                                    Frm_PagoCred.Txt_Lote.Text = .Item("Lote").ToString
+                                    Frm_PagoCred.Txt_Lote.Text = Convert.ToString(.Item("Lote"))
                                     Frm_PagoCred.Lbl_Banco.Text = "MERCANTIL"
                                     Frm_PagoCred.Btn_Agregar.PerformClick()
                                 Case "3"
                                     Frm_CargarAnticipo.Txt_MontoBs.Text = FormatNumber(CType(Me.Txt_monto.Text, Decimal), 2)
                                     Frm_CargarAnticipo.Txt_MontoUsd.Text = FormatNumber(CType(Me.Txt_monto.Text, Decimal) / ConfigPOS.TasaCambio.TasaUsd, -1)
                                     Frm_CargarAnticipo.Txt_NroTransaccion.Text = .Item("NrOperac").ToString
-                                    Frm_CargarAnticipo.txt_lote.Text = .Item("Lote").ToString
+                                    Frm_CargarAnticipo.txt_lote.Text = Convert.ToString(.Item("Lote"))
                                     Frm_CargarAnticipo.Lbl_Banco.Text = "MERCANTIL"
                                     Frm_CargarAnticipo.Btn_Agregar.PerformClick()
                             End Select
