@@ -24,7 +24,7 @@ Public Class Frm_TransfInternacionalMegasoft
                 Txt_Monto.Focus()
             Case "3"
                 Txt_Monto.Text = Frm_CargarAnticipo.Txt_MontoBs.Text
-                Txt_MontoUSD.Text = FormatNumber(CDec(Frm_CargarAnticipo.Txt_MontoUsd.Text) / ConfigPOS.TasaCambio.TasaUsd, 2)
+                Txt_MontoUSD.Text = FormatNumber(CDec(Frm_CargarAnticipo.Txt_MontoUsd.Text), 2)
                 Txt_Monto.Focus()
         End Select
     End Sub
