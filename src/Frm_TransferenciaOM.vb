@@ -328,7 +328,7 @@ Public Class Frm_TransferenciaOM
                         End If
                     End If
                 End If
-                txt_tpagar.Text = Convert.ToDouble(CDec(Txt_Montous.Text)) + Convert.ToDouble(FormatNumber(((CDec(Frm_Pago.Txt_Usd1.Text) * ConfigPOS.IGTF.PorcIGTF) / 100), 2))
+                txt_tpagar.Text = If(PagoTotalIGTFTransf OrElse Not (ConfigEmpresa.IGTF And ConfigCaja.IGTFCaja), Convert.ToDouble(CDec(Txt_Montous.Text)), Convert.ToDouble(CDec(Txt_Montous.Text)) + Convert.ToDouble(FormatNumber(((CDec(Frm_Pago.Txt_Usd1.Text) * ConfigPOS.IGTF.PorcIGTF) / 100), 2)))
 
 
             Case "2"
@@ -361,7 +361,7 @@ Public Class Frm_TransferenciaOM
                         End If
                     End If
                 End If
-                txt_tpagar.Text = Convert.ToDouble(CDec(Txt_Montous.Text)) + Convert.ToDouble(FormatNumber(((CDec(Frm_PagoCred.Txt_Usd1.Text) * ConfigPOS.IGTF.PorcIGTF) / 100), 2))
+                txt_tpagar.Text = If(PagoTotalIGTFTransf OrElse Not (ConfigEmpresa.IGTF And ConfigCaja.IGTFCaja), Convert.ToDouble(CDec(Txt_Montous.Text)), Convert.ToDouble(CDec(Txt_Montous.Text)) + Convert.ToDouble(FormatNumber(((CDec(Frm_PagoCred.Txt_Usd1.Text) * ConfigPOS.IGTF.PorcIGTF) / 100), 2)))
 
             Case "3"
                 ' Advance payments get a cap so large that the limit check does not restrict them.
@@ -375,7 +375,7 @@ Public Class Frm_TransferenciaOM
         MontoOriginal = CDec(Txt_Montous.Text)
 
         Txt_comentario.Text = ""
-        Cmb_bancos.SelectedItem = -1
+        Cmb_bancos.SelectedIndex = -1
         Txt_NtransaccionUSD.Text = ""
 
     End Sub
