@@ -148,7 +148,7 @@ Public Class Frm_Ubicaciones
                 Frm_Monto.Text = "Ingrese Cantidad"
                 Frm_Monto.txt_filtro.MaxLength = 10
                 Frm_Monto.Lbl_nombre.Text = "Cantidad"
-                Frm_Monto.PermiteDecimal = False
+                Frm_Monto.PermiteDecimal = PermiteDecimal
                 Frm_Monto.Caso = "CANTIDAD_UBICACION"
                 Frm_Monto.Label1.Text = Txt_CodUbicacion.Text
                 ' The suggested quantity is what is still unassigned. For example, CantidadMax 10
@@ -170,13 +170,15 @@ Public Class Frm_Ubicaciones
                 Frm_Monto.Text = "Ingrese Cantidad"
                 Frm_Monto.txt_filtro.MaxLength = 10
                 Frm_Monto.Lbl_nombre.Text = "Cantidad"
-                Frm_Monto.PermiteDecimal = False
+                Frm_Monto.PermiteDecimal = PermiteDecimal
                 Frm_Monto.txt_filtro.Enabled = True
                 Frm_Monto.Caso = "CANTIDAD_UBICACION"
                 Frm_Monto.Label1.Text = Txt_CodUbicacion.Text
                 Frm_Monto.txt_filtro.Text = FormatNumber(CantidadMax - (From Fila In Ubicaciones
                                         Select Fila.Field(Of Decimal)("Cantidad")).Sum(), IIf(PermiteDecimal = True, 2, 0))
                 Frm_Monto.txt_filtro.TextAlign = HorizontalAlignment.Right
+                Frm_Monto.CantidadMax = CantidadMax
+                Frm_Monto.ExistenciaLote = ExistenciaUbicacion
                 Frm_Monto.txt_filtro.SelectAll()
                 Frm_Monto.txt_filtro.Focus()
             End If
