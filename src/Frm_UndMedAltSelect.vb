@@ -73,7 +73,7 @@ Public Class Frm_UndMedAltSelect
                 Me.Dispose()
             End If
         Catch ex As Exception
-
+            FrmMensaje_SoloAceptar.Show(ex.Message, "Información del Sistema")
         End Try
     End Sub
     ''' <summary>
@@ -302,13 +302,17 @@ Public Class Frm_UndMedAltSelect
 
     ''' <summary>
     ''' Returns False only when the net USD price worked back from the tax-inclusive amount is zero,
-    ''' which is read as the list having no price for the article. It reads row 0, so the lookup
-    ''' must return at least one row.
+    ''' which is read as the list having no price for the article. A lookup with no rows is read
+    ''' the same way.
     ''' </summary>
     Private Function ValidarPrecioNuevaLista(DatosArticulos As DataSet) As Boolean
         Dim precioUsd As Decimal = 0
         Dim precioBs As Decimal = 0
 
+        If DatosArticulos.Tables.Count = 0 OrElse DatosArticulos.Tables(0).Rows.Count = 0 Then
+            MensajeLocal("La lista de precio seleccionada no posee precio para este articulo", 1)
+            Return False
+        End If
         precioUsd = DatosArticulos.Tables(0).Rows(0)("PrecioUsd")
         precioBs = FormatNumber(DatosArticulos.Tables(0).Rows(0)("PrecioUsd") * ConfigPOS.TasaCambio.TasaUsd, 2)
 
@@ -410,7 +414,7 @@ Public Class Frm_UndMedAltSelect
 
                 If DocRow("ArtMedible") Then
                     Cantidad = 1
-                    Frm_Cotizacion.Peso = 1
+                    Frm_Cotizacion.Peso = DocRow("Cantidad")
                     Frm_Cotizacion.MontoPeso = True
                 Else
                     Cantidad = DocRow("Cantidad")
@@ -453,7 +457,7 @@ Public Class Frm_UndMedAltSelect
 
                 If DocRow("ArtMedible") Then
                     Cantidad = 1
-                    Frm_NotaDeEntrega.Peso = 1
+                    Frm_NotaDeEntrega.Peso = DocRow("Cantidad")
                     Frm_NotaDeEntrega.MontoPeso = True
                 Else
                     Cantidad = DocRow("Cantidad")
@@ -496,7 +500,7 @@ Public Class Frm_UndMedAltSelect
 
                 If DocRow("ArtMedible") Then
                     Cantidad = 1
-                    Frm_NotaDebito.Peso = 1
+                    Frm_NotaDebito.Peso = DocRow("Cantidad")
                     Frm_NotaDebito.MontoPeso = True
                 Else
                     Cantidad = DocRow("Cantidad")
