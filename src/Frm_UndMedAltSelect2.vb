@@ -33,9 +33,12 @@ Public Class Frm_UndMedAltSelect2
         ' Focus has no effect before the window is visible; Timer2 sets the focus again 100 ms
         ' after Load.
         FormularioUndMed.Cbo_UndMed.Focus()
+        IdBoton = 0
         FormularioUndMed.ShowDialog()
-        DtrUndM = DrUndMed
-        CodLista = Cod_ListaP
+        If IdBoton = 1 Then
+            DtrUndM = DrUndMed
+            CodLista = Cod_ListaP
+        End If
         ' Guardar and cancel close and dispose the form, which ends ShowDialog and returns here.
         Return IdBoton
     End Function
