@@ -77,6 +77,7 @@ Public Class Frm_Vendedores
             Next
             Return True
         Catch ex As Exception
+            MessageBox.Show(Me, ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
     End Function
