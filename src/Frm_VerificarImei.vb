@@ -389,7 +389,7 @@ Public Class Frm_VerificarImei
                 End If
 
             Case "NOTA_DEBITO"
-                Dim ArtImei As DataRow() = Frm_NotaDeEntrega.DatosNotaEntrega.Tables("LINE").Select($"Imei = '{Replace(IMEI, "'", "''")}' and CodArticulo = '{Replace(CodArticulo, "'", "''")}'")
+                Dim ArtImei As DataRow() = Frm_NotaDebito.DatosNotaDebito.Tables("LINE").Select($"Imei = '{Replace(IMEI, "'", "''")}' and CodArticulo = '{Replace(CodArticulo, "'", "''")}'")
 
                 If ArtImei.Count > 0 Then
                     Return True
