@@ -225,6 +225,7 @@ Public Class Frm_VerificarSerial
                 ' ShowDialog blocks until the search window closes. Nothing is read back from Frm
                 ' here.
                 Frm.ShowDialog()
+                Frm.Dispose()
             Case "NOTA_ENTREGA"
                 Dim Frm As New Frm_BusquedaSerial
                 With Frm
@@ -243,6 +244,7 @@ Public Class Frm_VerificarSerial
                 End With
                 Frm.txt_filtro.Focus()
                 Frm.ShowDialog()
+                Frm.Dispose()
 
             Case "NCREDITO"
                 Dim Frm As New Frm_BusquedaSerial
@@ -265,6 +267,7 @@ Public Class Frm_VerificarSerial
                 End With
                 Frm.txt_filtro.Focus()
                 Frm.ShowDialog()
+                Frm.Dispose()
 
             Case "NOTA_DEBITO"
                 Dim Frm As New Frm_BusquedaSerial
@@ -273,10 +276,10 @@ Public Class Frm_VerificarSerial
                     .Text = "Buscar Serial"
                     .Lbl_Buscar.Text = "Serial"
                     .Caso = "SERIAL_NOTA_DEBITO"
-                    .CodArticulo = Frm_NotaDeEntrega.grd_articulos.Rows.Item(RowSelected).Cells("CodArticulo").Value
-                    .CodigoAlmacen = Frm_NotaDeEntrega.grd_articulos.Rows.Item(RowSelected).Cells("CodigoAlmacen").Value
-                    .ArtSerializado = Frm_NotaDeEntrega.grd_articulos.Rows.Item(RowSelected).Cells("ArtSerializado").Value
-                    .ArtIMEI = Frm_NotaDeEntrega.grd_articulos.Rows.Item(RowSelected).Cells("ArtIMEI").Value
+                    .CodArticulo = Frm_NotaDebito.grd_articulos.Rows.Item(RowSelected).Cells("CodArticulo").Value
+                    .CodigoAlmacen = Frm_NotaDebito.grd_articulos.Rows.Item(RowSelected).Cells("CodigoAlmacen").Value
+                    .ArtSerializado = Frm_NotaDebito.grd_articulos.Rows.Item(RowSelected).Cells("ArtSerializado").Value
+                    .ArtIMEI = Frm_NotaDebito.grd_articulos.Rows.Item(RowSelected).Cells("ArtIMEI").Value
                     .CodigoCaja = ""
                     .CodigoApertura = ""
                     .NumFactura = ""
@@ -284,6 +287,7 @@ Public Class Frm_VerificarSerial
                 End With
                 Frm.txt_filtro.Focus()
                 Frm.ShowDialog()
+                Frm.Dispose()
         End Select
     End Sub
 
