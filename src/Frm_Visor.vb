@@ -126,7 +126,7 @@ Public Class Frm_Visor
                     ConfigVisor.BannerTexto = Ds_Configuracion.Tables(0).Rows(0).Item("BannerTexto")
                 Else
                     ConfigVisor.Carrusel = False
-                    ConfigVisor.TiempoCarrusel = 10000
+                    ConfigVisor.TiempoCarrusel = 10
                     ConfigVisor.Logo = "Logo.Png"
                     ConfigVisor.ImagenDefault = ""
                     ConfigVisor.Matiz_R = ""
@@ -136,7 +136,7 @@ Public Class Frm_Visor
                 End If
             Else
                 ConfigVisor.Carrusel = False
-                ConfigVisor.TiempoCarrusel = 10000
+                ConfigVisor.TiempoCarrusel = 10
                 ConfigVisor.Logo = "Logo.Png"
                 ConfigVisor.ImagenDefault = ""
                 ConfigVisor.Matiz_R = ""
@@ -146,7 +146,7 @@ Public Class Frm_Visor
             End If
         Catch ex As Exception
             ConfigVisor.Carrusel = False
-            ConfigVisor.TiempoCarrusel = 10000
+            ConfigVisor.TiempoCarrusel = 10
             ConfigVisor.Logo = "Logo.Png"
             ConfigVisor.ImagenDefault = ""
             ConfigVisor.Matiz_R = ""
@@ -170,15 +170,15 @@ Public Class Frm_Visor
             ruta = My.Application.Info.DirectoryPath & "\ImagenCarrusel\"
             Dim files As String() = Nothing
             ' Files are accepted by upper-cased extension, which includes the leading dot.
-            ' FormatoImagen therefore has to hold entries such as ".JPG". Only the file name is
-            ' stored, and it is later rebuilt against the ImagenCarrusel root.
+            ' FormatoImagen therefore has to hold entries such as ".JPG". The path relative to the
+            ' ImagenCarrusel root is stored, and it is later rebuilt against that root.
             files = System.IO.Directory.GetFiles(ruta, "*.*", System.IO.SearchOption.AllDirectories)
             Dim imagenes As String()
             For Each f As String In files
                 Dim fileExtension As String = System.IO.Path.GetExtension(f)
                 If FormatoImagen.Contains(fileExtension.ToUpper) Then
                     imagenes = f.Split("\"c)
-                    ImagenesCarrusel.Add(imagenes.Last)
+                    ImagenesCarrusel.Add(f.Substring(ruta.Length))
                 End If
             Next
             ''CARGA INICIAL
@@ -221,6 +221,7 @@ Public Class Frm_Visor
     ''' </summary>
     Private Sub Timer5_Tick(sender As Object, e As EventArgs) Handles Timer5.Tick
         Dim Imagen As Boolean = False
+        Dim anterior As Image = PiB_Carrusel.Image
         If ContadorCarrusel > ImagenesCarrusel.Count - 1 Then
             ContadorCarrusel = 0
         End If
@@ -248,8 +249,10 @@ Public Class Frm_Visor
                 PiB_Carrusel.Image = Nothing
             End Try
         End If
+        If anterior IsNot Nothing AndAlso anterior IsNot PiB_Carrusel.Image Then anterior.Dispose()
         ContadorCarrusel += 1
         Timer5.Stop()
+        Timer5.Interval = ConfigVisor.TiempoCarrusel
         Timer6.Start()
     End Sub
     ''' <summary>
@@ -258,6 +261,7 @@ Public Class Frm_Visor
     ''' </summary>
     Private Sub Timer6_Tick(sender As Object, e As EventArgs) Handles Timer6.Tick
         Dim Imagen As Boolean = False
+        Dim anterior As Image = PiB_Carrusel.Image
         If ContadorCarrusel > ImagenesCarrusel.Count - 1 Then
             ContadorCarrusel = 0
         End If
@@ -284,6 +288,7 @@ Public Class Frm_Visor
                 PiB_Carrusel.Image = Nothing
             End Try
         End If
+        If anterior IsNot Nothing AndAlso anterior IsNot PiB_Carrusel.Image Then anterior.Dispose()
         ContadorCarrusel += 1
         Timer6.Stop()
         Timer5.Start()
@@ -303,6 +308,7 @@ Public Class Frm_Visor
             ConfigVisor.Matiz_B = 103
         End If
         Panel1.BackColor = Color.FromArgb(ConfigVisor.Matiz_R, ConfigVisor.Matiz_G, ConfigVisor.Matiz_B)
+        Dim logoAnterior As Image = PiB_Logo.Image
         Try
             PiB_Logo.SizeMode = PictureBoxSizeMode.StretchImage
             PiB_Logo.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\" & ConfigVisor.Logo)
@@ -310,6 +316,7 @@ Public Class Frm_Visor
             PiB_Logo.SizeMode = PictureBoxSizeMode.StretchImage
             PiB_Logo.Image = My.Resources.KLKPOS_PNG1
         End Try
+        If logoAnterior IsNot Nothing AndAlso logoAnterior IsNot PiB_Logo.Image Then logoAnterior.Dispose()
         ' Label colours follow the banner background so the text stays readable. Brightness above
         ' 128 gives black text, anything else gives white.
         Dim Hex As String = Panel1.BackColor.ToArgb().ToString("X6")
@@ -467,9 +474,11 @@ Public Class Frm_Visor
         Darformato()
         ' Restarts the carousel stopped by preview mode. Timer6 is not started here; Timer5's tick
         ' hands off to it.
-        Timer5.Interval = 1000
-        Timer5.Start()
-        Timer5.Interval = ConfigVisor.TiempoCarrusel
+        If ConfigVisor.Carrusel Then
+            Timer6.Stop()
+            Timer5.Interval = 1000
+            Timer5.Start()
+        End If
 
     End Sub
 
@@ -781,16 +790,22 @@ Public Class Frm_Visor
             If grd_articulos IsNot Nothing AndAlso grd_articulos.Columns.Count > 0 Then
                 Darformato()
                 Dim escala As Single = ObtenerFactorEscala()
-                Txt_Producto.Font = New Font("Segoe UI", 14 * escala, FontStyle.Bold)
+                CambiarFuente(Txt_Producto, New Font("Segoe UI", 14 * escala, FontStyle.Bold))
                 ' At the 1.2 maximum scale the total is drawn at 26.4 pt and the USD total at 21.6
                 ' pt.
                 Dim escalaFuente As Single = Math.Min(escala, 1.4F)
-                Lbl_Total.Font = New Font("Segoe UI", 22 * escalaFuente, FontStyle.Bold)
-                Lbl_TotalUsd.Font = New Font("Segoe UI", 18 * escalaFuente, FontStyle.Bold)
+                CambiarFuente(Lbl_Total, New Font("Segoe UI", 22 * escalaFuente, FontStyle.Bold))
+                CambiarFuente(Lbl_TotalUsd, New Font("Segoe UI", 18 * escalaFuente, FontStyle.Bold))
                 grd_articulos.Invalidate()
             End If
         Catch ex As Exception
         End Try
+    End Sub
+
+    Private Sub CambiarFuente(control As Control, nueva As Font)
+        Dim anterior As Font = control.Font
+        control.Font = nueva
+        If control.Parent IsNot Nothing AndAlso anterior IsNot control.Parent.Font AndAlso anterior IsNot nueva Then anterior.Dispose()
     End Sub
 
 End Class
