@@ -361,6 +361,27 @@ Public Class Frm_VisorPrecio
                     Lbl_COP.Font = FuentePMVP_COP
                 End If
 
+            Else
+                ' No article matched, so the previous article's figures are cleared.
+                lblproducto.Text = ""
+                Txt_Producto.Text = ""
+                Txt_Promocion.Text = ""
+                Lbl_PorcDscto.Text = ""
+                Lbl_Precio.Text = ""
+                Lbl_Dscto.Text = ""
+                Lbl_IVA.Text = ""
+                Lbl_PMVP.Text = ""
+                Lbl_IVA_Usd.Text = ""
+                Lbl_Usd.Text = ""
+                Lbl_COP.Text = ""
+
+                Lbl_PMVP.Enabled = True
+                Lbl_Usd.Enabled = True
+                Lbl_COP.Enabled = True
+
+                Lbl_PMVP.Font = FuentePMVP
+                Lbl_Usd.Font = FuentePMVP_USD
+                Lbl_COP.Font = FuentePMVP_COP
             End If
         Catch ex As Exception
             Lbl_Usd.Text = "USD " & FormatNumber(0, 2)
@@ -528,8 +549,9 @@ Public Class Frm_VisorPrecio
         ' Crea un flujo de memoria para leer los bytes
         Using ms As New MemoryStream(imageBytes, 0, imageBytes.Length)
             ' Convierte los bytes en una imagen
-            Dim img As Image = System.Drawing.Image.FromStream(ms, True)
-            Return img
+            Using img As Image = System.Drawing.Image.FromStream(ms, True)
+                Return New Bitmap(img)
+            End Using
         End Using
     End Function
 
