@@ -64,13 +64,12 @@ Public Class Frm_VistaPrevia
 
         ' Convert Base64 String to byte[]
         Dim imageBytes As Byte() = Convert.FromBase64String(base64String)
-        Using ms As New System.IO.MemoryStream(imageBytes, 0, imageBytes.Length)
+        ' The stream stays open: the image reads from it for as long as the image is used.
+        Dim ms As New System.IO.MemoryStream(imageBytes, 0, imageBytes.Length)
 
-            ' Convert byte[] to Image
-            Dim image As Image = Image.FromStream(ms, True)
-            Return image
-
-        End Using
+        ' Convert byte[] to Image
+        Dim image As Image = Image.FromStream(ms, True)
+        Return image
 
     End Function
 
