@@ -53,6 +53,7 @@ Partial Public Class Frm_VueltoEfectivoOM
             VueltosOM.Tables("LINE").Rows.Add(Frm_Pago.NroCobro, Frm_Main.Lbl_NroFactura.Text, Today.Date, ValorUsd, Me.txt_serial.Text, EVSAZA.ConfigCaja.CodCaja, "", Me.Txt_Montous.Text, Me.Cbo_denominacion.Text, "VUELTO", IDPagoOM)
         Catch ex As Exception
             Call FrmMensaje_SoloAceptar.Show(ex.Message, "Información de sistema")
+            Exit Sub
         End Try
 
         Me.txt_Pagado.Text = FormatNumber((ValorUsd) + CDec(Me.txt_Pagado.Text), 2)
