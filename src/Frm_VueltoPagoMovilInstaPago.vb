@@ -124,6 +124,7 @@ Public Class Frm_VueltoPagoMovilInstaPago
         End Try
 
         'Devolvemos la tabla ordenada alfabeticamente
+        If Tabla.Rows.Count = 0 Then Return Tabla
         Return (From row In Tabla.AsEnumerable
                 Order By row.Field(Of String)("Nombre") Ascending).CopyToDataTable
 
