@@ -76,9 +76,9 @@ Public Class Frm_VueltoPagoMovilSitef
                 End If
 
             Case "6"
-                ' The limit is (SaldoUSD - TotalUsd) / TasaUsd rounded to 2 places, e.g. (10 - 4)
-                ' / 2 = 3.00.
-                Me.MontoRestante = Math.Round(((CDec(Frm_CashBackFidelizacion.Txt_SaldoUSD.Text) - CDec(Frm_CashBackFidelizacion.Txt_TotalUsd.Text)) / ConfigPOS.TasaCambio.TasaUsd), 2)
+                ' The limit is (SaldoUSD - TotalUsd) * TasaUsd rounded to 2 places, e.g. (10 - 4)
+                ' * 2 = 12.00.
+                Me.MontoRestante = Math.Round(((CDec(Frm_CashBackFidelizacion.Txt_SaldoUSD.Text) - CDec(Frm_CashBackFidelizacion.Txt_TotalUsd.Text)) * ConfigPOS.TasaCambio.TasaUsd), 2)
                 Me.Txt_monto.Text = Frm_CashBackFidelizacion.Txt_MontoBs.Text
                 Me.Txt_cedula.Text = Regex.Replace(Me.DatosCliente.Tables(0).Rows(0).Item("RifCliente").ToString(), "[^0-9]", "")
                 Me.Cbo_Prefijo.SelectedItem = Me.DatosCliente.Tables(0).Rows(0).Item("RifCliente").ToString().Substring(0, 1)
