@@ -19,7 +19,7 @@ Public Class Frm_VueltoTransferenciaOM
             ComboBox1.Items.Clear()
             ComboBox1.Items.Add("DOLARES")
             ComboBox1.SelectedIndex = 0
-            Txt_tasa.Text = ConfigPOS.TasaCambio.TasaUsd
+            LimpiarControles()
             ' Reset drops both rows and columns, so adding the two columns again on a later load
             ' does not clash with existing ones.
             DT_FormaPagoTransfOM.Reset()
@@ -70,7 +70,7 @@ Public Class Frm_VueltoTransferenciaOM
             Txt_comentario.Text = ""
             Txt_NtransaccionUSD.Text = ""
         Catch ex As Exception
-
+            FrmMensaje_SoloAceptar.Show(ex.Message, "Información del Sistema")
         End Try
     End Sub
 
@@ -119,7 +119,7 @@ Public Class Frm_VueltoTransferenciaOM
                 End If
 
             Case "6"
-                If CDec(Me.Txt_Montous.Text) > CDec(Frm_CashBackFidelizacion.Txt_SaldoUSD.Text) + CDec(Frm_CashBackFidelizacion.Txt_TotalUsd.Text) Then
+                If CDec(Me.Txt_Montous.Text) > CDec(Frm_CashBackFidelizacion.Txt_SaldoUSD.Text) - CDec(Frm_CashBackFidelizacion.Txt_TotalUsd.Text) Then
                     FrmMensaje_SoloAceptar.Show("El monto a pagar no puede ser mayor al saldo disponible", "Información del Sistema")
                     Txt_Montous.Focus()
                     Exit Sub
