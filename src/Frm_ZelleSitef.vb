@@ -381,6 +381,10 @@ Public Class Frm_ZelleSitef
                                 If CDec(Frm_PagoCred.Txt_Usd.Text) <> CDec(Txt_monto.Text) Then
                                     'Redondear monto a mostrar y validar si se le eliminaron decimales para agregar la parte entera
                                     MontoMostrar = CDec(Txt_monto.Text)
+                                    If MontoOriginal = CDec(Txt_monto.Text) Then
+                                        MontoMostrar = MontoMostrar + Diferenciadecimal
+                                        montousc = montousc + Diferenciadecimal
+                                    End If
                                     montousc1 = MontoMostrar
                                     Frm_PagoCred.Txt_Monto.Text = montousc1 * ConfigPOS.TasaCambio.TasaUsd
                                     Frm_PagoCred.Txt_Usd.Text = montousc1
