@@ -158,15 +158,15 @@ Partial Public Class Frm_Main
                     RowLine("DescuentoUSD") = MontoDesc / ConfigPOS.TasaCambio.TasaUsd
                 End If
                 If RowLine("PorcImpuesto") > 0 Then
-                    RowLine("TotalLinea") = PrecioVentaBs * RowLine("Cantidad")
+                    RowLine("TotalLinea") = RowLine("Precio") * RowLine("Cantidad")
                     RowLine("MontoImpuesto") = ((RowLine("TotalLinea") - MontoDesc) * RowLine("PorcImpuesto")) / 100
                 Else
                     RowLine("Exento") = PrecioVentaBs * RowLine("Cantidad")
                     RowLine("TotalLinea") = PrecioVentaBs * RowLine("Cantidad")
                 End If
-                ' Each pass reprices only the first matching line.
-                Exit For
             Next
+            ' A single pass reprices every matching line.
+            Exit For
         Next
 
         ' BuscarProducto reads GCodListaPrecioActual, so it is switched to each item's list while
@@ -272,6 +272,9 @@ Partial Public Class Frm_Main
                 Frm_Autorizacion.ShowDialog()
                 Frm_Autorizacion.TopMost = True
                 If Not Autorizado Then Exit Sub
+            Else
+                Frm_Autorizacion.BringToFront()
+                Exit Sub
             End If
         End If
         ' The search button stays disabled otherwise and is enabled only around PerformClick, so
@@ -311,6 +314,9 @@ Partial Public Class Frm_Main
                 Frm_Autorizacion.ShowDialog()
                 Frm_Autorizacion.TopMost = True
                 If Not Autorizado Then Exit Sub
+            Else
+                Frm_Autorizacion.BringToFront()
+                Exit Sub
             End If
         End If
         Btn_BuscarRepartidor.Enabled = True
@@ -392,9 +398,9 @@ Partial Public Class Frm_Main
         Chk_TasaAlt.Checked = True
     End Sub
     ''' <summary>
-    ''' Reprices every line from its stored PrecioUSD at the current rate. USD values stay the same
-    ''' and bolívar values follow the rate. For example, 2.50 with 16% tax at 45 gives PrecioUnt
-    ''' 130.50 and Precio 112.50.
+    ''' Reprices every line from its stored per-unit PrecioUsd_UM at the current rate. USD values
+    ''' stay the same and bolívar values follow the rate. For example, 2.50 with 16% tax at 45 gives
+    ''' PrecioUnt 130.50 and Precio 112.50.
     ''' </summary>
     Public Sub AplicarCambioTasaAlt()
 
@@ -414,7 +420,7 @@ Partial Public Class Frm_Main
             PrecioUNtUsd = 0
             PrecioUsd = 0
 
-            PrecioUsd = DatosFactura.Tables("LINE").Rows(i).Item("precioUSD")
+            PrecioUsd = DatosFactura.Tables("LINE").Rows(i).Item("PrecioUsd_UM")
             Precio = FormatNumber(DatosFactura.Tables("LINE").Rows(i).Item("precioUSD") * ConfigPOS.TasaCambio.TasaUsd, 2)
             PrecioUNtUsd = PrecioUsd + (PrecioUsd * (DatosFactura.Tables("LINE").Rows(i).Item("PorcImpuesto") / 100))
 
