@@ -90,6 +90,11 @@ Namespace Global.GDotnet.Reader.Api.DAL
             End If
         End Sub
 
+        Public Sub Close()
+            Conexion?.Dispose()
+            Conexion = Nothing
+        End Sub
+
         Private Shared Function Banco(ByVal t As String(), ByVal Area As Integer) As String
             Return If(Area = 1, t(0), If(Area = 2, t(1), If(Area = 3, t(2), t(3))))
         End Function

@@ -37,6 +37,7 @@ Public Class RFID_GReader
     Private Shared BuffTag As New Queue(Of EncapedLogBaseEpcInfo)()
     Private Shared BuffMax As Integer = 100000
     Private Shared KeepConsumer As Boolean = False
+    Private Shared ConsumerDone As New ManualResetEvent(True)
 
     Public Structure BaseEpcInfo
         Public Property NumLinea As Integer
@@ -77,9 +78,9 @@ Public Class RFID_GReader
     End Function
 
     Public Sub New()
-        ' ClientConn is shared, so the latest instance's client replaces the one used by all
+        ' ClientConn is shared, so the first instance creates the client used by all
         ' instances.
-        ClientConn = New GClient
+        If ClientConn Is Nothing Then ClientConn = New GClient
 
 
     End Sub
@@ -120,6 +121,9 @@ Public Class RFID_GReader
                 Dim msg As New MsgBaseStop
                 ClientConn.SendSynMsg(msg)
                 If msg.RtCode <> 0 Then
+                    ClientConn.OnEncapedTagEpcLog = Nothing
+                    ClientConn.OnEncapedTagEpcOver = Nothing
+                    ClientConn.Close()
                     Throw New Exception("Error inicializando lector RFID")
                 End If
 
@@ -228,7 +232,7 @@ Public Class RFID_GReader
 
             DisposeConsumer()
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         Finally
 
             ' The stop is sent again whatever happened above, so the reader is halted even after
@@ -255,6 +259,7 @@ Public Class RFID_GReader
 
         KeepConsumer = True
         ListlogBaseEpcInfo.Clear()
+        ConsumerDone.Reset()
 
 
         ' Line numbers restart at 1 on each run.
@@ -301,6 +306,7 @@ Public Class RFID_GReader
                                              Catch ex As Exception
                                              End Try
                                          End While
+                                         ConsumerDone.Set()
                                      End Sub)
     End Sub
 
@@ -315,6 +321,7 @@ Public Class RFID_GReader
 
         End Try
 
+        ConsumerDone.WaitOne()
     End Sub
 
     Public Function EscribirEtiquetas(ByVal CodigoBarra As String, ByVal TID As String, Password As String, ByRef [Error] As String) As Boolean
@@ -330,9 +337,8 @@ Public Class RFID_GReader
             msg01.Area = 1
             msg01.Start = 1
 
-            ' With 13 characters, 13 Mod 4 is 1, so the count is 13/4 + 1 = 4.25, which becomes 4
-            ' words when stored in an Integer.
-            Dim NumeroDeBloque As Integer = If((CodigoBarra.Length Mod 4 = 0), CodigoBarra.Length / 4, (CodigoBarra.Length / 4) + 1)
+            ' With 13 characters, 13 Mod 4 is 1, so the count is 13 \ 4 + 1 = 4 words.
+            Dim NumeroDeBloque As Integer = If((CodigoBarra.Length Mod 4 = 0), CodigoBarra.Length \ 4, (CodigoBarra.Length \ 4) + 1)
             ' The first word written is the Gen2 PC word, whose top five bits carry the EPC length
             ' in words. For example, 4 << 11 = &H2000, giving "2000".
             Dim BindValue As UShort = NumeroDeBloque << 11
@@ -386,7 +392,7 @@ Public Class RFID_GReader
             msg01.Start = 0
 
 
-            Dim NumeroDeBloque As Integer = If((UserData.Length Mod 4 = 0), UserData.Length / 4, (UserData.Length / 4) + 1)
+            Dim NumeroDeBloque As Integer = If((UserData.Length Mod 4 = 0), UserData.Length \ 4, (UserData.Length \ 4) + 1)
             Dim BindValue As UShort = NumeroDeBloque << 11
             Dim binStr As String = Convert.ToString(BindValue, 16).PadLeft(4, "0")
             ' This uses the same layout as EscribirEtiquetas, a length word followed by the data,
@@ -431,13 +437,12 @@ Public Class RFID_GReader
             msg01.Start = 0
 
 
-            Dim NumeroDeBloque As Integer = If((ReservedData.Length Mod 4 = 0), ReservedData.Length / 4, (ReservedData.Length / 4) + 1)
+            Dim NumeroDeBloque As Integer = If((ReservedData.Length Mod 4 = 0), ReservedData.Length \ 4, (ReservedData.Length \ 4) + 1)
             Dim BindValue As UShort = NumeroDeBloque << 11
             Dim binStr As String = Convert.ToString(BindValue, 16).PadLeft(4, "0")
-            ReservedData = binStr & ReservedData
 
 
-            msg01.HexWriteData = ReservedData.Trim().PadRight((NumeroDeBloque + 1) * 4, "0")
+            msg01.HexWriteData = ReservedData.Trim().PadRight(NumeroDeBloque * 4, "0")
             msg01.BwriteData = Util.ConvertHexStringToByteArray(msg01.HexWriteData)
 
             Dim tidFiltro = TID
