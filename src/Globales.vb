@@ -246,7 +246,7 @@ Module Globales
 
     Public Declare Function SetClassLong Lib "user32" Alias "SetClassLongA" (ByVal Dt As IntPtr, ByVal IDF As Integer, ByVal IGT As Integer) As Integer
     ' Permite el cambio en el objeto de windows
-    Public Declare Function SetWindowLong Lib "user32" Alias "SetWindowsLongA" (ByVal Wo As IntPtr, ByVal Ni As Integer, ByVal NK As Integer) As Integer
+    Public Declare Function SetWindowLong Lib "user32" Alias "SetWindowLongA" (ByVal Wo As IntPtr, ByVal Ni As Integer, ByVal NK As Integer) As Integer
 
     Friend Autorizado As Boolean = False
     Friend G_SysClose As Boolean = False
@@ -557,6 +557,7 @@ Module Globales
         Dim TotalVacaciones As Integer = 0
 
         DiasVacSenioridad = CInt(DateDiff("yyyy", FechaInicio, FechaFin))
+        If DiasVacSenioridad > 0 AndAlso FechaInicio.AddYears(DiasVacSenioridad) > FechaFin Then DiasVacSenioridad -= 1
 
         TotalVacaciones = Dias + DiasVacSenioridad
 
@@ -929,7 +930,7 @@ Module Globales
                 Cerodecimales = datos(1)
             End If
 
-            Dim Decimal2 As String = Mid(Cerodecimales, 3, 2)
+            Dim Decimal2 As String = Mid(Cerodecimales, 3, 1)
 
             NumEntero = datos(0)
 
@@ -982,7 +983,7 @@ Module Globales
                 Cerodecimales = datos(1)
             End If
 
-            Dim Decimal2 As String = Mid(Cerodecimales, 3, 2)
+            Dim Decimal2 As String = Mid(Cerodecimales, 3, 1)
 
             NumEntero = datos(0)
 
@@ -2909,10 +2910,10 @@ TryPrint2:
             Número = Mid(M, longitud - 1, 2)
             I = 1
             Un = False
-            If Mid(Número, 1, 2) = 0 And Mid(Número, 2, 1) = 0 Then
+            If Número = 0 Then
                 Texto = Texto & "Con Cero Sobre Cien"
-            ElseIf Mid(Número, 1, 1) = 0 And Not Mid(Número, 2, 1) = 0 Then
-                I = 2
+            ElseIf Número < 10 Then
+                I = 1
                 Unidad()
                 Texto = Texto & "Con Cero " & xUnidad & "Céntimos"
             Else
@@ -3097,7 +3098,7 @@ TryPrint2:
                     Linea2 = Mid(a, 1, I)
                     Linea3 = Mid(a, I + 1, L - I)
                 Else
-                    Linea2 = Mid(a, 1, I)
+                    Linea2 = a
                 End If
             Else
                 Linea1 = Texto
