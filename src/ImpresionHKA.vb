@@ -84,6 +84,7 @@ Public Class ImpresionHKA
     ''' <remarks></remarks>
     Public Shared Function ImprimirFacturaFHKA(ByVal datos As DataSet) As Boolean
         Dim cmd As String
+        Dim ItemRechazado As Boolean = False
         Dim Resp As Boolean, Respuesta As String = ""
         Dim DireccionLn1 As String, DireccionLn2 As String
 
@@ -254,10 +255,11 @@ Public Class ImpresionHKA
                     ' The serial line is sent only after the item line was accepted. The "@" line
                     ' attaches to the last item sent.
                     If Not Resp Then
+                        ItemRechazado = True
                     Else
                         If ConfigPOS.ImpresoraFiscal.ImpSerialArt = True Then
                             Dim Serial_Art As String
-                            If DT_LINE.Rows(j).Item("Serial") = "" Or IsDBNull(DT_LINE.Rows(j).Item("Serial")) Or IsNothing(DT_LINE.Rows(j).Item("Serial")) Then
+                            If IsDBNull(DT_LINE.Rows(j).Item("Serial")) OrElse IsNothing(DT_LINE.Rows(j).Item("Serial")) OrElse DT_LINE.Rows(j).Item("Serial") = "" Then
                                 Serial_Art = ""
                             Else
                                 ' Only the last 20 characters of a longer serial are kept.
@@ -569,9 +571,8 @@ Public Class ImpresionHKA
             End If
 
             '--> Imprime la Factura
-            If Resp Then
-                ' Resp holds only the result of the last command sent. Earlier rejected commands
-                ' do not change the outcome.
+            If Resp AndAlso Not ItemRechazado Then
+                ' The result is False when the last command or any item line was rejected.
                 ImprimirFacturaFHKA = True
             Else
                 ' The message is built here but not shown or returned.
@@ -739,7 +740,7 @@ Public Class ImpresionHKA
                 Else
                     If ConfigPOS.ImpresoraFiscal.ImpSerialArt = True Then
                         Dim Serial_Art As String
-                        If DT_LINE.Rows(j).Item("Serial") = "" Or IsDBNull(DT_LINE.Rows(j).Item("Serial")) Or IsNothing(DT_LINE.Rows(j).Item("Serial")) Then
+                        If IsDBNull(DT_LINE.Rows(j).Item("Serial")) OrElse IsNothing(DT_LINE.Rows(j).Item("Serial")) OrElse DT_LINE.Rows(j).Item("Serial") = "" Then
                             Serial_Art = ""
                         Else
                             If Len(DT_LINE.Rows(j).Item("Serial")) > 20 Then
@@ -1015,7 +1016,7 @@ Public Class ImpresionHKA
                     ' line was rejected.
                     If ConfigPOS.ImpresoraFiscal.ImpSerialArt = True Then
                         Dim Serial_Art As String
-                        If DT_LINE.Rows(j).Item("Serial") = "" Or IsDBNull(DT_LINE.Rows(j).Item("Serial")) Or IsNothing(DT_LINE.Rows(j).Item("Serial")) Then
+                        If IsDBNull(DT_LINE.Rows(j).Item("Serial")) OrElse IsNothing(DT_LINE.Rows(j).Item("Serial")) OrElse DT_LINE.Rows(j).Item("Serial") = "" Then
                             Serial_Art = ""
                         Else
                             If Len(DT_LINE.Rows(j).Item("Serial")) > 20 Then
@@ -2034,14 +2035,14 @@ Public Class ImpresionHKA
 
 
     ''' <summary>
-    ''' The split requires a comma as decimal separator in the current culture; without it, v(1)
-    ''' does not exist and this throws. For example, 2.5 becomes "2,500", which yields "000000002"
-    ''' and "500", giving 12 characters. The integer part keeps any group separator that
-    ''' FormatNumber adds, so only quantities below 1000 produce exactly 12 characters.
+    ''' The quantity is formatted without group separators and with a comma as decimal separator,
+    ''' whatever the current culture. For example, 2.5 becomes "2,500", which yields "000000002"
+    ''' and "500", giving 12 characters. Quantities up to 999999999.999 produce exactly 12
+    ''' characters.
     ''' </summary>
     Private Shared Function FormatoCantidad(ByVal cantidad As Decimal) As String
 
-        Dim cant As String = FormatNumber(cantidad, 3)
+        Dim cant As String = cantidad.ToString("0.000", Globalization.CultureInfo.InvariantCulture).Replace(".", ",")
 
         cant = RemCurSymbol(cant)
 
