@@ -277,7 +277,7 @@ Public Class ImpresionHKA_ComandosOLD
                         ' sends characters 6 to 25.
                         If ConfigPOS.ImpresoraFiscal.ImpSerialArt Then
                             Dim serial As String
-                            If (DTLineas.Rows(Li)("Serial") = "") Or IsDBNull(DTLineas.Rows(Li)("Serial")) Or IsNothing(DTLineas.Rows(Li)("Serial")) Then
+                            If IsDBNull(DTLineas.Rows(Li)("Serial")) OrElse IsNothing(DTLineas.Rows(Li)("Serial")) OrElse (DTLineas.Rows(Li)("Serial") = "") Then
                                 serial = ""
                             Else
                                 If Len(DTLineas.Rows(Li)("Serial")) > 20 Then
@@ -310,7 +310,7 @@ Public Class ImpresionHKA_ComandosOLD
                         Dim Descuento As Decimal = DTLineas.Rows(Li)("MontoDescuento") / DTLineas.Rows(Li)("Cantidad")
                         Dim DescuentoMonto As Decimal = Descuento * C2
 
-                        Dim DescuentoF As String = FormatoDescuento(DescuentoMonto)
+                        Dim DescuentoF As String = FormatoDescuentoFidelidad(DescuentoMonto)
 
                         Dim DescuentoX As String = Mid(DescuentoF, 1, 7)
                         Dim DescuentoY As String = Mid(DescuentoF, 8, 2)
@@ -539,10 +539,12 @@ Public Class ImpresionHKA_ComandosOLD
                             cad = "207" & FormatoPago(Frm_Pago.Grd_Pagos.Rows(i).Cells("Monto").Value)
                         ElseIf MedioPago = "Pago Nota de crédito" Or MedioPago = "Anticipo Cliente" Then
                             cad = "208" & FormatoPago(Frm_Pago.Grd_Pagos.Rows(i).Cells("Monto").Value)
+                        ElseIf MedioPago = "BioPago" Then
+                            cad = "209" & FormatoPago(Frm_Pago.Grd_Pagos.Rows(i).Cells("Monto").Value)
                         ElseIf MedioPago = "Gift Card" Then
                             cad = "210" & FormatoPago(Frm_Pago.Grd_Pagos.Rows(i).Cells("Monto").Value)
                         ElseIf MedioPago = "Cashea" Then
-                            cad = "211" & FormatoPago(Frm_Pago.Grd_Pagos.Rows(i).Cells("Monto").Value)
+                            cad = "215" & FormatoPago(Frm_Pago.Grd_Pagos.Rows(i).Cells("Monto").Value)
                         ElseIf MedioPago = "Wallet" Then
                             cad = "212" & FormatoPago(Frm_Pago.Grd_Pagos.Rows(i).Cells("Monto").Value)
                         ElseIf MedioPago = "Tarjeta débito" Then
@@ -771,7 +773,7 @@ Public Class ImpresionHKA_ComandosOLD
                     Else
                         If ConfigPOS.ImpresoraFiscal.ImpSerialArt Then
                             Dim serial As String
-                            If (DTLineas.Rows(Li)("Serial") = "") Or IsDBNull(DTLineas.Rows(Li)("Serial")) Or IsNothing(DTLineas.Rows(Li)("Serial")) Then
+                            If IsDBNull(DTLineas.Rows(Li)("Serial")) OrElse IsNothing(DTLineas.Rows(Li)("Serial")) OrElse (DTLineas.Rows(Li)("Serial") = "") Then
                                 serial = ""
                             Else
                                 If Len(DTLineas.Rows(Li)("Serial")) > 20 Then
@@ -1089,7 +1091,7 @@ Public Class ImpresionHKA_ComandosOLD
                     bres = SendCmd(iStatus, iError, cad)
                     If ConfigPOS.ImpresoraFiscal.ImpSerialArt Then
                         Dim serial As String
-                        If (DTLineas.Rows(Li)("Serial") = "") Or IsDBNull(DTLineas.Rows(Li)("Serial")) Or IsNothing(DTLineas.Rows(Li)("Serial")) Then
+                        If IsDBNull(DTLineas.Rows(Li)("Serial")) OrElse IsNothing(DTLineas.Rows(Li)("Serial")) OrElse (DTLineas.Rows(Li)("Serial") = "") Then
                             serial = ""
                         Else
                             If Len(DTLineas.Rows(Li)("Serial")) > 20 Then
@@ -1633,13 +1635,15 @@ Public Class ImpresionHKA_ComandosOLD
 
         res = UploadStatusCmd(Status, iError, cmd, sConsulta)
 
-        Dim fs As System.IO.FileStream = System.IO.File.OpenRead(My.Application.Info.DirectoryPath & "\HKA_Status\S1.txt")
+        If res Then
+            Dim fs As System.IO.FileStream = System.IO.File.OpenRead(My.Application.Info.DirectoryPath & "\HKA_Status\S1.txt")
 
-        Dim sr As New System.IO.StreamReader(fs, System.Text.Encoding.UTF8)
+            Dim sr As New System.IO.StreamReader(fs, System.Text.Encoding.UTF8)
 
-        mStr = sr.ReadLine()
-        sr.Close()
-        fs.Close()
+            mStr = sr.ReadLine()
+            sr.Close()
+            fs.Close()
+        End If
 
         ' Offsets are 1-based Mid positions: field 2 is characters 22 to 29 and field 13 is
         ' characters 93 to 102. A short line gives shorter or empty fields instead of an error.
@@ -1762,7 +1766,7 @@ Public Class ImpresionHKA_ComandosOLD
                 End Using
             End Using
 
-            If mStr.Trim.Length = 0 Then
+            If String.IsNullOrWhiteSpace(mStr) Then
                 bRet = UploadReportCmd(Status, iError, String.Format("U4Z{0}{1}", NumZF, NumZF), dirDocs)
             End If
 
