@@ -57,7 +57,7 @@ Partial Module ImpresionHKA_DotNET
             iStatus = StatusError.PrinterStatusCode
             iError = StatusError.PrinterErrorCode
             OAddres = Mid(datos.Tables(0).Rows(0).Item("Direccion"), 1, 30)       'Dirección del cliente
-            OAddres2 = Mid(datos.Tables(0).Rows(0).Item("Direccion"), 30, 60)       'Dirección del cliente
+            OAddres2 = Mid(datos.Tables(0).Rows(0).Item("Direccion"), 31, 60)       'Dirección del cliente
             '-------------------------------------------------------------
             If Len(datos.Tables(0).Rows(0).Item("Direccion")) > 30 Then
                 cCmd = "i01Direccion: " & OAddres      'Dirección del cliente
@@ -539,9 +539,9 @@ Partial Module ImpresionHKA_DotNET
                             Else
                                 'Si no lo lleva vuelve a tratar de enviar al item atraves de los firmwares.
                                 Dim cantRep As Integer = 0
-                                ' Same three-resend rule as the item lines, with TotalFacturac
-                                ' already reduced by this discount.
-                                While TotalFacturac > CDec(infoPrint(5)) And cantRep < 3
+                                ' Up to three resends while the printer's total is still above
+                                ' TotalFacturac, which is already reduced by this discount.
+                                While TotalFacturac < CDec(infoPrint(5)) And cantRep < 3
                                     cCmd = "GM-" & Chr(42) & monto2 & "," & monto4       ' Descuento de Monto por cada ITEM 
 
                                     bSendStatus = ImpresoraHKA.SendCmd(cCmd)
@@ -554,7 +554,7 @@ Partial Module ImpresionHKA_DotNET
                                     End If
                                     cantRep += 1
                                 End While
-                                If TotalFacturac > CDec(infoPrint(5)) And cantRep = 3 Then    'Si han sido 3 repeticiones pasa al siguiente item
+                                If TotalFacturac < CDec(infoPrint(5)) And cantRep = 3 Then    'Si han sido 3 repeticiones pasa al siguiente item
                                     '-------------------------------------------------------------------------
                                     StatusError = ImpresoraHKA.GetPrinterStatus
                                     iStatus = StatusError.PrinterStatusCode
