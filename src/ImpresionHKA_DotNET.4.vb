@@ -590,7 +590,7 @@ Partial Module ImpresionHKA_DotNET
                                 ' A rejected discount is resent under the same rules as a rejected
                                 ' item: only while the printer total is above the expected total,
                                 ' and at most three times.
-                                While MontoAcumuladoFactura > CDec(status(5)) And ConteoError < 3
+                                While MontoAcumuladoFactura < CDec(status(5)) And ConteoError < 3
                                     ComandoCierreC = "GM-*" + Monto1 + "," + Monto2
                                     Retorno = ImpresoraHKA.SendCmd(ComandoCierreC)
                                     StatusError = ImpresoraHKA.GetPrinterStatus
@@ -603,7 +603,7 @@ Partial Module ImpresionHKA_DotNET
                                     End If
                                     ConteoError = ConteoError + 1
                                 End While
-                                If MontoAcumuladoFactura > CDec(status(5)) And ConteoError = 3 Then
+                                If MontoAcumuladoFactura < CDec(status(5)) And ConteoError = 3 Then
                                     StatusError = ImpresoraHKA.GetPrinterStatus
                                     iStatus = StatusError.PrinterStatusCode
                                     iError = StatusError.PrinterErrorCode
