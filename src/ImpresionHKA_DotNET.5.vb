@@ -191,7 +191,7 @@ Partial Module ImpresionHKA_DotNET
         Dim decimales As String
         Dim arrCantidades As String()
         Dim cantidad1 As String
-        canti = FormatNumber(cantidad, 3)
+        canti = FormatNumber(cantidad, 3, , , TriState.False)
         cantidad1 = RemCurSymbolHKA(canti)
         ' Requires the current culture to use a comma as decimal separator. Otherwise Split yields
         ' one element and arrCantidades(1) throws IndexOutOfRangeException.
