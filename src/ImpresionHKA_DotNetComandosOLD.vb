@@ -107,7 +107,7 @@ Module ImpresionHKA_DotNetComandosOLD
             ' The address is cut into two pieces for two header lines. Both pieces are only sent
             ' when the address is longer than 30 characters.
             unText3 = Mid(datos.Tables(0).Rows(0)("Direccion"), 1, 30)
-            unText4 = Mid(datos.Tables(0).Rows(0)("Direccion"), 30, 60)
+            unText4 = Mid(datos.Tables(0).Rows(0)("Direccion"), 31, 60)
             ' With a long address the cashier line moves down to i03. The short branch puts it on
             ' i02, so each header line keeps its own number.
             If Len(datos.Tables(0).Rows(0)("Direccion")) > 30 Then
@@ -698,9 +698,9 @@ Module ImpresionHKA_DotNetComandosOLD
                             Else
                                 Dim intentocmd As Integer = 0
 
-                                ' Same resend rule as for item lines, applied to the q- discount
-                                ' command.
-                                Do While (sumaiva > CDec(Listaerrores(5))) And intentocmd < 3
+                                ' The discount is already taken off sumaiva, so the q- command is
+                                ' resent while the printer subtotal stays above sumaiva.
+                                Do While (sumaiva < CDec(Listaerrores(5))) And intentocmd < 3
                                     sRet = "q-" & enteroprecioDes & decimalprecioDes
                                     bRes = ImpresoraHKA.SendCmd(sRet)
 
@@ -712,7 +712,7 @@ Module ImpresionHKA_DotNetComandosOLD
 
                                     intentocmd = intentocmd + 1
                                 Loop
-                                If (sumaiva > CDec(Listaerrores(5))) And intentocmd = 3 Then
+                                If (sumaiva < CDec(Listaerrores(5))) And intentocmd = 3 Then
                                     StatusError = ImpresoraHKA.GetPrinterStatus()
                                     iStatus = StatusError.PrinterStatusCode
                                     iError = StatusError.PrinterErrorCode
@@ -991,10 +991,10 @@ salthka:
                 For i = 0 To datos.Tables(1).Rows.Count - 1
                     Dim precio As String = Formatoprecio(CDec(datos.Tables(1).Rows(i)(5)))
                     Dim cantidad As String = Formatocantidad(CDec(datos.Tables(1).Rows(i)(4)))
-                    Dim enteroprecio As String = Mid(precio, 1, 9)
-                    Dim decimalprecio As String = Mid(precio, 10, 2)
-                    Dim enterocantidad As String = Mid(cantidad, 1, 9)
-                    Dim decimalcantidad As String = Mid(cantidad, 10, 3)
+                    Dim enteroprecio As String = Mid(precio, 1, 8)
+                    Dim decimalprecio As String = Mid(precio, 9, 2)
+                    Dim enterocantidad As String = Mid(cantidad, 1, 5)
+                    Dim decimalcantidad As String = Mid(cantidad, 6, 3)
                     ' Column 12 at 0 takes the GF+0 path. Otherwise column 17 selects 9, 16 or 7.
                     ' Any other value sends no item line, but the column 7 discount is still sent.
                     If datos.Tables(1).Rows(i)(12) = 0 Then
@@ -1199,10 +1199,10 @@ salthka:
                 For i = 0 To datos.Tables(1).Rows.Count - 1
                     Dim precio As String = Formatoprecio(CDec(datos.Tables(1).Rows(i)(5)))
                     Dim cantidad As String = Formatocantidad(CDec(datos.Tables(1).Rows(i)(4)))
-                    Dim enteroprecio As String = Mid(precio, 1, 9)
-                    Dim decimalprecio As String = Mid(precio, 10, 2)
-                    Dim enterocantidad As String = Mid(cantidad, 1, 9)
-                    Dim decimalcantidad As String = Mid(cantidad, 10, 3)
+                    Dim enteroprecio As String = Mid(precio, 1, 8)
+                    Dim decimalprecio As String = Mid(precio, 9, 2)
+                    Dim enterocantidad As String = Mid(cantidad, 1, 5)
+                    Dim decimalcantidad As String = Mid(cantidad, 6, 3)
                     If datos.Tables(1).Rows(i)(12) = 0 Then
                         If Len(datos.Tables(1).Rows(i)("CodBarra")) <> 5 Then
                             sRet = "GF+0" & enteroprecio & "," & decimalprecio & "||" & enterocantidad & "," & decimalcantidad & "|||" & datos.Tables(1).Rows(i)(2) & "/" & datos.Tables(1).Rows(i)(11) & "|" & datos.Tables(1).Rows(i)(3)
@@ -1915,10 +1915,10 @@ salthka:
                     Dim enteroprecioDes As String
                     Dim decimalprecioDes As String
 
-                    enteroprecioDes = Mid(descuentoconver, 1, 9)
-                    decimalprecioDes = Mid(descuentoconver, 10, 2)
+                    enteroprecioDes = Mid(descuentoconver, 1, 7)
+                    decimalprecioDes = Mid(descuentoconver, 8, 2)
 
-                    sRet = "q-" & enteroprecioDes & "," & decimalprecioDes
+                    sRet = "q-" & enteroprecioDes & decimalprecioDes
                     bRes = ImpresoraHKA.SendCmd(sRet)
 
 
@@ -1940,8 +1940,8 @@ salthka:
                         Else
                             Dim intentocmd As Integer = 0
 
-                            Do While (sumaiva > CDec(Listaerrores(5))) And intentocmd < 3
-                                sRet = "q-" & enteroprecioDes & "," & decimalprecioDes
+                            Do While (sumaiva < CDec(Listaerrores(5))) And intentocmd < 3
+                                sRet = "q-" & enteroprecioDes & decimalprecioDes
                                 bRes = ImpresoraHKA.SendCmd(sRet)
 
                                 StatusError = ImpresoraHKA.GetPrinterStatus()
@@ -1952,7 +1952,7 @@ salthka:
 
                                 intentocmd = intentocmd + 1
                             Loop
-                            If (sumaiva > CDec(Listaerrores(5))) And intentocmd = 3 Then
+                            If (sumaiva < CDec(Listaerrores(5))) And intentocmd = 3 Then
                                 StatusError = ImpresoraHKA.GetPrinterStatus()
                                 iStatus = StatusError.PrinterStatusCode
                                 iError = StatusError.PrinterErrorCode
