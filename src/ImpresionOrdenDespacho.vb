@@ -24,6 +24,7 @@ Public Class ImpresionOrdenDespacho
         Try
             Dim respuesta As New DataSet 'Clase de respuesta de webservice
             DatosFactura.Tables.Clear() 'Se limpia la variable
+            dsDatosImprimirFactura = New DataSet
             DatosFactura = Ws.GetTablasFacturasByCodigoImpresionDespacho(NumDoc, ConfigCaja.CodCaja) 'Se obtiene data a imprimir
 
             ' Printing needs rows in both the header table and the lines table. Otherwise the code
@@ -37,8 +38,8 @@ Public Class ImpresionOrdenDespacho
             End If
 
             ' dsDatosImprimirFactura holds whatever LlenarDsImpresionFact stored last. With
-            ' several routes, only the last route's lines are marked here. If nothing printed in
-            ' this call, it still holds the previous document's data.
+            ' several routes, earlier routes are marked in ImprimirFactura and the last one here.
+            ' If nothing printed in this call, it is empty.
             Dim ResulUpdate As String = ActualizarImpresoLineaFact(dsDatosImprimirFactura) 'Actualiza lineas imprimidas
             ' Only the exact string "0" goes on. An empty string (no lines to mark) or an error
             ' message skips the document-level update.
@@ -67,6 +68,7 @@ Public Class ImpresionOrdenDespacho
             ' Also stored in the shared Ubicacion, which ImprimirFactura overwrites on each route.
             Ubicacion = UbicacionFa
             DatosFactura.Tables.Clear()
+            dsDatosImprimirFactura = New DataSet
             DatosFactura = Ws.GetTablasFacturasByCodigoImpresionDespacho(NumDoc, ConfigCaja.CodCaja)
             If DatosFactura.Tables.Count > 1 Then
                 If DatosFactura.Tables(0).Rows.Count > 0 Then
@@ -104,6 +106,8 @@ Public Class ImpresionOrdenDespacho
             Next
 
             For Each element In rutas
+                ' Marks the previous route's sheet before it is replaced; the caller marks the last one.
+                ActualizarImpresoLineaFact(dsDatosImprimirFactura)
                 Ubicacion = element.ToString
                 dsDatosImprimirFactura = LlenarDsImpresionFact(Ubicacion) 'Llena el dataset a imprimir
                 Dim RsRutaImp As New DataSet
@@ -296,6 +300,7 @@ Public Class ImpresionOrdenDespacho
         Try
             Dim respuesta As New DataSet 'Clase de respuesta de webservice
             DatosNC.Tables.Clear() 'Se limpia la variable
+            dsDatosImprimirNC = New DataSet
             DatosNC = Ws.GetTablasNCByCodigoImpresionDespacho(NumDoc, ConfigCaja.CodCaja) 'Se obtiene data a imprimir
 
             If DatosNC.Tables.Count > 1 Then 'Verifivando estado data
@@ -306,7 +311,7 @@ Public Class ImpresionOrdenDespacho
                 End If
             End If
 
-            ' As with invoices, only the lines of the last route built are marked.
+            ' As with invoices, the last route built is marked here; earlier ones in ImprimirNC.
             Dim ResulUpdate As String = ActualizarImpresoLineaNC(dsDatosImprimirNC) 'Actualiza lineas imprimidas
             If ResulUpdate = "0" Then 'si actualizo
                 respuesta = Ws.VerificarTodasLineasImpresasNCLINE(NumDoc) 'Verifica si tienen llineas pendientes
@@ -362,6 +367,8 @@ Public Class ImpresionOrdenDespacho
             Next
 
             For Each element In rutas
+                ' Marks the previous route's sheet before it is replaced; the caller marks the last one.
+                ActualizarImpresoLineaNC(dsDatosImprimirNC)
                 Ubicacion = element.ToString
                 dsDatosImprimirNC = LlenarDsImpresionNC(Ubicacion) 'Llena el dataset a imprimir
                 Dim RsRutaImp As New DataSet
