@@ -52,6 +52,7 @@ Module ImpresionVMAX
             ArrCabecera = DT_ComentariosImpresora.Rows(0).ItemArray()
             ' The client name is cut to its first 40 characters.
             Res = objImpresion.AbrirCF(Mid(datos.Tables(0).Rows(0)("NomCliente"), 1, 40).ToString, datos.Tables(0).Rows(0)("CodCliente").ToString, "1", "294", "12345", "", "", 40)
+            Dim ResApertura As UInt32 = Res
 
             ' The address prints in up to three slices: characters 1–40 after "Direccion: ", then
             ' 41–90, then 91–140. Anything past 140 characters is not printed. The dashed
@@ -72,9 +73,9 @@ Module ImpresionVMAX
 
                 Res = objImpresion.TextoNoFiscal("----------------------------------------")
             End If
-            ' Res here holds the result of the last printer call. That is the separator line when
-            ' an address was printed, and AbrirCF otherwise.
-            If (Res = 0) Then
+            ' ResApertura holds the result of AbrirCF; the address and separator lines do not
+            ' decide whether the receipt goes on.
+            If (ResApertura = 0) Then
                 NumFactura = objImpresion.RetornoAbrirFactura.uiNumeroFactura
 
                 Dim dtLineaOrdenada As New DataTable
@@ -155,8 +156,8 @@ Module ImpresionVMAX
                         ' / Arroz".
                         If (Globales.ConfigPOS.ImpresoraFiscal.ImpDescArt) Then Descripcion = Descripcion & (If(Len(Descripcion) <= 0, "", " / ") & dtLineaOrdenada.Rows(i).Item("Descripcion"))
 
-                        ' Item is repeated until it returns 0. The description, unit and discount
-                        ' lines for a chunk are sent only after its Item call succeeds.
+                        ' Item is sent once; a nonzero result is returned. The description, unit and
+                        ' discount lines for a chunk are sent only after its Item call succeeds.
                         While True
                             Res = objImpresion.Item(CodigoBarra, Cant, Precio, Impuesto, "1", 40)
                             If Res = 0 Then
@@ -186,6 +187,8 @@ Module ImpresionVMAX
                                 End If
 
                                 Exit While
+                            Else
+                                Return Res
                             End If
                         End While
                         Cantidad = Cantidad - QtyTemp
@@ -345,7 +348,7 @@ Module ImpresionVMAX
                     Return Res1
                 End If
             Else
-                Return Res
+                Return ResApertura
             End If
         Catch ex As Exception
             ' -1 marks an exception. Otherwise the printer's status codes come back unchanged.
@@ -356,11 +359,11 @@ Module ImpresionVMAX
     End Function
 
     Public Function ReImprimirFacturaVMAX(ByVal NDocumento As String) As Integer
-        ' The document number is cut and left-padded to eight digits. CDbl throws on non-numeric
-        ' input, and with no handler here the exception reaches the caller. Document type "0" is
-        ' used here; the credit-note reprint uses "1".
-        If Len(NDocumento) > 8 Then NDocumento = Mid(NDocumento, NDocumento.Length - 8, 8)
-        If CDbl(NDocumento) < 8 Then NDocumento = NDocumento.PadLeft(8, "0")
+        ' The document number is cut to its last eight characters or left-padded to eight digits;
+        ' its content is passed on as given. Document type "0" is used here; the credit-note
+        ' reprint uses "1".
+        If Len(NDocumento) > 8 Then NDocumento = Mid(NDocumento, NDocumento.Length - 7, 8)
+        If Len(NDocumento) < 8 Then NDocumento = NDocumento.PadLeft(8, "0")
         Res = objImpresion.ReimprimirDocumento("0", NDocumento)
         If (Res = 0) Then
             Return 0
@@ -460,6 +463,8 @@ Module ImpresionVMAX
                                 End If
 
                                 Exit While
+                            Else
+                                Return Res
                             End If
                         End While
                         Cantidad = Cantidad - QtyTemp
@@ -574,8 +579,8 @@ Module ImpresionVMAX
     End Function
 
     Public Function ReImprimirNotaCreditoVMAX(ByVal NDocumento As String) As Integer
-        If Len(NDocumento) > 8 Then NDocumento = Mid(NDocumento, NDocumento.Length - 8, 8)
-        If CDbl(NDocumento) < 8 Then NDocumento = NDocumento.PadLeft(8, "0")
+        If Len(NDocumento) > 8 Then NDocumento = Mid(NDocumento, NDocumento.Length - 7, 8)
+        If Len(NDocumento) < 8 Then NDocumento = NDocumento.PadLeft(8, "0")
         ' This works the same as ReImprimirFacturaVMAX, with document type "1".
         Res = objImpresion.ReimprimirDocumento("1", NDocumento)
         If (Res = 0) Then
@@ -779,13 +784,13 @@ Module ImpresionVMAX
             Res = objImpresion.TextoNoFiscal("Sin Derecho a Crédito Fiscal")
             Res = objImpresion.CerrarDNF()
             If (Res = 0) Then
-                Return False
+                Return True
             Else
-                Return Res
+                Return False
             End If
         Catch ex As Exception
             FrmMensaje_SoloAceptar.Show(ex.ToString, "Error imprimiendo egreso de caja")
-            Return True
+            Return False
         End Try
     End Function
 
