@@ -210,7 +210,7 @@ Public Class InstaPagos
                     End If
 
                     ' Si no hay mensaje específico, ponemos uno por defecto para que no quede vacío
-                    If String.IsNullOrEmpty(pMessage) Then pMessage = "Operación procesada"
+                    If String.IsNullOrEmpty(pMessage) AndAlso pSuccess AndAlso (pCode = "200" OrElse pCode = "201") Then pMessage = "Operación procesada"
 
                     resultado.Mensaje = pMessage
 
@@ -1470,6 +1470,7 @@ Public Class InstaPagos
             Catch ex As Exception
                 ' The failure is only logged, and Mensaje stays empty for the caller.
                 ErrorLog($"Error creando orden Cashea Instapago: {ex.Message}")
+                If resultado Is Nothing Then resultado = New ResultadoCreacionOrdenCashea
                 resultado.EjecucionCorrecta = False
             End Try
             Return resultado
@@ -1558,6 +1559,7 @@ Public Class InstaPagos
 
             Catch ex As Exception
                 ErrorLog($"Error confirmando orden Cashea Instapago: {ex.Message}")
+                If resultado Is Nothing Then resultado = New ResultadoConfirmacionOrdenCashea
                 resultado.EjecucionCorrecta = False
             End Try
             Return resultado
