@@ -195,6 +195,7 @@ Partial Public Class Promociones
         End Select
 
         If DR("SoloClientesFidelizados") And Not EsClienteFidelizado Then Return False
+        If DataCliente.Tables.Count = 0 AndAlso (CBool(DR("SoloFidelizacionListadas")) OrElse DR("ListaTipoCliente") <> "" OrElse CBool(DR("PorCumpleano"))) Then Return False
 
         'Validamos si la promoción aplica para un código de fidelizacion en especifico
         If DR("SoloFidelizacionListadas") Then
@@ -230,19 +231,23 @@ Partial Public Class Promociones
                     If DiasDesdeInicio < 0 Then DiasDesdeInicio += 7
                     Dim startDate As DateTime = HoyMismoHora.AddDays(-DiasDesdeInicio).Date
                     Dim EndDate As DateTime = startDate.AddDays(6).Date
-                    If CumpleanosCliente.Date < startDate.Date Or CumpleanosCliente.Date > EndDate.Date Then Return False
+                    If Not Enumerable.Range(0, 7).Any(Function(d) startDate.AddDays(d).Month = CumpleanosCliente.Month AndAlso startDate.AddDays(d).Day = CumpleanosCliente.Day) Then Return False
                 Case "M"
                     If Not CumpleanosCliente.Month = HoyMismoHora.Month Then Return False
                 Case "I"
                     ' Example: birthday 10 March, 3 days before and 2 after gives a window from 7
-                    ' to 12 March of the current year.
-                    Dim InicioPromocion As New DateTime(HoyMismoHora.Year, CumpleanosCliente.Month, CumpleanosCliente.Day)
-                    Dim FinPromocion As New DateTime(HoyMismoHora.Year, CumpleanosCliente.Month, CumpleanosCliente.Day)
+                    ' to 12 March. The windows of the previous, current and next year are checked.
+                    Dim DentroIntervalo As Boolean = False
+                    For Anio As Integer = HoyMismoHora.Year - 1 To HoyMismoHora.Year + 1
+                        Dim InicioPromocion As New DateTime(Anio, CumpleanosCliente.Month, Math.Min(CumpleanosCliente.Day, DateTime.DaysInMonth(Anio, CumpleanosCliente.Month)))
+                        Dim FinPromocion As DateTime = InicioPromocion
 
-                    InicioPromocion = InicioPromocion.AddDays(-1 * CInt(DR("IntervaloDiasAntesCumpleano")))
-                    FinPromocion = FinPromocion.AddDays(CInt(DR("IntervaloDiasDespuesCumpleano")))
+                        InicioPromocion = InicioPromocion.AddDays(-1 * CInt(DR("IntervaloDiasAntesCumpleano")))
+                        FinPromocion = FinPromocion.AddDays(CInt(DR("IntervaloDiasDespuesCumpleano")))
 
-                    If HoyMismoHora.Date < InicioPromocion.Date Or HoyMismoHora.Date > FinPromocion.Date Then Return False
+                        If HoyMismoHora.Date >= InicioPromocion.Date And HoyMismoHora.Date <= FinPromocion.Date Then DentroIntervalo = True
+                    Next
+                    If Not DentroIntervalo Then Return False
                 Case Else
                     Return False
             End Select
