@@ -27,11 +27,11 @@ Partial Public Class Promociones
 
             fila("NumLineas") = ln
 
-            DatosDocumento.Tables("SERIAL").AsEnumerable().Where(Function(r) CInt(r("NroLineaFactura")) = lnCount).ToList().ForEach(Sub(r) r("NroLineaFactura") = ln)
+            DatosDocumento.Tables("SERIAL").AsEnumerable().Where(Function(r) r.RowState <> System.Data.DataRowState.Deleted AndAlso CInt(r("NroLineaFactura")) = lnCount).ToList().ForEach(Sub(r) r("NroLineaFactura") = ln)
 
-            DatosDocumento.Tables("LOTES").AsEnumerable().Where(Function(r) CInt(r("NroLineaFactura")) = lnCount).ToList().ForEach(Sub(r) r("NroLineaFactura") = ln)
+            DatosDocumento.Tables("LOTES").AsEnumerable().Where(Function(r) r.RowState <> System.Data.DataRowState.Deleted AndAlso CInt(r("NroLineaFactura")) = lnCount).ToList().ForEach(Sub(r) r("NroLineaFactura") = ln)
 
-            DatosDocumento.Tables("UBICACIONES").AsEnumerable().Where(Function(r) CInt(r("NroLineaFactura")) = lnCount).ToList().ForEach(Sub(r) r("NroLineaFactura") = ln)
+            DatosDocumento.Tables("UBICACIONES").AsEnumerable().Where(Function(r) r.RowState <> System.Data.DataRowState.Deleted AndAlso CInt(r("NroLineaFactura")) = lnCount).ToList().ForEach(Sub(r) r("NroLineaFactura") = ln)
 
         Next
 
