@@ -95,7 +95,7 @@ Partial Public Class Promociones
             ' found in the LINE table.
             fila = filas.First().Index
 
-            GModPromocion = (CDec(grd_articulos.Rows(fila).Cells("Cantidad").Value) + 1) Mod grd_articulos.Rows(fila).Cells("Cantidadllevar").Value
+            If grd_articulos.Rows(fila).Cells("Cantidadllevar").Value <> 0 Then GModPromocion = (CDec(grd_articulos.Rows(fila).Cells("Cantidad").Value) + 1) Mod grd_articulos.Rows(fila).Cells("Cantidadllevar").Value
             If grd_articulos.Rows(fila).Cells("TienePromocion").Value = "01" AndAlso grd_articulos.Rows(fila).Cells("Cantidadllevar").Value > 0 Then
                 If CDec(grd_articulos.Rows(fila).Cells("Cantidad").Value + 1) < grd_articulos.Rows(fila).Cells("Cantidadllevar").Value OrElse GModPromocion > 0 Then
                     If GModPromocion > 0 AndAlso CDec(grd_articulos.Rows(fila).Cells("Cantidad").Value + 1) > CDec(grd_articulos.Rows(fila).Cells("Cantidadllevar").Value) Then
@@ -194,7 +194,7 @@ Partial Public Class Promociones
             End If
             fila = filas.First().Index
 
-            GModPromocion = (CDec(grd_articulos.Rows(fila).Cells("Cantidad").Value) + 1) Mod grd_articulos.Rows(fila).Cells("Cantidadllevar").Value
+            If grd_articulos.Rows(fila).Cells("Cantidadllevar").Value <> 0 Then GModPromocion = (CDec(grd_articulos.Rows(fila).Cells("Cantidad").Value) + 1) Mod grd_articulos.Rows(fila).Cells("Cantidadllevar").Value
             If grd_articulos.Rows(fila).Cells("TienePromocion").Value = "02" AndAlso grd_articulos.Rows(fila).Cells("Cantidadllevar").Value > 0 Then
                 If CDec(grd_articulos.Rows(fila).Cells("Cantidad").Value + 1) < grd_articulos.Rows(fila).Cells("Cantidadllevar").Value OrElse GModPromocion > 0 Then
                     If GModPromocion > 0 AndAlso CDec(grd_articulos.Rows(fila).Cells("Cantidad").Value + 1) > CDec(grd_articulos.Rows(fila).Cells("Cantidadllevar").Value) Then
