@@ -42,7 +42,7 @@ Partial Public Class Promociones
                     ' empty, the price list is not part of the match.
                     Dim indice As Integer = seleccion.First().Index
 
-                    GModPromocion = (CDec(grd_articulos.Rows(indice).Cells("Cantidad").Value) + 1) Mod grd_articulos.Rows(indice).Cells("Cantidadllevar").Value
+                    If grd_articulos.Rows(indice).Cells("Cantidadllevar").Value <> 0 Then GModPromocion = (CDec(grd_articulos.Rows(indice).Cells("Cantidad").Value) + 1) Mod grd_articulos.Rows(indice).Cells("Cantidadllevar").Value
 
                     If grd_articulos.Rows(indice).Cells("TienePromocion").Value = "04" Then
                         If grd_articulos.Rows(indice).Cells("Cantidadllevar").Value > 0 Then
