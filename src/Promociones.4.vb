@@ -113,6 +113,7 @@ Partial Public Class Promociones
                         GCantidadLlevar = DTPromoLine.Rows(lastPosLine)("CantidadVenta")
                         RecalcularPrecioNormal(RowReferencia)
                     End If
+                    RowReferencia("NumLineas") = DatosDocumento.Tables("LINE").Rows.Count + 1
                     DatosDocumento.Tables("LINE").Rows.Add(RowReferencia.ItemArray)
                     CantidadActual -= CDec(RowReferencia("Cantidad"))
                 End While
@@ -147,7 +148,7 @@ Partial Public Class Promociones
         For Each linea As DataRow In arrayData
             Dim row = linea
             'Si esta en la configuracion...
-            Dim arrayItemxArticulo As DataRow() = DTagrupado.Select(String.Format("CodArticulo='{0}' and Len(CodCombo)=0", linea("CodArticulo")))
+            Dim arrayItemxArticulo As DataRow() = DTagrupado.Select(String.Format("CodArticulo='{0}'", linea("CodArticulo")))
             If Not arrayItemxArticulo.Length > 0 Then
                 'NO esta en la configuracion
                 Dim Cantidad = (From c In arrayData
@@ -166,7 +167,7 @@ Partial Public Class Promociones
 
 
         ''el articulo a evaluar debe ser agrupado
-        Dim arrayItemxArticulo1 As DataRow() = DTagrupado.Select(String.Format("CodArticulo='{0}' and Len(CodCombo)=0", DatosArticulos.Tables(0).Rows(0)("CodArticulo")))
+        Dim arrayItemxArticulo1 As DataRow() = DTagrupado.Select(String.Format("CodArticulo='{0}'", DatosArticulos.Tables(0).Rows(0)("CodArticulo")))
         ' The new unit is added to its article's grouped row, or CrearNuevaLineaArticulo is called
         ' when there is none.
         If arrayItemxArticulo1.Length > 0 Then
@@ -212,6 +213,7 @@ Partial Public Class Promociones
                         GModPromocion = 0
                         GCantidadLlevar = rowtabla("CantidadVenta")
                         RecalcularPrecioPromo(fila, rowtabla)
+                        fila("NumLineas") = DatosDocumento.Tables("LINE").Rows.Count + 1
                         DatosDocumento.Tables("LINE").ImportRow(fila)
                     Next
                     BoolAux = True
@@ -237,6 +239,7 @@ Partial Public Class Promociones
                     Dim DAp = New DataSet
                     DAp = Ws.GetArticuloConsultaPrecioByListaPrecio(row("CodArticulo"), row("CodigoListaPrecio"))
                     RecalcularPrecioNormalAgrupado(row, DAp)
+                    row("NumLineas") = DatosDocumento.Tables("LINE").Rows.Count + 1
                     DatosDocumento.Tables("LINE").ImportRow(row)
                 Next
             End If
