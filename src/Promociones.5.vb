@@ -252,11 +252,16 @@ Partial Public Class Promociones
         row.Item("PrecioUsd_UM") = pUSD
         row.Item("Precio_UM") = precio
 
-        PrecioUsdConImpuesto = row.Item("PrecioUsd") + (row.Item("PrecioUsd") * (row.Item("PorcImpuesto") / 100))
-        PrecioBsConImpuesto = row.Item("Precio") + (row.Item("Precio") * (row.Item("PorcImpuesto") / 100))
+        PrecioUsdConImpuesto = pUSD + (pUSD * (row.Item("PorcImpuesto") / 100))
+        PrecioBsConImpuesto = precio + (precio * (row.Item("PorcImpuesto") / 100))
 
         PrecioUsdConImpuesto = Picardecimales(PrecioUsdConImpuesto, 6)
         PrecioBsConImpuesto = PrecioUsdConImpuesto * tasa
+
+        If (DatosArticulos.Tables(0).Rows(0).Item("PrecioFijo") = True) Then
+            PrecioBsConImpuesto = precio + (precio * (row.Item("Porcimpuesto") / 100))
+            PrecioUsdConImpuesto = Picardecimales(PrecioBsConImpuesto / ConfigPOS.TasaCambio.TasaUsd, 6)
+        End If
 
         row.Item("PrecioUnt_UM") = PrecioBsConImpuesto
         row.Item("PrecioUntUSD_UM") = PrecioUsdConImpuesto
