@@ -27,7 +27,7 @@ Partial Public Class Promociones
                 linesDocumento = New DataSet
                 linesDocumento = Globales.Ws.GetPromocionLineDetalleByCodigo(DatosPromocion.Tables(0).Rows(0).Item("Codigo"))
                 If UCase(DatosPromocion.Tables(0).Rows(0).Item("TipoCondAplicar")) <> "I" Then
-                    If UCase(Globales.DatosPromociones.Tables(0).Rows(0).Item("TipoCondAplicar")) = "A" Then
+                    If UCase(DatosPromocion.Tables(0).Rows(0).Item("TipoCondAplicar")) = "A" Then
 
                         linesPromociones = DatosDocumento.Tables("LINE").Select(String.Format("CodPromocion='{0}'", CodPromo))
 
