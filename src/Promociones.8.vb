@@ -61,9 +61,9 @@ Partial Public Class Promociones
                     Dim PagarGratis As Decimal = 0
 
                     ' Counts the multiples of Cantidadllevar up to the quantity, that is the whole
-                    ' groups: 7 units of a 3-for-2 give 2 groups. CInt rounds a fractional
-                    ' quantity to the nearest integer, with halves going to even.
-                    For Frecuencia As Integer = CInt(Cantidad) To 1 Step -1
+                    ' groups: 7 units of a 3-for-2 give 2 groups. Math.Floor drops the fraction
+                    ' of a fractional quantity, so an incomplete group is not counted.
+                    For Frecuencia As Integer = CInt(Math.Floor(Cantidad)) To 1 Step -1
                         ModFrecuencia = CType(CType(Frecuencia, Decimal) Mod grd_articulosRow.Cells("Cantidadllevar").Value, String)
                         If CDbl(ModFrecuencia) = 0 Then
                             PagarGratis = PagarGratis + 1
@@ -109,7 +109,7 @@ Partial Public Class Promociones
                     Dim ModFrecuencia As Decimal
                     Dim PagarGratis As Decimal = 0
 
-                    For Frecuencia As Integer = CInt(Cantidad) To 1 Step -1
+                    For Frecuencia As Integer = CInt(Math.Floor(Cantidad)) To 1 Step -1
                         ModFrecuencia = CType(CType(Frecuencia, Decimal) Mod grd_articulosRow.Cells("Cantidadllevar").Value, Decimal)
                         If ModFrecuencia = 0 Then
                             PagarGratis = PagarGratis + 1
