@@ -99,6 +99,7 @@ Partial Public Class Promociones
 
                 ' ItemArray is copied on each pass, so each added line is independent of the
                 ' template that keeps being changed.
+                RowLineaDel.Item("NumLineas") = SiguienteNumLinea()
                 Dim Filanew As Object() = RowLineaDel.ItemArray()
 
                 DatosDocumento.Tables("LINE").Rows.Add(Filanew)
@@ -130,7 +131,7 @@ Partial Public Class Promociones
             ' Builds one row per article with its summed quantity, since the same article can sit
             ' on several lines at different prices.
             For Each row00 As DataRow In RowLinea 'TipoCondAplicar = "A"
-                Dim Cambios = DTAgrupado.Select(String.Format("CodArticulo='{0}' and Len(CodCombo)=0", row00("CodArticulo")))
+                Dim Cambios = DTAgrupado.Select(String.Format("CodArticulo='{0}'", row00("CodArticulo")))
 
                 If Cambios.Length > 0 Then
                     Continue For
@@ -181,6 +182,7 @@ Partial Public Class Promociones
                             GModPromocion = "0"
                             GCantidadLlevar = CDec(rowX("CantidadVenta"))
                             RecalcularPrecioPromo(drNew, rowX)
+                            drNew("NumLineas") = SiguienteNumLinea()
                             DatosDocumento.Tables("LINE").ImportRow(drNew)
                         Next
 
@@ -204,6 +206,7 @@ Partial Public Class Promociones
                         Dim DatosArticulos_copia As New DataSet
                         DatosArticulos_copia = Ws.GetArticuloConsultaPrecioByListaPrecio(drNew("CodArticulo"), drNew("CodigoListaPrecio"))
                         RecalcularPrecioNormalAgrupado(drNew, DatosArticulos_copia)
+                        drNew("NumLineas") = SiguienteNumLinea()
                         DatosDocumento.Tables("LINE").ImportRow(drNew)
                     Next
 
@@ -309,6 +312,14 @@ Partial Public Class Promociones
         Catch ex As Exception
         End Try
     End Sub
+
+    Private Function SiguienteNumLinea() As Integer
+        Dim maximo As Integer = 0
+        For Each r As DataRow In DatosDocumento.Tables("LINE").Rows
+            If r.RowState <> DataRowState.Deleted AndAlso CInt(r("NumLineas")) > maximo Then maximo = CInt(r("NumLineas"))
+        Next
+        Return maximo + 1
+    End Function
 
 #End Region
 
