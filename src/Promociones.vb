@@ -187,7 +187,7 @@ Partial Public Class Promociones
                     'Recorrer los detalles para ver que codigo de fidelizacion aplica
                     Dim ListCodFelizacion = Split(DR("ListaCodFidelizacion"), ";")
                     Dim AplicaListaFidelizacion As Boolean = False
-                    If ListCodFelizacion.Contains(DS_Cliente.Tables(0).Rows(0)("CodFidelizacion")) Then
+                    If DS_Cliente.Tables.Count > 0 AndAlso ListCodFelizacion.Contains(DS_Cliente.Tables(0).Rows(0)("CodFidelizacion")) Then
                         AplicaListaFidelizacion = True
                     Else
                         Return False
@@ -197,7 +197,7 @@ Partial Public Class Promociones
                 'Condiciones de tipo de cliente
                 If DR("ListaTipoCliente") <> "" Then
                     Dim CodTpCliente() = Split(DR("ListaTipoCliente"), ";")
-                    If CodTpCliente.Contains(DS_Cliente.Tables(0).Rows(0)("TipoCliente")) Then
+                    If DS_Cliente.Tables.Count > 0 AndAlso CodTpCliente.Contains(DS_Cliente.Tables(0).Rows(0)("TipoCliente")) Then
                     Else
                         Return False
                     End If
@@ -207,6 +207,7 @@ Partial Public Class Promociones
                 'Condiciones de cumpleaños
                 If DR("PorCumpleano") Then
                     Dim FechaLocal = GetServerTimeOrDefault()
+                    If DS_Cliente.Tables.Count = 0 Then Return False
                     Dim FechaNac As Date = DS_Cliente.Tables(0).Rows(0)("FechaNacimiento")
                     Select Case UCase(DR("PeriodoValidesCumpleano"))
                         Case "D"
@@ -224,8 +225,9 @@ Partial Public Class Promociones
                             If diasDesdeInicio < 0 Then diasDesdeInicio += 7
                             Dim startOfWeek = FechaLocal.AddDays(-diasDesdeInicio).Date
                             Dim endOfWeek = startOfWeek.AddDays(6).Date
-                            'Cumpleaños en el año actual
-                            Dim cumpleActual = FechaNac.AddYears(FechaLocal.Year - FechaNac.Year)
+                            'Cumpleaños en el año de la semana actual
+                            Dim cumpleActual = FechaNac.AddYears(startOfWeek.Year - FechaNac.Year)
+                            If cumpleActual.Date < startOfWeek.Date Then cumpleActual = FechaNac.AddYears(endOfWeek.Year - FechaNac.Year)
                             If (cumpleActual.Date >= startOfWeek.Date AndAlso cumpleActual.Date <= endOfWeek.Date) Then
                             Else
                                 Return False
@@ -238,12 +240,20 @@ Partial Public Class Promociones
                             End If
                         Case "I"
                             'Sumar la fecha de nacimiento con el año actual
-                            Dim newFechaNacimiento = New Date(FechaLocal.Year, FechaNac.Month, FechaNac.Day)
-                            Dim newFechaNacAdic = New Date(FechaLocal.Year, FechaNac.Month, FechaNac.Day)
+                            Dim newFechaNacimiento = FechaNac.AddYears(FechaLocal.Year - FechaNac.Year)
+                            Dim newFechaNacAdic = FechaNac.AddYears(FechaLocal.Year - FechaNac.Year)
                             ' The window is inclusive on both ends. A birthday on 10 March with 3
-                            ' days before and 2 after accepts 7 to 12 March of the current year.
+                            ' days before and 2 after accepts 7 to 12 March. A window that crosses
+                            ' the year change is taken around the next or the previous birthday.
                             newFechaNacimiento = newFechaNacimiento.AddDays(-CInt(DR("IntervaloDiasAntesCumpleano")))
                             newFechaNacAdic = newFechaNacAdic.AddDays(CInt(DR("IntervaloDiasDespuesCumpleano")))
+                            If FechaLocal.Date > newFechaNacAdic.Date Then
+                                newFechaNacimiento = FechaNac.AddYears(FechaLocal.Year + 1 - FechaNac.Year).AddDays(-CInt(DR("IntervaloDiasAntesCumpleano")))
+                                newFechaNacAdic = FechaNac.AddYears(FechaLocal.Year + 1 - FechaNac.Year).AddDays(CInt(DR("IntervaloDiasDespuesCumpleano")))
+                            ElseIf FechaLocal.Date < newFechaNacimiento.Date Then
+                                newFechaNacimiento = FechaNac.AddYears(FechaLocal.Year - 1 - FechaNac.Year).AddDays(-CInt(DR("IntervaloDiasAntesCumpleano")))
+                                newFechaNacAdic = FechaNac.AddYears(FechaLocal.Year - 1 - FechaNac.Year).AddDays(CInt(DR("IntervaloDiasDespuesCumpleano")))
+                            End If
                             'Verificar que la fecha este dentro del intervalos configurados
                             If (FechaLocal.Date >= newFechaNacimiento.Date AndAlso FechaLocal.Date <= newFechaNacAdic.Date) Then
                             Else
