@@ -344,8 +344,8 @@ Public Class ReportsLaunch
             ' FACTURA SIN FACTURAR
             Case "FormaLibre_FacturaNF"
 
-                ' Failures in this case are swallowed: nothing is shown, and the form stays open
-                ' with whatever the viewer already holds.
+                ' Failures in this case show their text, and the form stays open with whatever
+                ' the viewer already holds.
                 Try
 
                     Dim Opciones3 As PrintOptions = CRDocument.PrintOptions
@@ -387,8 +387,8 @@ Public Class ReportsLaunch
                     ' and the lines per form in ConfigPOS.CantidadArticulosFormaLibre, using
                     ' integer division plus one. With 10 lines per form, 25 rows gives 25 \ 10 + 1
                     ' = 3 and 8 rows gives 1. If the setting is zero and the table has rows, the
-                    ' division throws. The empty Catch of this case then swallows the error, so
-                    ' nothing is shown or printed.
+                    ' division throws. The Catch of this case then shows the error, and nothing is
+                    ' printed.
                     If Data_Reporte.Tables(1).Rows.Count > ConfigPOS.CantidadArticulosFormaLibre Then
                         Copias = Data_Reporte.Tables(1).Rows.Count \ ConfigPOS.CantidadArticulosFormaLibre + 1
                     Else
@@ -406,7 +406,7 @@ Public Class ReportsLaunch
                     CRTar.Refresh()
 
                 Catch ex As Exception
-
+                    MsgBox("Error Generando reporte: " & ex.Message)
                 End Try
 
             Case "FormaLibre_NotaCreditoNF"
@@ -824,7 +824,7 @@ Public Class ReportsLaunch
                     CRTar.Refresh()
 
                 Catch ex As Exception
-
+                    MsgBox("Error Generando reporte: " & ex.Message)
                 End Try
 
             Case "ReImpresion_FormaLibre_NotaCreditoNF"
@@ -950,7 +950,7 @@ Public Class ReportsLaunch
                     CRTar.Refresh()
 
                 Catch ex As Exception
-
+                    MsgBox("Error Generando reporte: " & ex.Message)
                 End Try
 
             Case "FormaLibre_NotaCredito"
@@ -1212,7 +1212,7 @@ Public Class ReportsLaunch
                     CRTar.Refresh()
 
                 Catch ex As Exception
-
+                    MsgBox("Error Generando reporte: " & ex.Message)
                 End Try
 
             ' REIMPRESION FORMA LIBRE NOTA CREDITO
@@ -1941,7 +1941,7 @@ Public Class ReportsLaunch
     Public Sub ImprimirSinMostrar(ByVal Reporte)
 
         ' A separate local document is used here, so the form's own CRDocument is untouched, and
-        ' nothing in this method releases the local document. This method never closes the form.
+        ' the local document is released after the chosen case ends. This method never closes the form.
         ' Each case shows either the success message or the error text, and then returns.
         Dim CRDocument As New CrystalDecisions.CrystalReports.Engine.ReportDocument
 
@@ -2204,6 +2204,9 @@ Public Class ReportsLaunch
                 End Try
 
         End Select
+
+        CRDocument.Close()
+        CRDocument.Dispose()
 
     End Sub
 

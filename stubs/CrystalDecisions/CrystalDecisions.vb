@@ -75,6 +75,10 @@ Namespace Global.CrystalDecisions.CrystalReports.Engine
             Return sb.ToString()
         End Function
 
+        Public Sub Close()
+            Dispose()
+        End Sub
+
         Public Sub Dispose() Implements IDisposable.Dispose
             Datos = Nothing : Parametros.Clear() : Subs.Clear()
         End Sub
