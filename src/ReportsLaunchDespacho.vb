@@ -28,17 +28,20 @@ Public Class ReportsLaunchDespacho
         Select Case Globales.Reporte
             Case "Orden de Despacho"
                 Try
-                    ' Any failure while choosing printer, paper or orientation is swallowed. The
-                    ' report still loads and prints with whatever options were set before the
-                    ' failure.
+                    ' The template is loaded first, so the options set below stay on it. Any
+                    ' failure while choosing paper or orientation is swallowed: the printer name is
+                    ' already set, and the report still prints on it with whatever options were set
+                    ' before the failure.
+                    Factura.Load(rutaArchivos & "OrdenDespacho.rpt")
                     Try
                         With Factura.PrintOptions
                             Dim newPrinter As New System.Drawing.Printing.PrinterSettings()
                             .PrinterName = Impresora
+                            newPrinter.PrinterName = Impresora
                             Dim newPaperSize As New System.Drawing.Printing.PaperSize
                             Dim PagesPrinter = "MEDIA CARTA"
                             ' The paper list comes from a new PrinterSettings whose PrinterName is
-                            ' never set, so its sizes are the default printer's. The first size
+                            ' the configured printer, so its sizes are that printer's. The first size
                             ' whose trimmed name equals "MEDIA CARTA" wins.
                             For i = 0 To newPrinter.PaperSizes.Count - 1
                                 If newPrinter.PaperSizes.Item(i).PaperName.ToString().Trim().Equals(PagesPrinter.Trim) Then
@@ -56,7 +59,6 @@ Public Class ReportsLaunchDespacho
                     Catch
 
                     End Try
-                    Factura.Load(rutaArchivos & "OrdenDespacho.rpt")
                     Factura.SetDataSource(Globales.Data_Reporte)
                     Dim NumeroPaginas As Integer
                     ' Page count is derived from the rows of table 1, ten per page: 25 rows gives
@@ -79,10 +81,12 @@ Public Class ReportsLaunchDespacho
             ' Same steps as the dispatch order, using the return-order template.
             Case "Orden de Devolucion"
                 Try
+                    Factura.Load(rutaArchivos & "OrdenDevolucion.rpt")
                     Try
                         With Factura.PrintOptions
                             Dim newPrinter As New System.Drawing.Printing.PrinterSettings()
                             .PrinterName = Impresora
+                            newPrinter.PrinterName = Impresora
                             Dim newPaperSize As New System.Drawing.Printing.PaperSize
                             Dim PagesPrinter = "MEDIA CARTA"
                             For i = 0 To newPrinter.PaperSizes.Count - 1
@@ -99,7 +103,6 @@ Public Class ReportsLaunchDespacho
                     Catch
 
                     End Try
-                    Factura.Load(rutaArchivos & "OrdenDevolucion.rpt")
                     Factura.SetDataSource(Globales.Data_Reporte)
                     Dim NumeroPaginas As Integer
                     If Globales.Data_Reporte.Tables(1).Rows.Count > 10 Then
