@@ -96,11 +96,12 @@ Public Class SerialPortManagerAclas
                 SerialPort.Write(data)
             Else
                 ' If the open fails, OpenPort shows its own message, and the Write below then
-                ' throws inside this Try. The caller gets no error back.
+                ' throws inside this Try. The error is passed back to the caller.
                 OpenPort()
                 SerialPort.Write(data)
             End If
         Catch ex As Exception
+            Throw
         End Try
     End Sub
 
@@ -158,9 +159,9 @@ Public Class SerialPortManagerAclas
                                 ' Mostrar los datos recibidos en el control activo
                                 Dim targetControl As System.Windows.Forms.Control = ActiveReceiveControl
                                 If targetControl.InvokeRequired Then
-                                    ' Invoke blocks this serial thread until the UI thread has run
-                                    ' the update.
-                                    targetControl.Invoke(Sub() AppendTextToControl(recibido + LINE_TERMINATOR, targetControl))
+                                    ' BeginInvoke queues the update on the UI thread without
+                                    ' blocking this serial thread.
+                                    targetControl.BeginInvoke(Sub() AppendTextToControl(recibido + LINE_TERMINATOR, targetControl))
                                 Else
                                     AppendTextToControl(recibido + LINE_TERMINATOR, targetControl)
                                 End If
@@ -171,7 +172,7 @@ Public Class SerialPortManagerAclas
 
                                 If ActiveReceiveControl IsNot Nothing AndAlso ActiveReceiveControl.InvokeRequired Then
 
-                                    ActiveReceiveControl.Invoke(ActiveProcessFunction, recibido)
+                                    ActiveReceiveControl.BeginInvoke(ActiveProcessFunction, recibido)
 
                                 Else
                                     ActiveProcessFunction.Invoke(recibido)
