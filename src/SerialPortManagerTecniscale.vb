@@ -87,7 +87,7 @@ Public Class SerialPortManagerTecniscale
     End Sub
     ''' <summary>
     ''' If OpenPort cannot open the port it shows its own message, then the Write below throws and
-    ''' that exception is swallowed here without a message.
+    ''' that exception is reported here with an error message.
     ''' </summary>
     Public Sub WriteData(data As String) Implements ISerialPortManager.WriteData
         Try
@@ -98,6 +98,7 @@ Public Class SerialPortManagerTecniscale
                 SerialPort.Write(data)
             End If
         Catch ex As Exception
+            MessageBox.Show($"Error al escribir en el puerto: {ex.Message}", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -126,6 +127,9 @@ Public Class SerialPortManagerTecniscale
             ' length test below.
             If (SerialPort.BytesToRead Mod 16 = 0 Or SerialPort.BytesToRead Mod 7 = 0) And Not Globales.CodigoProdBalanza.Length = 0 Then
 
+                If Globales.ConfigBalanza.CodModeloBalanza = "6" AndAlso SerialPort.BytesToRead < 10 Then
+                    Return
+                End If
                 Dim receivedData As String = SerialPort.ReadExisting()
                 Try
                     If receivedData.Length > 6 Then
@@ -151,8 +155,8 @@ Public Class SerialPortManagerTecniscale
                             Case "6"
                                 ' Model 6 takes the 6 characters starting at index 4 and drops the
                                 ' separators. For example, "01.250" becomes 1250, which gives
-                                ' 1.25. A frame shorter than 10 characters throws here and is
-                                ' handled by the inner Catch. Any other model code leaves the
+                                ' 1.25. Fewer than 10 buffered characters are left in the port
+                                ' by the check above. Any other model code leaves the
                                 ' weight at 0.
                                 weightStr = weightStr.Substring(4, 6)
                                 weightStr = weightStr.Replace(".", "").Replace(",", "")
