@@ -194,7 +194,11 @@ Public Class Sitef
 
     Private Function String2JsonObj(s) As JObject
         Dim obj As JObject
-        obj = JObject.Parse(s)
+        Try
+            obj = JObject.Parse(s)
+        Catch ex As JsonReaderException
+            obj = New JObject()
+        End Try
         Return obj
     End Function
 
