@@ -137,9 +137,10 @@ Public Class Sorteos
             End If
             '//////////////////////////////////////////////////////////////////////////////////////
         Catch ex As Exception
-            ' Any exception from the services or the condition checks stops the search with no
-            ' message. Tickets already created and printed for earlier draws stand, and later
-            ' draws are not evaluated.
+            ' Any exception from the services or the condition checks stops the search and is
+            ' reported with a message. Tickets already created and printed for earlier draws stand,
+            ' and later draws are not evaluated.
+            FrmMensaje_SoloAceptar.Show("Error aplicando sorteos: " & ex.Message, Globales.msg_app_error)
             Return
         End Try
     End Sub
@@ -222,7 +223,7 @@ Public Class Sorteos
                             If DiasDesdeInicio < 0 Then DiasDesdeInicio = DiasDesdeInicio + 7
                             Dim FechaInicioSemana As Date = FechaActual.AddDays(-DiasDesdeInicio).Date
                             Dim FechaFinSemana As Date = FechaInicioSemana.AddDays(6).Date
-                            If FechaNacimiento.Date < FechaInicioSemana.Date OrElse FechaNacimiento.Date > FechaFinSemana.Date Then Return False
+                            If Not Enumerable.Range(0, 7).Any(Function(d) FechaInicioSemana.AddDays(d).Month = FechaNacimiento.Month AndAlso FechaInicioSemana.AddDays(d).Day = FechaNacimiento.Day) Then Return False
 
                         Case "M" 'Mes
                             ' Only the month is compared, so any day of the birth month qualifies.
@@ -232,8 +233,8 @@ Public Class Sorteos
 
                             Dim FInicio As New Date
                             Dim FFin As New Date
-                            FInicio = New Date(FechaActual.Year, FechaNacimiento.Month, FechaNacimiento.Day)
-                            FFin = New Date(FechaActual.Year, FechaNacimiento.Month, FechaNacimiento.Day)
+                            FInicio = New Date(FechaActual.Year, FechaNacimiento.Month, Math.Min(FechaNacimiento.Day, Date.DaysInMonth(FechaActual.Year, FechaNacimiento.Month)))
+                            FFin = New Date(FechaActual.Year, FechaNacimiento.Month, Math.Min(FechaNacimiento.Day, Date.DaysInMonth(FechaActual.Year, FechaNacimiento.Month)))
                             ' The window is built around this year's birthday and includes both
                             ' ends. Example: a birthday on 15 March with 3 days before and 2 after
                             ' gives 12 to 17 March.
@@ -296,9 +297,9 @@ Public Class Sorteos
                                 ' of the same article are not added up.
                                 Dim arrayArticulos() As DataRow = consulta.ToArray()
 
-                                ' Matching document lines are counted against the number of listed
+                                ' Distinct matching articles are counted against the distinct listed
                                 ' required articles.
-                                If arrayArticulos.Length < ArticulosListadosNoOpc.Length Then
+                                If arrayArticulos.Select(Function(r) r.Field(Of String)("CodArticulo")).Distinct().Count() < ArticulosListadosNoOpc.Select(Function(r) r.Field(Of String)("CodArticulo")).Distinct().Count() Then
                                     NoOpcional = False
                                 Else
                                     NoOpcional = True
@@ -308,7 +309,7 @@ Public Class Sorteos
                             'VERIFICA SI EXISTEN ARTICULOS OPCIONALES
                             Dim ArticulosListadosOpc() As DataRow = DatosCondiciones.Tables(1).Select(String.Format("NoOpcional={0}", False))
 
-                            If ArticulosListadosOpc.Length > 0 Then
+                            If ArticulosListadosOpc.Length > 0 AndAlso ArticulosListadosNoOpc.Length = 0 Then
                                 'Cantidad
                                 Dim consulta As IEnumerable(Of DataRow) = From Row1 In DatosDoc.Tables(1)
                                                                           Join Row2 In ArticulosListadosOpc
@@ -387,8 +388,8 @@ Public Class Sorteos
                             CantidadTicketGenerar = 1
                             Return True
                         End If
-                    ' Type 06 first requires MontoMinimoCompra, then applies the same article
-                    ' checks as Type 02 and gives one ticket.
+                    ' Type 06 first requires MontoMinimoCompra, then applies article checks
+                    ' like Type 02 and gives one ticket.
                     Case "06" 'Por monto minimo de articuos.
                         'Verificamos si el total es mayor al establecido y obtenemos la cantidad de puntos
                         If Not TotalCobrado >= DatosCondiciones.Tables(0).Rows(0).Item("MontoMinimoCompra") Then
@@ -412,7 +413,7 @@ Public Class Sorteos
 
                                     Dim arrayArticulos() As DataRow = consulta.ToArray()
 
-                                    If arrayArticulos.Length < ArticulosListadosNoOpc.Length Then
+                                    If arrayArticulos.Select(Function(r) r.Field(Of String)("CodArticulo")).Distinct().Count() < ArticulosListadosNoOpc.Select(Function(r) r.Field(Of String)("CodArticulo")).Distinct().Count() Then
                                         NoOpcional = False
                                     Else
                                         NoOpcional = True
@@ -422,7 +423,7 @@ Public Class Sorteos
                                 'VERIFICA SI EXISTEN ARTICULOS OPCIONALES
                                 Dim ArticulosListadosOpc() As DataRow = DatosCondiciones.Tables(1).Select(String.Format("NoOpcional={0}", False))
 
-                                If ArticulosListadosOpc.Length > 0 Then
+                                If ArticulosListadosOpc.Length > 0 AndAlso ArticulosListadosNoOpc.Length = 0 Then
                                     'Cantidad
                                     Dim consulta As IEnumerable(Of DataRow) = From Row1 In DatosDoc.Tables(1)
                                                                               Join Row2 In ArticulosListadosOpc
@@ -475,7 +476,7 @@ Public Class Sorteos
 
                                     Dim arrayArticulos() As DataRow = consulta.ToArray()
 
-                                    If arrayArticulos.Length < ArticulosListadosNoOpc.Length Then
+                                    If arrayArticulos.Select(Function(r) r.Field(Of String)("CodArticulo")).Distinct().Count() < ArticulosListadosNoOpc.Select(Function(r) r.Field(Of String)("CodArticulo")).Distinct().Count() Then
                                         NoOpcional = False
                                     Else
                                         NoOpcional = True
@@ -493,7 +494,7 @@ Public Class Sorteos
                                 ' is compared with CantArtMinimoCompra.
                                 Dim TotalArticulos As Decimal = consulta1.Sum(Function(row1) row1.Field(Of Decimal)("Cantidad"))
                                 '-------------------------------------
-                                If TotalArticulos >= DatosCondiciones.Tables(0).Rows(0).Item("CantArtMinimoCompra") Then
+                                If TotalArticulos >= DatosCondiciones.Tables(0).Rows(0).Item("CantArtMinimoCompra") AndAlso (ArticulosListadosNoOpc.Length = 0 OrElse NoOpcional) Then
                                     'Tenemos que sumar 1
                                     NoOpcional = True
                                 Else
