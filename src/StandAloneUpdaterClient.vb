@@ -91,8 +91,8 @@ Public Class StandAloneUpdaterClient
             Dim scriptsEjecutados As List(Of Integer) = ObtenerScriptsEjecutados()
             Dim archivosScripts() As String = Directory.GetFiles(_scriptsFolderPath, "*.sql")
             For Each archivo As String In archivosScripts
-                Dim numeroScript As Integer = Convert.ToInt32(Path.GetFileNameWithoutExtension(archivo))
-                If scriptsEjecutados.Contains(numeroScript) Then
+                Dim numeroScript As Integer
+                If Integer.TryParse(Path.GetFileNameWithoutExtension(archivo), numeroScript) AndAlso scriptsEjecutados.Contains(numeroScript) Then
                     Dim scriptLocal As New ScriptInfoLocal() With {
                         .Number = numeroScript,
                         .FileName = Path.GetFileName(archivo),
