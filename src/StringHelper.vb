@@ -47,9 +47,8 @@ Public Class StringHelper
 
         ' Obtener la cadena resultante y eliminar caracteres no ASCII
         Dim resultado As String = sb.ToString()
-        ' Characters outside Latin-1 are dropped by the empty encoder fallback. Latin-1 bytes
-        ' above 127 that remain, such as "ß", are turned into "?" by the ASCII decoder.
-        Dim bytes() As Byte = System.Text.Encoding.GetEncoding("iso-8859-1",
+        ' Characters outside ASCII, such as "ß", are dropped by the empty encoder fallback.
+        Dim bytes() As Byte = System.Text.Encoding.GetEncoding("us-ascii",
             New System.Text.EncoderReplacementFallback(""),
             New System.Text.DecoderReplacementFallback("")).GetBytes(resultado)
 
