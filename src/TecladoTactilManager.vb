@@ -15,7 +15,7 @@ Public NotInheritable Class TecladoTactilManager
     Private Enum InputScopeName
         DefaultLayout = 0
         Number = 29
-        CurrencyAmount = 31
+        CurrencyAmount = 21
         TelephoneNumber = 32
     End Enum
 
