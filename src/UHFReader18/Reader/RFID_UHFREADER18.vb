@@ -87,6 +87,9 @@ Public Class RFID_UHFREADER18
                 End If
             Loop While (True)
         Else
+            If result = 1 Then
+                CerrarConexion(frmHandle)
+            End If
             CardNum = -1
             Return pOuputEPC
         End If
