@@ -91,7 +91,7 @@ Partial Public Class WSProxySTDA
     End Function
     Public Function UpdateCorrelativoCajaFactura(ByVal CodCaja As System.String, ByVal NumActualFactPOS As System.String, ByVal NumActualFactFiscal As System.String, ByVal Manual As System.Boolean) As String
         Return EjecutarConFallback(Of String)(
-           TipoOperacion.Lectura,
+           TipoOperacion.Escritura,
            Function() Ws.UpdateCorrelativoCajaFactura(CodCaja, NumActualFactPOS, NumActualFactFiscal, Manual),
            Function() WsSTDA.UpdateCorrelativoCajaFactura(CodCaja, NumActualFactPOS, NumActualFactFiscal, Manual),
            "UpdateCorrelativoCajaFactura"
@@ -329,7 +329,7 @@ Partial Public Class WSProxySTDA
     ''' </summary>
     Public Function UpdateDocumentoElectronicoEnviadoUnidigital(ByVal NumDocumento As String, ByVal CodCaja As String, ByVal CodApertura As String, ByVal strongId As String, ByVal TipoDoc As String) As String
         Return EjecutarConFallback(Of String)(
-           TipoOperacion.Lectura,
+           TipoOperacion.Escritura,
            Function() Ws.UpdateDocumentoElectronicoEnviadoUnidigital(NumDocumento, CodCaja, CodApertura, strongId, TipoDoc),
            Function() WsSTDA.UpdateDocumentoElectronicoEnviadoUnidigital(NumDocumento, CodCaja, CodApertura, strongId, TipoDoc),
            "UpdateDocumentoElectronicoEnviadoUnidigital"
