@@ -259,10 +259,10 @@ Partial Public Class WSProxySTDA
 
         Try
             Dim timeoutTotalSegundos As Integer
-            ' These limits bound how long the caller waits, apart from the proxy Timeout. With the
-            ' default 90 s proxy timeout, a Lectura call still gives up after 10 s, an Escritura
-            ' or Mixta call after 40 s, and a LecturaMasiva call after 60 s. Any other type gets 3
-            ' s.
+            ' These limits bound how long the caller waits on reads, apart from the proxy Timeout.
+            ' With the default 90 s proxy timeout, a Lectura call still gives up after 10 s and a
+            ' LecturaMasiva call after 60 s, while an Escritura or Mixta call keeps waiting past
+            ' 40 s until central finishes. Any other type gets 3 s.
             Select Case tipo
                 Case TipoOperacion.Lectura
                     timeoutTotalSegundos = 10
@@ -276,7 +276,7 @@ Partial Public Class WSProxySTDA
 
             Dim tareaCentral = Task.Run(Function() operacionCentral())
 
-            If tareaCentral.Wait(TimeSpan.FromSeconds(timeoutTotalSegundos)) Then
+            If tareaCentral.Wait(TimeSpan.FromSeconds(timeoutTotalSegundos)) OrElse tipo = TipoOperacion.Escritura OrElse tipo = TipoOperacion.Mixta Then
                 Dim res = tareaCentral.Result
                 Me._contadorFallos = 0
                 Return res
@@ -603,7 +603,7 @@ Partial Public Class WSProxySTDA
     End Function
 
     ''' <summary>
-    ''' Marked Escritura, so this gets the 40 s wait and is refused with InvalidOperationException
+    ''' Marked Escritura, so central is waited for until it finishes and is refused with InvalidOperationException
     ''' under SoloLectura.
     ''' </summary>
     Public Function UpdateCorrelativoCajaNroControl(ByVal CodCaja As String, ByVal NumActualNroControl As String) As String
