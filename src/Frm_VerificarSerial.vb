@@ -379,7 +379,7 @@ Public Class Frm_VerificarSerial
                 End If
 
             Case "NOTA_DEBITO"
-                Dim Row() As DataRow = Frm_NotaDeEntrega.DatosNotaEntrega.Tables("LINE").Select(String.Format("Serial = '{0}' and CodArticulo = '{1}'", Replace(Serial, "'", "''"), Replace(CodArticulo, "'", "''")))
+                Dim Row() As DataRow = Frm_NotaDebito.DatosNotaDebito.Tables("LINE").Select(String.Format("Serial = '{0}' and CodArticulo = '{1}'", Replace(Serial, "'", "''"), Replace(CodArticulo, "'", "''")))
                 If Row.Count > 0 Then
                     Return True
                 End If
