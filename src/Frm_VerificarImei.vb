@@ -197,6 +197,7 @@ Public Class Frm_VerificarImei
                 Buscar.txt_filtro.Focus()
 
                 Buscar.ShowDialog()
+                Buscar.Dispose()
 
             Case "NOTA_ENTREGA"
                 Buscar = New Frm_BusquedaSerial
@@ -215,6 +216,7 @@ Public Class Frm_VerificarImei
                 Buscar.txt_filtro.Focus()
 
                 Buscar.ShowDialog()
+                Buscar.Dispose()
 
             Case "NCREDITO"
 
@@ -236,6 +238,7 @@ Public Class Frm_VerificarImei
                 Buscar.txt_filtro.Focus()
 
                 Buscar.ShowDialog()
+                Buscar.Dispose()
 
             Case "NOTA_DEBITO"
                 Buscar = New Frm_BusquedaSerial
@@ -254,6 +257,7 @@ Public Class Frm_VerificarImei
                 Buscar.txt_filtro.Focus()
 
                 Buscar.ShowDialog()
+                Buscar.Dispose()
         End Select
 
     End Sub
