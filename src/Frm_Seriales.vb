@@ -146,6 +146,7 @@ Public Class Frm_Seriales
                     _Busq.ShowDialog()
                 End If
         End Select
+        _Busq.Dispose()
 
     End Sub
 
