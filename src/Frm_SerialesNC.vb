@@ -95,6 +95,7 @@ Public Class Frm_SerialesNC
             frm_Buscar.txt_filtro.Focus()
             frm_Buscar.ShowDialog()
         End If
+        frm_Buscar.Dispose()
     End Sub
 
     Private Sub Btn_Agregar_Click(sender As Object, e As EventArgs) Handles Btn_Agregar.Click
