@@ -101,6 +101,7 @@ Public Class Frm_SerialesNotaDebito
 
             Frm.ShowDialog()
         End If
+        Frm.Dispose()
 
     End Sub
 
