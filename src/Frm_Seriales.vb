@@ -469,7 +469,7 @@ Public Class Frm_Seriales
 
 
         Catch ex As Exception
-
+            FrmMensaje_SoloAceptar.Show("Error al eliminar: " & ex.Message, "Información del sistema")
         End Try
     End Sub
 
