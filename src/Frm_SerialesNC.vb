@@ -261,7 +261,7 @@ Public Class Frm_SerialesNC
             Next
             DtSeriales.AcceptChanges()
         Catch ex As Exception
-
+            FrmMensaje_SoloAceptar.Show("Error al eliminar: " & ex.Message, "Información del sistema")
         End Try
     End Sub
 
