@@ -292,7 +292,7 @@ Public Class Frm_Ubicaciones
 
             Ubicaciones.AcceptChanges()
         Catch ex As Exception
-
+            FrmMensaje_SoloAceptar.Show("Error al eliminar: " & ex.Message, "Información del sistema")
         End Try
     End Sub
     ''' <summary>
