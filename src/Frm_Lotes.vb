@@ -245,7 +245,7 @@ Public Class Frm_Lotes
             Lotes.AcceptChanges()
 
         Catch ex As Exception
-
+            FrmMensaje_SoloAceptar.Show("Error al eliminar: " & ex.Message, "Información del sistema")
         End Try
     End Sub
 
