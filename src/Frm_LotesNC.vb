@@ -214,7 +214,7 @@ Public Class Frm_LotesNC
             Lotes.AcceptChanges()
 
         Catch ex As Exception
-
+            FrmMensaje_SoloAceptar.Show("Error al eliminar: " & ex.Message, "Información del sistema")
 
         End Try
     End Sub
