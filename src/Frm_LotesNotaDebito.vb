@@ -210,7 +210,7 @@ Public Class Frm_LotesNotaDebito
 
             Lotes.AcceptChanges()
         Catch ex As Exception
-
+            FrmMensaje_SoloAceptar.Show("Error al eliminar: " & ex.Message, "Información del sistema")
         End Try
 
     End Sub
