@@ -157,6 +157,8 @@ Public Class Frm_Lotes
                 Frm_Monto.Label1.Text = Txt_CodLote.Text
                 Frm_Monto.txt_filtro.Text = FormatNumber(CantidadMax - Lotes.AsEnumerable.Sum(Function(c) c.Field(Of Decimal)("Cantidad")), If(PermiteDecimal, 2, 0))
                 Frm_Monto.txt_filtro.TextAlign = HorizontalAlignment.Right
+                Frm_Monto.CantidadMax = CantidadMax
+                Frm_Monto.ExistenciaLote = ExistenciaLote
                 Frm_Monto.txt_filtro.SelectAll()
                 Frm_Monto.txt_filtro.Focus()
             End If
