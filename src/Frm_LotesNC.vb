@@ -134,6 +134,8 @@ Public Class Frm_LotesNC
                 Frm_Monto.Label1.Text = Txt_CodLote.Text 'Codigo de Lote
                 Frm_Monto.txt_filtro.Text = FormatNumber((CantidadMax - (From element In Lotes Select element.Field(Of Decimal)("Cantidad")).Sum()), If(PermiteDecimal, 2, 0))
                 Frm_Monto.txt_filtro.TextAlign = HorizontalAlignment.Right
+                Frm_Monto.CantidadMax = CantidadMax
+                Frm_Monto.ExistenciaLote = CantidadLoteFactura
                 Frm_Monto.txt_filtro.SelectAll()
                 Frm_Monto.txt_filtro.Focus()
 
