@@ -66,7 +66,7 @@ Public Class Frm_UndMedAltSelect2
     End Sub
     Private Sub LlenarCombo()
         Try
-            ' On any error the combo stays empty, and accepting is then refused.
+            ' On any error the combo stays empty, the error is shown, and accepting is then refused.
             Ds_UndMed = Ws.GetUnidadesMedidaByGrupoUM(GrpUndMedActual)
             Cbo_UndMed.DataSource = Ds_UndMed.Tables(0)
             Cbo_UndMed.DisplayMember = Trim(Ds_UndMed.Tables(0).Columns("NombreUndMedida").ColumnName.ToString)
@@ -74,7 +74,7 @@ Public Class Frm_UndMedAltSelect2
             Cbo_UndMed.DropDownStyle = ComboBoxStyle.DropDownList
             Cbo_UndMed.SelectedValue = UndMedActual
         Catch ex As Exception
-
+            FrmMensaje_SoloAceptar.Show(ex.Message, "Información del Sistema")
         End Try
 
     End Sub
