@@ -111,7 +111,7 @@ Public Class frm_ListaPrecioSelect
 
     ''' <summary>
     ''' Returns False and shows a message when the item has no price on the new list. It reads only
-    ''' the first row of the first table, so Ds must hold at least one row.
+    ''' the first row of the first table; a lookup with no rows is read as no price.
     ''' </summary>
     Private Function ValidarPrecioNuevaLista(ByVal DatosArticulos As DataSet) As Boolean
 
@@ -119,6 +119,10 @@ Public Class frm_ListaPrecioSelect
         Dim PrecioSinIvaBs As Decimal = 0.0
         Dim PrecioDivisas As Decimal = 0.0
         Dim RedondearMontos As Boolean = False
+        If DatosArticulos.Tables.Count = 0 OrElse DatosArticulos.Tables(0).Rows.Count = 0 Then
+            MensajeLocal("La lista de precio seleccionada no posee precio para este articulo", 1)
+            Return False
+        End If
         PrecioSinIvaDivisas = CDec(DatosArticulos.Tables(0).Rows(0)("PrecioUsd"))
         PrecioSinIvaBs = FormatNumber(DatosArticulos.Tables(0).Rows(0)("PrecioUsd") * ConfigPOS.TasaCambio.TasaUsd, 2)
         ' Price with tax. PrecioUsd 10 with PorcImpuesto 16 gives 10 + 1.60 = 11.60.
