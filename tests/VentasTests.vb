@@ -392,6 +392,33 @@ Public Class VentasTests
         Assert.Empty(Mensajes)
     End Sub
 
+    ' The same store: a box is taken for the first A0007; for the second the cashier closes the unit
+    ' asked (Alt+F4) without choosing, and the sale keeps its one line.
+    <Fact>
+    Public Sub LaUnidadCerradaSinElegirNoRepiteLaAnterior()
+        Dim pos = EVSAZA.Globales.ConfigPOS
+        pos.VentaPorUndMed = True
+        pos.PreguntarUndMedAgregar = True
+        Try
+            EnUi(Sub()
+                     Cliente("12345678")
+                     Responder(Of Frm_UndMedAltSelect2)(Sub(u)
+                                                            u.Cbo_UndMed.SelectedValue = "CJ12"
+                                                            u.Btn_Aceptar.PerformClick()
+                                                        End Sub)
+                     Articulo("A0007")
+                     Responder(Of Frm_UndMedAltSelect2)(Sub(u) u.Close())
+                     Articulo("A0007")
+                 End Sub)
+        Finally
+            pos.VentaPorUndMed = False
+            pos.PreguntarUndMedAgregar = False
+        End Try
+        Assert.Single(Lineas)
+        Assert.Equal(1D, CDec(Lineas(0)("Cantidad")))
+        Assert.Empty(Mensajes)
+    End Sub
+
     ' In a store with an alternate rate (here 40,00), Label21 applies it with the supervisor's
     ' authorisation and reprices the sale in Bs.
     <Fact>
