@@ -64,8 +64,8 @@ Partial Public Class Frm_VueltoEfectivoOM
 
         ' A negative remainder means rounding went up, so it is rebuilt from the raw digits past
         ' the cent. For example, 25,126 gives the fraction "126", Substring(2) gives "6", and
-        ' DecimalesOM becomes 0,006. A third nonzero digit must exist for rounding up, so
-        ' Substring(2) has text to take.
+        ' DecimalesOM becomes 0,006 minus 0,01, that is -0,004. A third nonzero digit must exist
+        ' for rounding up, so Substring(2) has text to take.
         If DecimalesOM < 0 Then
             Dim CantidadFrmU As String = Convert.ToString(montousc, Globalization.CultureInfo.InvariantCulture)
             CantidadFrmU = Replace(CantidadFrmU, ",", "")
@@ -73,7 +73,7 @@ Partial Public Class Frm_VueltoEfectivoOM
             Dim SeparadorU() As String = CantidadFrmU.Split(".")
             Dim EnteroFrmU As String = SeparadorU(0)
             Dim DecimalFrmU As String = SeparadorU(1)
-            DecimalesOM = Decimal.Parse("0.00" & DecimalFrmU.Substring(2), Globalization.CultureInfo.InvariantCulture)
+            DecimalesOM = Decimal.Parse("0.00" & DecimalFrmU.Substring(2), Globalization.CultureInfo.InvariantCulture) - 0.01D
         End If
 
         Txt_comentario.Text = ""
@@ -107,6 +107,7 @@ Partial Public Class Frm_VueltoEfectivoOM
     End Sub
 
     Private Sub Btn_Aceptar_Click(sender As Object, e As EventArgs) Handles Btn_Aceptar.Click
+        Dim Publicado As Boolean = False
         Try
             Dim denoValue As Decimal
             Dim denoI As Integer
@@ -231,12 +232,15 @@ Partial Public Class Frm_VueltoEfectivoOM
                 Frm_Vueltos.Btn_Agregar.PerformClick()
             End If
             ' The notes are recorded only after the amount is posted. If any exception occurs in
-            ' this handler, it is swallowed and the form stays open.
+            ' this handler, it is reported, and the form closes once the amount has been posted.
+            Publicado = True
             For i = 0 To VueltosOM.Tables("LINE").Rows.Count - 1
                 DenominacionEfectivoVueltosOM.Tables("LINE").ImportRow(VueltosOM.Tables("LINE").Rows(i))
             Next
             Me.Close()
-        Catch
+        Catch ex As Exception
+            FrmMensaje_SoloAceptar.Show(ex.Message, "Información del Sistema")
+            If Publicado Then Me.Close()
         End Try
     End Sub
 
