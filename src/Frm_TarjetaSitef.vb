@@ -155,7 +155,7 @@ Public Class Frm_TarjetaSitef
 
                         ' The voucher lines arrive separated by LF and are converted to CRLF for
                         ' printing.
-                        Dim Imprimir As String = respuesta("Ticket").ToString().Replace(vbLf, vbCrLf)
+                        Dim Imprimir As String = Convert.ToString(respuesta("Ticket")).Replace(vbLf, vbCrLf)
                         Dim r As String = DirectCast(respuesta, JToken).ToString()
                         '  Imprimir documento sitef
                         Select Case UCase(stf.ImpresionVoucherSitef)
@@ -197,14 +197,14 @@ Public Class Frm_TarjetaSitef
 
                                 Frm_Pago.Txt_Monto.Text = Txt_monto.Text
                                 Frm_Pago.Txt_NroTransaccion.Text = respuesta("NrOperac").ToString()
-                                Frm_Pago.Txt_Lote.Text = respuesta("Lote").ToString()
+                                Frm_Pago.Txt_Lote.Text = Convert.ToString(respuesta("Lote"))
                                 Frm_Pago.Lbl_Banco.Text = respuesta("BancoAdquiriente").ToString()
                                 Frm_Pago.Btn_Agregar.PerformClick()
 
                             Case "2"
                                 Frm_PagoCred.Txt_Monto.Text = Txt_monto.Text
                                 Frm_PagoCred.Txt_NroTransaccion.Text = respuesta("NrOperac").ToString()
-                                Frm_PagoCred.Txt_Lote.Text = respuesta("Lote").ToString()
+                                Frm_PagoCred.Txt_Lote.Text = Convert.ToString(respuesta("Lote"))
                                 Frm_PagoCred.Lbl_Banco.Text = respuesta("BancoAdquiriente").ToString()
                                 Frm_PagoCred.Btn_Agregar.PerformClick()
                             Case "3"
@@ -215,7 +215,7 @@ Public Class Frm_TarjetaSitef
                                 ' decimals.
                                 Frm_CargarAnticipo.Txt_MontoUsd.Text = FormatNumber(CDec(Txt_monto.Text) / ConfigPOS.TasaCambio.TasaUsd, -1)
                                 Frm_CargarAnticipo.Txt_NroTransaccion.Text = respuesta("NrOperac").ToString()
-                                Frm_CargarAnticipo.txt_lote.Text = respuesta("Lote").ToString()
+                                Frm_CargarAnticipo.txt_lote.Text = Convert.ToString(respuesta("Lote"))
                                 Frm_CargarAnticipo.Lbl_Banco.Text = respuesta("BancoAdquiriente").ToString()
                                 Frm_CargarAnticipo.Btn_Agregar.PerformClick()
 
