@@ -118,7 +118,7 @@ Public Class Frm_BioPagoSitef
                         ' counts as approval.
                         If .Item("resultado").ToString.Trim.ToUpper = "Transaccion aprobada".ToUpper Then
 
-                            Dim cadenaTicket = resp("Ticket").ToString.Replace(ControlChars.Lf, ControlChars.CrLf)
+                            Dim cadenaTicket = Convert.ToString(resp("Ticket")).Replace(ControlChars.Lf, ControlChars.CrLf)
                             ' "S" prints one voucher and offers a copy. "P" asks before each of
                             ' two prints. Any other setting prints nothing.
                             Select Case UCase(stf.ImpresionVoucherSitef)
@@ -146,7 +146,7 @@ Public Class Frm_BioPagoSitef
                                 Case "1"
                                     Frm_Pago.Txt_Monto.Text = Txt_monto.Text
                                     Frm_Pago.Txt_NroTransaccion.Text = .Item("NrOperac").ToString
-                                    Frm_Pago.Txt_Lote.Text = .Item("Lote").ToString
+                                    Frm_Pago.Txt_Lote.Text = Convert.ToString(.Item("Lote"))
                                     Frm_Pago.Lbl_Banco.Text = .Item("BancoAdquiriente").ToString
 
                                     ' The fields are filled first because the caller's add button
@@ -155,7 +155,7 @@ Public Class Frm_BioPagoSitef
                                 Case "2"
                                     Frm_PagoCred.Txt_Monto.Text = Txt_monto.Text
                                     Frm_PagoCred.Txt_NroTransaccion.Text = .Item("NrOperac").ToString
-                                    Frm_PagoCred.Txt_Lote.Text = .Item("Lote").ToString
+                                    Frm_PagoCred.Txt_Lote.Text = Convert.ToString(.Item("Lote"))
                                     Frm_PagoCred.Lbl_Banco.Text = .Item("BancoAdquiriente").ToString
                                     Frm_PagoCred.Btn_Agregar.PerformClick()
                                 Case "3"
@@ -164,7 +164,7 @@ Public Class Frm_BioPagoSitef
                                     ' For example, 3650 at a rate of 36,5 gives 100.
                                     Frm_CargarAnticipo.Txt_MontoUsd.Text = FormatNumber(CDec(Txt_monto.Text) / ConfigPOS.TasaCambio.TasaUsd, -1, ,)
                                     Frm_CargarAnticipo.Txt_NroTransaccion.Text = .Item("NrOperac").ToString
-                                    Frm_CargarAnticipo.txt_lote.Text = .Item("Lote").ToString
+                                    Frm_CargarAnticipo.txt_lote.Text = Convert.ToString(.Item("Lote"))
                                     Frm_CargarAnticipo.Lbl_Banco.Text = .Item("BancoAdquiriente").ToString
 
                                     Frm_CargarAnticipo.Btn_Agregar.PerformClick()
