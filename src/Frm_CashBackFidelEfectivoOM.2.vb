@@ -215,6 +215,7 @@ Partial Public Class Frm_CashBackFidelEfectivoOM
 
         Catch ex As Exception
             FrmMensaje_SoloAceptar.Show(ex.Message, "Información de sistema")
+            Exit Sub
         End Try
         ' The paid and remaining totals advance by the banknote's value. When they reach the
         ' total, the denomination buttons are disabled so no more banknotes can be added.
