@@ -223,6 +223,42 @@ Public Class ConsultasTests
         Assert.Contains("ReciboCashBackFidelizacion", File.ReadAllText(ArchivoImpresion).Substring(impresos))
     End Sub
 
+    ' Alt+D, F3 through Sitef: of the customer's cash-back, 1 USD (36,50 Bs) is paid out by a Sitef
+    ' mobile payment (Frm_VueltoPagoMovilSitef), within the balance in Bs; the cashier is given the
+    ' right to pay cash-back by mobile payment.
+    <Fact>
+    Public Sub ElCashBackSePagaPorPagoMovilSitefHastaElSaldoEnBs()
+        Dim total As String = Nothing
+        IniciarPasarelas()
+        If TablaServidor("Accesos").Select("Id_Usuario = 'CAJERO1' AND Ventana = 'FRONT_Reintegro_Pago_móvil'").Length = 0 Then
+            CambiarServidor(Sub(ds)
+                                Dim r As DataRow = ds.Tables("Accesos").NewRow()
+                                r("Id_Usuario") = "CAJERO1" : r("Ventana") = "FRONT_Reintegro_Pago_móvil"
+                                ds.Tables("Accesos").Rows.Add(r)
+                            End Sub)
+        End If
+        Contestar(Of Frm_ClienteCashBackFidelizacion)(Sub(c)
+                                                          c.Txt_cedula.Text = "26101010"
+                                                          Invocar(c, "Txt_cedula_KeyDown", c.Txt_cedula, New KeyEventArgs(Keys.Enter))
+                                                      End Sub)
+        Contestar(Of Frm_CashBackFidelizacion)(Sub(cb)
+                                                   cb.Btn_PagoMovil.PerformClick()
+                                                   total = cb.Txt_TotalUsd.Text
+                                               End Sub)
+        Contestar(Of Frm_VueltoPagoMovilSitef)(Sub(t)
+                                                   t.Txt_monto.Text = FormatNumber(36.5, 2)
+                                                   t.Cbo_BancoDestinatario.SelectedIndex = 0
+                                                   t.Btn_procesar.PerformClick()
+                                               End Sub)
+        EnUi(Sub() Pagos2Tests.Pasarela("S"))
+        Try
+            Fidelizacion(Principal, Keys.F3)
+        Finally
+            EnUi(Sub() Pagos2Tests.Pasarela(""))
+        End Try
+        Assert.True(total = FormatNumber(1, 2), String.Join("|", Mensajes))
+    End Sub
+
     ' F6 offers a donation (active campaign D01): 36,50 Bs are added to the sale as a donation line.
     ' At the save (Frm_Pago) the program prints its ticket and draws the raffle S02, a ticket per
     ' 10 USD: routines called here as the save calls them, on the register's voucher printer.

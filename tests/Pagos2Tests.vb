@@ -79,7 +79,7 @@ Public Class Pagos2Tests
     End Function
 
     ' The register's gateway as its configuration loads it, with the Sitef sign-in Frm_Main's setup makes.
-    Private Shared Sub Pasarela(tipo As String)
+    Friend Shared Sub Pasarela(tipo As String)
         Dim caja As Object = EVSAZA.Globales.ConfigCaja
         caja.GetType().GetProperty("PasarelaPago").SetValue(caja, tipo <> "")
         caja.GetType().GetProperty("TipoPasarelaPago").SetValue(caja, tipo)
