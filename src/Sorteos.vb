@@ -167,8 +167,8 @@ Public Class Sorteos
                 Dim DatosCliente As New DataSet
                 ' Loyalty flag and customer data are loaded only when the emitting form is
                 ' Frm_Main. From any other form the customer counts as not loyal and DatosCliente
-                ' has no tables, so the listed-loyalty, customer-type and birthday checks raise an
-                ' exception that ends the caller's whole search.
+                ' has no tables, so a draw with listed-loyalty, customer-type or birthday
+                ' conditions is not granted.
                 Dim Formname As String = Formulario.Name
                 If Formname = Frm_Main.Name Then
                     '---------------------------------
@@ -179,6 +179,7 @@ Public Class Sorteos
                 End If
                 'Validamos si el sorteo es solo para clientes fidelizados y el cliente no es fidelizado
                 If DatosCondiciones.Tables(0).Rows(0).Item("SoloClientesFidelizados") And EsClienteFidelizado = False Then Return False
+                If DatosCliente.Tables.Count = 0 AndAlso (CBool(DatosCondiciones.Tables(0).Rows(0).Item("SoloFidelizacionListadas")) OrElse DatosCondiciones.Tables(0).Rows(0).Item("ListaTipoCliente") <> "" OrElse CBool(DatosCondiciones.Tables(0).Rows(0).Item("PorCumpleano"))) Then Return False
                 'Validamos si el sorteo es solo para algunos fidelizados
                 If CBool(DatosCondiciones.Tables(0).Rows(0).Item("SoloFidelizacionListadas")) Then
                     'Tenemos que verificar si ese cliente esta dentro de los listados
@@ -237,9 +238,17 @@ Public Class Sorteos
                             FFin = New Date(FechaActual.Year, FechaNacimiento.Month, Math.Min(FechaNacimiento.Day, Date.DaysInMonth(FechaActual.Year, FechaNacimiento.Month)))
                             ' The window is built around this year's birthday and includes both
                             ' ends. Example: a birthday on 15 March with 3 days before and 2 after
-                            ' gives 12 to 17 March.
+                            ' gives 12 to 17 March. A window that crosses the year change is taken
+                            ' around the next or the previous birthday.
                             FInicio = FInicio.AddDays(-CInt(DatosCondiciones.Tables(0).Rows(0).Item("IntervaloDiasAntesCumpleano")))
                             FFin = FFin.AddDays(CInt(DatosCondiciones.Tables(0).Rows(0).Item("IntervaloDiasDespuesCumpleano")))
+                            If FechaActual.Date > FFin.Date Then
+                                FInicio = FInicio.AddYears(1)
+                                FFin = FFin.AddYears(1)
+                            ElseIf FechaActual.Date < FInicio.Date Then
+                                FInicio = FInicio.AddYears(-1)
+                                FFin = FFin.AddYears(-1)
+                            End If
 
                             'Valida si el cliente vip por cumpleaños se encuentra en el intervalo de dias extra antes o después
                             'Si no lo está, se salta el sorteo
