@@ -108,9 +108,9 @@ Partial Public Class Promociones
 
                             ' Counts the multiples of Cantidadllevar from Cantidad + 1 down to 1,
                             ' which is the number of complete groups. For example, take 3 with
-                            ' Cantidad + 1 = 7 gives 2. A fractional quantity is rounded by
-                            ' Convert.ToInt32 first.
-                            For valor As Integer = Convert.ToInt32(CDec(grd_articulos.Rows(fila).Cells("Cantidad").Value) + 1) To 1 Step -1
+                            ' Cantidad + 1 = 7 gives 2. Math.Floor drops the fraction of a
+                            ' fractional quantity, so an incomplete group is not counted.
+                            For valor As Integer = CInt(Math.Floor(CDec(grd_articulos.Rows(fila).Cells("Cantidad").Value) + 1)) To 1 Step -1
                                 residuo = CDec(valor) Mod grd_articulos.Rows(fila).Cells("Cantidadllevar").Value
                                 If residuo = 0 Then
                                     ciclos += 1
@@ -205,7 +205,7 @@ Partial Public Class Promociones
                             Dim ciclos As Decimal = 0
                             Dim residuo As Decimal
 
-                            For valor As Integer = Convert.ToInt32(CDec(grd_articulos.Rows(fila).Cells("Cantidad").Value) + 1) To 1 Step -1
+                            For valor As Integer = CInt(Math.Floor(CDec(grd_articulos.Rows(fila).Cells("Cantidad").Value) + 1)) To 1 Step -1
                                 residuo = CDec(valor) Mod grd_articulos.Rows(fila).Cells("Cantidadllevar").Value
                                 If residuo = 0 Then
                                     ciclos += 1
