@@ -127,7 +127,7 @@ Partial Public Class Promociones
                         ' The first line of each article is imported carrying that article's
                         ' summed quantity. Later lines of the same article are skipped.
                         For Each rowArt In linesPromociones
-                            Dim linesPrd() As DataRow = nuevoDT.Select(String.Format("CodArticulo='{0}' and Len(CodCombo)=0", rowArt("CodArticulo")))
+                            Dim linesPrd() As DataRow = nuevoDT.Select(String.Format("CodArticulo='{0}'", rowArt("CodArticulo")))
                             If linesPrd.Length > 0 Then Continue For
                             Dim totalCant As Decimal = linesPromociones.Where(Function(c) c.Field(Of String)("CodArticulo") = rowArt("CodArticulo")).Sum(Function(c) c.Field(Of Decimal)("Cantidad"))
                             rowArt("Cantidad") = totalCant
