@@ -105,6 +105,42 @@ Public Class VentasTests
         Assert.Empty(Mensajes)
     End Sub
 
+    ' A customer born on 29 February, in a year without one: the cola's birthday promotion (a few days
+    ' around the birthday, ahead of P001) is passed over without ending the search, and P001's 10% applies.
+    <Fact>
+    Public Sub UnCumpleanosDe29DeFebreroNoQuitaLaPromocionDelArticulo()
+        CambiarServidor(Sub(ds)
+                            Dim c As DataRow = ds.Tables("Clientes").NewRow(), pr As DataRow = ds.Tables("Promociones").NewRow(), l As DataRow = ds.Tables("PromocionLINE").NewRow()
+                            c.ItemArray = ds.Tables("Clientes").Select("CodCliente = 'V12345678'")(0).ItemArray
+                            c("CodCliente") = "V29022000" : c("Rif") = "V-29022000-0" : c("NomCliente") = "Rosa Díaz" : c("FechaNacimiento") = New Date(2000, 2, 29)
+                            ds.Tables("Clientes").Rows.Add(c)
+                            For Each n In {"IntervaloDiasAntesCumpleano", "IntervaloDiasDespuesCumpleano"}
+                                If Not ds.Tables("Promociones").Columns.Contains(n) Then ds.Tables("Promociones").Columns.Add(n, GetType(Integer))
+                            Next
+                            pr.ItemArray = ds.Tables("Promociones").Select("Codigo = 'P001'")(0).ItemArray
+                            pr("CodPromocion") = "P029" : pr("Codigo") = "P029" : pr("PorCumpleano") = True : pr("PeriodoValidesCumpleano") = "I"
+                            pr("IntervaloDiasAntesCumpleano") = 3 : pr("IntervaloDiasDespuesCumpleano") = 3
+                            ds.Tables("Promociones").Rows.InsertAt(pr, 0)
+                            l.ItemArray = ds.Tables("PromocionLINE").Select("CodPromocion = 'P001'")(0).ItemArray
+                            l("CodPromocion") = "P029"
+                            ds.Tables("PromocionLINE").Rows.Add(l)
+                        End Sub)
+        Try
+            EnUi(Sub()
+                     Cliente("29022000")
+                     Articulo("A0006")
+                 End Sub)
+            Assert.Equal("Rosa Díaz", P.txt_nombre.Text)
+            Assert.Equal({"A0006:03:10"}, Lineas.Select(Function(l) $"{l("CodArticulo")}:{l("TienePromocion")}:{CDec(l("PorcDescuento")):0.##}"))
+        Finally
+            CambiarServidor(Sub(ds)
+                                For Each r In ds.Tables("Promociones").Select("Codigo = 'P029'").Concat(ds.Tables("PromocionLINE").Select("CodPromocion = 'P029'")).Concat(ds.Tables("Clientes").Select("CodCliente = 'V29022000'")).ToArray()
+                                    r.Delete()
+                                Next
+                            End Sub)
+        End Try
+    End Sub
+
     ' A line's quantity through Frm_Monto (the cashier holds the right); deleting a line needs a
     ' supervisor: the cashier's own password is refused with the program's message, the
     ' supervisor's lets it through.
