@@ -781,6 +781,7 @@ SinAperturaAun:
 
             FrmMensaje_SoloAceptar.Show(ex.Message, "Información del Sistema")
             Btn_Aceptar.Enabled = True
+            If Not Me.IsDisposed Then Me.Show()
         End Try
 
     End Sub
@@ -810,7 +811,7 @@ SinAperturaAun:
 
                     Try
                         Dim ManualProcess() As Process
-                        ManualProcess = Process.GetProcessesByName("calc.exe")
+                        ManualProcess = Process.GetProcessesByName("calc")
                         For Each Manual As Process In ManualProcess
                             Manual.Kill()
                         Next
