@@ -117,7 +117,7 @@ Public Class SerialPortManagerTecniscale
 
     ''' <summary>
     ''' DataReceived runs on a worker thread, not the UI thread, which is why control access below
-    ''' goes through Invoke.
+    ''' goes through BeginInvoke.
     ''' </summary>
     Private Sub SerialPort_DataReceived(sender As Object, e As SerialDataReceivedEventArgs) Handles SerialPort.DataReceived
         Try
@@ -172,9 +172,9 @@ Public Class SerialPortManagerTecniscale
                         If Globales.PesoProdBalanza > 0 Then
                             If ActiveReceiveControl IsNot Nothing Then
                                 If ActiveReceiveControl.InvokeRequired Then
-                                    ' Invoke is synchronous, so this thread waits until the UI
-                                    ' thread has written the text.
-                                    ActiveReceiveControl.Invoke(New AppendControlTextDelegate(AddressOf AppendTextToControl), receivedData & LINE_TERMINATOR, ActiveReceiveControl)
+                                    ' BeginInvoke queues the update on the UI thread without
+                                    ' blocking this serial thread.
+                                    ActiveReceiveControl.BeginInvoke(New AppendControlTextDelegate(AddressOf AppendTextToControl), receivedData & LINE_TERMINATOR, ActiveReceiveControl)
                                 Else
                                     AppendTextToControl(receivedData & LINE_TERMINATOR, ActiveReceiveControl)
                                 End If
@@ -185,7 +185,7 @@ Public Class SerialPortManagerTecniscale
                                 ' When there is no receive control, the process function runs on
                                 ' the serial worker thread.
                                 If ActiveReceiveControl IsNot Nothing AndAlso ActiveReceiveControl.InvokeRequired Then
-                                    ActiveReceiveControl.Invoke(ActiveProcessFunction, receivedData)
+                                    ActiveReceiveControl.BeginInvoke(ActiveProcessFunction, receivedData)
                                 Else
                                     ActiveProcessFunction.Invoke(receivedData)
                                 End If
