@@ -99,11 +99,12 @@ Public Class SerialPortManagerDataLogic
                 SerialPort.Write(data)
             Else
                 ' If the open fails, OpenPort shows its own message, and the Write below then
-                ' throws inside this Try. The caller gets no error back.
+                ' throws inside this Try. The error is passed back to the caller.
                 OpenPort()
                 SerialPort.Write(data)
             End If
         Catch ex As Exception
+            Throw
         End Try
     End Sub
 
@@ -139,7 +140,7 @@ Public Class SerialPortManagerDataLogic
                                     ' Mostrar los datos recibidos en el control activo
                                     Dim targetControl As System.Windows.Forms.Control = ActiveReceiveControl
                                     If targetControl.InvokeRequired Then
-                                        targetControl.Invoke(Sub() AppendTextToControl(receivedData + LINE_TERMINATOR, targetControl))
+                                        targetControl.BeginInvoke(New AppendControlTextDelegate(AddressOf AppendTextToControl), receivedData + LINE_TERMINATOR, targetControl)
                                     Else
                                         AppendTextToControl(receivedData + LINE_TERMINATOR, targetControl)
                                     End If
@@ -150,7 +151,7 @@ Public Class SerialPortManagerDataLogic
 
                                     If ActiveReceiveControl IsNot Nothing AndAlso ActiveReceiveControl.InvokeRequired Then
 
-                                        ActiveReceiveControl.Invoke(ActiveProcessFunction, receivedData)
+                                        ActiveReceiveControl.BeginInvoke(ActiveProcessFunction, receivedData)
 
                                     Else
                                         ActiveProcessFunction.Invoke(receivedData)
@@ -162,9 +163,8 @@ Public Class SerialPortManagerDataLogic
                     End If
                 Catch ex As Exception
 
-                    ' A failure here, including one thrown by the UI update or the process
-                    ' function, clears the product code. The S11 block below still runs on the
-                    ' same string.
+                    ' A failure here clears the product code. The S11 block below still runs
+                    ' on the same string.
                     CodigoProdBalanza = ""
                 End Try
 
@@ -197,10 +197,9 @@ Public Class SerialPortManagerDataLogic
                                         ' Mostrar los datos recibidos en el control activo
                                         Dim targetControl As System.Windows.Forms.Control = ActiveReceiveControl
                                         If targetControl.InvokeRequired Then
-                                            ' Invoke is synchronous and the lock is held
-                                            ' meanwhile, so the next frame waits until the UI
-                                            ' thread has finished.
-                                            targetControl.Invoke(Sub() AppendTextToControl(receivedData + LINE_TERMINATOR, targetControl))
+                                            ' BeginInvoke queues the update on the UI thread
+                                            ' without blocking this serial thread.
+                                            targetControl.BeginInvoke(New AppendControlTextDelegate(AddressOf AppendTextToControl), receivedData + LINE_TERMINATOR, targetControl)
                                         Else
                                             AppendTextToControl(receivedData + LINE_TERMINATOR, targetControl)
                                         End If
@@ -212,7 +211,7 @@ Public Class SerialPortManagerDataLogic
 
                                         If ActiveReceiveControl IsNot Nothing AndAlso ActiveReceiveControl.InvokeRequired Then
 
-                                            ActiveReceiveControl.Invoke(ActiveProcessFunction, receivedData)
+                                            ActiveReceiveControl.BeginInvoke(ActiveProcessFunction, receivedData)
 
                                         Else
 
