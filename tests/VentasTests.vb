@@ -483,6 +483,41 @@ Public Class VentasTests
         End Try
     End Sub
 
+    ' The same alternate rate on a box of 12 (A0007, in a store that sells by units of measure)
+    ' reprices the box from its unit price, not twelve times over.
+    <Fact>
+    Public Sub LaTasaAlternaRepreciaLaCajaDesdeSuPrecioPorUnidad()
+        Dim pos = EVSAZA.Globales.ConfigPOS, tasas = pos.TasaCambio
+        Dim alterna As Decimal = tasas.TasaUsd_Alt
+        pos.VentaPorUndMed = True
+        pos.PreguntarUndMedAgregar = True
+        tasas.ManejaTasaAlterna = True
+        tasas.TasaUsd_Alt = 40D
+        Try
+            EnUi(Sub()
+                     Cliente("12345678")
+                     Responder(Of Frm_UndMedAltSelect2)(Sub(u)
+                                                            u.Cbo_UndMed.SelectedValue = "CJ12"
+                                                            u.Btn_Aceptar.PerformClick()
+                                                        End Sub)
+                     Articulo("A0007")
+                     Autorizar("9999")
+                     Invocar(P, "Label21_Click", P.Label21, EventArgs.Empty)
+                 End Sub)
+            ' A box of 12 at 1,50 + 16% at 40,00 Bs.
+            Assert.Equal(20.88D, Monto(P.Txt_TotalUSD.Text))
+            Assert.Equal(835.2D, Monto(P.txt_total.Text))
+            Assert.Empty(Mensajes)
+        Finally
+            EnUi(Sub() P.Chk_TasaAlt.Checked = False)
+            pos.VentaPorUndMed = False
+            pos.PreguntarUndMedAgregar = False
+            tasas.ManejaTasaAlterna = False
+            tasas.TasaUsd_Alt = alterna
+            tasas.TasaUsd = tasas.TasaUsdResp
+        End Try
+    End Sub
+
     ' On the sale's second page (F12), the seller changed through its search (Alt+V) and the
     ' warehouse through its combo with a supervisor's authorisation; the manual and contingency
     ' modes, which exclude each other.
