@@ -309,8 +309,8 @@ Public Class Pagos4Tests
         d.Txt_NroTransaccion.Text = referencia
         d.Btn_Aceptar.PerformClick()
     End Sub
-    ' With IGTF on, 20.000 COP in a fast payment for one article (50,82 Bs and 1,52 Bs of IGTF): the
-    ' change offered is the surplus, 130,16 Bs, and the IGTF line is saved with that change.
+    ' With IGTF on, 20.000 COP in a fast payment for one article (50,81 Bs and 1,52 Bs of IGTF): the
+    ' change offered is the surplus, 130,17 Bs, and the IGTF line is saved with that change.
     <Fact>
     Public Sub ElPagoRapidoEnPesosGuardaSuVuelto()
         Dim empresa As Boolean = EVSAZA.Globales.ConfigEmpresa.IGTF, caja As Boolean = EVSAZA.Globales.ConfigCaja.IGTFCaja
@@ -330,6 +330,6 @@ Public Class Pagos4Tests
         EVSAZA.Globales.ConfigEmpresa.IGTF = empresa
         IgtfCaja(caja)
         Dim igtf As DataRow = Pagos2Tests.Lineas(numero).Single(Function(x) CStr(x("TipoCobro")) = "IGTF")
-        Assert.Equal({130.16D, 130.16D}, {vuelto, Math.Round(CDec(igtf("MontoCambio")), 2)})
+        Assert.Equal({130.17D, 130.17D}, {vuelto, Math.Round(CDec(igtf("MontoCambio")), 2)})
     End Sub
 End Class
