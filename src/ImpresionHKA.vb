@@ -515,10 +515,12 @@ Public Class ImpresionHKA
                             cmd = "207" & FormatoPago(CDec(Frm_Pago.Grd_Pagos.Rows(i_pago).Cells.Item("Monto").Value))
                         ElseIf PagosPOSxr = "Pago Nota de crédito" Or PagosPOSxr = "Anticipo Cliente" Then
                             cmd = "208" & FormatoPago(CDec(Frm_Pago.Grd_Pagos.Rows(i_pago).Cells.Item("Monto").Value))
+                        ElseIf PagosPOSxr = "BioPago" Then
+                            cmd = "209" & FormatoPago(CDec(Frm_Pago.Grd_Pagos.Rows(i_pago).Cells.Item("Monto").Value))
                         ElseIf PagosPOSxr = "Gift Card" Then
                             cmd = "210" & FormatoPago(CDec(Frm_Pago.Grd_Pagos.Rows(i_pago).Cells.Item("Monto").Value))
                         ElseIf PagosPOSxr = "Cashea" Then
-                            cmd = "211" & FormatoPago(CDec(Frm_Pago.Grd_Pagos.Rows(i_pago).Cells.Item("Monto").Value))
+                            cmd = "215" & FormatoPago(CDec(Frm_Pago.Grd_Pagos.Rows(i_pago).Cells.Item("Monto").Value))
                         ElseIf PagosPOSxr = "Wallet" Then
                             cmd = "212" & FormatoPago(CDec(Frm_Pago.Grd_Pagos.Rows(i_pago).Cells.Item("Monto").Value))
                         ElseIf PagosPOSxr = "Tarjeta débito" Then
