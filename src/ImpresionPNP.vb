@@ -591,7 +591,7 @@ Public Class ImpresionPNP
 
                             Dim Serial As String
 
-                            If (TablaDetalle.Rows(i).Item("Serial") = "" Or IsDBNull(TablaDetalle.Rows(i).Item("Serial")) Or IsNothing(TablaDetalle.Rows(i).Item("Serial"))) Then
+                            If (IsDBNull(TablaDetalle.Rows(i).Item("Serial")) OrElse IsNothing(TablaDetalle.Rows(i).Item("Serial")) OrElse TablaDetalle.Rows(i).Item("Serial") = "") Then
                                 Serial = ""
                             ElseIf (Len(TablaDetalle.Rows(i).Item("Serial")) > 20) Then
                                 ' Serials longer than 20 characters keep only their last 20.
@@ -985,7 +985,7 @@ Reieidos:
 
                             Dim Serial As String
 
-                            If (TablaDetalle.Rows(i).Item("Serial") = "" Or IsDBNull(TablaDetalle.Rows(i).Item("Serial")) Or IsNothing(TablaDetalle.Rows(i).Item("Serial"))) Then
+                            If (IsDBNull(TablaDetalle.Rows(i).Item("Serial")) OrElse IsNothing(TablaDetalle.Rows(i).Item("Serial")) OrElse TablaDetalle.Rows(i).Item("Serial") = "") Then
                                 Serial = ""
                             ElseIf (Len(TablaDetalle.Rows(i).Item("Serial")) > 20) Then
                                 Dim len1 = Len(TablaDetalle.Rows(i).Item("Serial"))
