@@ -827,7 +827,7 @@ Public Class ImpresionAEG
                     If Globales.ConfigPOS.ImpresoraFiscal.ImpSerialArt Then
                         Dim OjtCmtArt_Serial As New OjtComentarioArt(TipoDoc)
                         Dim SerialCompleto As String
-                        If DT_Detalle.Rows(n).Item("Serial") = "" Or IsDBNull(DT_Detalle.Rows(n).Item("Serial")) Or IsNothing(DT_Detalle.Rows(n).Item("Serial")) Then
+                        If IsDBNull(DT_Detalle.Rows(n).Item("Serial")) OrElse IsNothing(DT_Detalle.Rows(n).Item("Serial")) OrElse DT_Detalle.Rows(n).Item("Serial") = "" Then
                             SerialCompleto = ""
                         Else
                             'Solo se imprimen los ultimos 20 caracteres del serial
@@ -1202,7 +1202,7 @@ Public Class ImpresionAEG
                     If Globales.ConfigPOS.ImpresoraFiscal.ImpSerialArt Then
                         Dim OjtCmtArt_Serial As New OjtComentarioArt(TipoDoc)
                         Dim SerialCompleto As String
-                        If DT_Detalle.Rows(n).Item("Serial") = "" Or IsDBNull(DT_Detalle.Rows(n).Item("Serial")) Or IsNothing(DT_Detalle.Rows(n).Item("Serial")) Then
+                        If IsDBNull(DT_Detalle.Rows(n).Item("Serial")) OrElse IsNothing(DT_Detalle.Rows(n).Item("Serial")) OrElse DT_Detalle.Rows(n).Item("Serial") = "" Then
                             SerialCompleto = ""
                         Else
                             'Solo se imprimen los ultimos 20 caracteres del serial
@@ -1436,7 +1436,7 @@ Public Class ImpresionAEG
                     If Globales.ConfigPOS.ImpresoraFiscal.ImpSerialArt Then
                         Dim OjtCmtArt_Serial As New OjtComentarioArt(TipoDoc)
                         Dim SerialCompleto As String
-                        If DT_Detalle.Rows(n).Item("Serial") = "" Or IsDBNull(DT_Detalle.Rows(n).Item("Serial")) Or IsNothing(DT_Detalle.Rows(n).Item("Serial")) Then
+                        If IsDBNull(DT_Detalle.Rows(n).Item("Serial")) OrElse IsNothing(DT_Detalle.Rows(n).Item("Serial")) OrElse DT_Detalle.Rows(n).Item("Serial") = "" Then
                             SerialCompleto = ""
                         Else
                             'Solo se imprimen los ultimos 20 caracteres del serial
