@@ -174,6 +174,41 @@ Public Class ImpresionTests
         End Try
     End Sub
 
+    ' An invoice whose dispatch orders are pending at two locations (A01-00000091, 090's copy with
+    ' neither order printed): reprinting prints both sheets in one go, and both locations' lines and
+    ' the invoice end up printed.
+    <Fact>
+    Public Sub LaOrdenDeDespachoDeDosUbicacionesMarcaTodasSusLineas()
+        CambiarServidor(Sub(ds)
+                            For Each t In {"FacturaHDR", "FacturaLINE"}
+                                For Each r As DataRow In ds.Tables(t).Select("NumFactura = 'A01-00000090'")
+                                    Dim c As DataRow = ds.Tables(t).NewRow()
+                                    c.ItemArray = r.ItemArray
+                                    c("NumFactura") = "A01-00000091" : c("ImpresoDespacho") = False
+                                    ds.Tables(t).Rows.Add(c)
+                                Next
+                            Next
+                        End Sub)
+        Dim principal = IniciarCaja()
+        Dim emite = ConfigPOS.EmiteOrdenDespacho
+        ConfigPOS.EmiteOrdenDespacho = True
+        Try
+            Dim antes = Largo(ArchivoReportes)
+            Responder(Of Frm_Reimprimir_despacho)(Sub(d)
+                                                      d.txt_filtro.Text = "A01-00000091"
+                                                      d.Btn_guardar.PerformClick()
+                                                      d.Btn_Cancelar.PerformClick()
+                                                  End Sub)
+            Opcion(principal, Keys.Alt Or Keys.C)
+            Dim hojas = Desde(ArchivoReportes, antes)
+            Assert.True(hojas.Contains("Harina de maíz 1 kg") AndAlso hojas.Contains("Aceite vegetal 1 l"), String.Join("|", Mensajes) & vbLf & hojas)
+            Assert.All(TablaServidor("FacturaLINE").Select("NumFactura = 'A01-00000091'"), Sub(l) Assert.True(CBool(l("ImpresoDespacho")), CStr(l("Ubicacion"))))
+            Assert.True(CBool(TablaServidor("FacturaHDR").Select("NumFactura = 'A01-00000091'").Single()("ImpresoDespacho")))
+        Finally
+            ConfigPOS.EmiteOrdenDespacho = emite
+        End Try
+    End Sub
+
     ' The register's voucher printer (Cajas.ImpresoraVoucher, which only CargarConfig sets).
     Private Shared Sub Voucher(tipo As String)
         GetType(ConfiguracionCaja).GetProperty("TipoImpresoraVoucher").SetValue(ConfigCaja, tipo)
