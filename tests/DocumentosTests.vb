@@ -165,6 +165,35 @@ Public Class DocumentosTests
         Assert.True(TablaServidor("CotizacionHDR").Select($"NumFactura = '{numero}'").Single()("Procesada"))
     End Sub
 
+    ' A quote printed as a ticket on the register's VMAX fiscal printer comes out on it, and no
+    ' printing error is reported.
+    <Fact>
+    Public Sub LaCotizacionSeImprimeEnLaImpresoraVMAXSinError()
+        Dim p As Frm_Main = IniciarCaja()
+        Dim voucher = GetType(ConfiguracionCaja).GetProperty("TipoImpresoraVoucher")
+        Dim antes = {ConfigPOS.TipoCotizacion, ConfigCaja.TipoImpresoraVoucher, ConfigCaja.ModeloImpresora, ConfigCaja.PuertoImpresora}
+        Try
+            ConfigPOS.TipoCotizacion = "T"
+            voucher.SetValue(ConfigCaja, "Fiscal")
+            ConfigCaja.ModeloImpresora = "VMAX"
+            ConfigCaja.PuertoImpresora = RegistroImpresoras & ".puerto"
+            File.WriteAllText(ConfigCaja.PuertoImpresora, "")
+            Dim log As Long = Entorno.Largo(RegistroImpresoras)
+            Opcion(Of Frm_Cotizacion)(p, Keys.F9, Sub(c)
+                                                      Llenar(c, "20111222", "7591234500011")
+                                                      Tecla(c, "Frm_Cotizacion_KeyDown", Keys.F2)
+                                                      Tecla(c, "Frm_Cotizacion_KeyDown", Keys.Escape)
+                                                  End Sub)
+            Dim impreso As String = Desde(RegistroImpresoras, log)
+            Assert.True(impreso.Contains("COTIZACIÓN") AndAlso Not Mensajes.Any(Function(m) m.StartsWith("Error Imprimiendo Cotización")), String.Join("|", Mensajes) & vbLf & impreso)
+        Finally
+            ConfigPOS.TipoCotizacion = antes(0)
+            voucher.SetValue(ConfigCaja, antes(1))
+            ConfigCaja.ModeloImpresora = antes(2)
+            ConfigCaja.PuertoImpresora = antes(3)
+        End Try
+    End Sub
+
     ' A store with price lists, switching them on a change of customer: a quote moved to the wholesale
     ' list (2) before its line was added goes to another customer, who has no list of his own; its line
     ' is repriced on the store's list, which becomes the quote's.
