@@ -607,9 +607,8 @@ Public Class ImpresionHKA
             ' "0001234", and the command is "RF00012340001234", with the same number as both start
             ' and end.
             NDocumento = Mid(NDocumento, 2, 7)
-            ' Padding happens only when the numeric value is below 7; for example "5" becomes
-            ' "0000005". Non-numeric text throws in CDbl, and the method then returns False.
-            If CDbl(NDocumento) < 7 Then
+            ' Fewer than 7 characters are padded on the left; for example "5" becomes "0000005".
+            If Len(NDocumento) < 7 Then
                 NDocumento = NDocumento.PadLeft(7, "0")
             End If
 
@@ -870,7 +869,7 @@ Public Class ImpresionHKA
     Public Shared Function ReImprimirNotaCreditoFHKA(ByVal NDocumento As String) As Boolean
         Try
             NDocumento = Mid(NDocumento, 2, 7)
-            If CDbl(NDocumento) < 7 Then
+            If Len(NDocumento) < 7 Then
                 NDocumento = NDocumento.PadLeft(7, "0")
             End If
 
@@ -1100,7 +1099,7 @@ Public Class ImpresionHKA
     Public Shared Function ReImprimirNotaDebitoFHKA(ByVal NDocumento As String) As Boolean
         Try
             NDocumento = Mid(NDocumento, 2, 7)
-            If CDbl(NDocumento) < 7 Then
+            If Len(NDocumento) < 7 Then
                 NDocumento = NDocumento.PadLeft(7, "0")
             End If
 
