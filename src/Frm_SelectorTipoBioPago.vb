@@ -36,8 +36,8 @@ Public Class Frm_SelectorTipoBioPago
         If Validation = False Then
             ' Cleared so an authorization from an earlier request is not reused.
             Autorizado = False
-            ' Only this branch waits for the supervisor. Otherwise the open authorization form is
-            ' reconfigured and Autorizado is checked at once.
+            ' An authorization form that already exists is reconfigured and shown again, so both
+            ' branches wait for the supervisor.
             If Frm_Autorizacion.Created = False Then
                 Frm_Autorizacion.StartPosition = FormStartPosition.CenterScreen
                 Frm_Autorizacion.PermisoSolicitado = "FRONT_BioPago_Manual"
@@ -52,6 +52,8 @@ Public Class Frm_SelectorTipoBioPago
                 Frm_Autorizacion.Caso = "APLICAR FORMA DE PAGO"
                 Frm_Autorizacion.lbl_Permiso.Text = "VALIDAR BIOPAGO MANUAL"
                 Frm_Autorizacion.TopMost = True
+                Frm_Autorizacion.Hide()
+                Frm_Autorizacion.ShowDialog()
             End If
 
             If Autorizado = False Then
