@@ -54,6 +54,8 @@ Public Class Frm_SelectorTipoCashea
                 Frm_Autorizacion.Caso = "APLICAR FORMA DE PAGO"
                 Frm_Autorizacion.lbl_Permiso.Text = "VALIDAR CASHEA MANUAL"
                 Frm_Autorizacion.TopMost = True
+                Frm_Autorizacion.Hide()
+                Frm_Autorizacion.ShowDialog()
             End If
 
             ' Autorizado is cleared before asking so only an approval from this request counts,
