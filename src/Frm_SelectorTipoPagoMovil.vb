@@ -50,6 +50,8 @@ Public Class Frm_SelectorTipoPagoMovil
                 Frm_Autorizacion.Caso = "APLICAR FORMA DE PAGO"
                 Frm_Autorizacion.lbl_Permiso.Text = "VALIDAR PAGO MOVIL MANUAL"
                 Frm_Autorizacion.TopMost = True
+                Frm_Autorizacion.Hide()
+                Frm_Autorizacion.ShowDialog()
             End If
             If Autorizado = False Then
                 KeyPreview = True
