@@ -61,8 +61,8 @@ Public Class Frm_SelectorTipoTarjetaNacional
 
         If IS_Allowed = False Then
             Autorizado = False
-            ' An authorization form that already exists is only brought to the front, so
-            ' Autorizado stays False and the click ends without a choice.
+            ' An authorization form that already exists is reconfigured and shown again, so the
+            ' click waits for the supervisor either way.
             If Frm_Autorizacion.Created = False Then
                 Frm_Autorizacion.StartPosition = FormStartPosition.CenterScreen
                 Frm_Autorizacion.PermisoSolicitado = "FRONT_Tarjeta_Manual"
@@ -77,6 +77,8 @@ Public Class Frm_SelectorTipoTarjetaNacional
                 Frm_Autorizacion.Caso = "APLICAR FORMA DE PAGO"
                 Frm_Autorizacion.lbl_Permiso.Text = "VALIDAR TARJETA DEB./CRED. MANUAL"
                 Frm_Autorizacion.TopMost = True
+                Frm_Autorizacion.Hide()
+                Frm_Autorizacion.ShowDialog()
             End If
             If Autorizado = False Then
                 Me.KeyPreview = True
