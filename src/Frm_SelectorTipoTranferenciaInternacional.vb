@@ -70,6 +70,8 @@ Public Class Frm_SelectorTipoTranferenciaInternacional
                 Frm_Autorizacion.Caso = "APLICAR FORMA DE PAGO"
                 Frm_Autorizacion.lbl_Permiso.Text = "VALIDAR TRANSFERENCIA INTERNACIONAL MANUAL"
                 Frm_Autorizacion.TopMost = True
+                Frm_Autorizacion.Hide()
+                Frm_Autorizacion.ShowDialog()
             End If
 
             If Autorizado = False Then
