@@ -57,6 +57,8 @@ Public Class Frm_SelectorTipoTranferenciaNacional
                 Frm_Autorizacion.Caso = "APLICAR FORMA DE PAGO"
                 Frm_Autorizacion.lbl_Permiso.Text = "VALIDAR TRANSFERENCIA MANUAL"
                 Frm_Autorizacion.TopMost = True
+                Frm_Autorizacion.Hide()
+                Frm_Autorizacion.ShowDialog()
             End If
             If Autorizado = False Then
                 KeyPreview = True
