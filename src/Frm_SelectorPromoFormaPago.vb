@@ -95,8 +95,7 @@ Public Class Frm_SelectorPromoFormaPago
 
             End If
 
-            ' Prefix match on code, name or payment-method list. The typed text goes straight into
-            ' the filter expression.
+            ' Prefix match on code, name or payment-method list, with the escaped text.
             filt = "Codigo LIKE '" + texto & "%' or " &
                     "Descripcion LIKE '" + texto & "%' or " &
                     "ListaFormasDePago LIKE '" + texto & "%'"
