@@ -175,4 +175,27 @@ Public Class FacturaImpresaTests
             Modelo("FormaLibre")
         End Try
     End Sub
+
+    ' The currency selector closed with its X after an earlier sale chose Bs: the invoice keeps the
+    ' program's USD, not the earlier sale's choice.
+    <Fact>
+    Public Sub LaMonedaNoElegidaDejaLaFacturaEnDolares()
+        Dim auto = ConfigPOS.ImprimirDocAuto
+        ConfigPOS.ImprimirDocAuto = True
+        Try
+            Modelo("FormaLibre")
+            Responder(Of Frm_SelcNumCorrelativo)(Sub(c) c.Btn_Aceptar.PerformClick())
+            Respuestas.Add(Function(f) TypeOf f Is Frm_SelectorMonedaFormaLibre AndAlso Moneda(CType(f, Frm_SelectorMonedaFormaLibre)))
+            Dim primera = Vender()(0)
+            Limpiar()
+            Responder(Of Frm_SelcNumCorrelativo)(Sub(c) c.Btn_Aceptar.PerformClick())
+            Responder(Of Frm_SelectorMonedaFormaLibre)(Sub(s) s.Close())
+            Dim segunda = Vender()(0)
+            Assert.Equal("Bs", Factura(primera)("MonedaFE"))
+            Assert.Equal("USD", Factura(segunda)?("MonedaFE"))
+        Finally
+            ConfigPOS.ImprimirDocAuto = auto
+            Modelo("FormaLibre")
+        End Try
+    End Sub
 End Class
