@@ -112,6 +112,27 @@ Public Class PagosTests
         Assert.Equal(facturas, TablaServidor("FacturaHDR").Rows.Count)
     End Sub
 
+    ' The card's selector closed with Alt+F4 (it has no close box) after an earlier card went to the
+    ' gateway: the card goes nowhere, not to the gateway again.
+    <Fact>
+    Public Sub ElSelectorDeTarjetaCerradoSinElegirNoRepiteLaEleccionAnterior()
+        Dim sitef As Integer = 0
+        Responder(Of Frm_SelectorTipoTarjetaNacional)(Sub(s) s.Btn_PasarelaPago.PerformClick())
+        Responder(Of Frm_SelectorTipoTarjetaNacional)(Sub(s) s.Close())
+        Respuestas.Add(Function(f)
+                           If TypeOf f IsNot Frm_TarjetaSitef Then Return False
+                           sitef += 1
+                           f.Close()
+                           Return True
+                       End Function)
+        Vender("S", Sub(f)
+                        f.Btn_TarjetaDebito.PerformClick()
+                        f.Btn_TarjetaDebito.PerformClick()
+                        Tecla(f, Keys.Escape)
+                    End Sub)
+        Assert.Equal(1, sitef)
+    End Sub
+
     ' Frm_Pago, whose layout DisenoFormulario builds, shows above each text box the caption its name
     ' gives; a box the screen hides (the IGTF ones: the store has no IGTF) hides its caption (issue 26).
     <Fact>
