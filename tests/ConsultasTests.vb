@@ -118,6 +118,26 @@ Public Class ConsultasTests
                       "Arroz blanco 1 kg USD " & FormatNumber(1, 2), "Queso blanco duro (kg) USD " & FormatNumber(5 * 1.16 * 1.25, 2)}, vistos)
     End Sub
 
+    ' F1: a code that matches no article, scanned after one that did, leaves neither that article's
+    ' name nor its price on the screen.
+    <Fact>
+    Public Sub UnCodigoSinArticuloNoDejaElPrecioDelAnterior()
+        Dim vistos As New List(Of String)
+        ConfigPOS.AutConsultaPrecios = True
+        EnUi(Sub()
+                 Contestar(Of Frm_VisorPrecio)(Sub(v)
+                                                   For Each codigo In {"A0001", "A9999"}
+                                                       v.txt_busca.Text = codigo
+                                                       Invocar(v, "txt_busca_KeyDown", v.txt_busca, New KeyEventArgs(Keys.Enter))
+                                                       vistos.Add(v.lblproducto.Text & " " & v.Lbl_Usd.Text)
+                                                   Next
+                                               End Sub)
+                 Invocar(Principal, "Frm_Main_KeyDown", Principal, New KeyEventArgs(Keys.F1))
+             End Sub)
+        ConfigPOS.AutConsultaPrecios = False
+        Assert.Equal({"Harina de maíz 1 kg USD " & FormatNumber(1.2 * 1.16, 2), " "}, vistos)
+    End Sub
+
     ' Ctrl+D opens the customer display, which follows the sale as each article is added.
     <Fact>
     Public Sub ElVisorDelClienteSigueLaVentaLineaALinea()
