@@ -235,19 +235,7 @@ Partial Public Class Promociones
                 Case "M"
                     If Not CumpleanosCliente.Month = HoyMismoHora.Month Then Return False
                 Case "I"
-                    ' Example: birthday 10 March, 3 days before and 2 after gives a window from 7
-                    ' to 12 March. The windows of the previous, current and next year are checked.
-                    Dim DentroIntervalo As Boolean = False
-                    For Anio As Integer = HoyMismoHora.Year - 1 To HoyMismoHora.Year + 1
-                        Dim InicioPromocion As New DateTime(Anio, CumpleanosCliente.Month, Math.Min(CumpleanosCliente.Day, DateTime.DaysInMonth(Anio, CumpleanosCliente.Month)))
-                        Dim FinPromocion As DateTime = InicioPromocion
-
-                        InicioPromocion = InicioPromocion.AddDays(-1 * CInt(DR("IntervaloDiasAntesCumpleano")))
-                        FinPromocion = FinPromocion.AddDays(CInt(DR("IntervaloDiasDespuesCumpleano")))
-
-                        If HoyMismoHora.Date >= InicioPromocion.Date And HoyMismoHora.Date <= FinPromocion.Date Then DentroIntervalo = True
-                    Next
-                    If Not DentroIntervalo Then Return False
+                    If Not EnIntervaloCumpleano(CumpleanosCliente, HoyMismoHora, CInt(DR("IntervaloDiasAntesCumpleano")), CInt(DR("IntervaloDiasDespuesCumpleano"))) Then Return False
                 Case Else
                     Return False
             End Select
@@ -462,5 +450,19 @@ Partial Public Class Promociones
             Next
         Next
     End Sub
+
+    ''' <summary>
+    ''' True when Hoy falls from DiasAntes days before to DiasDespues days after the birthday, both
+    ''' ends included: a birthday on 10 March with 3 days before and 2 after accepts 7 to 12 March.
+    ''' The birthdays of the previous, current and next year are tried, so a window that crosses
+    ''' the year change counts; a 29 February birthday falls on 28 February in other years.
+    ''' </summary>
+    Friend Shared Function EnIntervaloCumpleano(ByVal Nacimiento As Date, ByVal Hoy As Date, ByVal DiasAntes As Integer, ByVal DiasDespues As Integer) As Boolean
+        For Anio As Integer = Hoy.Year - 1 To Hoy.Year + 1
+            Dim Cumpleano As Date = Nacimiento.Date.AddYears(Anio - Nacimiento.Year)
+            If Hoy.Date >= Cumpleano.AddDays(-DiasAntes) AndAlso Hoy.Date <= Cumpleano.AddDays(DiasDespues) Then Return True
+        Next
+        Return False
+    End Function
 
 End Class

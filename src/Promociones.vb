@@ -239,23 +239,8 @@ Partial Public Class Promociones
                                 Return False
                             End If
                         Case "I"
-                            'Sumar la fecha de nacimiento con el año actual
-                            Dim newFechaNacimiento = FechaNac.AddYears(FechaLocal.Year - FechaNac.Year)
-                            Dim newFechaNacAdic = FechaNac.AddYears(FechaLocal.Year - FechaNac.Year)
-                            ' The window is inclusive on both ends. A birthday on 10 March with 3
-                            ' days before and 2 after accepts 7 to 12 March. A window that crosses
-                            ' the year change is taken around the next or the previous birthday.
-                            newFechaNacimiento = newFechaNacimiento.AddDays(-CInt(DR("IntervaloDiasAntesCumpleano")))
-                            newFechaNacAdic = newFechaNacAdic.AddDays(CInt(DR("IntervaloDiasDespuesCumpleano")))
-                            If FechaLocal.Date > newFechaNacAdic.Date Then
-                                newFechaNacimiento = FechaNac.AddYears(FechaLocal.Year + 1 - FechaNac.Year).AddDays(-CInt(DR("IntervaloDiasAntesCumpleano")))
-                                newFechaNacAdic = FechaNac.AddYears(FechaLocal.Year + 1 - FechaNac.Year).AddDays(CInt(DR("IntervaloDiasDespuesCumpleano")))
-                            ElseIf FechaLocal.Date < newFechaNacimiento.Date Then
-                                newFechaNacimiento = FechaNac.AddYears(FechaLocal.Year - 1 - FechaNac.Year).AddDays(-CInt(DR("IntervaloDiasAntesCumpleano")))
-                                newFechaNacAdic = FechaNac.AddYears(FechaLocal.Year - 1 - FechaNac.Year).AddDays(CInt(DR("IntervaloDiasDespuesCumpleano")))
-                            End If
                             'Verificar que la fecha este dentro del intervalos configurados
-                            If (FechaLocal.Date >= newFechaNacimiento.Date AndAlso FechaLocal.Date <= newFechaNacAdic.Date) Then
+                            If EnIntervaloCumpleano(FechaNac, FechaLocal, CInt(DR("IntervaloDiasAntesCumpleano")), CInt(DR("IntervaloDiasDespuesCumpleano"))) Then
                             Else
                                 Return False
                             End If

@@ -232,27 +232,9 @@ Public Class Sorteos
 
                         Case "I" 'Intervalo
 
-                            Dim FInicio As New Date
-                            Dim FFin As New Date
-                            FInicio = New Date(FechaActual.Year, FechaNacimiento.Month, Math.Min(FechaNacimiento.Day, Date.DaysInMonth(FechaActual.Year, FechaNacimiento.Month)))
-                            FFin = New Date(FechaActual.Year, FechaNacimiento.Month, Math.Min(FechaNacimiento.Day, Date.DaysInMonth(FechaActual.Year, FechaNacimiento.Month)))
-                            ' The window is built around this year's birthday and includes both
-                            ' ends. Example: a birthday on 15 March with 3 days before and 2 after
-                            ' gives 12 to 17 March. A window that crosses the year change is taken
-                            ' around the next or the previous birthday.
-                            FInicio = FInicio.AddDays(-CInt(DatosCondiciones.Tables(0).Rows(0).Item("IntervaloDiasAntesCumpleano")))
-                            FFin = FFin.AddDays(CInt(DatosCondiciones.Tables(0).Rows(0).Item("IntervaloDiasDespuesCumpleano")))
-                            If FechaActual.Date > FFin.Date Then
-                                FInicio = FInicio.AddYears(1)
-                                FFin = FFin.AddYears(1)
-                            ElseIf FechaActual.Date < FInicio.Date Then
-                                FInicio = FInicio.AddYears(-1)
-                                FFin = FFin.AddYears(-1)
-                            End If
-
                             'Valida si el cliente vip por cumpleaños se encuentra en el intervalo de dias extra antes o después
                             'Si no lo está, se salta el sorteo
-                            If FechaActual.Date < FInicio.Date OrElse FechaActual.Date > FFin.Date Then Return False
+                            If Not Promociones.EnIntervaloCumpleano(FechaNacimiento, FechaActual, CInt(DatosCondiciones.Tables(0).Rows(0).Item("IntervaloDiasAntesCumpleano")), CInt(DatosCondiciones.Tables(0).Rows(0).Item("IntervaloDiasDespuesCumpleano"))) Then Return False
 
                         Case Else
                             Return False
