@@ -290,7 +290,7 @@ Public Class Sorteos
 
                                 ' Distinct matching articles are counted against the distinct listed
                                 ' required articles.
-                                If arrayArticulos.Select(Function(r) r.Field(Of String)("CodArticulo")).Distinct().Count() < ArticulosListadosNoOpc.Select(Function(r) r.Field(Of String)("CodArticulo")).Distinct().Count() Then
+                                If ArticulosDistintos(arrayArticulos) < ArticulosDistintos(ArticulosListadosNoOpc) Then
                                     NoOpcional = False
                                 Else
                                     NoOpcional = True
@@ -404,7 +404,7 @@ Public Class Sorteos
 
                                     Dim arrayArticulos() As DataRow = consulta.ToArray()
 
-                                    If arrayArticulos.Select(Function(r) r.Field(Of String)("CodArticulo")).Distinct().Count() < ArticulosListadosNoOpc.Select(Function(r) r.Field(Of String)("CodArticulo")).Distinct().Count() Then
+                                    If ArticulosDistintos(arrayArticulos) < ArticulosDistintos(ArticulosListadosNoOpc) Then
                                         NoOpcional = False
                                     Else
                                         NoOpcional = True
@@ -467,7 +467,7 @@ Public Class Sorteos
 
                                     Dim arrayArticulos() As DataRow = consulta.ToArray()
 
-                                    If arrayArticulos.Select(Function(r) r.Field(Of String)("CodArticulo")).Distinct().Count() < ArticulosListadosNoOpc.Select(Function(r) r.Field(Of String)("CodArticulo")).Distinct().Count() Then
+                                    If ArticulosDistintos(arrayArticulos) < ArticulosDistintos(ArticulosListadosNoOpc) Then
                                         NoOpcional = False
                                     Else
                                         NoOpcional = True
@@ -705,5 +705,10 @@ Public Class Sorteos
         End Try
     End Sub
 
+
+    ''' <summary>How many different articles the rows name, whatever lines repeat one.</summary>
+    Private Shared Function ArticulosDistintos(ByVal Filas As DataRow()) As Integer
+        Return Filas.Select(Function(r) r.Field(Of String)("CodArticulo")).Distinct().Count()
+    End Function
 
 End Class
