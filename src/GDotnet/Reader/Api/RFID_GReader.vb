@@ -438,8 +438,6 @@ Public Class RFID_GReader
 
 
             Dim NumeroDeBloque As Integer = If((ReservedData.Length Mod 4 = 0), ReservedData.Length \ 4, (ReservedData.Length \ 4) + 1)
-            Dim BindValue As UShort = NumeroDeBloque << 11
-            Dim binStr As String = Convert.ToString(BindValue, 16).PadLeft(4, "0")
 
 
             msg01.HexWriteData = ReservedData.Trim().PadRight(NumeroDeBloque * 4, "0")
