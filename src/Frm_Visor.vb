@@ -173,11 +173,9 @@ Public Class Frm_Visor
             ' FormatoImagen therefore has to hold entries such as ".JPG". The path relative to the
             ' ImagenCarrusel root is stored, and it is later rebuilt against that root.
             files = System.IO.Directory.GetFiles(ruta, "*.*", System.IO.SearchOption.AllDirectories)
-            Dim imagenes As String()
             For Each f As String In files
                 Dim fileExtension As String = System.IO.Path.GetExtension(f)
                 If FormatoImagen.Contains(fileExtension.ToUpper) Then
-                    imagenes = f.Split("\"c)
                     ImagenesCarrusel.Add(f.Substring(ruta.Length))
                 End If
             Next
