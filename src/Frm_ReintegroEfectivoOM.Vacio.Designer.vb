@@ -1,4 +1,0 @@
-Partial Class Frm_ReintegroEfectivoOM
-    Inherits System.Windows.Forms.Form
-
-End Class
