@@ -1,9 +1,0 @@
-Imports System.Web.Services
-Imports System.Web.Services.Protocols
-
-Namespace Servicio
-Partial Public Class FRONTWS
-    Inherits System.Web.Services.Protocols.SoapHttpClientProtocol
-
-End Class
-End Namespace
