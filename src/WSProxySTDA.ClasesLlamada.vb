@@ -1,15 +1,15 @@
 Partial Public Class WSProxySTDA
     Implements IDisposable
 
-    Partial Friend NotInheritable Class iw
-        Public ctz As String
+    Partial Friend NotInheritable Class LlamadaGetUnidadesMedidaByGrupoUM
+        Public CodGrupoUnidadMedida As String
 
         Friend Function EjecutarWs() As DataSet
-            Return Globales.Ws.GetUnidadesMedidaByGrupoUM(ctz)
+            Return Globales.Ws.GetUnidadesMedidaByGrupoUM(CodGrupoUnidadMedida)
         End Function
 
         Friend Function EjecutarWsSTDA() As DataSet
-            Return Globales.WsSTDA.GetUnidadesMedidaByGrupoUM(ctz)
+            Return Globales.WsSTDA.GetUnidadesMedidaByGrupoUM(CodGrupoUnidadMedida)
         End Function
     End Class
 
