@@ -45,26 +45,26 @@ Partial Public Class WSProxySTDA
 
     Friend NotInheritable Class LlamadaGetUndMedidaByCodigoProfit
         Public CodigoUnidadMedida As String
-        Public CodGrupoUnidadMedida As String
+        Public CodArticulo As String
 
         Friend Function EjecutarWs() As DataSet
-            Return Globales.Ws.GetUndMedidaByCodigoProfit(CodigoUnidadMedida, CodGrupoUnidadMedida)
+            Return Globales.Ws.GetUndMedidaByCodigoProfit(CodigoUnidadMedida, CodArticulo)
         End Function
 
         Friend Function EjecutarWsSTDA() As DataSet
-            Return Globales.WsSTDA.GetUndMedidaByCodigoProfit(CodigoUnidadMedida, CodGrupoUnidadMedida)
+            Return Globales.WsSTDA.GetUndMedidaByCodigoProfit(CodigoUnidadMedida, CodArticulo)
         End Function
     End Class
 
     Friend NotInheritable Class LlamadaGetUndMedidaDeVentaDefaultByCodigo
-        Public CodigoUnidadMedida As String
+        Public CodArticulo As String
 
         Friend Function EjecutarWs() As DataSet
-            Return Globales.Ws.GetUndMedidaDeVentaDefaultByCodigo(CodigoUnidadMedida)
+            Return Globales.Ws.GetUndMedidaDeVentaDefaultByCodigo(CodArticulo)
         End Function
 
         Friend Function EjecutarWsSTDA() As DataSet
-            Return Globales.WsSTDA.GetUndMedidaDeVentaDefaultByCodigo(CodigoUnidadMedida)
+            Return Globales.WsSTDA.GetUndMedidaDeVentaDefaultByCodigo(CodArticulo)
         End Function
     End Class
 
@@ -81,16 +81,16 @@ Partial Public Class WSProxySTDA
     End Class
 
     Friend NotInheritable Class LlamadaGetComboGrupoReemplazo
-        Public CodArticuloBase As String
-        Public CodGrupoRemplazo As String
-        Public CodMarcaArti As String
+        Public CodCombo As String
+        Public CodArticulo As String
+        Public CodListaArtAlt As String
 
         Friend Function EjecutarWs() As DataSet
-            Return Globales.Ws.GetComboGrupoReemplazo(CodArticuloBase, CodGrupoRemplazo, CodMarcaArti)
+            Return Globales.Ws.GetComboGrupoReemplazo(CodCombo, CodArticulo, CodListaArtAlt)
         End Function
 
         Friend Function EjecutarWsSTDA() As DataSet
-            Return Globales.WsSTDA.GetComboGrupoReemplazo(CodArticuloBase, CodGrupoRemplazo, CodMarcaArti)
+            Return Globales.WsSTDA.GetComboGrupoReemplazo(CodCombo, CodArticulo, CodListaArtAlt)
         End Function
     End Class
 
@@ -185,13 +185,13 @@ Partial Public Class WSProxySTDA
     ''' </summary>
     Friend NotInheritable Class LlamadaUpdateSaldoGiftCard
         Public NumTarjeta As String
-        Public Tipo As String
-        Public Monto As Decimal
+        Public CodCliente As String
+        Public SaldoActual As Decimal
 
         Friend Function EjecutarWs() As String
             ' The main service reports success as the text "0". Any other text is treated as a
             ' failure.
-            Dim resultado As String = Globales.Ws.UpdateSaldoGiftCard(NumTarjeta, Tipo, Monto)
+            Dim resultado As String = Globales.Ws.UpdateSaldoGiftCard(NumTarjeta, CodCliente, SaldoActual)
             ' The copy to the secondary service is sent only after the main service reports
             ' success. A failed update is never sent there.
             If resultado = "0" Then
@@ -200,11 +200,11 @@ Partial Public Class WSProxySTDA
                 ' may reach the secondary service in a different order than on the main one.
                 Task.Run(Sub()
                              Try
-                                 ' The lambda reads NumTarjeta, Tipo and Monto from this instance
-                                 ' when the task runs, not when it starts. Changing those fields
-                                 ' right after EjecutarWs returns can change what is sent to the
-                                 ' secondary service.
-                                 Globales.WsSTDA.UpdateSaldoGiftCard(NumTarjeta, Tipo, Monto)
+                                 ' The lambda reads NumTarjeta, CodCliente and SaldoActual from this
+                                 ' instance when the task runs, not when it starts. Changing those
+                                 ' fields right after EjecutarWs returns can change what is sent to
+                                 ' the secondary service.
+                                 Globales.WsSTDA.UpdateSaldoGiftCard(NumTarjeta, CodCliente, SaldoActual)
                              Catch ex As Exception
                              End Try
                          End Sub)
@@ -222,19 +222,19 @@ Partial Public Class WSProxySTDA
         ''' the main service, and "0" is not checked here.
         ''' </summary>
         Friend Function EjecutarWsSTDA() As String
-            Return Globales.WsSTDA.UpdateSaldoGiftCard(NumTarjeta, Tipo, Monto)
+            Return Globales.WsSTDA.UpdateSaldoGiftCard(NumTarjeta, CodCliente, SaldoActual)
         End Function
     End Class
 
     Friend NotInheritable Class LlamadaGetCajaFormaPagoGiftCard
-        Public CodTienda As String
+        Public CodCaja As String
 
         Friend Function EjecutarWs() As DataSet
-            Return Globales.Ws.GetCaja_FormaPagoGiftCard(CodTienda)
+            Return Globales.Ws.GetCaja_FormaPagoGiftCard(CodCaja)
         End Function
 
         Friend Function EjecutarWsSTDA() As DataSet
-            Return Globales.WsSTDA.GetCaja_FormaPagoGiftCard(CodTienda)
+            Return Globales.WsSTDA.GetCaja_FormaPagoGiftCard(CodCaja)
         End Function
     End Class
 
@@ -268,8 +268,8 @@ Partial Public Class WSProxySTDA
 
     Friend NotInheritable Class LlamadaCreateTicketSorteoCodSorteo
         Public CodSorteo As String
-        Public SerieComprobante As String
-        Public NumeroComprobante As String
+        Public CodCliente As String
+        Public NumFactura As String
         Public Fecha As DateTime
 
         ''' <summary>
@@ -277,11 +277,11 @@ Partial Public Class WSProxySTDA
         ''' secondary service. Each method writes to one service only.
         ''' </summary>
         Friend Function EjecutarWs() As String
-            Return Globales.Ws.CreateTicketSorteoCodSorteo(CodSorteo, SerieComprobante, NumeroComprobante, Fecha)
+            Return Globales.Ws.CreateTicketSorteoCodSorteo(CodSorteo, CodCliente, NumFactura, Fecha)
         End Function
 
         Friend Function EjecutarWsSTDA() As String
-            Return Globales.WsSTDA.CreateTicketSorteoCodSorteo(CodSorteo, SerieComprobante, NumeroComprobante, Fecha)
+            Return Globales.WsSTDA.CreateTicketSorteoCodSorteo(CodSorteo, CodCliente, NumFactura, Fecha)
         End Function
     End Class
 
@@ -298,28 +298,28 @@ Partial Public Class WSProxySTDA
     End Class
 
     Friend NotInheritable Class LlamadaGetNextNumTicketCashBackCorrelativo
-        Public CodFidelizacion As String
+        Public CodCaja As String
 
         Friend Function EjecutarWs() As String
-            Return Globales.Ws.GetNextNumTicketCashBackCorrelativo(CodFidelizacion)
+            Return Globales.Ws.GetNextNumTicketCashBackCorrelativo(CodCaja)
         End Function
 
         Friend Function EjecutarWsSTDA() As String
-            Return Globales.WsSTDA.GetNextNumTicketCashBackCorrelativo(CodFidelizacion)
+            Return Globales.WsSTDA.GetNextNumTicketCashBackCorrelativo(CodCaja)
         End Function
     End Class
 
     Friend NotInheritable Class LlamadaGetTicketCashBackFidelizacion
-        Public CodTienda As String
-        Public NumTickFac As String
-        Public CodPosCaja As String
+        Public NumDoc As String
+        Public CodCaja As String
+        Public CodApertura As String
 
         Friend Function EjecutarWs() As DataSet
-            Return Globales.Ws.GetTicketCashBackFidelizacion(CodTienda, NumTickFac, CodPosCaja)
+            Return Globales.Ws.GetTicketCashBackFidelizacion(NumDoc, CodCaja, CodApertura)
         End Function
 
         Friend Function EjecutarWsSTDA() As DataSet
-            Return Globales.WsSTDA.GetTicketCashBackFidelizacion(CodTienda, NumTickFac, CodPosCaja)
+            Return Globales.WsSTDA.GetTicketCashBackFidelizacion(NumDoc, CodCaja, CodApertura)
         End Function
     End Class
 
@@ -328,14 +328,14 @@ Partial Public Class WSProxySTDA
     ''' background, only when the main service returns "0".
     ''' </summary>
     Friend NotInheritable Class LlamadaCreateTicketCashBackFidelizacion
-        Public MasterHeaderCashBack As DataSet
-        Public MasterDetailCashBack As DataSet
-        Public Add As Boolean
+        Public DatosCashBack As DataSet
+        Public DenominacionEfectivoOM As DataSet
+        Public ContabilizarFecha As Boolean
 
         Friend Function EjecutarWs() As String
-            ' Add is passed unchanged to both services, so the background copy makes the same kind
-            ' of change as the main call.
-            Dim resultado As String = Globales.Ws.CreateTicketCashBackFidelizacion(MasterHeaderCashBack, MasterDetailCashBack, Add)
+            ' ContabilizarFecha is passed unchanged to both services, so the background copy makes
+            ' the same kind of change as the main call.
+            Dim resultado As String = Globales.Ws.CreateTicketCashBackFidelizacion(DatosCashBack, DenominacionEfectivoOM, ContabilizarFecha)
             If resultado = "0" Then
                 ' The task is not awaited. It still holds references to both DataSets after this
                 ' method returns, so the caller should not change or reuse them while the copy may
@@ -344,7 +344,7 @@ Partial Public Class WSProxySTDA
                              Try
                                  ' Any exception from the secondary service is caught and
                                  ' discarded. The caller is not told whether the copy arrived.
-                                 Globales.WsSTDA.CreateTicketCashBackFidelizacion(MasterHeaderCashBack, MasterDetailCashBack, Add)
+                                 Globales.WsSTDA.CreateTicketCashBackFidelizacion(DatosCashBack, DenominacionEfectivoOM, ContabilizarFecha)
                              Catch ex As Exception
                              End Try
                          End Sub)
@@ -361,19 +361,19 @@ Partial Public Class WSProxySTDA
         ''' service.
         ''' </summary>
         Friend Function EjecutarWsSTDA() As String
-            Return Globales.WsSTDA.CreateTicketCashBackFidelizacion(MasterHeaderCashBack, MasterDetailCashBack, Add)
+            Return Globales.WsSTDA.CreateTicketCashBackFidelizacion(DatosCashBack, DenominacionEfectivoOM, ContabilizarFecha)
         End Function
     End Class
 
     Friend NotInheritable Class LlamadaGetWalletSelect
-        Public NumTarjeta As String
+        Public CodWallet As String
 
         Friend Function EjecutarWs() As DataSet
-            Return Globales.Ws.GetWalletSelect(NumTarjeta)
+            Return Globales.Ws.GetWalletSelect(CodWallet)
         End Function
 
         Friend Function EjecutarWsSTDA() As DataSet
-            Return Globales.WsSTDA.GetWalletSelect(NumTarjeta)
+            Return Globales.WsSTDA.GetWalletSelect(CodWallet)
         End Function
     End Class
 
@@ -383,13 +383,13 @@ Partial Public Class WSProxySTDA
     ''' services.
     ''' </summary>
     Friend NotInheritable Class LlamadaUpdateSaldoWallet
-        Public NumTarjeta As String
-        Public Tipo As String
-        Public Monto As Decimal
-        Public SaldoLimite As Decimal
+        Public CodWallet As String
+        Public CodCliente As String
+        Public Saldo As Decimal
+        Public SaldoUsd As Decimal
 
         Friend Function EjecutarWs() As String
-            Dim resultado As String = Globales.Ws.UpdateSaldoWallet(NumTarjeta, Tipo, Monto, SaldoLimite)
+            Dim resultado As String = Globales.Ws.UpdateSaldoWallet(CodWallet, CodCliente, Saldo, SaldoUsd)
             ' Any result other than "0" goes to the Else branch and throws, so the secondary
             ' service receives only changes the main service accepted.
             If resultado = "0" Then
@@ -397,7 +397,7 @@ Partial Public Class WSProxySTDA
                              Try
                                  ' Reads the four fields from this instance when the task runs.
                                  ' The instance must stay unchanged until the copy is done.
-                                 Globales.WsSTDA.UpdateSaldoWallet(NumTarjeta, Tipo, Monto, SaldoLimite)
+                                 Globales.WsSTDA.UpdateSaldoWallet(CodWallet, CodCliente, Saldo, SaldoUsd)
                              Catch ex As Exception
                              End Try
                          End Sub)
@@ -413,19 +413,19 @@ Partial Public Class WSProxySTDA
         ''' Writes the wallet balance on the secondary service alone and returns its raw result.
         ''' </summary>
         Friend Function EjecutarWsSTDA() As String
-            Return Globales.WsSTDA.UpdateSaldoWallet(NumTarjeta, Tipo, Monto, SaldoLimite)
+            Return Globales.WsSTDA.UpdateSaldoWallet(CodWallet, CodCliente, Saldo, SaldoUsd)
         End Function
     End Class
 
     Friend NotInheritable Class LlamadaGetCajaFormaPagoWallet
-        Public CodTienda As String
+        Public CodCaja As String
 
         Friend Function EjecutarWs() As DataSet
-            Return Globales.Ws.GetCaja_FormaPagoWallet(CodTienda)
+            Return Globales.Ws.GetCaja_FormaPagoWallet(CodCaja)
         End Function
 
         Friend Function EjecutarWsSTDA() As DataSet
-            Return Globales.WsSTDA.GetCaja_FormaPagoWallet(CodTienda)
+            Return Globales.WsSTDA.GetCaja_FormaPagoWallet(CodCaja)
         End Function
     End Class
 
@@ -458,20 +458,20 @@ Partial Public Class WSProxySTDA
     ''' background copy; False throws.
     ''' </summary>
     Friend NotInheritable Class LlamadaUpdateSerialDisponible
-        Public Serial As String
         Public CodArticulo As String
         Public CodAlmacen As String
+        Public Serial As String
         Public Disponible As Boolean
 
         Friend Function EjecutarWs() As Boolean
-            Dim resultado As Boolean = Globales.Ws.UpdateSerialDisponible(Serial, CodArticulo, CodAlmacen, Disponible)
+            Dim resultado As Boolean = Globales.Ws.UpdateSerialDisponible(CodArticulo, CodAlmacen, Serial, Disponible)
             ' The copy to the secondary service is sent only when the main service returns True.
             If resultado Then
                 ' Not awaited, so availability on the secondary service may lag behind the main
                 ' one. Copies from successive calls on the same serial have no guaranteed order.
                 Task.Run(Sub()
                              Try
-                                 Globales.WsSTDA.UpdateSerialDisponible(Serial, CodArticulo, CodAlmacen, Disponible)
+                                 Globales.WsSTDA.UpdateSerialDisponible(CodArticulo, CodAlmacen, Serial, Disponible)
                              Catch ex As Exception
                              End Try
                          End Sub)
@@ -489,7 +489,7 @@ Partial Public Class WSProxySTDA
         ''' of thrown.
         ''' </summary>
         Friend Function EjecutarWsSTDA() As Boolean
-            Return Globales.WsSTDA.UpdateSerialDisponible(Serial, CodArticulo, CodAlmacen, Disponible)
+            Return Globales.WsSTDA.UpdateSerialDisponible(CodArticulo, CodAlmacen, Serial, Disponible)
         End Function
     End Class
 
@@ -506,154 +506,154 @@ Partial Public Class WSProxySTDA
     End Class
 
     Friend NotInheritable Class LlamadaVerificaSerialDisponibleByCodArticulo
-        Public Serial As String
         Public CodArticulo As String
+        Public Serial As String
 
         Friend Function EjecutarWs() As Boolean
-            Return Globales.Ws.VerificaSerialDisponibleByCodArticulo(Serial, CodArticulo)
+            Return Globales.Ws.VerificaSerialDisponibleByCodArticulo(CodArticulo, Serial)
         End Function
 
         Friend Function EjecutarWsSTDA() As Boolean
-            Return Globales.WsSTDA.VerificaSerialDisponibleByCodArticulo(Serial, CodArticulo)
+            Return Globales.WsSTDA.VerificaSerialDisponibleByCodArticulo(CodArticulo, Serial)
         End Function
     End Class
 
     Friend NotInheritable Class LlamadaVerificaSerialDisponibleByCodArticuloAlmacen
-        Public Serial As String
         Public CodArticulo As String
         Public CodAlmacen As String
+        Public Serial As String
 
         Friend Function EjecutarWs() As Boolean
-            Return Globales.Ws.VerificaSerialDisponibleByCodArticuloAlmacen(Serial, CodArticulo, CodAlmacen)
+            Return Globales.Ws.VerificaSerialDisponibleByCodArticuloAlmacen(CodArticulo, CodAlmacen, Serial)
         End Function
 
         Friend Function EjecutarWsSTDA() As Boolean
-            Return Globales.WsSTDA.VerificaSerialDisponibleByCodArticuloAlmacen(Serial, CodArticulo, CodAlmacen)
+            Return Globales.WsSTDA.VerificaSerialDisponibleByCodArticuloAlmacen(CodArticulo, CodAlmacen, Serial)
         End Function
     End Class
 
     Friend NotInheritable Class LlamadaVerificaSerialDisponibleExcluyendoNumPedido
-        Public Serial As String
         Public CodArticulo As String
         Public CodAlmacen As String
+        Public Serial As String
         Public NumPedido As String
 
         Friend Function EjecutarWs() As Boolean
-            Return Globales.Ws.VerificaSerialDisponibleExcluyendoNumPedido(Serial, CodArticulo, CodAlmacen, NumPedido)
+            Return Globales.Ws.VerificaSerialDisponibleExcluyendoNumPedido(CodArticulo, CodAlmacen, Serial, NumPedido)
         End Function
 
         Friend Function EjecutarWsSTDA() As Boolean
-            Return Globales.WsSTDA.VerificaSerialDisponibleExcluyendoNumPedido(Serial, CodArticulo, CodAlmacen, NumPedido)
+            Return Globales.WsSTDA.VerificaSerialDisponibleExcluyendoNumPedido(CodArticulo, CodAlmacen, Serial, NumPedido)
         End Function
     End Class
 
     Friend NotInheritable Class LlamadaCheckSerial
-        Public Serial As String
+        Public CodArticulo As String
 
         Friend Function EjecutarWs() As Boolean
-            Return Globales.Ws.CheckSerial(Serial)
+            Return Globales.Ws.CheckSerial(CodArticulo)
         End Function
 
         Friend Function EjecutarWsSTDA() As Boolean
-            Return Globales.WsSTDA.CheckSerial(Serial)
+            Return Globales.WsSTDA.CheckSerial(CodArticulo)
         End Function
     End Class
 
     Friend NotInheritable Class LlamadaIsSerialExists
-        Public Serial As String
         Public CodArticulo As String
-        Public NumFacturaCompra As String
+        Public Serial As String
+        Public CodAlmacen As String
 
         Friend Function EjecutarWs() As Boolean
-            Return Globales.Ws.IsSerialExists(Serial, CodArticulo, NumFacturaCompra)
+            Return Globales.Ws.IsSerialExists(CodArticulo, Serial, CodAlmacen)
         End Function
 
         Friend Function EjecutarWsSTDA() As Boolean
-            Return Globales.WsSTDA.IsSerialExists(Serial, CodArticulo, NumFacturaCompra)
+            Return Globales.WsSTDA.IsSerialExists(CodArticulo, Serial, CodAlmacen)
         End Function
     End Class
 
     Friend NotInheritable Class LlamadaBuscarSerialIMEIArticulo
-        Public Valor1 As String
-        Public Valor2 As String
+        Public CodArticulo As String
+        Public Serial As String
 
         Friend Function EjecutarWs() As DataSet
-            Return Globales.Ws.Buscar_SerialIMEI_Articulo(Valor1, Valor2)
+            Return Globales.Ws.Buscar_SerialIMEI_Articulo(CodArticulo, Serial)
         End Function
 
         Friend Function EjecutarWsSTDA() As DataSet
-            Return Globales.WsSTDA.Buscar_SerialIMEI_Articulo(Valor1, Valor2)
+            Return Globales.WsSTDA.Buscar_SerialIMEI_Articulo(CodArticulo, Serial)
         End Function
     End Class
 
     Friend NotInheritable Class LlamadaBuscarSerialeImeiByCodArticulo
-        Public Valor1 As String
-        Public Valor2 As String
+        Public CodArticulo As String
+        Public CodAlmacen As String
 
         Friend Function EjecutarWs() As DataSet
-            Return Globales.Ws.BuscarSerialeImeiByCodArticulo(Valor1, Valor2)
+            Return Globales.Ws.BuscarSerialeImeiByCodArticulo(CodArticulo, CodAlmacen)
         End Function
 
         Friend Function EjecutarWsSTDA() As DataSet
-            Return Globales.WsSTDA.BuscarSerialeImeiByCodArticulo(Valor1, Valor2)
+            Return Globales.WsSTDA.BuscarSerialeImeiByCodArticulo(CodArticulo, CodAlmacen)
         End Function
     End Class
 
     Friend NotInheritable Class LlamadaBuscarSerialeImeiByFacturaNC
-        Public Valor1 As String
-        Public Valor2 As String
-        Public Valor3 As String
-        Public Valor4 As String
+        Public CodArticulo As String
+        Public NumFactura As String
+        Public CodCaja As String
+        Public CodApertura As String
 
         Friend Function EjecutarWs() As DataSet
-            Return Globales.Ws.BuscarSerialeImeiByFacturaNC(Valor1, Valor2, Valor3, Valor4)
+            Return Globales.Ws.BuscarSerialeImeiByFacturaNC(CodArticulo, NumFactura, CodCaja, CodApertura)
         End Function
 
         Friend Function EjecutarWsSTDA() As DataSet
-            Return Globales.WsSTDA.BuscarSerialeImeiByFacturaNC(Valor1, Valor2, Valor3, Valor4)
+            Return Globales.WsSTDA.BuscarSerialeImeiByFacturaNC(CodArticulo, NumFactura, CodCaja, CodApertura)
         End Function
     End Class
 
     Friend NotInheritable Class LlamadaBuscarSerialeImeiByFacturaNCAgrupado
-        Public Valor1 As String
-        Public Valor2 As String
-        Public Valor3 As String
-        Public Valor4 As String
-        Public Valor5 As Integer
+        Public CodArticulo As String
+        Public NumFactura As String
+        Public CodCaja As String
+        Public CodApertura As String
+        Public NroLineaFactura As Integer
 
         Friend Function EjecutarWs() As DataSet
-            Return Globales.Ws.BuscarSerialeImeiByFacturaNCAgrupado(Valor1, Valor2, Valor3, Valor4, Valor5)
+            Return Globales.Ws.BuscarSerialeImeiByFacturaNCAgrupado(CodArticulo, NumFactura, CodCaja, CodApertura, NroLineaFactura)
         End Function
 
         Friend Function EjecutarWsSTDA() As DataSet
-            Return Globales.WsSTDA.BuscarSerialeImeiByFacturaNCAgrupado(Valor1, Valor2, Valor3, Valor4, Valor5)
+            Return Globales.WsSTDA.BuscarSerialeImeiByFacturaNCAgrupado(CodArticulo, NumFactura, CodCaja, CodApertura, NroLineaFactura)
         End Function
     End Class
 
     Friend NotInheritable Class LlamadaGetArticuloConsultaBySerialOrIMEI
-        Public Valor1 As String
-        Public Valor2 As String
+        Public Serial As String
+        Public CodAlmacen As String
 
         Friend Function EjecutarWs() As DataSet
-            Return Globales.Ws.GetArticuloConsultaBySerialOrIMEI(Valor1, Valor2)
+            Return Globales.Ws.GetArticuloConsultaBySerialOrIMEI(Serial, CodAlmacen)
         End Function
 
         Friend Function EjecutarWsSTDA() As DataSet
-            Return Globales.WsSTDA.GetArticuloConsultaBySerialOrIMEI(Valor1, Valor2)
+            Return Globales.WsSTDA.GetArticuloConsultaBySerialOrIMEI(Serial, CodAlmacen)
         End Function
     End Class
 
     Friend NotInheritable Class LlamadaGetArticuloTodosBusquedaBySerial
-        Public Valor1 As String
-        Public Valor2 As String
-        Public Valor3 As String
+        Public Serial As String
+        Public CodAlmacen As String
+        Public CodListaPrecio As String
 
         Friend Function EjecutarWs() As DataSet
-            Return Globales.Ws.GetArticuloTodosBusquedaBySerial(Valor1, Valor2, Valor3)
+            Return Globales.Ws.GetArticuloTodosBusquedaBySerial(Serial, CodAlmacen, CodListaPrecio)
         End Function
 
         Friend Function EjecutarWsSTDA() As DataSet
-            Return Globales.WsSTDA.GetArticuloTodosBusquedaBySerial(Valor1, Valor2, Valor3)
+            Return Globales.WsSTDA.GetArticuloTodosBusquedaBySerial(Serial, CodAlmacen, CodListaPrecio)
         End Function
     End Class
 
@@ -662,19 +662,19 @@ Partial Public Class WSProxySTDA
     ''' the secondary one; False throws an exception whose message is "False".
     ''' </summary>
     Friend NotInheritable Class LlamadaUpdateIMEIDisponible
-        Public Imei As String
         Public CodArticulo As String
         Public CodAlmacen As String
+        Public Imei As String
         Public Disponible As Boolean
 
         Friend Function EjecutarWs() As Boolean
-            Dim resultado As Boolean = Globales.Ws.UpdateIMEIDisponible(Imei, CodArticulo, CodAlmacen, Disponible)
+            Dim resultado As Boolean = Globales.Ws.UpdateIMEIDisponible(CodArticulo, CodAlmacen, Imei, Disponible)
             If resultado Then
-                ' The task reads Imei, CodArticulo, CodAlmacen and Disponible from this instance
+                ' The task reads CodArticulo, CodAlmacen, Imei and Disponible from this instance
                 ' when it runs. Any exception it raises is caught and discarded.
                 Task.Run(Sub()
                              Try
-                                 Globales.WsSTDA.UpdateIMEIDisponible(Imei, CodArticulo, CodAlmacen, Disponible)
+                                 Globales.WsSTDA.UpdateIMEIDisponible(CodArticulo, CodAlmacen, Imei, Disponible)
                              Catch ex As Exception
                              End Try
                          End Sub)
@@ -688,7 +688,7 @@ Partial Public Class WSProxySTDA
         ''' Secondary service only. Its Boolean is returned unchecked.
         ''' </summary>
         Friend Function EjecutarWsSTDA() As Boolean
-            Return Globales.WsSTDA.UpdateIMEIDisponible(Imei, CodArticulo, CodAlmacen, Disponible)
+            Return Globales.WsSTDA.UpdateIMEIDisponible(CodArticulo, CodAlmacen, Imei, Disponible)
         End Function
     End Class
 
@@ -705,121 +705,121 @@ Partial Public Class WSProxySTDA
     End Class
 
     Friend NotInheritable Class LlamadaIsImeiExists
-        Public Imei As String
         Public CodArticulo As String
-        Public FacturaCompra As String
+        Public Imei As String
+        Public CodAlmacen As String
 
         Friend Function EjecutarWs() As Boolean
-            Return Globales.Ws.IsImeiExists(Imei, CodArticulo, FacturaCompra)
+            Return Globales.Ws.IsImeiExists(CodArticulo, Imei, CodAlmacen)
         End Function
 
         Friend Function EjecutarWsSTDA() As Boolean
-            Return Globales.WsSTDA.IsImeiExists(Imei, CodArticulo, FacturaCompra)
+            Return Globales.WsSTDA.IsImeiExists(CodArticulo, Imei, CodAlmacen)
         End Function
     End Class
 
     Friend NotInheritable Class LlamadaCheckImei
-        Public Imei As String
+        Public CodArticulo As String
 
         Friend Function EjecutarWs() As Boolean
-            Return Globales.Ws.CheckImei(Imei)
+            Return Globales.Ws.CheckImei(CodArticulo)
         End Function
 
         Friend Function EjecutarWsSTDA() As Boolean
-            Return Globales.WsSTDA.CheckImei(Imei)
+            Return Globales.WsSTDA.CheckImei(CodArticulo)
         End Function
     End Class
 
     Friend NotInheritable Class LlamadaBuscarIMEISerialArticulo
-        Public Valor1 As String
-        Public Valor2 As String
+        Public CodArticulo As String
+        Public Imei As String
 
         Friend Function EjecutarWs() As DataSet
-            Return Globales.Ws.Buscar_IMEISerial_Articulo(Valor1, Valor2)
+            Return Globales.Ws.Buscar_IMEISerial_Articulo(CodArticulo, Imei)
         End Function
 
         Friend Function EjecutarWsSTDA() As DataSet
-            Return Globales.WsSTDA.Buscar_IMEISerial_Articulo(Valor1, Valor2)
+            Return Globales.WsSTDA.Buscar_IMEISerial_Articulo(CodArticulo, Imei)
         End Function
     End Class
 
     Friend NotInheritable Class LlamadaGetLoteByCodigo
-        Public CodigoProd As String
-        Public Serial As String
-        Public NumFact As String
+        Public Lote As String
+        Public CodArticulo As String
+        Public CodAlmacen As String
         ''' <summary>
         ''' The expiry date is passed as text and is not parsed or checked here. Its format is
         ''' whatever the service accepts.
         ''' </summary>
-        Public FechaVenc As String
+        Public NumDoc As String
 
         Friend Function EjecutarWs() As DataSet
-            Return Globales.Ws.GetLoteByCodigo(CodigoProd, Serial, NumFact, FechaVenc)
+            Return Globales.Ws.GetLoteByCodigo(Lote, CodArticulo, CodAlmacen, NumDoc)
         End Function
 
         Friend Function EjecutarWsSTDA() As DataSet
-            Return Globales.WsSTDA.GetLoteByCodigo(CodigoProd, Serial, NumFact, FechaVenc)
+            Return Globales.WsSTDA.GetLoteByCodigo(Lote, CodArticulo, CodAlmacen, NumDoc)
         End Function
     End Class
 
     Friend NotInheritable Class LlamadaGetLotesByCodArticulo
         Public CodigoArticulo As String
         Public CodAlmacen As String
-        Public CodTipoPrecio As String
+        Public NumDoc As String
 
         Friend Function EjecutarWs() As DataSet
-            Return Globales.Ws.GetLotesByCodArticulo(CodigoArticulo, CodAlmacen, CodTipoPrecio)
+            Return Globales.Ws.GetLotesByCodArticulo(CodigoArticulo, CodAlmacen, NumDoc)
         End Function
 
         Friend Function EjecutarWsSTDA() As DataSet
-            Return Globales.WsSTDA.GetLotesByCodArticulo(CodigoArticulo, CodAlmacen, CodTipoPrecio)
+            Return Globales.WsSTDA.GetLotesByCodArticulo(CodigoArticulo, CodAlmacen, NumDoc)
         End Function
     End Class
 
     Friend NotInheritable Class LlamadaGetLoteByNumfactura
-        Public CodigoArticulo As String
+        Public Lote As String
+        Public CodArticulo As String
         Public NumFactura As String
-        Public Metodo As String
 
         Friend Function EjecutarWs() As DataSet
-            Return Globales.Ws.GetLoteByNumfactura(CodigoArticulo, NumFactura, Metodo)
+            Return Globales.Ws.GetLoteByNumfactura(Lote, CodArticulo, NumFactura)
         End Function
 
         Friend Function EjecutarWsSTDA() As DataSet
-            Return Globales.WsSTDA.GetLoteByNumfactura(CodigoArticulo, NumFactura, Metodo)
+            Return Globales.WsSTDA.GetLoteByNumfactura(Lote, CodArticulo, NumFactura)
         End Function
     End Class
 
     Friend NotInheritable Class LlamadaGetLotesByCodArticuloNC
         Public CodigoArticulo As String
         Public CodAlmacen As String
-        Public CodTipoPrecio As String
+        Public NumFactura As String
         ''' <summary>
         ''' The count is passed unchanged to the service. Nothing here limits it to zero or more.
         ''' </summary>
-        Public CantLotes As Integer
+        Public NroLineaFactura As Integer
 
         Friend Function EjecutarWs() As DataSet
-            Return Globales.Ws.GetLotesByCodArticuloNC(CodigoArticulo, CodAlmacen, CodTipoPrecio, CantLotes)
+            Return Globales.Ws.GetLotesByCodArticuloNC(CodigoArticulo, CodAlmacen, NumFactura, NroLineaFactura)
         End Function
 
         Friend Function EjecutarWsSTDA() As DataSet
-            Return Globales.WsSTDA.GetLotesByCodArticuloNC(CodigoArticulo, CodAlmacen, CodTipoPrecio, CantLotes)
+            Return Globales.WsSTDA.GetLotesByCodArticuloNC(CodigoArticulo, CodAlmacen, NumFactura, NroLineaFactura)
         End Function
     End Class
 
     Friend NotInheritable Class LlamadaGetLotesDisponiblesByMetodoGestionInv
         Public CodArticulo As String
         Public CodAlmacen As String
-        Public Valor3 As String
-        Public Valor4 As String
+        Public MetodoGestionInv As String
+        Public NumDoc As String
 
         Friend Function EjecutarWs() As DataSet
-            Return Globales.Ws.GetLotesDisponiblesByMetodoGestionInv(CodArticulo, CodAlmacen, Valor3, Valor4)
+            Return Globales.Ws.GetLotesDisponiblesByMetodoGestionInv(CodArticulo, CodAlmacen, MetodoGestionInv, NumDoc)
         End Function
 
         Friend Function EjecutarWsSTDA() As DataSet
-            Return Globales.WsSTDA.GetLotesDisponiblesByMetodoGestionInv(CodArticulo, CodAlmacen, Valor3, Valor4)
+            Return Globales.WsSTDA.GetLotesDisponiblesByMetodoGestionInv(CodArticulo, CodAlmacen, MetodoGestionInv, NumDoc)
         End Function
     End Class
 
@@ -838,14 +838,14 @@ Partial Public Class WSProxySTDA
     Friend NotInheritable Class LlamadaGetUbicacionesArticuloByAlmacen
         Public CodArticulo As String
         Public CodAlmacen As String
-        Public CodUbicacion As String
+        Public NumDoc As String
 
         Friend Function EjecutarWs() As DataSet
-            Return Globales.Ws.GetUbicacionesArticuloByAlmacen(CodArticulo, CodAlmacen, CodUbicacion)
+            Return Globales.Ws.GetUbicacionesArticuloByAlmacen(CodArticulo, CodAlmacen, NumDoc)
         End Function
 
         Friend Function EjecutarWsSTDA() As DataSet
-            Return Globales.WsSTDA.GetUbicacionesArticuloByAlmacen(CodArticulo, CodAlmacen, CodUbicacion)
+            Return Globales.WsSTDA.GetUbicacionesArticuloByAlmacen(CodArticulo, CodAlmacen, NumDoc)
         End Function
     End Class
 
