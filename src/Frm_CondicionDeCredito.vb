@@ -1,20 +1,20 @@
 Public Class Frm_CondicionDeCredito
-    Private Shared akb As Frm_CondicionDeCredito
+    Private Shared FormularioCondicionDeCredito As Frm_CondicionDeCredito
     Private Shared IdBoton As Integer
     Public Caso As String = ""
 
 
     Public Overloads Function Show(Caso As String) As Integer
 
-        ' Each call builds a fresh instance kept in the shared akb, so the button handlers can
-        ' dispose the one being shown.
+        ' Each call builds a fresh instance kept in the shared FormularioCondicionDeCredito, so
+        ' the button handlers can dispose the one being shown.
         IdBoton = 0
-        akb = New Frm_CondicionDeCredito
-        akb.Caso = Caso
-        akb.StartPosition = FormStartPosition.CenterScreen
-        akb.TopMost = True
-        akb.Cbo_CondicionDeCredito.Focus()
-        akb.ShowDialog()
+        FormularioCondicionDeCredito = New Frm_CondicionDeCredito
+        FormularioCondicionDeCredito.Caso = Caso
+        FormularioCondicionDeCredito.StartPosition = FormStartPosition.CenterScreen
+        FormularioCondicionDeCredito.TopMost = True
+        FormularioCondicionDeCredito.Cbo_CondicionDeCredito.Focus()
+        FormularioCondicionDeCredito.ShowDialog()
 
         ' The shared IdBoton is 1 after accept and 0 after cancel.
         Return IdBoton
@@ -78,7 +78,7 @@ Public Class Frm_CondicionDeCredito
     Private Sub Btn_Cancelar_Click(sender As Object, e As EventArgs) Handles Btn_Cancelar.Click
 
         IdBoton = 0
-        akb.Dispose()
+        FormularioCondicionDeCredito.Dispose()
 
     End Sub
 
@@ -111,7 +111,7 @@ Public Class Frm_CondicionDeCredito
         My.Forms.Frm_Pago.Txt_CondicionPagoProfit.Text = Me.Cbo_CondicionDeCredito.Text
         IdBoton = 1
         ' Disposing the dialog closes it and lets ShowDialog in Show return.
-        akb.Dispose()
+        FormularioCondicionDeCredito.Dispose()
 
     End Sub
 

@@ -1,6 +1,6 @@
 Imports KLK_ComponentesVisuales.UI
 Public Class Frm_CondicionDePago
-    Private Shared akc As Frm_CondicionDePago
+    Private Shared FormularioCondicionDePago As Frm_CondicionDePago
     Private Shared IdBoton As Integer
 
     Public Caso As String = ""
@@ -10,13 +10,13 @@ Public Class Frm_CondicionDePago
     ''' the form has no control box, but Alt+F4 still closes it, so the result starts at 0.
     ''' </summary>
     Public Function Show(ByVal Caso As String) As Integer
-        akc = New Frm_CondicionDePago
+        FormularioCondicionDePago = New Frm_CondicionDePago
         IdBoton = 0
-        akc.Caso = Caso
-        akc.StartPosition = FormStartPosition.CenterScreen
-        akc.TopMost = True
-        akc.Cbo_CondicionDePago.Focus()
-        akc.ShowDialog()
+        FormularioCondicionDePago.Caso = Caso
+        FormularioCondicionDePago.StartPosition = FormStartPosition.CenterScreen
+        FormularioCondicionDePago.TopMost = True
+        FormularioCondicionDePago.Cbo_CondicionDePago.Focus()
+        FormularioCondicionDePago.ShowDialog()
         Return IdBoton
     End Function
 
@@ -75,7 +75,7 @@ Public Class Frm_CondicionDePago
 
     Private Sub Btn_Cancelar_Click(sender As Object, e As EventArgs) Handles Btn_Cancelar.Click
         IdBoton = 0
-        akc.Dispose()
+        FormularioCondicionDePago.Dispose()
     End Sub
 
     ''' <summary>
@@ -109,7 +109,7 @@ Public Class Frm_CondicionDePago
         End Select
 
         IdBoton = 1
-        akc.Dispose()
+        FormularioCondicionDePago.Dispose()
     End Sub
 
     Private Sub Btn_Aceptar_Click(sender As Object, e As EventArgs) Handles Btn_Aceptar.Click

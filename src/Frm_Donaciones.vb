@@ -3,7 +3,7 @@ Public Class Frm_Donaciones
     Private DatosCampaniasActivas As New DataSet
     Private DatosCampanias As New DataSet
 
-    Private Shared AKX As Frm_Donaciones
+    Private Shared FormularioDonaciones As Frm_Donaciones
     'VARIABLE UTLIZADA PARA SABER SI EL FORMULARIO FUE CERRADO CON LA OPCION ACEPTAR O NO
     Private Shared IdBoton As Integer = 0
 
@@ -12,10 +12,10 @@ Public Class Frm_Donaciones
     ''' once a donation line has been added, 0 after Cancel or any other way of closing.
     ''' </summary>
     Public Overloads Function Show(ByVal Caso As String) As Integer
-        AKX = New Frm_Donaciones
-        AKX.Caso = Caso
+        FormularioDonaciones = New Frm_Donaciones
+        FormularioDonaciones.Caso = Caso
         IdBoton = 0
-        AKX.ShowDialog()
+        FormularioDonaciones.ShowDialog()
         Return IdBoton
     End Function
 

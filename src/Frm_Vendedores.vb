@@ -4,7 +4,7 @@ Public Class Frm_Vendedores
     Public Caso As Integer = 1
     Private Shared IdBoton As Integer = 0
     Dim DatosVendedor As New DataSet
-    Private Shared alb As Frm_Vendedores
+    Private Shared FormularioVendedores As Frm_Vendedores
     ''' <summary>
     ''' Returns 1 only when a supervisor authorized the change and 0 otherwise, including when the
     ''' dialog is closed without choosing. IdBoton is shared, so it is reset first to drop a result
@@ -12,9 +12,9 @@ Public Class Frm_Vendedores
     ''' </summary>
     Public Overloads Function Show(ByVal Caso As String) As Integer
         IdBoton = 0
-        alb = New Frm_Vendedores
-        alb.Caso = Caso
-        alb.ShowDialog()
+        FormularioVendedores = New Frm_Vendedores
+        FormularioVendedores.Caso = Caso
+        FormularioVendedores.ShowDialog()
         Return IdBoton
     End Function
 
