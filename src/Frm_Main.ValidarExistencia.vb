@@ -41,19 +41,19 @@ Partial Public Class Frm_Main
             ' summed quantities. For example, two lines of the same article in the same warehouse
             ' with Cantidad 2 and 3 become a single row with Cantidad 5.
             dt_ValsExiste = ValidaExistencia.Tables(1).Clone
-            For Each gsv In ValidaExistencia.Tables(1).Rows
-                Dim resultado_1() As DataRow = dt_ValsExiste.Select(String.Format("CodArticulo='{0}' and CodigoAlmacen='{1}'", gsv("CodArticulo"), gsv("CodigoAlmacen")))
+            For Each row In ValidaExistencia.Tables(1).Rows
+                Dim resultado_1() As DataRow = dt_ValsExiste.Select(String.Format("CodArticulo='{0}' and CodigoAlmacen='{1}'", row("CodArticulo"), row("CodigoAlmacen")))
                 If resultado_1.Length > 0 Then
                 Else
                     'AGREGA EL REGISTRO DE VALIDAEXISTENCIA A EL DATATABLE PARA PODER HACER MANEJADO 
-                    Dim Sum_Cant_Facturada = (From c In ValidaExistencia.Tables(1) Where c.Field(Of String)("CodArticulo") = gsv("CodArticulo") And c.Field(Of String)("CodigoAlmacen") = gsv("CodigoAlmacen") Select c.Field(Of Decimal)("Cantidad")).Sum()
-                    Dim Sum_Cant_XUndMed = (From c In ValidaExistencia.Tables(1) Where c.Field(Of String)("CodArticulo") = gsv("CodArticulo") And c.Field(Of String)("CodigoAlmacen") = gsv("CodigoAlmacen") Select c.Field(Of Decimal)("TotalCantidadXUndMed")).Sum()
+                    Dim Sum_Cant_Facturada = (From c In ValidaExistencia.Tables(1) Where c.Field(Of String)("CodArticulo") = row("CodArticulo") And c.Field(Of String)("CodigoAlmacen") = row("CodigoAlmacen") Select c.Field(Of Decimal)("Cantidad")).Sum()
+                    Dim Sum_Cant_XUndMed = (From c In ValidaExistencia.Tables(1) Where c.Field(Of String)("CodArticulo") = row("CodArticulo") And c.Field(Of String)("CodigoAlmacen") = row("CodigoAlmacen") Select c.Field(Of Decimal)("TotalCantidadXUndMed")).Sum()
                     ' The group totals are written back into the first source row of each group
                     ' before it is copied. ValidaExistencia is therefore changed before it is
                     ' passed to the stock service below.
-                    gsv("Cantidad") = Sum_Cant_Facturada
-                    gsv("TotalCantidadXUndMed") = Sum_Cant_XUndMed
-                    dt_ValsExiste.ImportRow(gsv)
+                    row("Cantidad") = Sum_Cant_Facturada
+                    row("TotalCantidadXUndMed") = Sum_Cant_XUndMed
+                    dt_ValsExiste.ImportRow(row)
                 End If
 
             Next
@@ -86,9 +86,9 @@ Partial Public Class Frm_Main
                     Return False
                 End If
 
-                For Each gsy As DataRow In dt_ValsExiste.Rows
+                For Each row As DataRow In dt_ValsExiste.Rows
                     ' Articles for which GetArticuloServicio returns True skip every stock check.
-                    ValExistArt = Ws.GetArticuloServicio(gsy("CodArticulo"))
+                    ValExistArt = Ws.GetArticuloServicio(row("CodArticulo"))
                     If ValExistArt = False Then
 
                         ' If the service returns no stock rows at all, no stock or display check
@@ -97,10 +97,10 @@ Partial Public Class Frm_Main
 
 
                             Dim Cantidad_Existencia As Decimal = 0
-                            Dim resultado() As DataRow = ExistenciaPOS.Tables("ExistenciaPOS").Select(String.Format("CodArticulo='{0}' and CodigoAlmacen='{1}'", gsy("CodArticulo"), gsy("CodigoAlmacen")))
+                            Dim resultado() As DataRow = ExistenciaPOS.Tables("ExistenciaPOS").Select(String.Format("CodArticulo='{0}' and CodigoAlmacen='{1}'", row("CodArticulo"), row("CodigoAlmacen")))
 
                             'Validar la cantidad sumada de articulo en diferentes lineas
-                            Dim Cant_Articulo = (From c In DatosFactura.Tables("LINE") Where c.Field(Of String)("CodArticulo") = gsy("CodArticulo") And c.Field(Of String)("CodigoAlmacen") = gsy("CodigoAlmacen") Select c.Field(Of Decimal)("TotalCantidadXUndMed")).Sum()
+                            Dim Cant_Articulo = (From c In DatosFactura.Tables("LINE") Where c.Field(Of String)("CodArticulo") = row("CodArticulo") And c.Field(Of String)("CodigoAlmacen") = row("CodigoAlmacen") Select c.Field(Of Decimal)("TotalCantidadXUndMed")).Sum()
 
                             If resultado.Length > 0 Then
                                 Cantidad_Existencia = resultado.First.Item("Exist_Disponible")
@@ -114,10 +114,10 @@ Partial Public Class Frm_Main
                                 Dim Linea As Integer = 1
 
                                 'Obtiene el numero de linea real en el grid
-                                Linea = ObtenerLineaGridInvertido(gsy("NumLineas"))
+                                Linea = ObtenerLineaGridInvertido(row("NumLineas"))
 
                                 If ConfigPOS.AutFacturarNegativo = True Then
-                                    If FrmMensaje_AceptarCancelar.Show("Inventario recae en negativo en la línea " & Linea & " Articulo: " & gsy("CodArticulo") & ", ¿Desea continuar facturando? ", "Información del Sistema", "Aceptar", "Cancelar") = 1 Then
+                                    If FrmMensaje_AceptarCancelar.Show("Inventario recae en negativo en la línea " & Linea & " Articulo: " & row("CodArticulo") & ", ¿Desea continuar facturando? ", "Información del Sistema", "Aceptar", "Cancelar") = 1 Then
                                         ' When FactNeg is set, this returns at once, so items
                                         ' later in the loop are not checked. The flag is cleared
                                         ' here, so it only applies to one call.
@@ -162,13 +162,13 @@ Partial Public Class Frm_Main
                                             ' FirstOrDefault gives Nothing when no warehouse
                                             ' matches. Reading NombreAlmacen then throws, and the
                                             ' empty catch leaves the audit warehouse as "".
-                                            auditAlmacen = (From item In ConfigPOS.ConfigAlmacenes Where item.CodigoAlmacen = gsy("AlmPorDef")).FirstOrDefault.NombreAlmacen
+                                            auditAlmacen = (From item In ConfigPOS.ConfigAlmacenes Where item.CodigoAlmacen = row("AlmPorDef")).FirstOrDefault.NombreAlmacen
                                         Catch ex As Exception
 
                                         End Try
                                         ' The invoice number is always taken from the first
                                         ' grouped row, whatever item is being audited.
-                                        CreateAuditoria_VentasFueraExistencia(Usuario, auditAlmacen, dt_ValsExiste.Rows(0)("NumFactura"), gsy("CodBarra"), gsy("Descripcion"), gsy("TotalCantidadXUndMed"), Cantidad_Existencia, Date.Now, NombreAutorizado, "Procesar venta/Previa autorización", gsy("CodArticulo"))
+                                        CreateAuditoria_VentasFueraExistencia(Usuario, auditAlmacen, dt_ValsExiste.Rows(0)("NumFactura"), row("CodBarra"), row("Descripcion"), row("TotalCantidadXUndMed"), Cantidad_Existencia, Date.Now, NombreAutorizado, "Procesar venta/Previa autorización", row("CodArticulo"))
                                         ' DeleteExist is only set when the audit service answers
                                         ' exactly "SUCCESSFULL".
                                         If ResultadoAuditoriaExis = "SUCCESSFULL" Then
@@ -184,12 +184,12 @@ Partial Public Class Frm_Main
                                     ' authorization.
                                     Dim auditAlmacen As String = ""
                                     Try
-                                        auditAlmacen = (From item In ConfigPOS.ConfigAlmacenes Where item.NombreAlmacen = gsy("Almacen")).FirstOrDefault.NombreAlmacen
+                                        auditAlmacen = (From item In ConfigPOS.ConfigAlmacenes Where item.NombreAlmacen = row("Almacen")).FirstOrDefault.NombreAlmacen
                                     Catch ex As Exception
 
                                     End Try
 
-                                    CreateAuditoria_VentasFueraExistencia(Usuario, auditAlmacen, dt_ValsExiste.Rows(0)("NumFactura"), gsy("CodBarra"), gsy("Descripcion"), gsy("TotalCantidadXUndMed"), Cantidad_Existencia, Date.Now, Usuario + "/" + Nom_Cajero, "Procesar venta/Sin Previa autorización", gsy("CodArticulo"))
+                                    CreateAuditoria_VentasFueraExistencia(Usuario, auditAlmacen, dt_ValsExiste.Rows(0)("NumFactura"), row("CodBarra"), row("Descripcion"), row("TotalCantidadXUndMed"), Cantidad_Existencia, Date.Now, Usuario + "/" + Nom_Cajero, "Procesar venta/Sin Previa autorización", row("CodArticulo"))
                                     If ResultadoAuditoriaExis = "SUCCESSFULL" Then
                                         DeleteExist = True
                                     End If
@@ -198,7 +198,7 @@ Partial Public Class Frm_Main
                                 If Caso = "EnEspera" Then
                                 Else
                                     If Cantidad_Existencia - Cant_Articulo < ConfigPOS.CantidadMinimaExhibicion Then
-                                        If FrmMensaje_AceptarCancelar.Show(String.Format("El Articulo: {0} forma parte de la exhibición, ¿Desea continuar facturando? ", gsy("CodArticulo")), "Información del Sistema", "Aceptar", "Cancelar") = 1 Then
+                                        If FrmMensaje_AceptarCancelar.Show(String.Format("El Articulo: {0} forma parte de la exhibición, ¿Desea continuar facturando? ", row("CodArticulo")), "Información del Sistema", "Aceptar", "Cancelar") = 1 Then
                                             Dim Has_Access As Boolean = Ws.HasAccessFRONT(Usuario, "FRONT_Permitir_VentaArticuloExhibicion")
                                             If Not Has_Access Then
                                                 ' Cleared before the dialog so that an earlier
@@ -230,7 +230,7 @@ Partial Public Class Frm_Main
                                             ' The audit entry is written both when the user has
                                             ' the permission and when a supervisor authorized the
                                             ' sale.
-                                            CreateAuditoria(Usuario, "Factura de clientes", String.Format("Autoriza Venta artículo exhibición: {0} en Caja: {1}", gsy("CodArticulo"), ConfigCaja.NomCaja), Date.Now, "Venta artículo exhibición", NombreAutorizado)
+                                            CreateAuditoria(Usuario, "Factura de clientes", String.Format("Autoriza Venta artículo exhibición: {0} en Caja: {1}", row("CodArticulo"), ConfigCaja.NomCaja), Date.Now, "Venta artículo exhibición", NombreAutorizado)
                                         Else
                                             Return False
                                         End If
