@@ -542,11 +542,11 @@ Partial Public Class WSProxySTDA
             NORVALOR.UpdateLog(apicall)
         End Try
     End Function
-    Public Overloads Function HasAccessFRONT(ByVal lh As String, ByVal user As String) As Boolean
+    Public Overloads Function HasAccessFRONT(ByVal UserID As String, ByVal Window As String) As Boolean
         Dim apicall = NORVALOR.GenerateLog("HasAccessFRONT")
         Try
 
-            Return ApiService.MakeApiCall(Function() Globales.Ws.HasAccessFRONT(lh, user), Function() Globales.WsSTDA.HasAccessFRONT(lh, user), ApiService.GetCurrentMethodAndClass)
+            Return ApiService.MakeApiCall(Function() Globales.Ws.HasAccessFRONT(UserID, Window), Function() Globales.WsSTDA.HasAccessFRONT(UserID, Window), ApiService.GetCurrentMethodAndClass)
 
         Catch ex As Exception
             Throw ex
