@@ -11,11 +11,11 @@ Partial Public Class WSProxySTDA
     ''' That literal is not derived from the method, so a rename must update it by hand. Read-only
     ''' members like this one do nothing else.
     ''' </summary>
-    Public Function GetAnticipoClienteRecibo(ByVal nrofactura As String, ByVal codcontrato As String, ByVal terminal As String) As System.Data.DataSet
+    Public Function GetAnticipoClienteRecibo(ByVal NumDoc As String, ByVal CodCaja As String, ByVal CodApertura As String) As System.Data.DataSet
         ' The lambdas capture the parameters, so both delegates send exactly the same values to
         ' their service.
-        Return ExecuteServiceSTDA(Function() Globales.Ws.GetAnticipoClienteRecibo(nrofactura, codcontrato, terminal),
-                              Function() Globales.WsSTDA.GetAnticipoClienteRecibo(nrofactura, codcontrato, terminal),
+        Return ExecuteServiceSTDA(Function() Globales.Ws.GetAnticipoClienteRecibo(NumDoc, CodCaja, CodApertura),
+                              Function() Globales.WsSTDA.GetAnticipoClienteRecibo(NumDoc, CodCaja, CodApertura),
                               "GetAnticipoClienteRecibo")
     End Function
     ''' <summary>
@@ -23,13 +23,13 @@ Partial Public Class WSProxySTDA
     ''' UpdateCotizacionEnviadaCorreo. The central call must reply "0" to count as success. Only
     ''' then is the same write replayed on the standalone service in the background.
     ''' </summary>
-    Public Function CreateAnticipoCliente(ByVal dtsAnticipo As DataSet, ByVal esForma100 As Boolean) As String
+    Public Function CreateAnticipoCliente(ByVal DatosAnticipo As DataSet, ByVal ContabilizarFecha As Boolean) As String
         Return ExecuteServiceSTDA(Function()
                                       ' result is compared as a string with the literal "0", so a
                                       ' reply such as "00" or " 0" counts as failure. A Nothing
                                       ' reply also fails the test, because VB compares Nothing as
                                       ' an empty string.
-                                      Dim result = Globales.Ws.CreateAnticipoCliente(dtsAnticipo, esForma100)
+                                      Dim result = Globales.Ws.CreateAnticipoCliente(DatosAnticipo, ContabilizarFecha)
                                       If result = "0" Then
                                           ' The Task is neither awaited nor kept. This method
                                           ' therefore returns before the standalone write
@@ -43,7 +43,7 @@ Partial Public Class WSProxySTDA
                                                            ' The background task reads the same DataSet
                                                            ' reference the caller passed in, after this method
                                                            ' has already returned. No copy is taken here.
-                                                           Globales.WsSTDA.CreateAnticipoCliente(dtsAnticipo, esForma100)
+                                                           Globales.WsSTDA.CreateAnticipoCliente(DatosAnticipo, ContabilizarFecha)
                                                        Catch
                                                        End Try
                                                    End Sub)
@@ -66,47 +66,47 @@ Partial Public Class WSProxySTDA
     ''' <summary>
     ''' This is a read-only pass-through: there is no "0" check and no background write.
     ''' </summary>
-    Public Function GetSaldoAFavorCliente(ByVal codcontrato As String) As System.Data.DataSet
-        Return ExecuteServiceSTDA(Function() Globales.Ws.GetSaldoAFavorCliente(codcontrato),
-                              Function() Globales.WsSTDA.GetSaldoAFavorCliente(codcontrato),
+    Public Function GetSaldoAFavorCliente(ByVal CodCliente As String) As System.Data.DataSet
+        Return ExecuteServiceSTDA(Function() Globales.Ws.GetSaldoAFavorCliente(CodCliente),
+                              Function() Globales.WsSTDA.GetSaldoAFavorCliente(CodCliente),
                               "GetSaldoAFavorCliente")
     End Function
 
-    Public Function GetSaldoAFavorCliente_EstadoCuenta(ByVal codcontrato As String) As System.Data.DataSet
-        Return ExecuteServiceSTDA(Function() Globales.Ws.GetSaldoAFavorCliente_EstadoCuenta(codcontrato),
-                              Function() Globales.WsSTDA.GetSaldoAFavorCliente_EstadoCuenta(codcontrato),
+    Public Function GetSaldoAFavorCliente_EstadoCuenta(ByVal CodCliente As String) As System.Data.DataSet
+        Return ExecuteServiceSTDA(Function() Globales.Ws.GetSaldoAFavorCliente_EstadoCuenta(CodCliente),
+                              Function() Globales.WsSTDA.GetSaldoAFavorCliente_EstadoCuenta(CodCliente),
                               "GetSaldoAFavorCliente_EstadoCuenta")
     End Function
     ''' <summary>
-    ''' This is a read-only pass-through. The same nrofactura and codcontrato pair goes to whichever
+    ''' This is a read-only pass-through. The same CodCaja and CodApertura pair goes to whichever
     ''' delegate ExecuteServiceSTDA runs.
     ''' </summary>
-    Public Function GetCotizacionEnEspera(ByVal nrofactura As String, ByVal codcontrato As String) As System.Data.DataSet
-        Return ExecuteServiceSTDA(Function() Globales.Ws.GetCotizacionEnEspera(nrofactura, codcontrato),
-                              Function() Globales.WsSTDA.GetCotizacionEnEspera(nrofactura, codcontrato),
+    Public Function GetCotizacionEnEspera(ByVal CodCaja As String, ByVal CodApertura As String) As System.Data.DataSet
+        Return ExecuteServiceSTDA(Function() Globales.Ws.GetCotizacionEnEspera(CodCaja, CodApertura),
+                              Function() Globales.WsSTDA.GetCotizacionEnEspera(CodCaja, CodApertura),
                               "GetCotizacionEnEspera")
     End Function
     '22072021-
-    Public Function GetCotizacionLINEEnEsperaNew(ByVal nrofactura As String, ByVal codcontrato As String, ByVal codtienda As String) As System.Data.DataSet
-        Return ExecuteServiceSTDA(Function() Globales.Ws.GetCotizacionLINEEnEsperaNew(nrofactura, codcontrato, codtienda),
-                              Function() Globales.WsSTDA.GetCotizacionLINEEnEsperaNew(nrofactura, codcontrato, codtienda),
+    Public Function GetCotizacionLINEEnEsperaNew(ByVal NDocumento As String, ByVal CodCaja As String, ByVal CodApertura As String) As System.Data.DataSet
+        Return ExecuteServiceSTDA(Function() Globales.Ws.GetCotizacionLINEEnEsperaNew(NDocumento, CodCaja, CodApertura),
+                              Function() Globales.WsSTDA.GetCotizacionLINEEnEsperaNew(NDocumento, CodCaja, CodApertura),
                               "GetCotizacionLINEEnEsperaNew")
     End Function
     ''' <summary>
-    ''' codeespera is passed to both services unchanged, together with codcontrato and codtienda.
+    ''' NDocumento is passed to both services unchanged, together with CodCaja and CodApertura.
     ''' </summary>
-    Public Function GetTablasCotizacionByCodigoEsperaNew(codeespera As String, ByVal codcontrato As String, ByVal codtienda As String) As DataSet
-        Return ExecuteServiceSTDA(Function() Globales.Ws.GetTablasCotizacionByCodigoEsperaNew(codeespera, codcontrato, codtienda),
-                              Function() Globales.WsSTDA.GetTablasCotizacionByCodigoEsperaNew(codeespera, codcontrato, codtienda),
+    Public Function GetTablasCotizacionByCodigoEsperaNew(NDocumento As String, ByVal CodCaja As String, ByVal CodApertura As String) As DataSet
+        Return ExecuteServiceSTDA(Function() Globales.Ws.GetTablasCotizacionByCodigoEsperaNew(NDocumento, CodCaja, CodApertura),
+                              Function() Globales.WsSTDA.GetTablasCotizacionByCodigoEsperaNew(NDocumento, CodCaja, CodApertura),
                               "GetTablasCotizacionByCodigoEsperaNew")
     End Function
     ''' <summary>
     ''' This follows the same "0"-then-mirror pattern as CreateAnticipoCliente. The four strings are
     ''' replayed in the same order on the standalone service.
     ''' </summary>
-    Public Function UpdateCotizacionEnEspera(ByVal codEspera As String, ByVal correoCliente As String, ByVal telfCliente As String, ByVal terminal As String) As String
+    Public Function UpdateCotizacionEnEspera(ByVal NDocumento As String, ByVal CodCaja As String, ByVal Rif As String, ByVal CodApertura As String) As String
         Return ExecuteServiceSTDA(Function()
-                                      Dim result = Globales.Ws.UpdateCotizacionEnEspera(codEspera, correoCliente, telfCliente, terminal)
+                                      Dim result = Globales.Ws.UpdateCotizacionEnEspera(NDocumento, CodCaja, Rif, CodApertura)
                                       If result = "0" Then
                                           ' The mirror starts only after the central update has
                                           ' replied "0", so the standalone service never receives
@@ -114,7 +114,7 @@ Partial Public Class WSProxySTDA
                                           ' path.
                                           Task.Run(Sub()
                                                        Try
-                                                           Globales.WsSTDA.UpdateCotizacionEnEspera(codEspera, correoCliente, telfCliente, terminal)
+                                                           Globales.WsSTDA.UpdateCotizacionEnEspera(NDocumento, CodCaja, Rif, CodApertura)
                                                        Catch
                                                        End Try
                                                    End Sub)
@@ -130,13 +130,13 @@ Partial Public Class WSProxySTDA
     ''' This follows the same pattern. The four arguments are replayed in identical order, so
     ''' swapping two string parameters here would go unnoticed by the compiler.
     ''' </summary>
-    Public Function UpdateCotizacionProcesada(ByVal codEspera As String, ByVal nroFactura As String, ByVal codContrato As String, ByVal terminal As String) As String
+    Public Function UpdateCotizacionProcesada(ByVal NCotizacion As String, ByVal CodCaja As String, ByVal Rif As String, ByVal CodApertura As String) As String
         Return ExecuteServiceSTDA(Function()
-                                      Dim result = Globales.Ws.UpdateCotizacionProcesada(codEspera, nroFactura, codContrato, terminal)
+                                      Dim result = Globales.Ws.UpdateCotizacionProcesada(NCotizacion, CodCaja, Rif, CodApertura)
                                       If result = "0" Then
                                           Task.Run(Sub()
                                                        Try
-                                                           Globales.WsSTDA.UpdateCotizacionProcesada(codEspera, nroFactura, codContrato, terminal)
+                                                           Globales.WsSTDA.UpdateCotizacionProcesada(NCotizacion, CodCaja, Rif, CodApertura)
                                                        Catch
                                                        End Try
                                                    End Sub)
@@ -152,37 +152,37 @@ Partial Public Class WSProxySTDA
     ''' This is read-only, and no mirror is started. A number handed out by one service is not
     ''' passed to the other by this class.
     ''' </summary>
-    Public Function GetNextCorrelativoCotizacion(ByVal codtienda As String) As String
-        Return ExecuteServiceSTDA(Function() Globales.Ws.GetNextCorrelativoCotizacion(codtienda),
-                              Function() Globales.WsSTDA.GetNextCorrelativoCotizacion(codtienda),
+    Public Function GetNextCorrelativoCotizacion(ByVal CodCaja As String) As String
+        Return ExecuteServiceSTDA(Function() Globales.Ws.GetNextCorrelativoCotizacion(CodCaja),
+                              Function() Globales.WsSTDA.GetNextCorrelativoCotizacion(CodCaja),
                               "GetNextCorrelativoCotizacion")
     End Function
     '22072021-
-    Public Function GetCotizacionLineYHdrNumfactura(ByVal nrofactura As String, ByVal nrofacturaOriginal As String, ByVal codigocontrato As String) As System.Data.DataSet
-        Return ExecuteServiceSTDA(Function() Globales.Ws.GetCotizacionLineYHdrNumfactura(nrofactura, nrofacturaOriginal, codigocontrato),
-                              Function() Globales.WsSTDA.GetCotizacionLineYHdrNumfactura(nrofactura, nrofacturaOriginal, codigocontrato),
+    Public Function GetCotizacionLineYHdrNumfactura(ByVal NumDoc As String, ByVal CodCaja As String, ByVal CodApertura As String) As System.Data.DataSet
+        Return ExecuteServiceSTDA(Function() Globales.Ws.GetCotizacionLineYHdrNumfactura(NumDoc, CodCaja, CodApertura),
+                              Function() Globales.WsSTDA.GetCotizacionLineYHdrNumfactura(NumDoc, CodCaja, CodApertura),
                               "GetCotizacionLineYHdrNumfactura")
     End Function
     ''' <summary>
     ''' The six arguments appear three times below in the same order: central call, background
-    ''' mirror and standalone delegate. esInsertNew and esDevolucion are forwarded as given, and
+    ''' mirror and standalone delegate. ContabilizarFecha and NuevoDocumento are forwarded as given, and
     ''' this class applies no rule between them.
     ''' </summary>
-    Public Function CreateUpdateCotizacion(ByVal data As System.Data.DataSet,
-                                   ByVal esInsertNew As Boolean,
-                                   ByVal esDevolucion As Boolean,
-                                   ByVal codigoEspera As String,
-                                   ByVal nroFacturaOriginal As String,
-                                   ByVal terminal As String) As String
+    Public Function CreateUpdateCotizacion(ByVal DatosCotizacion As System.Data.DataSet,
+                                   ByVal ContabilizarFecha As Boolean,
+                                   ByVal NuevoDocumento As Boolean,
+                                   ByVal NumDocAnt As String,
+                                   ByVal CodCajaAnt As String,
+                                   ByVal CodAperturaAnt As String) As String
         Return ExecuteServiceSTDA(Function()
-                                      Dim result = Globales.Ws.CreateUpdateCotizacion(data, esInsertNew, esDevolucion, codigoEspera, nroFacturaOriginal, terminal)
+                                      Dim result = Globales.Ws.CreateUpdateCotizacion(DatosCotizacion, ContabilizarFecha, NuevoDocumento, NumDocAnt, CodCajaAnt, CodAperturaAnt)
                                       If result = "0" Then
-                                          ' data is the caller's DataSet, read on a pool thread
+                                          ' DatosCotizacion is the caller's DataSet, read on a pool thread
                                           ' after this method returns. Changes the caller makes to
                                           ' it afterwards can reach the mirrored write.
                                           Task.Run(Sub()
                                                        Try
-                                                           Globales.WsSTDA.CreateUpdateCotizacion(data, esInsertNew, esDevolucion, codigoEspera, nroFacturaOriginal, terminal)
+                                                           Globales.WsSTDA.CreateUpdateCotizacion(DatosCotizacion, ContabilizarFecha, NuevoDocumento, NumDocAnt, CodCajaAnt, CodAperturaAnt)
                                                        Catch
                                                        End Try
                                                    End Sub)
@@ -199,27 +199,27 @@ Partial Public Class WSProxySTDA
     ''' mirror. Whatever the central call returns is handed back unchanged, including a non-"0"
     ''' reply.
     ''' </summary>
-    Public Function UpdateCotizacionEnviadaCorreo(ByVal codEspera As String, ByVal nroFacturaCotizacion As String, ByVal terminal As String, ByVal esInsert As Boolean) As String
-        Return ExecuteServiceSTDA(Function() Globales.Ws.UpdateCotizacionEnviadaCorreo(codEspera, nroFacturaCotizacion, terminal, esInsert),
-                              Function() Globales.WsSTDA.UpdateCotizacionEnviadaCorreo(codEspera, nroFacturaCotizacion, terminal, esInsert),
+    Public Function UpdateCotizacionEnviadaCorreo(ByVal NumDoc As String, ByVal CodCaja As String, ByVal CodApertura As String, ByVal Status As Boolean) As String
+        Return ExecuteServiceSTDA(Function() Globales.Ws.UpdateCotizacionEnviadaCorreo(NumDoc, CodCaja, CodApertura, Status),
+                              Function() Globales.WsSTDA.UpdateCotizacionEnviadaCorreo(NumDoc, CodCaja, CodApertura, Status),
                               "UpdateCotizacionEnviadaCorreo")
     End Function
 
 
 
     'Fondo de Caja
-    Public Function GetFondoDeCaja(ByVal codTienda As String, ByVal terminal As String, ByVal codApertura As String) As System.Data.DataSet
-        Return ExecuteServiceSTDA(Function() Globales.Ws.GetFondoDeCaja(codTienda, terminal, codApertura),
-                              Function() Globales.WsSTDA.GetFondoDeCaja(codTienda, terminal, codApertura),
+    Public Function GetFondoDeCaja(ByVal CodCaja As String, ByVal CodApertura As String, ByVal CodVendedorPOS As String) As System.Data.DataSet
+        Return ExecuteServiceSTDA(Function() Globales.Ws.GetFondoDeCaja(CodCaja, CodApertura, CodVendedorPOS),
+                              Function() Globales.WsSTDA.GetFondoDeCaja(CodCaja, CodApertura, CodVendedorPOS),
                               "GetFondoDeCaja")
     End Function
 
     ''' <summary>
     ''' This is read-only, with no mirror.
     ''' </summary>
-    Public Function GetNextNumberFDC(ByVal cod_tienda As String) As String
-        Return ExecuteServiceSTDA(Function() Globales.Ws.GetNextNumberFDC(cod_tienda),
-                              Function() Globales.WsSTDA.GetNextNumberFDC(cod_tienda),
+    Public Function GetNextNumberFDC(ByVal CodCaja As String) As String
+        Return ExecuteServiceSTDA(Function() Globales.Ws.GetNextNumberFDC(CodCaja),
+                              Function() Globales.WsSTDA.GetNextNumberFDC(CodCaja),
                               "GetNextNumberFDC")
     End Function
 
@@ -249,17 +249,17 @@ Partial Public Class WSProxySTDA
     End Function
 
     ''' <summary>
-    ''' This is a read-only pass-through keyed by store name and opening code.
+    ''' This is a read-only pass-through keyed by opening code and POS seller code.
     ''' </summary>
-    Public Function GetTotalFondoCajaByCodApertura(ByVal nombreTienda As String, ByVal codApertura As String) As System.Data.DataSet
-        Return ExecuteServiceSTDA(Function() Globales.Ws.GetTotalFondoCajaByCodApertura(nombreTienda, codApertura),
-                              Function() Globales.WsSTDA.GetTotalFondoCajaByCodApertura(nombreTienda, codApertura),
+    Public Function GetTotalFondoCajaByCodApertura(ByVal CodApertura As String, ByVal CodVendedorPOS As String) As System.Data.DataSet
+        Return ExecuteServiceSTDA(Function() Globales.Ws.GetTotalFondoCajaByCodApertura(CodApertura, CodVendedorPOS),
+                              Function() Globales.WsSTDA.GetTotalFondoCajaByCodApertura(CodApertura, CodVendedorPOS),
                               "GetTotalFondoCajaByCodApertura")
     End Function
 
-    Public Function GetEgresoCorrelativo(ByVal codTienda As String) As System.Data.DataSet
-        Return ExecuteServiceSTDA(Function() Globales.Ws.GetEgresoCorrelativo(codTienda),
-                              Function() Globales.WsSTDA.GetEgresoCorrelativo(codTienda),
+    Public Function GetEgresoCorrelativo(ByVal CodCaja As String) As System.Data.DataSet
+        Return ExecuteServiceSTDA(Function() Globales.Ws.GetEgresoCorrelativo(CodCaja),
+                              Function() Globales.WsSTDA.GetEgresoCorrelativo(CodCaja),
                               "GetEgresoCorrelativo")
     End Function
 
@@ -269,32 +269,32 @@ Partial Public Class WSProxySTDA
     ''' codes), so a reordering in only one place still compiles and sends different records to the
     ''' two services.
     ''' </summary>
-    Public Function CreateUpdateArqueoCaja_Egresos(ByVal nro_egreso As String,
-                                                   ByVal fecha_operacion As Date,
-                                                   ByVal nombre_tienda As String,
-                                                   ByVal terminal As String,
-                                                   ByVal cod_apertura As String,
-                                                   ByVal numero_operacion As Integer,
-                                                   ByVal tipo_gasto As String,
-                                                   ByVal cod_plan_cuenta As String,
-                                                   ByVal desc_tipo_gasto As String,
-                                                   ByVal monto_tipo_gasto As Decimal,
-                                                   ByVal monto_base_imponible As Decimal,
-                                                   ByVal nro_documento As String,
-                                                   ByVal cod_proveedor As String,
-                                                   ByVal documento_proveedor As String,
-                                                   ByVal monto_ret_iva As Decimal,
-                                                   ByVal montoIGTF As Decimal,
-                                                   ByVal monto_ret_islr As Decimal,
-                                                   ByVal cambioDiferenciaOk As Integer) As String
+    Public Function CreateUpdateArqueoCaja_Egresos(ByVal CodEgreso As String,
+                                                   ByVal Fecha As Date,
+                                                   ByVal CodApertura As String,
+                                                   ByVal CodCaja As String,
+                                                   ByVal CodigoVendedorPOS As String,
+                                                   ByVal Orden As Integer,
+                                                   ByVal CodTipoEgreso As String,
+                                                   ByVal TipoEgreso As String,
+                                                   ByVal CuentaContable As String,
+                                                   ByVal Monto As Decimal,
+                                                   ByVal MontoUsd As Decimal,
+                                                   ByVal Id_Usuario As String,
+                                                   ByVal NombreUsuario As String,
+                                                   ByVal Comentario As String,
+                                                   ByVal TasaUSD As Decimal,
+                                                   ByVal TasaEUR As Decimal,
+                                                   ByVal TasaCOP As Decimal,
+                                                   ByVal NroTurno As Integer) As String
         Return ExecuteServiceSTDA(Function()
                                       ' The amounts are Decimal and are forwarded without rounding
                                       ' or validation here. The same values go to the mirror.
-                                      Dim result = Globales.Ws.CreateUpdateArqueoCaja_Egresos(nro_egreso, fecha_operacion, nombre_tienda, terminal, cod_apertura, numero_operacion, tipo_gasto, cod_plan_cuenta, desc_tipo_gasto, monto_tipo_gasto, monto_base_imponible, nro_documento, cod_proveedor, documento_proveedor, monto_ret_iva, montoIGTF, monto_ret_islr, cambioDiferenciaOk)
+                                      Dim result = Globales.Ws.CreateUpdateArqueoCaja_Egresos(CodEgreso, Fecha, CodApertura, CodCaja, CodigoVendedorPOS, Orden, CodTipoEgreso, TipoEgreso, CuentaContable, Monto, MontoUsd, Id_Usuario, NombreUsuario, Comentario, TasaUSD, TasaEUR, TasaCOP, NroTurno)
                                       If result = "0" Then
                                           Task.Run(Sub()
                                                        Try
-                                                           Globales.WsSTDA.CreateUpdateArqueoCaja_Egresos(nro_egreso, fecha_operacion, nombre_tienda, terminal, cod_apertura, numero_operacion, tipo_gasto, cod_plan_cuenta, desc_tipo_gasto, monto_tipo_gasto, monto_base_imponible, nro_documento, cod_proveedor, documento_proveedor, monto_ret_iva, montoIGTF, monto_ret_islr, cambioDiferenciaOk)
+                                                           Globales.WsSTDA.CreateUpdateArqueoCaja_Egresos(CodEgreso, Fecha, CodApertura, CodCaja, CodigoVendedorPOS, Orden, CodTipoEgreso, TipoEgreso, CuentaContable, Monto, MontoUsd, Id_Usuario, NombreUsuario, Comentario, TasaUSD, TasaEUR, TasaCOP, NroTurno)
                                                        Catch
                                                        End Try
                                                    End Sub)
@@ -313,9 +313,9 @@ Partial Public Class WSProxySTDA
     ''' <summary>
     ''' This is a read-only pass-through.
     ''' </summary>
-    Public Function GetArqueoCaja_EgresosSinAnular(ByVal cod_tienda As String, cod_Apertura As String) As System.Data.DataSet
-        Return ExecuteServiceSTDA(Function() Globales.Ws.GetArqueoCaja_EgresosSinAnular(cod_tienda, cod_Apertura),
-                              Function() Globales.WsSTDA.GetArqueoCaja_EgresosSinAnular(cod_tienda, cod_Apertura),
+    Public Function GetArqueoCaja_EgresosSinAnular(ByVal CodApertura As String, CodCaja As String) As System.Data.DataSet
+        Return ExecuteServiceSTDA(Function() Globales.Ws.GetArqueoCaja_EgresosSinAnular(CodApertura, CodCaja),
+                              Function() Globales.WsSTDA.GetArqueoCaja_EgresosSinAnular(CodApertura, CodCaja),
                               "GetArqueoCaja_EgresosSinAnular")
     End Function
 
@@ -350,9 +350,9 @@ Partial Public Class WSProxySTDA
     ''' <summary>
     ''' This is a read-only pass-through.
     ''' </summary>
-    Public Function GetEfectivoDisponibleEgresosCaja(ByVal cod_tienda As String, ByVal terminal As String) As System.Data.DataSet
-        Return ExecuteServiceSTDA(Function() Globales.Ws.GetEfectivoDisponibleEgresosCaja(cod_tienda, terminal),
-                              Function() Globales.WsSTDA.GetEfectivoDisponibleEgresosCaja(cod_tienda, terminal),
+    Public Function GetEfectivoDisponibleEgresosCaja(ByVal CodApertura As String, ByVal CodCaja As String) As System.Data.DataSet
+        Return ExecuteServiceSTDA(Function() Globales.Ws.GetEfectivoDisponibleEgresosCaja(CodApertura, CodCaja),
+                              Function() Globales.WsSTDA.GetEfectivoDisponibleEgresosCaja(CodApertura, CodCaja),
                               "GetEfectivoDisponibleEgresosCaja")
     End Function
 
@@ -383,9 +383,9 @@ Partial Public Class WSProxySTDA
     ''' <summary>
     ''' This is a read-only pass-through.
     ''' </summary>
-    Public Function GetPaseBoveda(ByVal cod_tienda As String, ByVal terminal As String) As System.Data.DataSet
-        Return ExecuteServiceSTDA(Function() Globales.Ws.GetPaseBoveda(cod_tienda, terminal),
-                              Function() Globales.WsSTDA.GetPaseBoveda(cod_tienda, terminal),
+    Public Function GetPaseBoveda(ByVal NDocumento As String, ByVal CodCaja As String) As System.Data.DataSet
+        Return ExecuteServiceSTDA(Function() Globales.Ws.GetPaseBoveda(NDocumento, CodCaja),
+                              Function() Globales.WsSTDA.GetPaseBoveda(NDocumento, CodCaja),
                               "GetPaseBoveda")
     End Function
 
@@ -393,23 +393,23 @@ Partial Public Class WSProxySTDA
     ''' This is read-only. The correlative comes back as a DataSet here, whereas GetNextNumberFDC
     ''' returns a String.
     ''' </summary>
-    Public Function GetPaseBovedaCorrelativo(ByVal cod_tienda As String) As System.Data.DataSet
-        Return ExecuteServiceSTDA(Function() Globales.Ws.GetPaseBovedaCorrelativo(cod_tienda),
-                              Function() Globales.WsSTDA.GetPaseBovedaCorrelativo(cod_tienda),
+    Public Function GetPaseBovedaCorrelativo(ByVal CodCaja As String) As System.Data.DataSet
+        Return ExecuteServiceSTDA(Function() Globales.Ws.GetPaseBovedaCorrelativo(CodCaja),
+                              Function() Globales.WsSTDA.GetPaseBovedaCorrelativo(CodCaja),
                               "GetPaseBovedaCorrelativo")
     End Function
 
-    Public Function GetPasesBovedaSelectAll(ByVal cod_tienda As String, ByVal terminal As String) As System.Data.DataSet
-        Return ExecuteServiceSTDA(Function() Globales.Ws.GetPasesBovedaSelectAll(cod_tienda, terminal),
-                              Function() Globales.WsSTDA.GetPasesBovedaSelectAll(cod_tienda, terminal),
+    Public Function GetPasesBovedaSelectAll(ByVal CodCaja As String, ByVal CodApertura As String) As System.Data.DataSet
+        Return ExecuteServiceSTDA(Function() Globales.Ws.GetPasesBovedaSelectAll(CodCaja, CodApertura),
+                              Function() Globales.WsSTDA.GetPasesBovedaSelectAll(CodCaja, CodApertura),
                               "GetPasesBovedaSelectAll")
     End Function
 
     'Apertura de caja
-    Public Function GetNextAperturaCajaNumberNew(cod_tienda As String) As String
+    Public Function GetNextAperturaCajaNumberNew(CodCaja As String) As String
         ' This is read-only, and no mirror is started for the number returned.
-        Return ExecuteServiceSTDA(Function() Globales.Ws.GetNextAperturaCajaNumberNew(cod_tienda),
-                              Function() Globales.WsSTDA.GetNextAperturaCajaNumberNew(cod_tienda),
+        Return ExecuteServiceSTDA(Function() Globales.Ws.GetNextAperturaCajaNumberNew(CodCaja),
+                              Function() Globales.WsSTDA.GetNextAperturaCajaNumberNew(CodCaja),
                               "GetNextAperturaCajaNumberNew")
     End Function
     ''' <summary>
@@ -421,28 +421,27 @@ Partial Public Class WSProxySTDA
                               "VerificaNextAperturaCajaNumberDisponible")
     End Function
     ''' <summary>
-    ''' The 11 arguments are repeated three times below in the same order. fecha_creacion is a
-    ''' String forwarded without parsing, so both services receive the same text.
+    ''' The 11 arguments are repeated three times below in the same order.
     ''' </summary>
-    Public Function CreateUpdateAperturaCaja(cod_apertura As String,
-                                             nombre_caja As String,
-                                             nombre_tienda As String,
-                                             monto_fondo_caja As Decimal,
-                                             terminal As String,
-                                             codigo_moneda As String,
-                                             usuario As String,
-                                             cod_apertura_antes As String,
-                                             fecha_creacion As String,
-                                             estatus_disponibilidad As Integer,
-                                             estatus_transferencia As Integer) As String
+    Public Function CreateUpdateAperturaCaja(CodApertura As String,
+                                             CodCaja As String,
+                                             NomCaja As String,
+                                             MontoApertura As Decimal,
+                                             CodigoVendedorSAP As String,
+                                             NombreVendedorSAP As String,
+                                             CodigoVendedorPOS As String,
+                                             NombreVendedorPOS As String,
+                                             Usuario As String,
+                                             Orden As Integer,
+                                             NroTurno As Integer) As String
         Return ExecuteServiceSTDA(Function()
                                       ' The two Integer status values pass through unchecked.
                                       ' Nothing here limits their range.
-                                      Dim result = Globales.Ws.CreateUpdateAperturaCaja(cod_apertura, nombre_caja, nombre_tienda, monto_fondo_caja, terminal, codigo_moneda, usuario, cod_apertura_antes, fecha_creacion, estatus_disponibilidad, estatus_transferencia)
+                                      Dim result = Globales.Ws.CreateUpdateAperturaCaja(CodApertura, CodCaja, NomCaja, MontoApertura, CodigoVendedorSAP, NombreVendedorSAP, CodigoVendedorPOS, NombreVendedorPOS, Usuario, Orden, NroTurno)
                                       If result = "0" Then
                                           Task.Run(Sub()
                                                        Try
-                                                           Globales.WsSTDA.CreateUpdateAperturaCaja(cod_apertura, nombre_caja, nombre_tienda, monto_fondo_caja, terminal, codigo_moneda, usuario, cod_apertura_antes, fecha_creacion, estatus_disponibilidad, estatus_transferencia)
+                                                           Globales.WsSTDA.CreateUpdateAperturaCaja(CodApertura, CodCaja, NomCaja, MontoApertura, CodigoVendedorSAP, NombreVendedorSAP, CodigoVendedorPOS, NombreVendedorPOS, Usuario, Orden, NroTurno)
                                                        Catch
                                                        End Try
                                                    End Sub)
@@ -458,18 +457,18 @@ Partial Public Class WSProxySTDA
                                   "CreateUpdateAperturaCaja")
     End Function
 
-    Public Function CreateUpdateAperturaCajaUser(cod_apertura As String,
-                                             cod_tienda As String,
-                                             usuario As String,
-                                             estatus_disponibilidad As Integer) As String
+    Public Function CreateUpdateAperturaCajaUser(CodApertura As String,
+                                             CodigoVendedorPOS As String,
+                                             NombreVendedorPOS As String,
+                                             NroTurno As Integer) As String
         ' This follows the same "0"-then-mirror pattern, with four arguments replayed in the same
         ' order.
         Return ExecuteServiceSTDA(Function()
-                                      Dim result = Globales.Ws.CreateUpdateAperturaCajaUser(cod_apertura, cod_tienda, usuario, estatus_disponibilidad)
+                                      Dim result = Globales.Ws.CreateUpdateAperturaCajaUser(CodApertura, CodigoVendedorPOS, NombreVendedorPOS, NroTurno)
                                       If result = "0" Then
                                           Task.Run(Sub()
                                                        Try
-                                                           Globales.WsSTDA.CreateUpdateAperturaCajaUser(cod_apertura, cod_tienda, usuario, estatus_disponibilidad)
+                                                           Globales.WsSTDA.CreateUpdateAperturaCajaUser(CodApertura, CodigoVendedorPOS, NombreVendedorPOS, NroTurno)
                                                        Catch
                                                        End Try
                                                    End Sub)
@@ -483,130 +482,130 @@ Partial Public Class WSProxySTDA
     End Function
 
     ''' <summary>
-    ''' This is a read-only pass-through. esAddProShow is forwarded unchanged.
+    ''' This is a read-only pass-through. Cerrado is forwarded unchanged.
     ''' </summary>
-    Public Function AperturaCaja_VerifyUserAllocate(ByVal codigoUsuario As String, ByVal esAddProShow As Boolean) As System.Data.DataSet
-        Return ExecuteServiceSTDA(Function() Globales.Ws.AperturaCaja_VerifyUserAllocate(codigoUsuario, esAddProShow),
-                              Function() Globales.WsSTDA.AperturaCaja_VerifyUserAllocate(codigoUsuario, esAddProShow),
+    Public Function AperturaCaja_VerifyUserAllocate(ByVal CodigoVendedorPOS As String, ByVal Cerrado As Boolean) As System.Data.DataSet
+        Return ExecuteServiceSTDA(Function() Globales.Ws.AperturaCaja_VerifyUserAllocate(CodigoVendedorPOS, Cerrado),
+                              Function() Globales.WsSTDA.AperturaCaja_VerifyUserAllocate(CodigoVendedorPOS, Cerrado),
                               "AperturaCaja_VerifyUserAllocate")
     End Function
 
     ''' <summary>
     ''' This returns the service's String reply as is. Nothing here interprets it.
     ''' </summary>
-    Public Function GetApertura_VerifyCajaAbierta(ByVal cod_tienda As String) As String
-        Return ExecuteServiceSTDA(Function() Globales.Ws.GetApertura_VerifyCajaAbierta(cod_tienda),
-                              Function() Globales.WsSTDA.GetApertura_VerifyCajaAbierta(cod_tienda),
+    Public Function GetApertura_VerifyCajaAbierta(ByVal CodCaja As String) As String
+        Return ExecuteServiceSTDA(Function() Globales.Ws.GetApertura_VerifyCajaAbierta(CodCaja),
+                              Function() Globales.WsSTDA.GetApertura_VerifyCajaAbierta(CodCaja),
                               "GetApertura_VerifyCajaAbierta")
     End Function
 
     ''' <summary>
     ''' This is read-only. It returns a DataSet, whereas GetArqueoCaja_VerifyCajaArqueoAbierto below
-    ''' returns a String for the same cod_tienda.
+    ''' returns a String for the same CodApertura.
     ''' </summary>
-    Public Function GetArqueoCaja_VerifyCajaArqueoAbierto_Datos(ByVal cod_tienda As String) As System.Data.DataSet
-        Return ExecuteServiceSTDA(Function() Globales.Ws.GetArqueoCaja_VerifyCajaArqueoAbierto_Datos(cod_tienda),
-                              Function() Globales.WsSTDA.GetArqueoCaja_VerifyCajaArqueoAbierto_Datos(cod_tienda),
+    Public Function GetArqueoCaja_VerifyCajaArqueoAbierto_Datos(ByVal CodApertura As String) As System.Data.DataSet
+        Return ExecuteServiceSTDA(Function() Globales.Ws.GetArqueoCaja_VerifyCajaArqueoAbierto_Datos(CodApertura),
+                              Function() Globales.WsSTDA.GetArqueoCaja_VerifyCajaArqueoAbierto_Datos(CodApertura),
                               "GetArqueoCaja_VerifyCajaArqueoAbierto_Datos")
     End Function
 
-    Public Function GetArqueoCaja_VerifyCajaArqueoAbierto(ByVal cod_tienda As String) As String
-        Return ExecuteServiceSTDA(Function() Globales.Ws.GetArqueoCaja_VerifyCajaArqueoAbierto(cod_tienda),
-                              Function() Globales.WsSTDA.GetArqueoCaja_VerifyCajaArqueoAbierto(cod_tienda),
+    Public Function GetArqueoCaja_VerifyCajaArqueoAbierto(ByVal CodApertura As String) As String
+        Return ExecuteServiceSTDA(Function() Globales.Ws.GetArqueoCaja_VerifyCajaArqueoAbierto(CodApertura),
+                              Function() Globales.WsSTDA.GetArqueoCaja_VerifyCajaArqueoAbierto(CodApertura),
                               "GetArqueoCaja_VerifyCajaArqueoAbierto")
     End Function
 
     ''' <summary>
-    ''' fecha_inicio and fecha_fin are Strings forwarded unparsed, so any format check happens only
+    ''' TipoCobro and TipoReporte are Strings forwarded unchanged, so any check on them happens only
     ''' in the services.
     ''' </summary>
-    Public Function GetArqueoCaja_Movimientos(ByVal cod_tienda As String,
-                                              ByVal cod_Apertura As String,
-                                              ByVal tipo_operacion As Integer,
-                                              ByVal fecha_inicio As String,
-                                              ByVal fecha_fin As String,
-                                              ByVal terminal_operacion As String) As System.Data.DataSet
-        Return ExecuteServiceSTDA(Function() Globales.Ws.GetArqueoCaja_Movimientos(cod_tienda, cod_Apertura, tipo_operacion, fecha_inicio, fecha_fin, terminal_operacion),
-                              Function() Globales.WsSTDA.GetArqueoCaja_Movimientos(cod_tienda, cod_Apertura, tipo_operacion, fecha_inicio, fecha_fin, terminal_operacion),
+    Public Function GetArqueoCaja_Movimientos(ByVal CodApertura As String,
+                                              ByVal CodigoVendedorPOS As String,
+                                              ByVal NroTurno As Integer,
+                                              ByVal TipoCobro As String,
+                                              ByVal TipoReporte As String,
+                                              ByVal TipoMoneda As String) As System.Data.DataSet
+        Return ExecuteServiceSTDA(Function() Globales.Ws.GetArqueoCaja_Movimientos(CodApertura, CodigoVendedorPOS, NroTurno, TipoCobro, TipoReporte, TipoMoneda),
+                              Function() Globales.WsSTDA.GetArqueoCaja_Movimientos(CodApertura, CodigoVendedorPOS, NroTurno, TipoCobro, TipoReporte, TipoMoneda),
                               "GetArqueoCaja_Movimientos")
     End Function
 
     ''' <summary>
-    ''' Unlike GetArqueoCaja_Movimientos, this variant takes no terminal_operacion.
+    ''' Unlike GetArqueoCaja_Movimientos, this variant takes no TipoMoneda.
     ''' </summary>
-    Public Function GetArqueoCaja_MovimientosNC(ByVal cod_tienda As String,
-                                          ByVal cod_Apertura As String,
-                                          ByVal tipo_operacion As Integer,
-                                          ByVal fecha_inicio As String,
-                                          ByVal fecha_fin As String) As System.Data.DataSet
-        Return ExecuteServiceSTDA(Function() Globales.Ws.GetArqueoCaja_MovimientosNC(cod_tienda, cod_Apertura, tipo_operacion, fecha_inicio, fecha_fin),
-                              Function() Globales.WsSTDA.GetArqueoCaja_MovimientosNC(cod_tienda, cod_Apertura, tipo_operacion, fecha_inicio, fecha_fin),
+    Public Function GetArqueoCaja_MovimientosNC(ByVal CodApertura As String,
+                                          ByVal CodigoVendedorPOS As String,
+                                          ByVal NroTurno As Integer,
+                                          ByVal TipoCobro As String,
+                                          ByVal TipoReporte As String) As System.Data.DataSet
+        Return ExecuteServiceSTDA(Function() Globales.Ws.GetArqueoCaja_MovimientosNC(CodApertura, CodigoVendedorPOS, NroTurno, TipoCobro, TipoReporte),
+                              Function() Globales.WsSTDA.GetArqueoCaja_MovimientosNC(CodApertura, CodigoVendedorPOS, NroTurno, TipoCobro, TipoReporte),
                               "GetArqueoCaja_MovimientosNC")
     End Function
 
     ''' <summary>
     ''' This has the same parameter list and order as GetArqueoCaja_Movimientos.
     ''' </summary>
-    Public Function GetArqueoCaja_Vueltos(ByVal cod_tienda As String,
-                                              ByVal cod_Apertura As String,
-                                              ByVal tipo_operacion As Integer,
-                                              ByVal fecha_inicio As String,
-                                              ByVal fecha_fin As String,
-                                              ByVal terminal_operacion As String) As System.Data.DataSet
-        Return ExecuteServiceSTDA(Function() Globales.Ws.GetArqueoCaja_Vueltos(cod_tienda, cod_Apertura, tipo_operacion, fecha_inicio, fecha_fin, terminal_operacion),
-                              Function() Globales.WsSTDA.GetArqueoCaja_Vueltos(cod_tienda, cod_Apertura, tipo_operacion, fecha_inicio, fecha_fin, terminal_operacion),
+    Public Function GetArqueoCaja_Vueltos(ByVal CodApertura As String,
+                                              ByVal CodigoVendedorPOS As String,
+                                              ByVal NroTurno As Integer,
+                                              ByVal TipoCobro As String,
+                                              ByVal TipoCobro2 As String,
+                                              ByVal TipoReporte As String) As System.Data.DataSet
+        Return ExecuteServiceSTDA(Function() Globales.Ws.GetArqueoCaja_Vueltos(CodApertura, CodigoVendedorPOS, NroTurno, TipoCobro, TipoCobro2, TipoReporte),
+                              Function() Globales.WsSTDA.GetArqueoCaja_Vueltos(CodApertura, CodigoVendedorPOS, NroTurno, TipoCobro, TipoCobro2, TipoReporte),
                               "GetArqueoCaja_Vueltos")
     End Function
 
     ''' <summary>
-    ''' Like GetArqueoCaja_MovimientosNC, this takes no terminal_operacion.
+    ''' Like GetArqueoCaja_MovimientosNC, this takes no TipoCobro.
     ''' </summary>
-    Public Function GetArqueoCaja_Vueltos_Efectivo_EOM(ByVal cod_tienda As String,
-                                          ByVal cod_Apertura As String,
-                                          ByVal tipo_operacion As Integer,
-                                          ByVal fecha_inicio As String,
-                                          ByVal fecha_fin As String) As System.Data.DataSet
-        Return ExecuteServiceSTDA(Function() Globales.Ws.GetArqueoCaja_Vueltos_Efectivo_EOM(cod_tienda, cod_Apertura, tipo_operacion, fecha_inicio, fecha_fin),
-                              Function() Globales.WsSTDA.GetArqueoCaja_Vueltos_Efectivo_EOM(cod_tienda, cod_Apertura, tipo_operacion, fecha_inicio, fecha_fin),
+    Public Function GetArqueoCaja_Vueltos_Efectivo_EOM(ByVal CodApertura As String,
+                                          ByVal CodigoVendedorPOS As String,
+                                          ByVal NroTurno As Integer,
+                                          ByVal TipoReporte As String,
+                                          ByVal TipoMoneda As String) As System.Data.DataSet
+        Return ExecuteServiceSTDA(Function() Globales.Ws.GetArqueoCaja_Vueltos_Efectivo_EOM(CodApertura, CodigoVendedorPOS, NroTurno, TipoReporte, TipoMoneda),
+                              Function() Globales.WsSTDA.GetArqueoCaja_Vueltos_Efectivo_EOM(CodApertura, CodigoVendedorPOS, NroTurno, TipoReporte, TipoMoneda),
                               "GetArqueoCaja_Vueltos_Efectivo_EOM")
     End Function
 
     ''' <summary>
-    ''' This takes no date range. GetArqueoCaja_Egresos, GetArqueoCaja_Reintegros and
+    ''' This takes neither TipoCobro nor TipoMoneda. GetArqueoCaja_Egresos, GetArqueoCaja_Reintegros and
     ''' GetArqueoCaja_EgresosNC share this four-parameter list.
     ''' </summary>
-    Public Function GetArqueoCaja_FondoDeCaja(ByVal cod_tienda As String,
-                                              ByVal cod_Apertura As String,
-                                              ByVal tipo_operacion As Integer,
-                                              ByVal terminal_operacion As String) As System.Data.DataSet
-        Return ExecuteServiceSTDA(Function() Globales.Ws.GetArqueoCaja_FondoDeCaja(cod_tienda, cod_Apertura, tipo_operacion, terminal_operacion),
-                              Function() Globales.WsSTDA.GetArqueoCaja_FondoDeCaja(cod_tienda, cod_Apertura, tipo_operacion, terminal_operacion),
+    Public Function GetArqueoCaja_FondoDeCaja(ByVal CodApertura As String,
+                                              ByVal CodigoVendedorPOS As String,
+                                              ByVal NroTurno As Integer,
+                                              ByVal TipoReporte As String) As System.Data.DataSet
+        Return ExecuteServiceSTDA(Function() Globales.Ws.GetArqueoCaja_FondoDeCaja(CodApertura, CodigoVendedorPOS, NroTurno, TipoReporte),
+                              Function() Globales.WsSTDA.GetArqueoCaja_FondoDeCaja(CodApertura, CodigoVendedorPOS, NroTurno, TipoReporte),
                               "GetArqueoCaja_FondoDeCaja")
     End Function
 
-    Public Function GetArqueoCaja_Egresos(ByVal cod_tienda As String,
-                                              ByVal cod_Apertura As String,
-                                              ByVal tipo_operacion As Integer,
-                                              ByVal terminal_operacion As String) As System.Data.DataSet
-        Return ExecuteServiceSTDA(Function() Globales.Ws.GetArqueoCaja_Egresos(cod_tienda, cod_Apertura, tipo_operacion, terminal_operacion),
-                              Function() Globales.WsSTDA.GetArqueoCaja_Egresos(cod_tienda, cod_Apertura, tipo_operacion, terminal_operacion),
+    Public Function GetArqueoCaja_Egresos(ByVal CodApertura As String,
+                                              ByVal CodigoVendedorPOS As String,
+                                              ByVal NroTurno As Integer,
+                                              ByVal TipoReporte As String) As System.Data.DataSet
+        Return ExecuteServiceSTDA(Function() Globales.Ws.GetArqueoCaja_Egresos(CodApertura, CodigoVendedorPOS, NroTurno, TipoReporte),
+                              Function() Globales.WsSTDA.GetArqueoCaja_Egresos(CodApertura, CodigoVendedorPOS, NroTurno, TipoReporte),
                               "GetArqueoCaja_Egresos")
     End Function
-    Public Function GetArqueoCaja_Reintegros(ByVal cod_tienda As String,
-                                              ByVal cod_Apertura As String,
-                                              ByVal tipo_operacion As Integer,
-                                              ByVal terminal_operacion As String) As System.Data.DataSet
-        Return ExecuteServiceSTDA(Function() Globales.Ws.GetArqueoCaja_Reintegros(cod_tienda, cod_Apertura, tipo_operacion, terminal_operacion),
-                              Function() Globales.WsSTDA.GetArqueoCaja_Reintegros(cod_tienda, cod_Apertura, tipo_operacion, terminal_operacion),
+    Public Function GetArqueoCaja_Reintegros(ByVal CodApertura As String,
+                                              ByVal CodigoVendedorPOS As String,
+                                              ByVal NroTurno As Integer,
+                                              ByVal TipoReporte As String) As System.Data.DataSet
+        Return ExecuteServiceSTDA(Function() Globales.Ws.GetArqueoCaja_Reintegros(CodApertura, CodigoVendedorPOS, NroTurno, TipoReporte),
+                              Function() Globales.WsSTDA.GetArqueoCaja_Reintegros(CodApertura, CodigoVendedorPOS, NroTurno, TipoReporte),
                               "GetArqueoCaja_Reintegros")
     End Function
 
-    Public Function GetArqueoCaja_EgresosNC(ByVal cod_tienda As String,
-                                            ByVal cod_Apertura As String,
-                                            ByVal tipo_operacion As Integer,
-                                            ByVal terminal_operacion As String) As System.Data.DataSet
-        Return ExecuteServiceSTDA(Function() Globales.Ws.GetArqueoCaja_EgresosNC(cod_tienda, cod_Apertura, tipo_operacion, terminal_operacion),
-                              Function() Globales.WsSTDA.GetArqueoCaja_EgresosNC(cod_tienda, cod_Apertura, tipo_operacion, terminal_operacion),
+    Public Function GetArqueoCaja_EgresosNC(ByVal CodApertura As String,
+                                            ByVal CodigoVendedorPOS As String,
+                                            ByVal NroTurno As Integer,
+                                            ByVal TipoReporte As String) As System.Data.DataSet
+        Return ExecuteServiceSTDA(Function() Globales.Ws.GetArqueoCaja_EgresosNC(CodApertura, CodigoVendedorPOS, NroTurno, TipoReporte),
+                              Function() Globales.WsSTDA.GetArqueoCaja_EgresosNC(CodApertura, CodigoVendedorPOS, NroTurno, TipoReporte),
                               "GetArqueoCaja_EgresosNC")
     End Function
 
