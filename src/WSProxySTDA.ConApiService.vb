@@ -6,7 +6,7 @@ Partial Public Class WSProxySTDA
     ''' closes the log entry in Finally. Both lambdas pass the same arguments in the same order, so
     ''' either service gets an identical request.
     ''' </summary>
-    Public Overloads Function GetExistenciaUbicacionArticuloByCodigo(ByVal codigo As String, ByVal almacen As String, ByVal ubicacion As String, ByVal lote As String) As System.Data.DataSet
+    Public Overloads Function GetExistenciaUbicacionArticuloByCodigo(ByVal CodUbicacion As String, ByVal CodArticulo As String, ByVal CodAlmacen As String, ByVal NumDoc As String) As System.Data.DataSet
         ' GenerateLog runs before Try, so if it throws, no entry exists and UpdateLog is never
         ' reached. The label string matches the method name and has to be renamed along with it.
         Dim apicall = NORVALOR.GenerateLog("GetExistenciaUbicacionArticuloByCodigo")
@@ -14,7 +14,7 @@ Partial Public Class WSProxySTDA
 
             ' Nothing runs here: these lambdas are only built and handed over, and MakeApiCall
             ' decides which of them is invoked.
-            Return ApiService.MakeApiCall(Function() Globales.Ws.GetExistenciaUbicacionArticuloByCodigo(codigo, almacen, ubicacion, lote), Function() Globales.WsSTDA.GetExistenciaUbicacionArticuloByCodigo(codigo, almacen, ubicacion, lote), ApiService.GetCurrentMethodAndClass)
+            Return ApiService.MakeApiCall(Function() Globales.Ws.GetExistenciaUbicacionArticuloByCodigo(CodUbicacion, CodArticulo, CodAlmacen, NumDoc), Function() Globales.WsSTDA.GetExistenciaUbicacionArticuloByCodigo(CodUbicacion, CodArticulo, CodAlmacen, NumDoc), ApiService.GetCurrentMethodAndClass)
 
         Catch ex As Exception
             ' An exception that escapes MakeApiCall goes back to the caller, and Finally closes
@@ -27,11 +27,11 @@ Partial Public Class WSProxySTDA
         End Try
     End Function
 
-    Public Overloads Function GetUbicacionesByCodArticuloNC(ByVal codigo As String, ByVal almacen As String, ByVal activo As Integer) As System.Data.DataSet
+    Public Overloads Function GetUbicacionesByCodArticuloNC(ByVal CodArticulo As String, ByVal NumFactura As String, ByVal NroLineaFactura As Integer) As System.Data.DataSet
         Dim apicall = NORVALOR.GenerateLog("GetUbicacionesByCodArticuloNC")
         Try
 
-            Return ApiService.MakeApiCall(Function() Globales.Ws.GetUbicacionesByCodArticuloNC(codigo, almacen, activo), Function() Globales.WsSTDA.GetUbicacionesByCodArticuloNC(codigo, almacen, activo), ApiService.GetCurrentMethodAndClass)
+            Return ApiService.MakeApiCall(Function() Globales.Ws.GetUbicacionesByCodArticuloNC(CodArticulo, NumFactura, NroLineaFactura), Function() Globales.WsSTDA.GetUbicacionesByCodArticuloNC(CodArticulo, NumFactura, NroLineaFactura), ApiService.GetCurrentMethodAndClass)
 
         Catch ex As Exception
             Throw ex
@@ -120,11 +120,11 @@ Partial Public Class WSProxySTDA
 #End Region
 
 #Region "Retenciones IVA"
-    Public Overloads Function GetDocumentosPorComprobanteRetIVA(ByVal cmprRet As String) As System.Data.DataSet
+    Public Overloads Function GetDocumentosPorComprobanteRetIVA(ByVal CodCaja As String) As System.Data.DataSet
         Dim apicall = NORVALOR.GenerateLog("GetDocumentosPorComprobanteRetIVA")
         Try
 
-            Return ApiService.MakeApiCall(Function() Globales.Ws.GetDocumentosPorComprobanteRetIVA(cmprRet), Function() Globales.WsSTDA.GetDocumentosPorComprobanteRetIVA(cmprRet), ApiService.GetCurrentMethodAndClass)
+            Return ApiService.MakeApiCall(Function() Globales.Ws.GetDocumentosPorComprobanteRetIVA(CodCaja), Function() Globales.WsSTDA.GetDocumentosPorComprobanteRetIVA(CodCaja), ApiService.GetCurrentMethodAndClass)
 
         Catch ex As Exception
             Throw ex
@@ -137,7 +137,7 @@ Partial Public Class WSProxySTDA
     ''' Writes a VAT withholding receipt. Unlike the plain reads, the primary lambda checks the
     ''' reply and copies a successful write to the standalone service.
     ''' </summary>
-    Public Overloads Function [CreateComprobanteRetencionIVA](ByVal codOperacion As String, ByVal cmprRetencion As String, ByVal cmprAsociado As String, ByVal numDocm As String, ByVal codContrib As String, ByVal fechaEmis As DateTime, ByVal mtoBascnt As Decimal, ByVal igvRter As Decimal, ByVal porcImp As Decimal, ByVal numFact As String) As String
+    Public Overloads Function [CreateComprobanteRetencionIVA](ByVal NumDoc As String, ByVal TipoDoc As String, ByVal Comprobante As String, ByVal CodCaja As String, ByVal CodApertura As String, ByVal FechaCompRet As DateTime, ByVal MontoRetencionDoc As Decimal, ByVal MontoRetencionADevolver As Decimal, ByVal TasaUsd As Decimal, ByVal Usuario As String) As String
         Dim apicall = NORVALOR.GenerateLog("CreateComprobanteRetencionIVA")
         Try
 
@@ -145,7 +145,7 @@ Partial Public Class WSProxySTDA
             ' second lambda, the receipt is written to WsSTDA alone, and nothing here sends it to
             ' the main service afterwards.
             Return ApiService.MakeApiCall(Function()
-                                              Dim resultado As String = Globales.Ws.CreateComprobanteRetencionIVA(codOperacion, cmprRetencion, cmprAsociado, numDocm, codContrib, fechaEmis, mtoBascnt, igvRter, porcImp, numFact)
+                                              Dim resultado As String = Globales.Ws.CreateComprobanteRetencionIVA(NumDoc, TipoDoc, Comprobante, CodCaja, CodApertura, FechaCompRet, MontoRetencionDoc, MontoRetencionADevolver, TasaUsd, Usuario)
                                               ' "0" is the only reply accepted as success. A
                                               ' Nothing reply compares equal to "" in Visual
                                               ' Basic, so it also takes the Else branch.
@@ -160,7 +160,7 @@ Partial Public Class WSProxySTDA
                                                                    ' the background call sends exactly the values the
                                                                    ' main service received. Any exception from this
                                                                    ' call is swallowed, with no retry or log.
-                                                                   Globales.WsSTDA.CreateComprobanteRetencionIVA(codOperacion, cmprRetencion, cmprAsociado, numDocm, codContrib, fechaEmis, mtoBascnt, igvRter, porcImp, numFact)
+                                                                   Globales.WsSTDA.CreateComprobanteRetencionIVA(NumDoc, TipoDoc, Comprobante, CodCaja, CodApertura, FechaCompRet, MontoRetencionDoc, MontoRetencionADevolver, TasaUsd, Usuario)
                                                                Catch exReplica As Exception
                                                                End Try
                                                            End Sub)
@@ -188,11 +188,11 @@ Partial Public Class WSProxySTDA
 
 #Region "Retenciones ISLR"
 
-    Public Overloads Function GetDocumentosPorComprobanteRetISLR(ByVal cmprRet As String) As System.Data.DataSet
+    Public Overloads Function GetDocumentosPorComprobanteRetISLR(ByVal CodCaja As String) As System.Data.DataSet
         Dim apicall = NORVALOR.GenerateLog("GetDocumentosPorComprobanteRetISLR")
         Try
 
-            Return ApiService.MakeApiCall(Function() Globales.Ws.GetDocumentosPorComprobanteRetISLR(cmprRet), Function() Globales.WsSTDA.GetDocumentosPorComprobanteRetISLR(cmprRet), ApiService.GetCurrentMethodAndClass)
+            Return ApiService.MakeApiCall(Function() Globales.Ws.GetDocumentosPorComprobanteRetISLR(CodCaja), Function() Globales.WsSTDA.GetDocumentosPorComprobanteRetISLR(CodCaja), ApiService.GetCurrentMethodAndClass)
 
         Catch ex As Exception
             Throw ex
@@ -206,20 +206,20 @@ Partial Public Class WSProxySTDA
     ''' success starts an unawaited, error-swallowing copy to WsSTDA. Any other reply is thrown as
     ''' an exception carrying the reply text.
     ''' </summary>
-    Public Overloads Function [CreateComprobanteRetencionISLR](ByVal codOperacion As String, ByVal cmprRetencion As String, ByVal cmprAsociado As String, ByVal numDocm As String, ByVal codContrib As String, ByVal fechaEmis As DateTime, ByVal mtoBascnt As Decimal, ByVal mtoRetenc As Decimal, ByVal porcRet As Decimal, ByVal numFact As String) As String
+    Public Overloads Function [CreateComprobanteRetencionISLR](ByVal NumDoc As String, ByVal TipoDoc As String, ByVal Comprobante As String, ByVal CodCaja As String, ByVal CodApertura As String, ByVal FechaCompRet As DateTime, ByVal MontoRetencionDoc As Decimal, ByVal MontoRetencionADevolver As Decimal, ByVal TasaUsd As Decimal, ByVal Usuario As String) As String
         Dim apicall = NORVALOR.GenerateLog("CreateComprobanteRetencionISLR")
         Try
 
             ' The copy to the standalone service happens only on this path. A result produced by
             ' the second lambda is not sent to the main service.
             Return ApiService.MakeApiCall(Function()
-                                              Dim resultado As String = Globales.Ws.CreateComprobanteRetencionISLR(codOperacion, cmprRetencion, cmprAsociado, numDocm, codContrib, fechaEmis, mtoBascnt, mtoRetenc, porcRet, numFact)
+                                              Dim resultado As String = Globales.Ws.CreateComprobanteRetencionISLR(NumDoc, TipoDoc, Comprobante, CodCaja, CodApertura, FechaCompRet, MontoRetencionDoc, MontoRetencionADevolver, TasaUsd, Usuario)
                                               If resultado = "0" Then
                                                   ' The caller can see "0" while the standalone copy
                                                   ' is still pending, or after it has failed silently.
                                                   Task.Run(Sub()
                                                                Try
-                                                                   Globales.WsSTDA.CreateComprobanteRetencionISLR(codOperacion, cmprRetencion, cmprAsociado, numDocm, codContrib, fechaEmis, mtoBascnt, mtoRetenc, porcRet, numFact)
+                                                                   Globales.WsSTDA.CreateComprobanteRetencionISLR(NumDoc, TipoDoc, Comprobante, CodCaja, CodApertura, FechaCompRet, MontoRetencionDoc, MontoRetencionADevolver, TasaUsd, Usuario)
                                                                Catch exReplica As Exception
                                                                End Try
                                                            End Sub)
@@ -242,11 +242,11 @@ Partial Public Class WSProxySTDA
 
 #Region "Retenciones Municipales"
 
-    Public Overloads Function GetDocumentosPorComprobanteRetMunicipal(ByVal cmprRet As String) As System.Data.DataSet
+    Public Overloads Function GetDocumentosPorComprobanteRetMunicipal(ByVal CodCaja As String) As System.Data.DataSet
         Dim apicall = NORVALOR.GenerateLog("GetDocumentosPorComprobanteRetMunicipal")
         Try
 
-            Return ApiService.MakeApiCall(Function() Globales.Ws.GetDocumentosPorComprobanteRetMunicipal(cmprRet), Function() Globales.WsSTDA.GetDocumentosPorComprobanteRetMunicipal(cmprRet), ApiService.GetCurrentMethodAndClass)
+            Return ApiService.MakeApiCall(Function() Globales.Ws.GetDocumentosPorComprobanteRetMunicipal(CodCaja), Function() Globales.WsSTDA.GetDocumentosPorComprobanteRetMunicipal(CodCaja), ApiService.GetCurrentMethodAndClass)
 
         Catch ex As Exception
             Throw ex
@@ -259,20 +259,20 @@ Partial Public Class WSProxySTDA
     ''' This is the municipal variant of the same write. It has the same "0" rule, background copy,
     ''' and exception on any other reply.
     ''' </summary>
-    Public Overloads Function [CreateComprobanteRetencionMunicipal](ByVal codOperacion As String, ByVal cmprRetencion As String, ByVal cmprAsociado As String, ByVal numDocm As String, ByVal codContrib As String, ByVal fechaEmis As DateTime, ByVal mtoBascnt As Decimal, ByVal mtoRetenc As Decimal, ByVal porcRet As Decimal, ByVal numFact As String) As String
+    Public Overloads Function [CreateComprobanteRetencionMunicipal](ByVal NumDoc As String, ByVal TipoDoc As String, ByVal Comprobante As String, ByVal CodCaja As String, ByVal CodApertura As String, ByVal FechaCompRet As DateTime, ByVal MontoRetencionDoc As Decimal, ByVal MontoRetencionADevolver As Decimal, ByVal TasaUsd As Decimal, ByVal Usuario As String) As String
         Dim apicall = NORVALOR.GenerateLog("CreateComprobanteRetencionMunicipal")
         Try
 
             ' Only this primary path sends the background copy to WsSTDA.
             Return ApiService.MakeApiCall(Function()
-                                              Dim resultado As String = Globales.Ws.CreateComprobanteRetencionMunicipal(codOperacion, cmprRetencion, cmprAsociado, numDocm, codContrib, fechaEmis, mtoBascnt, mtoRetenc, porcRet, numFact)
+                                              Dim resultado As String = Globales.Ws.CreateComprobanteRetencionMunicipal(NumDoc, TipoDoc, Comprobante, CodCaja, CodApertura, FechaCompRet, MontoRetencionDoc, MontoRetencionADevolver, TasaUsd, Usuario)
                                               If resultado = "0" Then
                                                   ' This task is not awaited, and its failure is
                                                   ' swallowed, so success here does not prove the
                                                   ' standalone service holds the receipt.
                                                   Task.Run(Sub()
                                                                Try
-                                                                   Globales.WsSTDA.CreateComprobanteRetencionMunicipal(codOperacion, cmprRetencion, cmprAsociado, numDocm, codContrib, fechaEmis, mtoBascnt, mtoRetenc, porcRet, numFact)
+                                                                   Globales.WsSTDA.CreateComprobanteRetencionMunicipal(NumDoc, TipoDoc, Comprobante, CodCaja, CodApertura, FechaCompRet, MontoRetencionDoc, MontoRetencionADevolver, TasaUsd, Usuario)
                                                                Catch exReplica As Exception
                                                                End Try
                                                            End Sub)
@@ -308,11 +308,11 @@ Partial Public Class WSProxySTDA
         End Try
     End Function
 
-    Public Overloads Function GetRetencionAllByTipoRet(ByVal tipoRet As String, ByVal cod As String) As System.Data.DataSet
+    Public Overloads Function GetRetencionAllByTipoRet(ByVal tipoRet As String, ByVal TipoContribuyente As String) As System.Data.DataSet
         Dim apicall = NORVALOR.GenerateLog("GetRetencionAllByTipoRet")
         Try
 
-            Return ApiService.MakeApiCall(Function() Globales.Ws.GetRetencionAllByTipoRet(tipoRet, cod), Function() Globales.WsSTDA.GetRetencionAllByTipoRet(tipoRet, cod), ApiService.GetCurrentMethodAndClass)
+            Return ApiService.MakeApiCall(Function() Globales.Ws.GetRetencionAllByTipoRet(tipoRet, TipoContribuyente), Function() Globales.WsSTDA.GetRetencionAllByTipoRet(tipoRet, TipoContribuyente), ApiService.GetCurrentMethodAndClass)
 
         Catch ex As Exception
             Throw ex
@@ -325,11 +325,11 @@ Partial Public Class WSProxySTDA
 
 #Region "Cliente Retenciones"
 
-    Public Overloads Function GetRetencionAllByCodCliente(ByVal tipoRet As String, ByVal codCliente As String) As System.Data.DataSet
+    Public Overloads Function GetRetencionAllByCodCliente(ByVal CodCliente As String, ByVal TipoRet As String) As System.Data.DataSet
         Dim apicall = NORVALOR.GenerateLog("GetRetencionAllByCodCliente")
         Try
 
-            Return ApiService.MakeApiCall(Function() Globales.Ws.GetRetencionAllByCodCliente(tipoRet, codCliente), Function() Globales.WsSTDA.GetRetencionAllByCodCliente(tipoRet, codCliente), ApiService.GetCurrentMethodAndClass)
+            Return ApiService.MakeApiCall(Function() Globales.Ws.GetRetencionAllByCodCliente(CodCliente, TipoRet), Function() Globales.WsSTDA.GetRetencionAllByCodCliente(CodCliente, TipoRet), ApiService.GetCurrentMethodAndClass)
 
         Catch ex As Exception
             Throw ex
@@ -366,11 +366,11 @@ Partial Public Class WSProxySTDA
             NORVALOR.UpdateLog(apicall)
         End Try
     End Function
-    Public Overloads Function GetCajaSelect(ByVal usuario As String) As System.Data.DataSet
+    Public Overloads Function GetCajaSelect(ByVal CodCaja As String) As System.Data.DataSet
         Dim apicall = NORVALOR.GenerateLog("GetCajaSelect")
         Try
 
-            Return ApiService.MakeApiCall(Function() Globales.Ws.GetCajaSelect(usuario), Function() Globales.WsSTDA.GetCajaSelect(usuario), ApiService.GetCurrentMethodAndClass)
+            Return ApiService.MakeApiCall(Function() Globales.Ws.GetCajaSelect(CodCaja), Function() Globales.WsSTDA.GetCajaSelect(CodCaja), ApiService.GetCurrentMethodAndClass)
 
         Catch ex As Exception
             Throw ex
@@ -478,11 +478,11 @@ Partial Public Class WSProxySTDA
 
 #Region "Correo"
 
-    Public Overloads Function GetCorreoNotificacion(ByVal codCaja As String) As System.Data.DataSet
+    Public Overloads Function GetCorreoNotificacion(ByVal Caso As String) As System.Data.DataSet
         Dim apicall = NORVALOR.GenerateLog("GetCorreoNotificacion")
         Try
 
-            Return ApiService.MakeApiCall(Function() Globales.Ws.GetCorreoNotificacion(codCaja), Function() Globales.WsSTDA.GetCorreoNotificacion(codCaja), ApiService.GetCurrentMethodAndClass)
+            Return ApiService.MakeApiCall(Function() Globales.Ws.GetCorreoNotificacion(Caso), Function() Globales.WsSTDA.GetCorreoNotificacion(Caso), ApiService.GetCurrentMethodAndClass)
 
         Catch ex As Exception
             Throw ex
@@ -495,11 +495,11 @@ Partial Public Class WSProxySTDA
 
 #Region "MensajeriaSMS"
 
-    Public Overloads Function GetNumerosNotificacionSMS(ByVal codCaja As String) As System.Data.DataSet
+    Public Overloads Function GetNumerosNotificacionSMS(ByVal Caso As String) As System.Data.DataSet
         Dim apicall = NORVALOR.GenerateLog("GetNumerosNotificacionSMS")
         Try
 
-            Return ApiService.MakeApiCall(Function() Globales.Ws.GetNumerosNotificacionSMS(codCaja), Function() Globales.WsSTDA.GetNumerosNotificacionSMS(codCaja), ApiService.GetCurrentMethodAndClass)
+            Return ApiService.MakeApiCall(Function() Globales.Ws.GetNumerosNotificacionSMS(Caso), Function() Globales.WsSTDA.GetNumerosNotificacionSMS(Caso), ApiService.GetCurrentMethodAndClass)
 
         Catch ex As Exception
             Throw ex
@@ -517,11 +517,11 @@ Partial Public Class WSProxySTDA
     ''' Login, DataUserLogin and HasAccessFRONT can each be answered by either service. The second
     ''' lambda only gives the same outcome if the user's data exists on the standalone service too.
     ''' </summary>
-    Public Overloads Function Login(ByVal user As String) As System.Data.DataSet
+    Public Overloads Function Login(ByVal Pass As String) As System.Data.DataSet
         Dim apicall = NORVALOR.GenerateLog("Login")
         Try
 
-            Return ApiService.MakeApiCall(Function() Globales.Ws.Login(user), Function() Globales.WsSTDA.Login(user), ApiService.GetCurrentMethodAndClass)
+            Return ApiService.MakeApiCall(Function() Globales.Ws.Login(Pass), Function() Globales.WsSTDA.Login(Pass), ApiService.GetCurrentMethodAndClass)
 
         Catch ex As Exception
             Throw ex
@@ -530,11 +530,11 @@ Partial Public Class WSProxySTDA
         End Try
     End Function
 
-    Public Overloads Function DataUserLogin(ByVal user As String) As System.Data.DataSet
+    Public Overloads Function DataUserLogin(ByVal Pass As String) As System.Data.DataSet
         Dim apicall = NORVALOR.GenerateLog("DataUserLogin")
         Try
 
-            Return ApiService.MakeApiCall(Function() Globales.Ws.DataUserLogin(user), Function() Globales.WsSTDA.DataUserLogin(user), ApiService.GetCurrentMethodAndClass)
+            Return ApiService.MakeApiCall(Function() Globales.Ws.DataUserLogin(Pass), Function() Globales.WsSTDA.DataUserLogin(Pass), ApiService.GetCurrentMethodAndClass)
 
         Catch ex As Exception
             Throw ex
@@ -589,11 +589,11 @@ Partial Public Class WSProxySTDA
 
 #Region "Metodo de imagenes"
 
-    Public Overloads Function GetImagenArticulo(ByVal codigoarticulo As String, ByVal Almacen As String) As String
+    Public Overloads Function GetImagenArticulo(ByVal Codigo As String, ByVal CodListaPrecio As String) As String
         Dim apicall = NORVALOR.GenerateLog("GetImagenArticulo")
         Try
 
-            Return ApiService.MakeApiCall(Function() Globales.Ws.GetImagenArticulo(codigoarticulo, Almacen), Function() Globales.WsSTDA.GetImagenArticulo(codigoarticulo, Almacen), ApiService.GetCurrentMethodAndClass)
+            Return ApiService.MakeApiCall(Function() Globales.Ws.GetImagenArticulo(Codigo, CodListaPrecio), Function() Globales.WsSTDA.GetImagenArticulo(Codigo, CodListaPrecio), ApiService.GetCurrentMethodAndClass)
 
         Catch ex As Exception
             Throw ex
@@ -620,11 +620,11 @@ Partial Public Class WSProxySTDA
 #End Region
 
 #Region "Info App POS"
-    Public Overloads Function GetInfoAppPOS(ByVal ip_pc As String) As System.Data.DataSet
+    Public Overloads Function GetInfoAppPOS(ByVal Caso As String) As System.Data.DataSet
         Dim apicall = NORVALOR.GenerateLog("GetInfoAppPOS")
         Try
 
-            Return ApiService.MakeApiCall(Function() Globales.Ws.GetInfoAppPOS(ip_pc), Function() Globales.WsSTDA.GetInfoAppPOS(ip_pc), ApiService.GetCurrentMethodAndClass)
+            Return ApiService.MakeApiCall(Function() Globales.Ws.GetInfoAppPOS(Caso), Function() Globales.WsSTDA.GetInfoAppPOS(Caso), ApiService.GetCurrentMethodAndClass)
 
         Catch ex As Exception
             Throw ex
@@ -637,11 +637,11 @@ Partial Public Class WSProxySTDA
 
 #Region "Funciones para Whatsapp"
 
-    Public Overloads Function GetInfoPlantillaWhsApp(ByVal doc_sap As String) As System.Data.DataSet
+    Public Overloads Function GetInfoPlantillaWhsApp(ByVal Caso As String) As System.Data.DataSet
         Dim apicall = NORVALOR.GenerateLog("GetInfoPlantillaWhsApp")
         Try
 
-            Return ApiService.MakeApiCall(Function() Globales.Ws.GetInfoPlantillaWhsApp(doc_sap), Function() Globales.WsSTDA.GetInfoPlantillaWhsApp(doc_sap), ApiService.GetCurrentMethodAndClass)
+            Return ApiService.MakeApiCall(Function() Globales.Ws.GetInfoPlantillaWhsApp(Caso), Function() Globales.WsSTDA.GetInfoPlantillaWhsApp(Caso), ApiService.GetCurrentMethodAndClass)
 
         Catch ex As Exception
             Throw ex
@@ -691,11 +691,11 @@ Partial Public Class WSProxySTDA
     ''' reaches WsSTDA only when MakeApiCall runs the second lambda. The same applies to the other
     ''' audit methods below.
     ''' </summary>
-    Public Overloads Function [CreateAuditoria](ByVal numcaja As String, ByVal fechapertura As DateTime, ByVal e_itv As String, ByVal s_itv As String, ByVal t_itv As String, ByVal cant_star As String) As String
+    Public Overloads Function [CreateAuditoria](ByVal IdUsuario As String, ByVal Fecha As DateTime, ByVal Modulo As String, ByVal Accion As String, ByVal TipoAccion As String, ByVal AprobadoPor As String) As String
         Dim apicall = NORVALOR.GenerateLog("CreateAuditoria")
         Try
 
-            Return ApiService.MakeApiCall(Function() Globales.Ws.CreateAuditoria(numcaja, fechapertura, e_itv, s_itv, t_itv, cant_star), Function() Globales.WsSTDA.CreateAuditoria(numcaja, fechapertura, e_itv, s_itv, t_itv, cant_star), ApiService.GetCurrentMethodAndClass)
+            Return ApiService.MakeApiCall(Function() Globales.Ws.CreateAuditoria(IdUsuario, Fecha, Modulo, Accion, TipoAccion, AprobadoPor), Function() Globales.WsSTDA.CreateAuditoria(IdUsuario, Fecha, Modulo, Accion, TipoAccion, AprobadoPor), ApiService.GetCurrentMethodAndClass)
 
         Catch ex As Exception
             Throw ex
@@ -711,11 +711,11 @@ Partial Public Class WSProxySTDA
     ''' There is no reply check and no background copy, so the record is stored on whichever service
     ''' handles the call.
     ''' </summary>
-    Public Overloads Function [CreateAuditoriaVentasFueraExistencia](ByVal numcaja As String, ByVal codarticulo As String, ByVal desarticulo As String, ByVal usuario As String, ByVal Almacen As String, ByVal umedida As String, ByVal cantidad As Decimal, ByVal existencia As Decimal, ByVal fechatransaccion As DateTime, ByVal hora_transaccion As String, ByVal cotteo_venta As String, ByVal documeno_venta As String) As String
+    Public Overloads Function [CreateAuditoriaVentasFueraExistencia](ByVal IdUsuario As String, ByVal Sucursal As String, ByVal NroDocumento As String, ByVal CodBarra As String, ByVal Almacen As String, ByVal Descripcion As String, ByVal cantidad As Decimal, ByVal existencia As Decimal, ByVal Fecha As DateTime, ByVal AprobadoPor As String, ByVal Modulo As String, ByVal CodArticulo As String) As String
         Dim apicall = NORVALOR.GenerateLog("CreateAuditoriaVentasFueraExistencia")
         Try
 
-            Return ApiService.MakeApiCall(Function() Globales.Ws.CreateAuditoriaVentasFueraExistencia(numcaja, codarticulo, desarticulo, usuario, umedida, cantidad, existencia, fechatransaccion, hora_transaccion, cotteo_venta, documeno_venta), Function() Globales.WsSTDA.CreateAuditoriaVentasFueraExistencia(numcaja, codarticulo, desarticulo, usuario, umedida, cantidad, existencia, fechatransaccion, hora_transaccion, cotteo_venta, documeno_venta), ApiService.GetCurrentMethodAndClass)
+            Return ApiService.MakeApiCall(Function() Globales.Ws.CreateAuditoriaVentasFueraExistencia(IdUsuario, Sucursal, NroDocumento, CodBarra, Descripcion, cantidad, existencia, Fecha, AprobadoPor, Modulo, CodArticulo), Function() Globales.WsSTDA.CreateAuditoriaVentasFueraExistencia(IdUsuario, Sucursal, NroDocumento, CodBarra, Descripcion, cantidad, existencia, Fecha, AprobadoPor, Modulo, CodArticulo), ApiService.GetCurrentMethodAndClass)
 
         Catch ex As Exception
             Throw ex
@@ -725,14 +725,13 @@ Partial Public Class WSProxySTDA
     End Function
 
     ''' <summary>
-    ''' fechat is a String and goes to both services unchanged, so both must accept the same text
-    ''' format.
+    ''' NroDocumento is a String and goes to both services unchanged.
     ''' </summary>
-    Public Overloads Function [DeleteAuditoriaVentasExis](ByVal itemcode As String, ByVal fechat As String) As String
+    Public Overloads Function [DeleteAuditoriaVentasExis](ByVal IdUsuario As String, ByVal NroDocumento As String) As String
         Dim apicall = NORVALOR.GenerateLog("DeleteAuditoriaVentasExis")
         Try
 
-            Return ApiService.MakeApiCall(Function() Globales.Ws.DeleteAuditoriaVentasExis(itemcode, fechat), Function() Globales.WsSTDA.DeleteAuditoriaVentasExis(itemcode, fechat), ApiService.GetCurrentMethodAndClass)
+            Return ApiService.MakeApiCall(Function() Globales.Ws.DeleteAuditoriaVentasExis(IdUsuario, NroDocumento), Function() Globales.WsSTDA.DeleteAuditoriaVentasExis(IdUsuario, NroDocumento), ApiService.GetCurrentMethodAndClass)
 
         Catch ex As Exception
             Throw ex
@@ -749,11 +748,11 @@ Partial Public Class WSProxySTDA
     ''' There is no reply check or background copy, so the rating is stored only where the call is
     ''' handled.
     ''' </summary>
-    Public Overloads Function [CreateAuditoriaCalificacionAutopago](ByVal idTransSitef As String, ByVal fechaTransSitef As DateTime, ByVal numCaja As String, ByVal calificacion As String, ByVal usuario As String, ByVal opcion As String) As String
+    Public Overloads Function [CreateAuditoriaCalificacionAutopago](ByVal IdUsuario As String, ByVal Fecha As DateTime, ByVal Modulo As String, ByVal Valor As String, ByVal Cedula As String, ByVal Cliente As String) As String
         Dim apicall = NORVALOR.GenerateLog("CreateAuditoriaCalificacionAutopago")
         Try
 
-            Return ApiService.MakeApiCall(Function() Globales.Ws.CreateAuditoriaCalificacionAutopago(idTransSitef, fechaTransSitef, numCaja, calificacion, usuario, opcion), Function() Globales.WsSTDA.CreateAuditoriaCalificacionAutopago(idTransSitef, fechaTransSitef, numCaja, calificacion, usuario, opcion), ApiService.GetCurrentMethodAndClass)
+            Return ApiService.MakeApiCall(Function() Globales.Ws.CreateAuditoriaCalificacionAutopago(IdUsuario, Fecha, Modulo, Valor, Cedula, Cliente), Function() Globales.WsSTDA.CreateAuditoriaCalificacionAutopago(IdUsuario, Fecha, Modulo, Valor, Cedula, Cliente), ApiService.GetCurrentMethodAndClass)
 
         Catch ex As Exception
             Throw ex
@@ -767,14 +766,14 @@ Partial Public Class WSProxySTDA
 #Region "FUNCIONES PARA AUDITORIA DETALLADA"
 
     ''' <summary>
-    ''' monto and fechatransaccion are Strings passed through unchanged, and nothing here parses or
+    ''' TipoAccion and ValorAnterior are Strings passed through unchanged, and nothing here parses or
     ''' checks them.
     ''' </summary>
-    Public Overloads Function [CreateAuditoriaDetallada](ByVal num_doc As String, ByVal cod_trans As String, ByVal usuario As String, ByVal num_caja As String, ByVal desc_transac As String, ByVal monto As String, ByVal fechatransaccion As String, ByVal hora_transac As String, ByVal num_doc_cont As String, ByVal asesor As String) As String
+    Public Overloads Function [CreateAuditoriaDetallada](ByVal IdUsuario As String, ByVal NombreEquipo As String, ByVal IPCliente As String, ByVal Modulo As String, ByVal Accion As String, ByVal TipoAccion As String, ByVal ValorAnterior As String, ByVal ValorNuevo As String, ByVal AprobadoPor As String, ByVal DetallesExtra As String) As String
         Dim apicall = NORVALOR.GenerateLog("CreateAuditoriaDetallada")
         Try
 
-            Return ApiService.MakeApiCall(Function() Globales.Ws.CreateAuditoriaDetallada(num_doc, cod_trans, usuario, num_caja, desc_transac, monto, fechatransaccion, hora_transac, num_doc_cont, asesor), Function() Globales.WsSTDA.CreateAuditoriaDetallada(num_doc, cod_trans, usuario, num_caja, desc_transac, monto, fechatransaccion, hora_transac, num_doc_cont, asesor), ApiService.GetCurrentMethodAndClass)
+            Return ApiService.MakeApiCall(Function() Globales.Ws.CreateAuditoriaDetallada(IdUsuario, NombreEquipo, IPCliente, Modulo, Accion, TipoAccion, ValorAnterior, ValorNuevo, AprobadoPor, DetallesExtra), Function() Globales.WsSTDA.CreateAuditoriaDetallada(IdUsuario, NombreEquipo, IPCliente, Modulo, Accion, TipoAccion, ValorAnterior, ValorNuevo, AprobadoPor, DetallesExtra), ApiService.GetCurrentMethodAndClass)
 
         Catch ex As Exception
             Throw ex
@@ -805,21 +804,21 @@ Partial Public Class WSProxySTDA
     ''' the primary call, the background copy and the second lambda. Adding or reordering one means
     ''' editing all three.
     ''' </summary>
-    Public Overloads Function [CreateUpdateRespuestaMerchant](ByVal codTerminal As String, ByVal codAfiliado As String, ByVal codResp As String, ByVal mensajeResp As String, ByVal numSeq As String, ByVal batch As String, ByVal numTrans As String, ByVal moneda As String, ByVal totalTrans As String, ByVal tax As String, ByVal tip As String, ByVal autorizacion As String, ByVal refer As String, ByVal cardTerminalID As String, ByVal cardHolderName As String, ByVal applicationLabel As String, ByVal aid As String, ByVal transactionDate As String, ByVal fecha_hora As String, ByVal num_reverso As String, ByVal cod_reverso As String, ByVal usuario As String, ByVal numcaja As String, ByVal idTransSitef As String, ByVal fechaTransSitef As String) As String
+    Public Overloads Function [CreateUpdateRespuestaMerchant](ByVal CodRespuesta As String, ByVal MensajeRespuesta As String, ByVal NumSeq As String, ByVal NumeroTarjeta As String, ByVal Cedula As String, ByVal MontoTransaccion As String, ByVal TipoCuenta As String, ByVal TipoTarjeta As String, ByVal FechaTransaccion As String, ByVal HoraTransaccion As String, ByVal TerminalVirtual As String, ByVal TipoTransaccion As String, ByVal NumeroAutorizacion As String, ByVal CodigoAfiliacion As String, ByVal Tid As String, ByVal NumeroReferencia As String, ByVal NombreAutorizador As String, ByVal CodigoAdquiriente As String, ByVal NumeroLote As String, ByVal TipoProducto As String, ByVal TipoMoneda As String, ByVal DescrMoneda As String, ByVal TipoCriptomoneda As String, ByVal DescrCriptomoneda As String, ByVal MontoCriptomoneda As String) As String
         Dim apicall = NORVALOR.GenerateLog("CreateUpdateRespuestaMerchant")
         Try
 
             ' The success rule and copy are the same as the withholding writes. Only the primary
             ' path copies to WsSTDA, and only when the reply is "0".
             Return ApiService.MakeApiCall(Function()
-                                              Dim resultado As String = Globales.Ws.CreateUpdateRespuestaMerchant(codTerminal, codAfiliado, codResp, mensajeResp, numSeq, batch, numTrans, moneda, totalTrans, tax, tip, autorizacion, refer, cardTerminalID, cardHolderName, applicationLabel, aid, transactionDate, fecha_hora, num_reverso, cod_reverso, usuario, numcaja, idTransSitef, fechaTransSitef)
+                                              Dim resultado As String = Globales.Ws.CreateUpdateRespuestaMerchant(CodRespuesta, MensajeRespuesta, NumSeq, NumeroTarjeta, Cedula, MontoTransaccion, TipoCuenta, TipoTarjeta, FechaTransaccion, HoraTransaccion, TerminalVirtual, TipoTransaccion, NumeroAutorizacion, CodigoAfiliacion, Tid, NumeroReferencia, NombreAutorizador, CodigoAdquiriente, NumeroLote, TipoProducto, TipoMoneda, DescrMoneda, TipoCriptomoneda, DescrCriptomoneda, MontoCriptomoneda)
                                               If resultado = "0" Then
                                                   ' The task is not awaited, and its exception is
                                                   ' swallowed. The caller can get "0" while the
                                                   ' standalone service never receives this response.
                                                   Task.Run(Sub()
                                                                Try
-                                                                   Globales.WsSTDA.CreateUpdateRespuestaMerchant(codTerminal, codAfiliado, codResp, mensajeResp, numSeq, batch, numTrans, moneda, totalTrans, tax, tip, autorizacion, refer, cardTerminalID, cardHolderName, applicationLabel, aid, transactionDate, fecha_hora, num_reverso, cod_reverso, usuario, numcaja, idTransSitef, fechaTransSitef)
+                                                                   Globales.WsSTDA.CreateUpdateRespuestaMerchant(CodRespuesta, MensajeRespuesta, NumSeq, NumeroTarjeta, Cedula, MontoTransaccion, TipoCuenta, TipoTarjeta, FechaTransaccion, HoraTransaccion, TerminalVirtual, TipoTransaccion, NumeroAutorizacion, CodigoAfiliacion, Tid, NumeroReferencia, NombreAutorizador, CodigoAdquiriente, NumeroLote, TipoProducto, TipoMoneda, DescrMoneda, TipoCriptomoneda, DescrCriptomoneda, MontoCriptomoneda)
                                                                Catch exReplica As Exception
                                                                End Try
                                                            End Sub)
@@ -841,11 +840,11 @@ Partial Public Class WSProxySTDA
 #End Region
 
 #Region "ECOMMERCE"
-    Public Overloads Function [GetFacturasApiEcommerce](ByVal usuario As Integer) As String
+    Public Overloads Function [GetFacturasApiEcommerce](ByVal Sucursal As Integer) As String
         Dim apicall = NORVALOR.GenerateLog("GetFacturasApiEcommerce")
         Try
 
-            Return ApiService.MakeApiCall(Function() Globales.Ws.GetFacturasApiEcommerce(usuario), Function() Globales.WsSTDA.GetFacturasApiEcommerce(usuario), ApiService.GetCurrentMethodAndClass)
+            Return ApiService.MakeApiCall(Function() Globales.Ws.GetFacturasApiEcommerce(Sucursal), Function() Globales.WsSTDA.GetFacturasApiEcommerce(Sucursal), ApiService.GetCurrentMethodAndClass)
 
         Catch ex As Exception
             Throw ex
@@ -854,11 +853,11 @@ Partial Public Class WSProxySTDA
         End Try
     End Function
 
-    Public Overloads Function GetPagosEsperaEcommerce(ByVal Num_Caja As String) As System.Data.DataSet
+    Public Overloads Function GetPagosEsperaEcommerce(ByVal NumFactura As String) As System.Data.DataSet
         Dim apicall = NORVALOR.GenerateLog("GetPagosEsperaEcommerce")
         Try
 
-            Return ApiService.MakeApiCall(Function() Globales.Ws.GetPagosEsperaEcommerce(Num_Caja), Function() Globales.WsSTDA.GetPagosEsperaEcommerce(Num_Caja), ApiService.GetCurrentMethodAndClass)
+            Return ApiService.MakeApiCall(Function() Globales.Ws.GetPagosEsperaEcommerce(NumFactura), Function() Globales.WsSTDA.GetPagosEsperaEcommerce(NumFactura), ApiService.GetCurrentMethodAndClass)
 
         Catch ex As Exception
             Throw ex
@@ -870,11 +869,11 @@ Partial Public Class WSProxySTDA
 #End Region
 
 #Region "Token"
-    Public Overloads Function GetToken(ByVal user As String) As String
+    Public Overloads Function GetToken(ByVal Pass As String) As String
         Dim apicall = NORVALOR.GenerateLog("GetToken")
         Try
 
-            Return ApiService.MakeApiCall(Function() Globales.Ws.GetToken(user), Function() Globales.WsSTDA.GetToken(user), ApiService.GetCurrentMethodAndClass)
+            Return ApiService.MakeApiCall(Function() Globales.Ws.GetToken(Pass), Function() Globales.WsSTDA.GetToken(Pass), ApiService.GetCurrentMethodAndClass)
 
         Catch ex As Exception
             Throw ex
