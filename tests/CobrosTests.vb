@@ -128,7 +128,7 @@ Public Class CobrosTests
                                            Buscar(f, Marta, "FC00000104")
                                            f.Btn_guardar.PerformClick()
                                        End Sub)
-        Pagos2Tests.VueltoEnEfectivo(Sub(m) ofrecido = m)
+        PagosFormasTests.VueltoEnEfectivo(Sub(m) ofrecido = m)
         Responder(Of Frm_PagoCred)(Sub(f)
                                        f.Btn_Efectivo.PerformClick()
                                        f.Txt_Monto.Text = FormatNumber(300, 2)

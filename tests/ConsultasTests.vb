@@ -270,11 +270,11 @@ Public Class ConsultasTests
                                                    t.Cbo_BancoDestinatario.SelectedIndex = 0
                                                    t.Btn_procesar.PerformClick()
                                                End Sub)
-        EnUi(Sub() Pagos2Tests.Pasarela("S"))
+        EnUi(Sub() PagosFormasTests.Pasarela("S"))
         Try
             Fidelizacion(Principal, Keys.F3)
         Finally
-            EnUi(Sub() Pagos2Tests.Pasarela(""))
+            EnUi(Sub() PagosFormasTests.Pasarela(""))
         End Try
         Assert.True(total = FormatNumber(1, 2), String.Join("|", Mensajes))
     End Sub

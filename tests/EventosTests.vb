@@ -153,7 +153,7 @@ Public Class EventosTests
     <Fact>
     Public Sub ElDetalleDeMonedaExtranjeraDelArqueoXSumaSusPagos()
         Dim p As Frm_Main = IniciarCaja()
-        Pagos2Tests.SinDonativoNiCopias()
+        PagosFormasTests.SinDonativoNiCopias()
         Responder(Of Frm_EfectivoOM)(Sub(om)
                                          om.Txt_Montous.Text = FormatNumber(1, 2)
                                          Tecla(om, "Txt_Montous_KeyDown", Keys.Enter, om.Txt_Montous)
@@ -191,7 +191,7 @@ Public Class EventosTests
                      ConfigPOS.ImprimirDocAuto = auto
                  End Try
              End Sub)
-        Assert.True(Pagos2Tests.Lineas(numero).Count(Function(l) CStr(l("TipoCobro")) = "Efectivo OM") = 1, String.Join("|", Mensajes))
+        Assert.True(PagosFormasTests.Lineas(numero).Count(Function(l) CStr(l("TipoCobro")) = "Efectivo OM") = 1, String.Join("|", Mensajes))
         Dim filas As Integer, montos As Decimal, montosOM As Decimal, total As String = "", totalOM As String = ""
         EnUi(Sub()
                  QuitarCargaDe(EVSAZA.My.MyProject.Forms.Frm_ArqueoCaja_X)

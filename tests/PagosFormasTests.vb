@@ -2,7 +2,7 @@
 ' register takes by hand (cash by notes, foreign cash, cheque, food cards, coupons, other tenders),
 ' with change; as PagosTests, the register prints on "PrinterX" and the invoice is checked on the
 ' stand-in server with its payments.
-Public Class Pagos2Tests
+Public Class PagosFormasTests
     Private ReadOnly P As Frm_Main
 
     Public Sub New()

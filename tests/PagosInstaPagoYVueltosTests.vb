@@ -2,7 +2,7 @@
 ' change given by transfer or mobile payment through Frm_Vueltos: through InstaPago, Sitef or a foreign
 ' transfer. InstaPago's terminal and web APIs are the stand-in stubs/Pasarelas (EVSAZA_INSTAPAGO_URL
 ' points the APIs there); each invoice is checked on the stand-in server with its payments and change.
-Public Class Pagos5Tests
+Public Class PagosInstaPagoYVueltosTests
     Private ReadOnly P As Frm_Main
 
     Public Sub New()
@@ -15,7 +15,7 @@ Public Class Pagos5Tests
                  P.Reiniciar()
              End Sub)
         ' No donation and no voucher copies; each method's selector takes the gateway.
-        Pagos2Tests.SinDonativoNiCopias()
+        PagosFormasTests.SinDonativoNiCopias()
         Respuestas.Add(Function(f)
                            If Not f.GetType().Name.StartsWith("Frm_SelectorTipo") Then Return False
                            CType(f.Controls.Find("Btn_PasarelaPago", True)(0), Button).PerformClick()
@@ -33,7 +33,7 @@ Public Class Pagos5Tests
     ' Customer V12345678 buys some articles, paid on "PrinterX" with the register on the given gateway
     ' ("I" InstaPago, "S" Sitef) as the action says; hands back the invoice number.
     Private Function Vender(articulos As Integer, tipo As String, accion As Action(Of Frm_Pago)) As String
-        Return Pagos2Tests.Vender(P, articulos, tipo, accion)
+        Return PagosFormasTests.Vender(P, articulos, tipo, accion)
     End Function
 
     Private Shared Function Vueltos(numero As String) As DataRow()
@@ -96,11 +96,11 @@ Public Class Pagos5Tests
                                                   For Each b In {f.Btn_TarjetaDebito, f.Btn_PagoMovil, f.Btn_Transferencia, f.Btn_TransferenciaOM, f.Btn_Cashea, f.Btn_PagoRapidoOM}
                                                       b.PerformClick()
                                                   Next
-                                                  Pagos2Tests.Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
+                                                  PagosFormasTests.Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
                                               End Sub)
         ' Only the gateway's approvals and the Cashea order's creation and confirmation on saving are shown.
         Assert.True(Mensajes.Count = 8 AndAlso Mensajes.All(Function(m) m.Contains("satisfactoriamente") OrElse m.StartsWith("Orden")), String.Join("|", Mensajes))
-        Dim l As DataRow() = Pagos2Tests.Lineas(numero)
+        Dim l As DataRow() = PagosFormasTests.Lineas(numero)
         Assert.Equal(6, l.Length)
         Assert.Equal({"Tarjeta débito", "Pago móvil", "Transferencia", "Transferencia OM", "Cashea", "Efectivo OM"}, l.Select(Function(x) CStr(x("TipoCobro"))))
         Assert.Equal(refs, {l(1)("NTransaccion"), l(2)("NTransaccion"), l(3)("NTransaccion")})
@@ -150,7 +150,7 @@ Public Class Pagos5Tests
                                                End Sub)
         Dim numero As String = Vender(3, "S", Sub(f)
                                                   f.Btn_PagoRapidoOM.PerformClick()
-                                                  Pagos2Tests.Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
+                                                  PagosFormasTests.Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
                                               End Sub)
         Dim dv As DataRow() = Vueltos(numero)
         Assert.True(dv.Length = 3, String.Join("|", Mensajes))

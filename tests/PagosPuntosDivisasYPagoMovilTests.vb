@@ -2,7 +2,7 @@
 ' token, a dollar transfer through the MegaSoft terminal, a mobile payment by QR through Sitef or by
 ' hand, and the IGTF a payment in foreign cash gives; the points a loyalty discount spends, and the
 ' balance a gift card and a wallet keep after a sale (issue 28); each sale is checked on the stand-in server.
-Public Class Pagos4Tests
+Public Class PagosPuntosDivisasYPagoMovilTests
     Private ReadOnly P As Frm_Main
 
     Public Sub New()
@@ -13,13 +13,13 @@ Public Class Pagos4Tests
                  Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-VE")
                  P.Reiniciar()
              End Sub)
-        Pagos2Tests.SinDonativoNiCopias()
+        PagosFormasTests.SinDonativoNiCopias()
     End Sub
 
     ' A customer buys some articles paid on "PrinterX" as the action says, the register on the given
     ' gateway ("S" Sitef, "" none); hands back the invoice number.
     Private Function Vender(cliente As String, articulos As Integer, accion As Action(Of Frm_Pago), Optional tipo As String = "") As String
-        Return Pagos2Tests.Vender(P, articulos, tipo, accion, cliente)
+        Return PagosFormasTests.Vender(P, articulos, tipo, accion, cliente)
     End Function
 
 
@@ -27,7 +27,7 @@ Public Class Pagos4Tests
     Private Shared Sub Cerrar(f As Frm_Pago)
         f.Btn_Efectivo.PerformClick()
         f.Btn_Agregar.PerformClick()
-        Pagos2Tests.Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
+        PagosFormasTests.Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
     End Sub
 
     Private Shared Function Puntos(Optional cliente As String = "V26303030") As Decimal
@@ -48,13 +48,13 @@ Public Class Pagos4Tests
                                                    p.Txt_PtosAGastar.Focus()
                                                    p.Txt_PtosAGastar.Text = "200"
                                                    p.btn_aplicar.PerformClick()
-                                                   Pagos2Tests.Tecla(p, "Frm_PagoPtosFidelizacion_KeyDown", Keys.F2)
+                                                   PagosFormasTests.Tecla(p, "Frm_PagoPtosFidelizacion_KeyDown", Keys.F2)
                                                End Sub)
         Dim numero As String = Vender("26303030", 3, Sub(f)
                                                          f.Btn_PuntosFidelidad.PerformClick()
                                                          Cerrar(f)
                                                      End Sub)
-        Dim l As DataRow() = Pagos2Tests.Lineas(numero)
+        Dim l As DataRow() = PagosFormasTests.Lineas(numero)
         Assert.True(l.Length = 2, String.Join("|", Mensajes))
         Assert.Equal({"Puntos Fidelidad", "EFECTIVO"}, l.Select(Function(x) CStr(x("TipoCobro"))))
         Assert.Equal(2D, Math.Round(CDec(l(0)("MontoUSD")), 2))
@@ -106,7 +106,7 @@ Public Class Pagos4Tests
         Dim wallet As Decimal = CDec(TablaServidor("Wallets").Select("CodWallet = 'W-3001'").Single()("SaldoUsd"))
         Dim saldos As New List(Of Decimal)
         VentasTests.Autorizar("9999")
-        Pagos2Tests.GiftCardYWallet(4, 1)
+        PagosFormasTests.GiftCardYWallet(4, 1)
         Dim pagar As Action(Of Frm_Pago) = Sub(f)
                                               f.Btn_GiftCard.PerformClick()
                                               f.Btn_Wallet.PerformClick()
@@ -115,7 +115,7 @@ Public Class Pagos4Tests
                                   pagar(f)
                                   Cerrar(f)
                               End Sub)
-        Pagos2Tests.GiftCardYWallet(tarjeta - 2, wallet - 0.5D, saldos)
+        PagosFormasTests.GiftCardYWallet(tarjeta - 2, wallet - 0.5D, saldos)
         Vender("12345678", 1, pagar)
         Assert.True(saldos.SequenceEqual({tarjeta - 4, wallet - 1}), String.Join("|", Mensajes.Concat(saldos.Select(Function(s) s.ToString()))))
         Assert.Equal(2, Mensajes.Where(Function(m) m.StartsWith("Saldo insuficiente")).Count())
@@ -197,7 +197,7 @@ Public Class Pagos4Tests
         ms.MerchantConectado = False
         ms.TrasfMerchantUsd = False
         ms.ms_url = url
-        Dim l As DataRow() = Pagos2Tests.Lineas(numero)
+        Dim l As DataRow() = PagosFormasTests.Lineas(numero)
         Assert.True(l.Length = 2, String.Join("|", Mensajes))
         Assert.Equal({"Transferencia Merchant", "DOLARES"}, {l(0)("TipoCobro"), l(0)("ComentarioUSD")})
         Assert.Equal(73D, Math.Round(CDec(l(0)("Monto")), 2))
@@ -229,9 +229,9 @@ Public Class Pagos4Tests
         Dim numero As String = Vender("12345678", 2, Sub(f)
                                                          restan = CDec(f.Txt_Restan.Text)
                                                          f.Btn_PagoMovil.PerformClick()
-                                                         Pagos2Tests.Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
+                                                         PagosFormasTests.Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
                                                      End Sub, "S")
-        Dim l As DataRow() = Pagos2Tests.Lineas(numero)
+        Dim l As DataRow() = PagosFormasTests.Lineas(numero)
         Assert.True(l.Length = 1, String.Join("|", Mensajes))
         Assert.Equal({"Pago móvil", referencia}, {l(0)("TipoCobro"), l(0)("NTransaccion")})
         Assert.NotNull(qr)
@@ -261,7 +261,7 @@ Public Class Pagos4Tests
                                                      End Sub)
         EVSAZA.Globales.ConfigEmpresa.IGTF = empresa
         IgtfCaja(caja)
-        Dim l As DataRow() = Pagos2Tests.Lineas(numero)
+        Dim l As DataRow() = PagosFormasTests.Lineas(numero)
         Dim hdr As DataRow = TablaServidor("FacturaHDR").Select($"NumFactura = '{numero}'").Single()
         Assert.True(l.Any(Function(x) CStr(x("TipoCobro")) = "IGTF"), String.Join("|", Mensajes.Concat(l.Select(Function(x) $"{x("TipoCobro")} {x("Monto")}"))))
         Assert.Equal({2.19D, 73D}, {Math.Round(CDec(hdr("MontoIGTF")), 2), Math.Round(CDec(hdr("BaseIGTF")), 2)})
@@ -284,7 +284,7 @@ Public Class Pagos4Tests
         Responder(Of Frm_Autorizacion)(Sub(a) a.Btn_Cancelar.PerformClick())
         Dim numero As String = Vender("12345678", 2, Sub(f)
                                                          f.Btn_PagoMovil.PerformClick()
-                                                         Pagos2Tests.Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
+                                                         PagosFormasTests.Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
                                                      End Sub)
         Responder(Of Frm_CobroFactura)(Sub(f)
                                            CobrosTests.Buscar(f, "V-20999111", "FC00000105")
@@ -295,7 +295,7 @@ Public Class Pagos4Tests
                                        f.Btn_guardar.PerformClick()
                                    End Sub)
         CobrosTests.Opciones(P, Keys.F5)
-        Dim l As DataRow() = Pagos2Tests.Lineas(numero)
+        Dim l As DataRow() = PagosFormasTests.Lineas(numero)
         Assert.Equal({"Pago móvil", "00112233"}, {l.Single()("TipoCobro"), l(0)("NTransaccion")})
         Assert.Equal({"El pago ya ha sido registrado"}, Mensajes)
         Assert.Equal(0D, CobrosTests.Saldo("FC00000105"))
@@ -322,14 +322,14 @@ Public Class Pagos4Tests
                                            r.Txt_Monto.Text = FormatNumber(20000, 2)
                                            r.Btn_Aceptar.PerformClick()
                                        End Sub)
-        Pagos2Tests.VueltoEnEfectivo(Sub(m) vuelto = m)
+        PagosFormasTests.VueltoEnEfectivo(Sub(m) vuelto = m)
         Dim numero As String = Vender("12345678", 1, Sub(f)
                                                          f.Btn_PagoRapidoOM.PerformClick()
-                                                         Pagos2Tests.Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
+                                                         PagosFormasTests.Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
                                                      End Sub)
         EVSAZA.Globales.ConfigEmpresa.IGTF = empresa
         IgtfCaja(caja)
-        Dim igtf As DataRow = Pagos2Tests.Lineas(numero).Single(Function(x) CStr(x("TipoCobro")) = "IGTF")
+        Dim igtf As DataRow = PagosFormasTests.Lineas(numero).Single(Function(x) CStr(x("TipoCobro")) = "IGTF")
         Assert.Equal({130.17D, 130.17D}, {vuelto, Math.Round(CDec(igtf("MontoCambio")), 2)})
     End Sub
 End Class

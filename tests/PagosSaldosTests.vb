@@ -1,7 +1,7 @@
 ' The payment methods of Frm_Pago that draw on balances kept on the server (issue 12, pagos3): the
 ' customer's credit note and advance, and an online order's waiting payments; each sale is checked on the
 ' stand-in server with its payments and the balance it used.
-Public Class Pagos3Tests
+Public Class PagosSaldosTests
     Private ReadOnly P As Frm_Main
 
     Public Sub New()
@@ -11,7 +11,7 @@ Public Class Pagos3Tests
                  Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-VE")
                  P.Reiniciar()
              End Sub)
-        Pagos2Tests.SinDonativoNiCopias()
+        PagosFormasTests.SinDonativoNiCopias()
     End Sub
 
     ' Customer V12345678 buys some articles (for the given online order) paid on "PrinterX" as the action says; hands back the invoice number.
@@ -76,10 +76,10 @@ Public Class Pagos3Tests
                                              f.Btn_EfectivoOM.PerformClick()
                                              f.Btn_Efectivo.PerformClick()
                                              f.Btn_Agregar.PerformClick()
-                                             Pagos2Tests.Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
+                                             PagosFormasTests.Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
                                          End Sub)
         EVSAZA.Globales.ConfigPOS.Modulos.ManejaSaldoAfavor = True
-        Dim l As DataRow() = Pagos2Tests.Lineas(numero)
+        Dim l As DataRow() = PagosFormasTests.Lineas(numero)
         Assert.True(l.Length = 3, String.Join("|", Mensajes))
         Assert.Equal({"NC01-00003001", 10D}, {l(0)("TarjetaCredito"), Math.Round(CDec(l(0)("Monto")), 2)})
         Assert.Equal({"Efectivo OM", "PESOS", "EFECTIVO"}, {l(1)("TipoCobro"), l(1)("ComentarioUSD"), l(2)("TipoCobro")})
@@ -99,9 +99,9 @@ Public Class Pagos3Tests
                                              f.Btn_PagoNotaCredito.PerformClick()
                                              f.Btn_Efectivo.PerformClick()
                                              f.Btn_Agregar.PerformClick()
-                                             Pagos2Tests.Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
+                                             PagosFormasTests.Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
                                          End Sub)
-        Dim l As DataRow() = Pagos2Tests.Lineas(numero)
+        Dim l As DataRow() = PagosFormasTests.Lineas(numero)
         Assert.True(l.Length = 2, String.Join("|", Mensajes))
         Assert.Equal({"Anticipo Cliente", 2D}, {l(0)("TipoCobro"), Math.Round(CDec(l(0)("MontoUsd")), 2)})
         Dim h As DataRow = TablaServidor("AnticiposHIST").Select($"NumDoc = '{numero}'").Single()
@@ -136,9 +136,9 @@ Public Class Pagos3Tests
                                              f.Btn_PagoNotaCredito.PerformClick()
                                              f.Btn_Efectivo.PerformClick()
                                              f.Btn_Agregar.PerformClick()
-                                             Pagos2Tests.Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
+                                             PagosFormasTests.Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
                                          End Sub)
-        Dim anticipo As Decimal = Pagos2Tests.Lineas(numero).Where(Function(x) CStr(x("TipoCobro")) = "Anticipo Cliente").Sum(Function(x) CDec(x("MontoUsd")))
+        Dim anticipo As Decimal = PagosFormasTests.Lineas(numero).Where(Function(x) CStr(x("TipoCobro")) = "Anticipo Cliente").Sum(Function(x) CDec(x("MontoUsd")))
         Assert.True(Math.Round(anticipo, 2) = 2 * parte, String.Join("|", Mensajes))
         Assert.Equal(-2 * parte, Math.Round(CDec(TablaServidor("AnticiposHIST").Select($"NumDoc = '{numero}'").Single()("MontoUSD")), 2))
     End Sub
@@ -148,11 +148,11 @@ Public Class Pagos3Tests
     Public Sub LaVentaDeUnPedidoEcommerceSeCobraConSusPagos()
         Dim tasas = EVSAZA.Globales.ConfigPOS.TasaCambio, pesos As Decimal = tasas.TasaPesos
         EVSAZA.Globales.ConfigCaja.RecibeEcommerce = True
-        Dim numero As String = Vender(1, Sub(f) Pagos2Tests.Tecla(f, "Frm_Pago_KeyDown", Keys.F2), "EC-1001")
+        Dim numero As String = Vender(1, Sub(f) PagosFormasTests.Tecla(f, "Frm_Pago_KeyDown", Keys.F2), "EC-1001")
         EVSAZA.Globales.ConfigCaja.RecibeEcommerce = False
         tasas.TasaPesos = pesos
         Assert.True(Mensajes.Count = 0, String.Join("|", Mensajes))
-        Dim l As DataRow() = Pagos2Tests.Lineas(numero)
+        Dim l As DataRow() = PagosFormasTests.Lineas(numero)
         Assert.Equal({"PM556677", "TR778899"}, l.Select(Function(x) CStr(x("NTransaccion"))))
         Assert.Equal({30D, 20.81D}, l.Select(Function(x) Math.Round(CDec(x("Monto")), 2)))
     End Sub

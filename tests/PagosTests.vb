@@ -18,7 +18,7 @@ Public Class PagosTests
     ' A customer and three articles by barcode, then F6 with the register on the given gateway
     ' ("S" Sitef, "" none); the payment form is answered by the action. Hands back the invoice number.
     Private Function Vender(tipo As String, accion As Action(Of Frm_Pago)) As String
-        Return Pagos2Tests.Vender(P, 3, tipo, accion)
+        Return PagosFormasTests.Vender(P, 3, tipo, accion)
     End Function
 
 
@@ -44,7 +44,7 @@ Public Class PagosTests
                                            r.Txt_Monto.Text = FormatNumber(10, 2)
                                            r.Btn_Aceptar.PerformClick()
                                        End Sub)
-        Pagos2Tests.VueltoEnEfectivo(Sub(m) vuelto = m)
+        PagosFormasTests.VueltoEnEfectivo(Sub(m) vuelto = m)
         Dim numero As String = Vender("S", Sub(f)
                                                 f.Btn_TarjetaDebito.PerformClick()
                                                 restan = CDec(f.Txt_Restan.Text)
