@@ -1,4 +1,4 @@
-' The register's cash jobs (issue 16): the float's increase, cash expenses, transfers to the vault,
+' The register's cash jobs: the float's increase, cash expenses, transfers to the vault,
 ' the cashier's X count and the register's Z closing, from Frm_Opciones (Frm_Main F7).
 Imports EVSAZA.Globales
 

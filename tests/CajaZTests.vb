@@ -1,4 +1,4 @@
-' The rest of the register's Z closing (issue 16): the Z on the alternate non-fiscal printer (Ctrl+N),
+' The rest of the register's Z closing: the Z on the alternate non-fiscal printer (Ctrl+N),
 ' the emergency close (Ctrl+Alt+K) and the back-office Z (Frm_Opciones F12); the forced close at the
 ' login of a register left open from an earlier day; the extraction of a Z kept in the printer.
 Imports System.Threading

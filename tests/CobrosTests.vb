@@ -1,4 +1,4 @@
-' Collecting credit invoices and customers' advances, from Frm_Opciones (Frm_Main F7) (issue 15).
+' Collecting credit invoices and customers' advances, from Frm_Opciones (Frm_Main F7).
 Public Class CobrosTests
     Private Const Ana As String = "V-20111222", Luis As String = "V-20333444", Carla As String = "V-20555666", Marta As String = "V-20999111"
     Private ReadOnly Antes As Long = Largo(ArchivoReportes)

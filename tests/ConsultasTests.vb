@@ -1,4 +1,4 @@
-' Queries and the customer display (issue 18); loyalty, cash-back, donations and raffles (issue 19).
+' Queries and the customer display; loyalty, cash-back, donations and raffles.
 Public Class ConsultasTests
     Private ReadOnly Principal As Frm_Main
 

@@ -1,5 +1,5 @@
-' Delivery orders, quotes, the invoices made from them and withholding vouchers (issue 14); the
-' import of the ERP's orders and quotes (issue 22).
+' Delivery orders, quotes, the invoices made from them and withholding vouchers; the
+' import of the ERP's orders and quotes.
 Public Class DocumentosTests
     Implements IDisposable
     Private Cultura As Globalization.CultureInfo

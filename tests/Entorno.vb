@@ -294,7 +294,7 @@ Public Module Entorno
     End Function
 #End Region
 
-    ' --- Documentos (issues 14 and 22) ---
+    ' --- Documentos ---
     ' A form closed since the last tick and shown again at once (a default instance not disposed) is
     ' answered again.
     Public Sub Olvidar()
@@ -311,7 +311,7 @@ Public Module Entorno
                        End Function)
     End Sub
 
-    ' --- Sesión (issue 21) ---
+    ' --- Sesión ---
     Private Correo As Process
 
     ' The stand-in stopped, its saved tables changed as given and started again on them, as a store's

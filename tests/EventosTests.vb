@@ -1,4 +1,4 @@
-' The forms written from their callers (issue 6) and the events joined to their handlers (issue 8),
+' The forms written from their callers and the events joined to their handlers,
 ' run from the program's start: the forma-libre control number corrected from the correlative
 ' screen, a sale line's withholding selector and preview banner, the X count's F8 and drill-down
 ' link, the USD cash screen's note buttons and the change screen's euro button in a payment, and a

@@ -1,4 +1,4 @@
-' A paid sale saved with F2 and printed on the register's printer model (issue 12): ImprimirFiscal
+' A paid sale saved with F2 and printed on the register's printer model: ImprimirFiscal
 ' (Frm_Pago.ImprimirFiscal.vb) sends it to the fiscal printer stand-ins' log, the ticket printer's PDF or the
 ' report print file, then GuardarFactura saves it with the fiscal number the printer gave.
 Public Class FacturaImpresaTests

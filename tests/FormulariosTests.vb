@@ -1,5 +1,5 @@
 ' Every form of the program is built with its controls and resources (not disposed: Frm_Main's disposal
-' ends the program), and every picture of My.Resources is there (issues 3 and 9).
+' ends the program), and every picture of My.Resources is there.
 Public Class FormulariosTests
     <Fact>
     Public Sub CadaFormularioSeConstruyeConSusControlesYRecursos()

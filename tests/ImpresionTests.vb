@@ -1,4 +1,4 @@
-' Printing and reprinting (issues 12 and 17): the register's printer model (ConfigCaja) decides where a
+' Printing and reprinting: the register's printer model (ConfigCaja) decides where a
 ' document goes; the printer stand-ins' log, the ticket printer's PDF and the report print file show
 ' what came out. The documents reprinted here are seeded in semillas/impresion.xml.
 Public Class ImpresionTests

@@ -1,4 +1,4 @@
-' The start: the login's server list, logging in to open the register, and the sale screen it opens (issues 2, 10 and 26).
+' The start: the login's server list, logging in to open the register, and the sale screen it opens.
 Public Class InicioTests
     Public Sub New()
         Limpiar()
@@ -129,7 +129,7 @@ Public Class InicioTests
     End Sub
 
     ' Frm_Main opens showing the whole sale screen: maximized as its designer asks, or at least at its
-    ' MinimumSize (issue 26).
+    ' MinimumSize.
     <Fact>
     Public Sub LaPantallaDeVentaAbreAlMenosDeSuTamanoMinimo()
         Dim principal As Frm_Main = IniciarCaja()

@@ -1,4 +1,4 @@
-' Credit and debit notes (issue 13): from Frm_Opciones (Frm_Main F7), against the register's invoices.
+' Credit and debit notes: from Frm_Opciones (Frm_Main F7), against the register's invoices.
 Public Class NotasTests
     Private Shared Principal As Frm_Main
     Private Shared Fallo As Exception

@@ -1,4 +1,4 @@
-' The rest of the payment methods of Frm_Pago (issue 12): one sale paid at once with the methods the
+' The rest of the payment methods of Frm_Pago: one sale paid at once with the methods the
 ' register takes by hand (cash by notes, foreign cash, cheque, food cards, coupons, other tenders),
 ' with change; as PagosTests, the register prints on "PrinterX" and the invoice is checked on the
 ' stand-in server with its payments.

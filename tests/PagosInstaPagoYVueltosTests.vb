@@ -1,4 +1,4 @@
-' Payments through InstaPago, the register's gateway when its settings say "I" (issue 12, pagos5), and
+' Payments through InstaPago, the register's gateway when its settings say "I", and
 ' change given by transfer or mobile payment through Frm_Vueltos: through InstaPago, Sitef or a foreign
 ' transfer. InstaPago's terminal and web APIs are the stand-in stubs/Pasarelas (EVSAZA_INSTAPAGO_URL
 ' points the APIs there); each invoice is checked on the stand-in server with its payments and change.

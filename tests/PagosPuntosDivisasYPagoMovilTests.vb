@@ -1,7 +1,7 @@
-' The last payment methods of Frm_Pago (issue 12, pagos4): the customer's loyalty points with their
+' The last payment methods of Frm_Pago: the customer's loyalty points with their
 ' token, a dollar transfer through the MegaSoft terminal, a mobile payment by QR through Sitef or by
 ' hand, and the IGTF a payment in foreign cash gives; the points a loyalty discount spends, and the
-' balance a gift card and a wallet keep after a sale (issue 28); each sale is checked on the stand-in server.
+' balance a gift card and a wallet keep after a sale; each sale is checked on the stand-in server.
 Public Class PagosPuntosDivisasYPagoMovilTests
     Private ReadOnly P As Frm_Main
 

@@ -1,4 +1,4 @@
-' The payment methods of Frm_Pago that draw on balances kept on the server (issue 12, pagos3): the
+' The payment methods of Frm_Pago that draw on balances kept on the server: the
 ' customer's credit note and advance, and an online order's waiting payments; each sale is checked on the
 ' stand-in server with its payments and the balance it used.
 Public Class PagosSaldosTests

@@ -1,7 +1,7 @@
-' Paying a sale and saving it with its payments (issue 12): Frm_Pago opened by F6 on Frm_Main, the
+' Paying a sale and saving it with its payments: Frm_Pago opened by F6 on Frm_Main, the
 ' payment methods through their own forms and the stand-in gateways (stubs/Pasarelas), change, and
 ' the invoice saved on the stand-in server with its payments. The register prints on "PrinterX",
-' whose branch only shows the invoice report; printing itself is issue 12's other half.
+' whose branch only shows the invoice report; printing itself is FacturaImpresaTests' job.
 Public Class PagosTests
     Private ReadOnly P As Frm_Main
 
@@ -134,7 +134,7 @@ Public Class PagosTests
     End Sub
 
     ' Frm_Pago, whose layout DisenoFormulario builds, shows above each text box the caption its name
-    ' gives; a box the screen hides (the IGTF ones: the store has no IGTF) hides its caption (issue 26).
+    ' gives; a box the screen hides (the IGTF ones: the store has no IGTF) hides its caption.
     <Fact>
     Public Sub CadaCajaDelPagoLlevaSuTituloEncimaYSeOcultaConEl()
         Dim titulos As New Dictionary(Of String, String), igtf As Boolean = True

@@ -1,4 +1,4 @@
-' Reprints of documents made in the same run (issue 17): an invoice sold and paid in Frm_Pago and a
+' Reprints of documents made in the same run: an invoice sold and paid in Frm_Pago and a
 ' delivery order saved from the options, reprinted from Frm_Opciones F7 (Frm_Reimprimir) on a fiscal
 ' printer and the report printers, and a collection receipt (Alt+E); the printer log and the report
 ' print file show them again.

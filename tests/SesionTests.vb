@@ -1,5 +1,5 @@
 ' The session: locking the register, the local database update at login, and the licence's
-' activation, which the licence server (not reachable here) refuses (issue 21).
+' activation, which the licence server (not reachable here) refuses.
 Public Class SesionTests
     Public Sub New()
         Limpiar()

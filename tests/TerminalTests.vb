@@ -1,4 +1,4 @@
-' Payment-terminal administration (issue 20): Frm_Opciones (Frm_Main F7) Alt+B opens the register's
+' Payment-terminal administration: Frm_Opciones (Frm_Main F7) Alt+B opens the register's
 ' gateway options, MegaSoft's Frm_OpcionesMerchant (and Frm_Cards) or Sitef's Frm_OpcionesSitef and its
 ' screens, answered by the gateways' stand-in (stubs/Pasarelas) from the operations it keeps. Vouchers
 ' print on the register's fiscal printer (the VMAX stand-in's log); reports are exported as files.

@@ -1,4 +1,4 @@
-' Selling on the main screen (issue 11): the customer, the articles and their lines, the sale held and
+' Selling on the main screen: the customer, the articles and their lines, the sale held and
 ' recalled, and its processing up to the payment, through Frm_Main's own handlers and keys.
 Public Class VentasTests
     Private ReadOnly P As Frm_Main

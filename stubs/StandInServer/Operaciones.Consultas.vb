@@ -1,4 +1,4 @@
-' Handlers of the queries (issue 18) and of loyalty, cash-back and donations (issue 19): stock in
+' Handlers of the queries and of loyalty, cash-back and donations: stock in
 ' every branch (the consolidated service the program reaches at ConfigPOS.UrlConsolidado), gift card
 ' and wallet balances, the customer display's settings, loyalty plans, cash-back tickets and donation
 ' campaigns.

@@ -1,4 +1,4 @@
-' Saving an invoice (issue 12): a line saved without a dispatch location takes its article's
+' Saving an invoice: a line saved without a dispatch location takes its article's
 ' (DespachoArticulos), as the database assigns it, so the invoice's dispatch order prints at that
 ' location's printer (GetTablasFacturasByCodigoImpresionDespacho).
 Partial Public NotInheritable Class Operaciones

@@ -1,4 +1,4 @@
-' Handlers of the rest of the payment screen's methods (issue 12, pagos2): the register's gift card and
+' Handlers of the rest of the payment screen's methods: the register's gift card and
 ' wallet payment methods, and the empty list of gift card or wallet charges a payment starts with; a
 ' saved invoice's or collection's gift card and wallet payments are taken off their balances.
 Partial Public NotInheritable Class Operaciones

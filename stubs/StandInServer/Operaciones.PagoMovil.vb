@@ -1,4 +1,4 @@
-' Mobile payments entered by hand (issue 28): with no gateway, Frm_DatosPagoMovil asks whether the
+' Mobile payments entered by hand: with no gateway, Frm_DatosPagoMovil asks whether the
 ' payment of that payer's id, reference and bank was already registered; True gives "El pago ya ha
 ' sido registrado", which the cashier passes only with approval. The payments the store's accounts
 ' received are PagosMovilesRecibidos (semillas/pagomovil.xml): the first check takes one, and a payment

@@ -1,5 +1,5 @@
 ' Handlers of the payment screen's forms (Frm_Pago and the payment dialogs) and of saving an invoice
-' with its payments (issue 12): merchant banks and accounts, note denominations, the register's Zelle
+' with its payments: merchant banks and accounts, note denominations, the register's Zelle
 ' sequence at Sitef, raffles, and CreateUpdateFacturaTrans, which stores what the program sends, each
 ' table under the name of its document (FacturaHDR, CobrosLINE, VueltosHDR...), takes its articles off
 ' the stock and takes the numbers it used. The payment methods, banks and collection tables are those

@@ -1,4 +1,4 @@
-' Payments taken from the customer's own balances (issue 12, pagos3): the credit notes of
+' Payments taken from the customer's own balances: the credit notes of
 ' NotaCreditoHDR not yet applied, offered as payment in Frm_Busqueda ("BUSCARNC"); and the payments an
 ' online-store order left waiting (PagosEcommerce), which Frm_Pago takes whole for a sale of that order.
 Partial Public NotInheritable Class Operaciones

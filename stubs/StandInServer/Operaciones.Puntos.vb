@@ -1,4 +1,4 @@
-' Loyalty points of a sale (issue 12, pagos4): an invoice saved by CreateUpdateFacturaTrans takes from
+' Loyalty points of a sale: an invoice saved by CreateUpdateFacturaTrans takes from
 ' its customer the points it spent (redeemed as payment or as a discount) and adds those it earned.
 Partial Public NotInheritable Class Operaciones
     Private Shared Sub CanjearPuntos(hdr As DataRow)

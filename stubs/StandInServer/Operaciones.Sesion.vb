@@ -1,4 +1,4 @@
-' Handlers of the session's operations (issue 21): the delivery notes not invoiced from an earlier
+' Handlers of the session's operations: the delivery notes not invoiced from an earlier
 ' month, their report (mailed to the tax office at the start) and their marking as reported.
 Partial Public NotInheritable Class Operaciones
     ' The notes GetNotaDeEntregaPorFacturarPeriodosAnteriores counts.

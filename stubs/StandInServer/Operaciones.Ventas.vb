@@ -1,4 +1,4 @@
-' Handlers of the operations the cashier's selling jobs on Frm_Main call (issues 11 and 27):
+' Handlers of the operations the cashier's selling jobs on Frm_Main call:
 ' customers, articles with their prices, units, stock and promotions, the reasons of a price
 ' change, the sales put on hold, and the checks of the sale's processing before the payment.
 Partial Public NotInheritable Class Operaciones
