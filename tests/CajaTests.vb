@@ -4,8 +4,6 @@ Imports EVSAZA.Globales
 
 Public Class CajaTests
     Implements IDisposable
-    Private Shared ReadOnly Log As String = RegistroImpresoras
-    Private Shared ReadOnly Impresos As String = ArchivoReportes
 
     Private ReadOnly Impresora() As String = {ConfigCaja.ModeloImpresora, ConfigCaja.PuertoImpresora}
 
@@ -71,7 +69,7 @@ Public Class CajaTests
     End Sub
 
     Friend Shared Function Comandos() As String()
-        Return If(File.Exists(Log), File.ReadAllLines(Log).Where(Function(l) l.Contains(vbTab & "VMAX" & vbTab)).Select(Function(l) l.Split(vbTab(0))(2)).ToArray(), {})
+        Return If(File.Exists(RegistroImpresoras), File.ReadAllLines(RegistroImpresoras).Where(Function(l) l.Contains(vbTab & "VMAX" & vbTab)).Select(Function(l) l.Split(vbTab(0))(2)).ToArray(), {})
     End Function
 
     ' A column's total over the rows of a saved table that match; 0 where there are none.
@@ -119,7 +117,7 @@ Public Class CajaTests
         Dim hechos = DeApertura("Egresos").Skip(egresos).ToArray()
         Assert.True(hechos.Length = 2, String.Join("|", Mensajes))
         Assert.Equal(10D * ConfigPOS.TasaCambio.TasaUsd, CDec(hechos(0)("Monto")))
-        Assert.Contains("Recibo = " & hechos(0)("CodEgreso"), File.ReadAllText(Impresos))
+        Assert.Contains("Recibo = " & hechos(0)("CodEgreso"), File.ReadAllText(ArchivoReportes))
 
         ' The second is found (Btn_Busqueda) and voided with the supervisor's authorisation.
         EnUi(Sub()

@@ -207,7 +207,7 @@ Public Class ConsultasTests
     <Fact>
     Public Sub ElCashBackSePagaEnDosFormasYDescuentaLosPuntos()
         Dim puntos As Decimal = TablaServidor("Clientes").Select("CodCliente = 'V26101010'")(0)("PtosAcumulados")
-        Dim impresos As Integer = If(File.Exists(ArchivoImpresion), File.ReadAllText(ArchivoImpresion).Length, 0)
+        Dim impresos As Integer = If(File.Exists(ArchivoReportes), File.ReadAllText(ArchivoReportes).Length, 0)
         Dim saldo As String = Nothing
         Contestar(Of Frm_ClienteCashBackFidelizacion)(Sub(c)
                                                           c.Txt_cedula.Text = "26101010"
@@ -240,7 +240,7 @@ Public Class ConsultasTests
         Assert.Equal({"Efectivo OM USD 10,00  -", "Transferencia OM USD 5,00 ZL-778 Zelle"}, lineas)
         Assert.Equal({15D, 300D, puntos - 300}, {ticket("MontoUSD"), ticket("PuntosFidelizacionGastados"), TablaServidor("Clientes").Select("CodCliente = 'V26101010'")(0)("PtosAcumulados")})
         Assert.Single(TablaServidor("DenominacionLINE").Select($"NCobro = '{ticket("NroDoc")}' AND Denominacion = 10"))
-        Assert.Contains("ReciboCashBackFidelizacion", File.ReadAllText(ArchivoImpresion).Substring(impresos))
+        Assert.Contains("ReciboCashBackFidelizacion", File.ReadAllText(ArchivoReportes).Substring(impresos))
     End Sub
 
     ' Alt+D, F3 through Sitef: of the customer's cash-back, 1 USD (36,50 Bs) is paid out by a Sitef
@@ -355,6 +355,4 @@ Public Class ConsultasTests
     Private Shared Sub Voucher(tipo As String)
         ConfigCaja.GetType().GetProperty("TipoImpresoraVoucher").SetValue(ConfigCaja, tipo)
     End Sub
-
-    Private Shared ReadOnly Property ArchivoImpresion As String = ArchivoReportes
 End Class

@@ -7,7 +7,6 @@ Imports Newtonsoft.Json
 
 Public Class TerminalTests
     Implements IDisposable
-    Private Shared ReadOnly Log As String = RegistroImpresoras
     Private ReadOnly P As Frm_Main
     Private ReadOnly Antes() As String
 
@@ -91,12 +90,12 @@ Public Class TerminalTests
 
     ' The printer's non-fiscal text since line n of its log.
     Private Shared Function Impreso(Optional n As Integer = 0) As String()
-        If Not File.Exists(Log) Then Return {}
-        Return File.ReadAllLines(Log).Skip(n).Select(Function(l) l.Split(vbTab(0))).Where(Function(c) c.Length > 3 AndAlso c(2) = "TextoNoFiscal").Select(Function(c) c(3)).ToArray()
+        If Not File.Exists(RegistroImpresoras) Then Return {}
+        Return File.ReadAllLines(RegistroImpresoras).Skip(n).Select(Function(l) l.Split(vbTab(0))).Where(Function(c) c.Length > 3 AndAlso c(2) = "TextoNoFiscal").Select(Function(c) c(3)).ToArray()
     End Function
 
     Private Shared Function Lineas() As Integer
-        Return If(File.Exists(Log), File.ReadAllLines(Log).Length, 0)
+        Return If(File.Exists(RegistroImpresoras), File.ReadAllLines(RegistroImpresoras).Length, 0)
     End Function
 
     Private Shared Function Exportado(nombre As String) As String
