@@ -276,9 +276,7 @@ Partial Public NotInheritable Class Operaciones
 #End Region
 
 #Region "Ventas en espera"
-    ' The tables of the sales on hold: those of an invoice, the header with its permanent-hold mark.
-    Private Shared ReadOnly PartesEspera() As String = {"HDR", "LINE", "SERIAL", "UBICACIONES", "LOTES"}
-
+    ' The tables of the sales on hold: those of an invoice (Partes), the header with its permanent-hold mark.
     Private Shared Function Espera(parte As String) As DataTable
         If Not Db.Tables.Contains("Espera" & parte) Then
             Dim t As DataTable = Db.Tables("Factura" & parte).Clone()
@@ -290,7 +288,7 @@ Partial Public NotInheritable Class Operaciones
     End Function
 
     Private Shared Sub BorrarEspera(NumFactura As String)
-        For Each parte As String In PartesEspera
+        For Each parte As String In Partes
             For Each r As DataRow In Filas(Espera(parte).TableName, "NumFactura", NumFactura)
                 r.Delete()
             Next
@@ -302,7 +300,7 @@ Partial Public NotInheritable Class Operaciones
         Dim h As DataRow = DatosFactura.Tables("HDR").Rows(0)
         If DatosDocRecuperado IsNot Nothing AndAlso DatosDocRecuperado.Rows.Count > 0 AndAlso "FA".Equals(DatosDocRecuperado.Rows(0)("TipoDoc")) Then BorrarEspera(DatosDocRecuperado.Rows(0)("NumDoc"))
         BorrarEspera(h("NumFactura"))
-        For Each parte As String In PartesEspera
+        For Each parte As String In Partes
             For Each r As DataRow In DatosFactura.Tables(parte).Rows
                 Dim n As DataRow = Espera(parte).NewRow()
                 Copiar(r, n)
@@ -343,7 +341,7 @@ Partial Public NotInheritable Class Operaciones
 
     ' A sale on hold, with the articles of its lines as they stand now in their price lists.
     Public Shared Function GetTablasFacturasByCodigoEspera(NDocumento As String) As DataSet
-        Dim ds As DataSet = Conjunto(PartesEspera.Select(Function(p) Tabla(p, Filas(Espera(p).TableName, "NumFactura", NDocumento), "Espera" & p)).ToArray())
+        Dim ds As DataSet = Conjunto(Partes.Select(Function(p) Tabla(p, Filas(Espera(p).TableName, "NumFactura", NDocumento), "Espera" & p)).ToArray())
         ds.Tables.AddRange(ArticulosDe(ds.Tables("LINE")))
         Return ds
     End Function
