@@ -108,13 +108,13 @@ Public Class ReimpresionTests
                                                               Invocar(n, "Frm_NotaDeEntrega_KeyDown", n, New KeyEventArgs(Keys.Escape))
                                                           End Sub)
         Dim ne = TablaServidor("OrdenEntregaHDR").Select($"NumFactura = '{entregada}'").Single()
-        Dim rep2 = Largo(ArchivoReportes)
+        Dim repEntrega = Largo(ArchivoReportes)
         Reimprimir("NE", CStr(ne("NumTicketFiscal")))
 
         Dim totalNE = CDec(ne("Total")).ToString("0.00", Globalization.CultureInfo.InvariantCulture)
         Tiene(copias(0), "PNP" & vbTab & "copia", "Harina de ma", "Nro Doc POS: " & numero, "Efectivo: " & total)
         Tiene(copias(1), "Factura.rpt", "Documento = COPIA", numero, "Harina de ma", total)
-        Tiene(Desde(ArchivoReportes, rep2), "FormaLibre_NotaEntrega", "Documento = COPIA", entregada, "Harina de ma", "Arroz blanco", totalNE)
+        Tiene(Desde(ArchivoReportes, repEntrega), "FormaLibre_NotaEntrega", "Documento = COPIA", entregada, "Harina de ma", "Arroz blanco", totalNE)
     End Sub
 
     ' A credit invoice collected in cash (options F5: Frm_CobroFactura, Frm_PagoCred) and the receipt

@@ -290,10 +290,10 @@ Partial Public NotInheritable Class Operaciones
 
     ' The cashier's X count: kept with its number, and the turn counted.
     Public Shared Function NORVALORCierreDeCaja_X(Datos As DataSet) As String
-        Dim c As DataTable = Datos.Tables("CIERRE"), r0 As DataRow = c.Rows(0)
-        If Fila("AperturaCaja", "CodApertura", r0("CodApertura"), "Cerrada", False) Is Nothing Then Return "La apertura " & r0("CodApertura") & " no está abierta"
-        Archivar("CortesX", c, "NroCorte", r0("NroCierre"), "Fecha", Now)
-        For Each u In Filas("AperturaCajaUser", "CodApertura", r0("CodApertura"), "CodigoVendedorPOS", r0("CodVendedorPOS"), "Arqueado", False)
+        Dim c As DataTable = Datos.Tables("CIERRE"), corte As DataRow = c.Rows(0)
+        If Fila("AperturaCaja", "CodApertura", corte("CodApertura"), "Cerrada", False) Is Nothing Then Return "La apertura " & corte("CodApertura") & " no está abierta"
+        Archivar("CortesX", c, "NroCorte", corte("NroCierre"), "Fecha", Now)
+        For Each u In Filas("AperturaCajaUser", "CodApertura", corte("CodApertura"), "CodigoVendedorPOS", corte("CodVendedorPOS"), "Arqueado", False)
             u("Arqueado") = True
         Next
         Guardar()
