@@ -40,6 +40,8 @@ Public Class PagosPuntosDivisasYPagoMovilTests
     ' and the customer's balance follows.
     <Fact>
     Public Sub UnaVentaSePagaConPuntosDeFidelidadYSuToken()
+        ' The tests run in no set order: where another has spent the customer's points, he gets back the seed's 400.
+        If Puntos() < 200 Then CambiarServidor(Sub(ds) ds.Tables("Clientes").Select("CodCliente = 'V26303030'").Single()("PtosAcumulados") = 400D)
         Dim antes As Decimal = Puntos()
         For Each clave In {"1234", "9999"}
             VentasTests.Autorizar(clave)

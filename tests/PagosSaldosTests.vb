@@ -86,11 +86,24 @@ Public Class PagosSaldosTests
         Assert.True(CBool(TablaServidor("NotaCreditoHDR").Select("NumNota = 'NC01-00003001'").Single()("Aplicado")))
     End Sub
 
+    ' The tests run in no set order and move the customer's advances: one history row brings his balance
+    ' back to the seed's 5 USD.
+    Private Shared Sub AnticipoDeLaSemilla()
+        Dim saldo As Decimal = TablaServidor("AnticiposHIST").Select("CodCliente = 'V12345678'").Sum(Function(r) CDec(r("MontoUSD")))
+        If saldo <> 5D Then CambiarServidor(Sub(ds)
+                                                Dim h As DataTable = ds.Tables("AnticiposHIST"), r As DataRow = h.NewRow()
+                                                r.ItemArray = h.Select("CodCliente = 'V12345678'")(0).ItemArray
+                                                r("NumDoc") = "RA02-00000099" : r("MontoUSD") = 5D - saldo
+                                                h.Rows.Add(r)
+                                            End Sub)
+    End Sub
+
     ' With the store's balances in favour on, the same button pays with the customer's advance: 2 USD
     ' of its balance in Frm_PagoAnticipoCliente, the rest in cash; the sale takes 2 USD off the
     ' customer's balance history.
     <Fact>
     Public Sub UnaVentaSePagaConElAnticipoDelCliente()
+        AnticipoDeLaSemilla()
         Responder(Of Frm_PagoAnticipoCliente)(Sub(a)
                                                   a.Txt_Montous.Text = FormatNumber(2, 2)
                                                   a.Btn_Aceptar.PerformClick()
@@ -113,15 +126,8 @@ Public Class PagosSaldosTests
     ' in cash, and the sale takes the whole balance off the customer's balance history.
     <Fact>
     Public Sub ElAnticipoPagaUnaVentaEnDosPartes()
-        ' Earlier tests move the customer's advances: one history row brings his balance back to the seed's
-        ' 5 USD, so both halves fit the 4-article sale.
-        Dim saldo As Decimal = TablaServidor("AnticiposHIST").Select("CodCliente = 'V12345678'").Sum(Function(r) CDec(r("MontoUSD")))
-        If saldo <> 5D Then CambiarServidor(Sub(ds)
-                                                Dim h As DataTable = ds.Tables("AnticiposHIST"), r As DataRow = h.NewRow()
-                                                r.ItemArray = h.Select("CodCliente = 'V12345678'")(0).ItemArray
-                                                r("NumDoc") = "RA02-00000099" : r("MontoUSD") = 5D - saldo
-                                                h.Rows.Add(r)
-                                            End Sub)
+        ' Both halves of the seed's 5 USD fit the 4-article sale.
+        AnticipoDeLaSemilla()
         Dim parte As Decimal = 2.5D
         For i As Integer = 1 To 2
             Responder(Of Frm_PagoAnticipoCliente)(Sub(a)
