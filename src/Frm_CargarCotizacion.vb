@@ -473,8 +473,10 @@ Public Class Frm_CargarCotizacion
             xFilter = String.Format("NumFactura LIKE '%{0}%' or Rif LIKE '%{1}%' or NomCliente LIKE '%{2}%'", filtro, filtro, filtro)
             dv.RowFilter = xFilter
             ' The grid is rebound to a DataView over DatosCotizacionHDR, so the table rows stay
-            ' unchanged and only the view is filtered.
+            ' unchanged and only the view is filtered. The new DataSource regenerates the grid's
+            ' columns, so formatting is applied again.
             Grd_Facturas.DataSource = dv
+            Darformato()
             Grd_Facturas.Update()
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, msg_app_error)

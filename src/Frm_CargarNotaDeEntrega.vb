@@ -585,8 +585,10 @@ Public Class Frm_CargarNotaDeEntrega
             Filtro = $"NumFactura LIKE '%{codigo}%' or Rif LIKE '%{codigo}%' or NomCliente LIKE '%{codigo}%'"
             dv.RowFilter = Filtro
             ' The grid now shows a filtered view, but validation and loading read the full table.
-            ' Checked rows hidden by the filter are still loaded.
+            ' Checked rows hidden by the filter are still loaded. The new DataSource regenerates
+            ' the grid's columns, so formatting is applied again.
             Grd_Facturas.DataSource = dv
+            Darformato()
             Grd_Facturas.Update()
 
         Catch ex As Exception

@@ -418,4 +418,39 @@ Public Class DocumentosTests
         ConfigPOS.TipoDocSincFrontPROFIT = "3"
         ConfigPOS.ERP.UrlERP = $"http://localhost:1623/P{version}WS.asmx"
     End Sub
+
+    ' The list's columns as the cashier sees them: shown, read-only, header and format of each.
+    Private Shared Function Columnas(g As DataGridView) As String
+        Return String.Join("|", g.Columns.Cast(Of DataGridViewColumn)().Select(Function(c) $"{c.Name}:{c.Visible}:{c.ReadOnly}:{c.HeaderText}:{c.DefaultCellStyle.Format}"))
+    End Function
+
+    ' Typing in the filter of the quotes to load keeps the list's columns as the form laid them
+    ' out: the register and opening stay hidden, the headers and the total's format stay.
+    <Fact>
+    Public Sub ElFiltroDeLasCotizacionesConservaLasColumnas()
+        Dim p As Frm_Main = IniciarCaja()
+        Dim antes As String = "", despues As String = ""
+        Opcion(Of Frm_CargarCotizacion)(p, Keys.F10, Sub(c)
+                                                         antes = Columnas(c.Grd_Facturas)
+                                                         c.txt_filtro.Text = "C"
+                                                         despues = Columnas(c.Grd_Facturas)
+                                                         Tecla(c, "Frm_CargarCotizacion_KeyDown", Keys.Escape)
+                                                     End Sub)
+        Assert.Equal(antes, despues)
+    End Sub
+
+    ' The same in the list of delivery orders to invoice: only the selection box and the order's
+    ' number, date, customer and register are shown, and only the box can be changed.
+    <Fact>
+    Public Sub ElFiltroDeLasOrdenesDeEntregaConservaLasColumnas()
+        Dim p As Frm_Main = IniciarCaja()
+        Dim antes As String = "", despues As String = ""
+        Opcion(Of Frm_CargarNotaDeEntrega)(p, Keys.Alt Or Keys.L, Sub(c)
+                                                                       antes = Columnas(c.Grd_Facturas)
+                                                                       c.txt_filtro.Text = "N"
+                                                                       despues = Columnas(c.Grd_Facturas)
+                                                                       Tecla(c, "Frm_CargarNotaDeEntrega_KeyDown", Keys.Escape)
+                                                                   End Sub)
+        Assert.Equal(antes, despues)
+    End Sub
 End Class
