@@ -322,7 +322,7 @@ Public Class Frm_CargarCotizacion
                 ' When lines use more than one price list, the most frequent code becomes the
                 ' current list; with A, A, B it is A. On a tie, the code reached first in the
                 ' dictionary wins, because the comparison is strictly greater. GroupBy on zero
-                ' lines counts 0, so an empty LINE table falls to the Else branch.
+                ' lines counts 0, so an empty LINE table leaves the current list as it is.
                 If datalineaSinCombo.AsEnumerable().GroupBy(Function(row) row.Field(Of String)("CodigoListaPrecio")).Count > 1 Then
                     Dim listaCodLP As List(Of String) = datalineaSinCombo.AsEnumerable().Select(Function(row) row.Field(Of String)("CodigoListaPrecio")).ToList
 
@@ -354,10 +354,10 @@ Public Class Frm_CargarCotizacion
                         GListaPrecioActual = Trim(datalistacodigo.First().Item("NombreListaPrecio"))
                         Frm_Main.Txt_NombreListaPrecios.Text = Trim(datalistacodigo.First().Item("NombreListaPrecio"))
                     End If
-                Else
-                    ' With every line removed, Rows(0) throws and the outer Catch shows the error;
-                    ' seller, delivery person and totals are then not loaded. A code not found in
-                    ' the price lists leaves the current list unchanged.
+                ElseIf datalineaSinCombo.Rows.Count > 0 Then
+                    ' With every line removed there is no code to read, and the seller, delivery
+                    ' person and totals still load. A code not found in the price lists leaves the
+                    ' current list unchanged.
                     Dim datalistacodigo As DataRow() = dataListadePrecio.Tables(0).Select(String.Format(" CodigoListaPrecio ='{0}'", datalineaSinCombo.Rows(0).Item("CodigoListaPrecio")))
 
                     If datalistacodigo.Length > 0 Then

@@ -453,4 +453,42 @@ Public Class DocumentosTests
                                                                    End Sub)
         Assert.Equal(antes, despues)
     End Sub
+
+    ' A quote whose only article (A0008) has been blocked since it was quoted: loaded (F10), the
+    ' article is left out with the program's notice, and the quote's customer still comes into the
+    ' sale and the list closes.
+    <Fact>
+    Public Sub LaCotizacionDeUnArticuloBloqueadoCargaSuClienteSinElArticulo()
+        Dim p As Frm_Main = IniciarCaja()
+        Dim numero As String = "", cerrada As Boolean = False
+        Opcion(Of Frm_Cotizacion)(p, Keys.F9, Sub(c)
+                                                  numero = c.Lbl_Ncotizacion.Text
+                                                  Llenar(c, "20111222", "7591234500011")
+                                                  Tecla(c, "Frm_Cotizacion_KeyDown", Keys.F2)
+                                                  Tecla(c, "Frm_Cotizacion_KeyDown", Keys.Escape)
+                                              End Sub)
+        CambiarServidor(Sub(ds)
+                            For Each l As DataRow In ds.Tables("CotizacionLINE").Select($"NumFactura = '{numero}'")
+                                l("CodArticulo") = "A0008"
+                            Next
+                        End Sub)
+        Limpiar()
+        AceptarCajas()
+        Try
+            Opcion(Of Frm_CargarCotizacion)(p, Keys.F10, Sub(c)
+                                                             c.Grd_Facturas.CurrentCell = c.Grd_Facturas.Rows.Cast(Of DataGridViewRow)().Single(Function(r) r.Cells("NumFactura").Value = numero).Cells("NumFactura")
+                                                             Tecla(c, "Grd_Facturas_KeyDown", Keys.Enter, c.Grd_Facturas)
+                                                             cerrada = c.IsDisposed
+                                                             If Not c.IsDisposed Then c.Close()
+                                                         End Sub)
+            Assert.Equal({"Se han eliminado artículos bloquedos o inactivos para su venta"}, Mensajes.ToArray())
+            Assert.True(cerrada)
+            Assert.Equal(0, p.DatosFactura.Tables("LINE").Rows.Count)
+            Assert.Equal(TablaServidor("CotizacionHDR").Select($"NumFactura = '{numero}'").Single()("Rif"), p.DatosFactura.Tables("HDR").Rows(0)("Rif"))
+        Finally
+            ' The cashier drops the empty sale.
+            EnUi(Sub() p.Reiniciar())
+            DatosDocRecuperado.Clear()
+        End Try
+    End Sub
 End Class

@@ -25,7 +25,8 @@ Partial Public NotInheritable Class Operaciones
     End Function
 
     ' A document's tables as the program reads them (HDR, LINE, ...), chosen by column/value pairs;
-    ' with articulos, also the current prices of its articles (DatosArticulos, DatosArticulosCombo).
+    ' with articulos, also the current prices of its articles and whether they are still sold and not
+    ' blocked (DatosArticulos, DatosArticulosCombo).
     Private Shared Function DocTablas(tipo As String, articulos As Boolean, ParamArray filtro() As Object) As DataSet
         Dim ds As DataSet = Conjunto(Piezas(tipo).Select(Function(p) Tabla(p, Filas(tipo & p, filtro), tipo & p)).ToArray())
         If Not articulos Then Return ds
@@ -34,10 +35,12 @@ Partial Public NotInheritable Class Operaciones
             a.Columns.Add(n, If(n.StartsWith("Cod"), GetType(String), GetType(Decimal)))
             c.Columns.Add(If(n = "CodArticulo", "CodProducto", If(n = "PrecioUsd", "PrecioComboDolares", If(n = "CodigoListaPrecio", "CodCombo", n))), a.Columns(n).DataType)
         Next
+        a.Columns.Add("ArtVent", GetType(Boolean))
+        a.Columns.Add("Bloqueado", GetType(Boolean))
         For Each l As DataRow In ds.Tables("LINE").Rows
             Dim p As DataRow = Fila("Precios", "CodArticulo", l("CodArticulo"), "CodigoListaPrecio", l("CodigoListaPrecio"))
             Dim art As DataRow = Fila("Articulos", "CodArticulo", l("CodArticulo"))
-            If p IsNot Nothing AndAlso art IsNot Nothing Then a.Rows.Add(l("CodArticulo"), l("CodigoListaPrecio"), p("PrecioUsd"), art("PorcImpuesto"))
+            If p IsNot Nothing AndAlso art IsNot Nothing Then a.Rows.Add(l("CodArticulo"), l("CodigoListaPrecio"), p("PrecioUsd"), art("PorcImpuesto"), Not False.Equals(art("ArtVent")), True.Equals(art("Bloqueado")))
         Next
         ds.Tables.AddRange({a, c})
         Return ds
