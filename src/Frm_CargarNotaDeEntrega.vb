@@ -256,9 +256,9 @@ Public Class Frm_CargarNotaDeEntrega
                         Dim drArticuloLote = DatosArticulosFactura.Tables("LOTES").Select(String.Format("CodArticulo='{0}' and NroLineaFactura = {1}", DrArticulo.Item("CodArticulo"), DrArticulo.Item("NumLineas")))
                         If drArticuloLote.Count > 0 Then
                             For Each drLote In drArticuloLote
-                                ' A lot already present in the invoice absorbs the quantity. Only
-                                ' lots not yet present get a new row with new numbers.
-                                Dim dr = DatosFactura.Tables("LOTES").Select(String.Format("Lote='{0}'", drLote("Lote")))
+                                ' A lot already present on this new line absorbs the quantity. Only
+                                ' lots not yet present there get a new row with new numbers.
+                                Dim dr = DatosFactura.Tables("LOTES").Select(String.Format("Lote='{0}' and CodArticulo='{1}' and NroLineaFactura = {2}", drLote("Lote"), DrArticulo.Item("CodArticulo"), DatosFactura.Tables("LINE").Rows.Count + 1))
                                 If dr.Length > 0 Then
                                     dr.First()("Cantidad") += drLote("Cantidad")
                                     dr.First()("CantidadXUndMed") += drLote("CantidadXUndMed")
@@ -325,7 +325,7 @@ Public Class Frm_CargarNotaDeEntrega
                             Dim drArticuloLote = DatosArticulosFactura.Tables("LOTES").Select(String.Format("CodArticulo='{0}' and NroLineaFactura = {1}", DrArticulo.Item("CodArticulo"), DrArticulo.Item("NumLineas")))
                             If drArticuloLote.Count > 0 Then
                                 For Each drLote In drArticuloLote
-                                    Dim dr = DatosFactura.Tables("LOTES").Select(String.Format("Lote='{0}'", drLote("Lote")))
+                                    Dim dr = DatosFactura.Tables("LOTES").Select(String.Format("Lote='{0}' and CodArticulo='{1}' and NroLineaFactura = {2}", drLote("Lote"), DrArticulo.Item("CodArticulo"), drExistente.First()("NumLineas")))
                                     If dr.Length > 0 Then
                                         dr.First()("Cantidad") += drLote("Cantidad")
                                         dr.First()("CantidadXUndMed") += drLote("CantidadXUndMed")

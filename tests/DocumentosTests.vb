@@ -491,4 +491,56 @@ Public Class DocumentosTests
             DatosDocRecuperado.Clear()
         End Try
     End Sub
+
+    ' Two delivery orders of one customer: the first of A0001 and A0002, the second of A0002 again.
+    ' Each line's goods are of lot L-1, taken from bin U-01 (its location rows name the lot too).
+    ' Both are loaded into the sale (Alt+L), which is paid; hands back the saved invoice's rows of
+    ' the table (LOTES or UBICACIONES) as article|line|lot or bin|quantity.
+    Private Shared Function OrdenesDeUnLote(p As Frm_Main, tabla As String, columna As String) As String()
+        Dim numeros As New List(Of String)
+        For Each codigos As String() In {({"7591234500011", "7591234500028"}), ({"7591234500028"})}
+            Opcion(Of Frm_NotaDeEntrega)(p, Keys.Alt Or Keys.K, Sub(n)
+                                                                     numeros.Add(n.Lbl_NroEntrega.Text)
+                                                                     Llenar(n, "20111222", codigos)
+                                                                     Responder(Of Frm_SelcNumCorrelativo)(Sub(s) s.Btn_Aceptar.PerformClick())
+                                                                     Tecla(n, "Frm_NotaDeEntrega_KeyDown", Keys.F2)
+                                                                     Tecla(n, "Frm_NotaDeEntrega_KeyDown", Keys.Escape)
+                                                                 End Sub)
+        Next
+        CambiarServidor(Sub(ds)
+                            If Not ds.Tables("OrdenEntregaUBICACIONES").Columns.Contains("Lote") Then ds.Tables("OrdenEntregaUBICACIONES").Columns.Add("Lote")
+                            For Each l As DataRow In ds.Tables("OrdenEntregaLINE").Select($"NumFactura IN ('{numeros(0)}', '{numeros(1)}')")
+                                Dim h As DataRow = ds.Tables("OrdenEntregaHDR").Select($"NumFactura = '{l("NumFactura")}'").Single()
+                                For Each t As String In {"LOTES", "UBICACIONES"}
+                                    Dim r As DataRow = ds.Tables("OrdenEntrega" & t).NewRow()
+                                    r("NumFactura") = h("NumFactura") : r("CodCaja") = h("CodCaja") : r("CodApertura") = h("CodApertura")
+                                    r("CodArticulo") = l("CodArticulo") : r("NroLineaFactura") = l("NumLineas") : r("NroLinea") = l("NumLineas")
+                                    r("Lote") = "L-1" : r("Cantidad") = l("Cantidad") : r("CantidadXUndMed") = l("Cantidad")
+                                    If t = "UBICACIONES" Then r("CodUbicacion") = "U-01"
+                                    ds.Tables("OrdenEntrega" & t).Rows.Add(r)
+                                Next
+                            Next
+                        End Sub)
+        Limpiar()
+        AceptarCajas()
+        Opcion(Of Frm_CargarNotaDeEntrega)(p, Keys.Alt Or Keys.L, Sub(c)
+                                                                       For Each fila As DataGridViewRow In c.Grd_Facturas.Rows.Cast(Of DataGridViewRow)().Where(Function(r) numeros.Contains(r.Cells("NumFactura").Value))
+                                                                           fila.Cells("Checked").Value = True
+                                                                           c.Grd_Facturas.CurrentCell = fila.Cells("NumFactura")
+                                                                       Next
+                                                                       Tecla(c, "Frm_CargarNotaDeEntrega_KeyDown", Keys.F2)
+                                                                       If Not c.IsDisposed Then c.Close()
+                                                                   End Sub)
+        Assert.True(p.DatosFactura.Tables("LINE").Rows.Count = 2, String.Join("|", Mensajes))
+        Dim factura As DataRow = Pagar(p)
+        Return TablaServidor("Factura" & tabla).Select($"NumFactura = '{factura("NumFactura")}'", "NroLineaFactura").Select(Function(r) $"{r("CodArticulo")}|{r("NroLineaFactura")}|{r(columna)}|{CDec(r("Cantidad")):0.##}").ToArray()
+    End Function
+
+    ' Each line of the invoice made from the orders keeps its own row of lot L-1, though the other
+    ' article's line has a lot of the same code: A0002's second order adds to A0002's row.
+    <Fact>
+    Public Sub CadaLineaDeLasOrdenesConservaSuLote()
+        Dim p As Frm_Main = IniciarCaja()
+        Assert.Equal({"A0001|1|L-1|1", "A0002|2|L-1|2"}, OrdenesDeUnLote(p, "LOTES", "Lote"))
+    End Sub
 End Class
