@@ -278,8 +278,9 @@ Public Class Frm_CargarNotaDeEntrega
                         Dim drArticuloUbicacion = DatosArticulosFactura.Tables("UBICACIONES").Select(String.Format("CodArticulo='{0}' and NroLineaFactura = {1}", DrArticulo.Item("CodArticulo"), DrArticulo.Item("NumLineas")))
                         If drArticuloUbicacion.Count > 0 Then
                             For Each drDestino In drArticuloUbicacion
-                                ' Locations are matched by Lote, the same way lots are.
-                                Dim dr = DatosFactura.Tables("UBICACIONES").Select(String.Format("Lote='{0}'", drDestino("Lote")))
+                                ' Locations are matched by bin on this new line, the way lots are
+                                ' matched by lot.
+                                Dim dr = DatosFactura.Tables("UBICACIONES").Select(String.Format("CodUbicacion='{0}' and CodArticulo='{1}' and NroLineaFactura = {2}", drDestino("CodUbicacion"), DrArticulo.Item("CodArticulo"), DatosFactura.Tables("LINE").Rows.Count + 1))
                                 If dr.Length > 0 Then
                                     dr.First()("Cantidad") += drDestino("Cantidad")
                                     dr.First()("CantidadXUndMed") += drDestino("CantidadXUndMed")
@@ -343,7 +344,7 @@ Public Class Frm_CargarNotaDeEntrega
                             Dim drArticuloUbicacion = DatosArticulosFactura.Tables("UBICACIONES").Select(String.Format("CodArticulo='{0}' and NroLineaFactura = {1}", DrArticulo.Item("CodArticulo"), DrArticulo.Item("NumLineas")))
                             If drArticuloUbicacion.Count > 0 Then
                                 For Each drDestino In drArticuloUbicacion
-                                    Dim dr = DatosFactura.Tables("UBICACIONES").Select(String.Format("Lote='{0}'", drDestino("Lote")))
+                                    Dim dr = DatosFactura.Tables("UBICACIONES").Select(String.Format("CodUbicacion='{0}' and CodArticulo='{1}' and NroLineaFactura = {2}", drDestino("CodUbicacion"), DrArticulo.Item("CodArticulo"), drExistente.First()("NumLineas")))
                                     If dr.Length > 0 Then
                                         dr.First()("Cantidad") += drDestino("Cantidad")
                                         dr.First()("CantidadXUndMed") += drDestino("CantidadXUndMed")

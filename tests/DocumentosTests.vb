@@ -543,4 +543,11 @@ Public Class DocumentosTests
         Dim p As Frm_Main = IniciarCaja()
         Assert.Equal({"A0001|1|L-1|1", "A0002|2|L-1|2"}, OrdenesDeUnLote(p, "LOTES", "Lote"))
     End Sub
+
+    ' So does each line's location row in bin U-01, though the other line's names the same lot.
+    <Fact>
+    Public Sub CadaLineaDeLasOrdenesConservaSuUbicacion()
+        Dim p As Frm_Main = IniciarCaja()
+        Assert.Equal({"A0001|1|U-01|1", "A0002|2|U-01|2"}, OrdenesDeUnLote(p, "UBICACIONES", "CodUbicacion"))
+    End Sub
 End Class
