@@ -6,9 +6,9 @@ Public Class Frm_Vendedores
     Dim DatosVendedor As New DataSet
     Private Shared FormularioVendedores As Frm_Vendedores
     ''' <summary>
-    ''' Returns 1 only when a supervisor authorized the change and 0 otherwise, including when the
-    ''' dialog is closed without choosing. IdBoton is shared, so it is reset first to drop a result
-    ''' left by an earlier call.
+    ''' Returns 1 only when a supervisor authorized the change, with the chosen salesperson left in
+    ''' GVendedorCobro, and 0 otherwise, including when the dialog is closed without choosing.
+    ''' IdBoton is shared, so it is reset first to drop a result left by an earlier call.
     ''' </summary>
     Public Overloads Function Show(ByVal Caso As String) As Integer
         IdBoton = 0
@@ -111,6 +111,10 @@ Public Class Frm_Vendedores
             Globales.Autorizado = True
 
         End If
+        ' The chosen salesperson is what the caller and Frm_Pago read, as CodVendedor and NomVendedor.
+        Globales.GVendedorCobro = New DataSet
+        Globales.GVendedorCobro.Tables.Add().Columns.AddRange({New DataColumn("CodVendedor"), New DataColumn("NomVendedor")})
+        Globales.GVendedorCobro.Tables(0).Rows.Add(DatosVendedor.Tables(0).Rows(TagBtn).Item("CodigoVendedor"), DatosVendedor.Tables(0).Rows(TagBtn).Item("NombreVendedor"))
         ' Set before closing because Show reads it once ShowDialog returns.
         IdBoton = 1
         Me.Close()

@@ -428,6 +428,30 @@ Public Class VentasTests
         Assert.Empty(Mensajes)
     End Sub
 
+    ' A store that asks who collects the sale: the second salesperson is chosen and the supervisor
+    ' authorizes, and the payment names that salesperson.
+    <Fact>
+    Public Sub ElVendedorDeCobroElegidoLlegaAlPago()
+        Dim vendedor As String = Nothing
+        EVSAZA.Globales.ConfigPOS.ManejaVendedorCobro = True
+        Try
+            EnUi(Sub()
+                     Cliente("12345678")
+                     Articulo("A0001")
+                     Responder(Of Frm_Vendedores)(Sub(v) CType(v.Controls.Find("Btn_1", True)(0), Object).PerformClick())
+                     Autorizar("9999")
+                     Responder(Of Frm_Pago)(Sub(f)
+                                                vendedor = f.Txt_NomVendedorCobro.Text
+                                                f.Close()
+                                            End Sub)
+                     Tecla(Keys.F6)
+                 End Sub)
+        Finally
+            EVSAZA.Globales.ConfigPOS.ManejaVendedorCobro = False
+        End Try
+        Assert.Equal("José Rodríguez", vendedor)
+    End Sub
+
     ' The same store: a box is taken for the first A0007; for the second the cashier closes the unit
     ' asked (Alt+F4) without choosing, and the sale keeps its one line.
     <Fact>
