@@ -66,16 +66,16 @@ Partial Public Class Promociones
                 Case Frm_NotaDeEntrega.Name
                     Frm_NotaDeEntrega.Cmb_Alm.SelectedValue = row.Item("CodigoAlmacen")
             End Select
-            ' One search per unit, so a Cantidad of 3 makes three calls. A fractional quantity is
-            ' rounded when converted to Integer.
-            For i As Integer = 0 To row.Item("Cantidad") - 1
+            ' One search per unit, so a Cantidad of 3 makes three calls. A measurable (weighed) line
+            ' is searched once, with its quantity passed as the weight.
+            For i As Integer = 0 To If(row.Item("ArtMedible"), 0, row.Item("Cantidad") - 1)
                 Select Case Formulario.Name
                     Case Frm_Main.Name
-                        Frm_Main.BuscarProducto(row.Item("CodArticulo"), row.Item("ArtUMVenta"), False, 0, False, "", "", -1)
+                        Frm_Main.BuscarProducto(row.Item("CodArticulo"), row.Item("ArtUMVenta"), False, If(row.Item("ArtMedible"), row.Item("Cantidad"), 0), False, "", "", -1)
                     Case Frm_Cotizacion.Name
-                        Frm_Cotizacion.BuscarProducto(row.Item("CodArticulo"), row.Item("ArtUMVenta"), False, 0, -1)
+                        Frm_Cotizacion.BuscarProducto(row.Item("CodArticulo"), row.Item("ArtUMVenta"), False, If(row.Item("ArtMedible"), row.Item("Cantidad"), 0), -1)
                     Case Frm_NotaDeEntrega.Name
-                        Frm_NotaDeEntrega.BuscarProducto(row.Item("CodArticulo"), row.Item("ArtUMVenta"), False, 0, "", "", -1)
+                        Frm_NotaDeEntrega.BuscarProducto(row.Item("CodArticulo"), row.Item("ArtUMVenta"), False, If(row.Item("ArtMedible"), row.Item("Cantidad"), 0), "", "", -1)
                 End Select
             Next
         Next

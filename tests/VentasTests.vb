@@ -855,4 +855,50 @@ Public Class VentasTests
                       "El documento esta incompleto, debe seleccionar el Cliente"}, Mensajes)
         Assert.Equal(1, Lineas.Length)
     End Sub
+
+    ' A weighed article on a promotion by price list (type 06, from 0,25 kg): at F6 its line is put
+    ' back at the promotion's list with the weight it had.
+    <Fact>
+    Public Sub ElPesableEnPromocionTipo06VuelveConSuPeso()
+        CambiarServidor(Sub(ds)
+                            Dim pr As DataRow = ds.Tables("Promociones").NewRow(), g As DataRow = ds.Tables("GruposPromocion").NewRow(), a As DataRow = ds.Tables("GrupoPromocionArticulos").NewRow()
+                            If Not ds.Tables("Promociones").Columns.Contains("CodigoListaPrecio") Then ds.Tables("Promociones").Columns.Add("CodigoListaPrecio", GetType(String))
+                            If Not ds.Tables("Promociones").Columns.Contains("CantidadListaPrecio") Then ds.Tables("Promociones").Columns.Add("CantidadListaPrecio", GetType(Decimal))
+                            pr.ItemArray = ds.Tables("Promociones").Select("Codigo = 'P001'")(0).ItemArray
+                            pr("CodPromocion") = "P006" : pr("Codigo") = "P006" : pr("CodTipoPromo") = "06" : pr("CodGrupoPromo") = "G006"
+                            pr("CodigoListaPrecio") = "1" : pr("CantidadListaPrecio") = 0.25D
+                            ds.Tables("Promociones").Rows.Add(pr)
+                            g.ItemArray = ds.Tables("GruposPromocion").Select("CodGrupoPromo = 'G001'")(0).ItemArray
+                            g("CodGrupoPromo") = "G006"
+                            ds.Tables("GruposPromocion").Rows.Add(g)
+                            a("CodGrupoPromo") = "G006" : a("CodArticulo") = "A0005" : a("Excluido") = False
+                            ds.Tables("GrupoPromocionArticulos").Rows.Add(a)
+                        End Sub)
+        Dim lineasAlPagar As String() = Nothing, usd As String = Nothing
+        Try
+            EnUi(Sub()
+                     Cliente("12345678")
+                     Responder(Of Frm_Monto)(Sub(m)
+                                                 m.txt_filtro.Text = "0,4"
+                                                 m.Btn_Aceptar.PerformClick()
+                                             End Sub)
+                     Articulo("A0005")
+                     Responder(Of Frm_Pago)(Sub(f)
+                                                lineasAlPagar = Lineas.Select(Function(l) $"{l("CodArticulo")}:{l("TienePromocion")}:{CDec(l("Cantidad")).ToString("0.###", Globalization.CultureInfo.GetCultureInfo("es-VE"))}").ToArray()
+                                                usd = f.Txt_Usd.Text
+                                                f.Close()
+                                            End Sub)
+                     Tecla(Keys.F6)
+                 End Sub)
+            Assert.Equal({"A0005:06:0,4"}, lineasAlPagar)
+            ' 0,4 kg at 5,00 + 16%.
+            Assert.Equal(2.32D, Monto(usd))
+        Finally
+            CambiarServidor(Sub(ds)
+                                For Each r In ds.Tables("Promociones").Select("Codigo = 'P006'").Concat(ds.Tables("GruposPromocion").Select("CodGrupoPromo = 'G006'")).Concat(ds.Tables("GrupoPromocionArticulos").Select("CodGrupoPromo = 'G006'")).ToArray()
+                                    r.Delete()
+                                Next
+                            End Sub)
+        End Try
+    End Sub
 End Class
