@@ -36,8 +36,9 @@ Partial Public Class Frm_ArqueoCaja
     End Sub
     ''' <summary>
     ''' Builds the counted totals, decides over or short, and writes the closing totals into the
-    ''' CIERRE table. Any exception, such as CDec on a non-numeric box, ends the method without a
-    ''' message. Boxes and rows not yet reached keep their old values.
+    ''' CIERRE table. Any exception, such as CDec on a non-numeric box, ends the method and goes on
+    ''' to the caller, so the close (Btn_Guardar_Click) shows it and stops. Boxes and rows not yet
+    ''' reached keep their old values.
     ''' </summary>
     Private Sub SumaArqueo()
         Try
@@ -171,7 +172,7 @@ Partial Public Class Frm_ArqueoCaja
             End If
 
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
 
