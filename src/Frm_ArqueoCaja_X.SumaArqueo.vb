@@ -3,8 +3,8 @@ Partial Public Class Frm_ArqueoCaja_X
 
     Private Sub SumaArqueo()
         ' Every step reads back text that FormatNumber rounded to 2 decimals, so values are
-        ' rounded at each stage. Any failed conversion jumps to the empty Catch, which leaves the
-        ' controls and rows changed up to that point and the rest unchanged.
+        ' rounded at each stage. Any failed conversion jumps to the Catch, which shows it; the
+        ' controls and rows changed up to that point keep their new values and the rest are unchanged.
         Try
             ' The currency text maps to a CIERRE row index: Bs 0, USD 1, EUR 2, COP 3, and
             ' anything else 1. The rows written at the end of this method follow the same order.
@@ -222,7 +222,7 @@ Partial Public Class Frm_ArqueoCaja_X
             End If
 
         Catch ex As Exception
-
+            FrmMensaje_SoloAceptar.Show(ex.Message, "Informacion del Sistema")
         End Try
     End Sub
 
