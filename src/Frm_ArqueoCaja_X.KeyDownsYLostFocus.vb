@@ -528,7 +528,7 @@ Partial Public Class Frm_ArqueoCaja_X
 
 #Region "Transferencias en Divisas"
     Private Sub Txt_transEUROS1_LostFocus(sender As Object, e As EventArgs) Handles Txt_transEUROS1.LostFocus
-        UpdateArqueoItem(Txt_transEUROS1, Txt_transEUROS, Txt_transEUROS2, "TransferenciaEuro")
+        UpdateArqueoItem(Txt_transEUROS1, Txt_transEUROS, Txt_transEUROS2, "TransferenciaEuros")
     End Sub
     Private Sub Txt_transPESOS1_LostFocus(sender As Object, e As EventArgs) Handles Txt_transPESOS1.LostFocus
         UpdateArqueoItem(Txt_transPESOS1, Txt_transPESOS, Txt_transPESOS2, "TransferenciaPesos")

@@ -244,6 +244,33 @@ Public Class CajaTests
         CierreZ(principal, Keys.F2)
     End Sub
 
+    ' The euro transfers counted in the X (Txt_transEUROS1, then left) show their difference and reach
+    ' the X the stand-in keeps: its row in the screen's currency holds the amount counted and its difference.
+    <Fact>
+    Public Sub LasTransferenciasEnEurosContadasEnElArqueoXSeGuardan()
+        Dim principal As Frm_Main = IniciarCaja()
+        Dim cortes As Integer = TablaServidor("CortesX").Rows.Count, diferencia As Decimal, moneda As String = ""
+        EnUi(Sub()
+                 QuitarCargaDe(EVSAZA.My.MyProject.Forms.Frm_ArqueoCaja_X)
+                 Autorizar()
+                 Declinar("¿Desea realizar el cierre de la caja?")
+                 Atender(Of Frm_ArqueoCaja_X)(Sub(x)
+                                                  Invocar(x, "CargarTrasLicencia")
+                                                  x.Txt_transEUROS1.Text = FormatNumber(10, 2)
+                                                  Invocar(x, "Txt_transEUROS1_LostFocus", x.Txt_transEUROS1, EventArgs.Empty)
+                                                  diferencia = CDec(x.Txt_transEUROS2.Text) - 10D + CDec(x.Txt_transEUROS.Text)
+                                                  moneda = x.cmb_Moneda.Text
+                                                  ImpresoraFiscal()
+                                                  Invocar(x, "Frm_ArqueoCaja_X_KeyDown", x, New KeyEventArgs(Keys.F3))
+                                              End Sub)
+                 EnOpciones(principal, Keys.F11)
+             End Sub)
+        Dim fila As DataRow = TablaServidor("CortesX").Rows.Cast(Of DataRow).Skip(cortes).Single(Function(r) CStr(r("Moneda")) = moneda)
+        Assert.Equal(0D, diferencia)
+        Assert.Equal({10D, 10D - CDec(fila("TransferenciaEuros"))}, {CDec(fila("TransferenciaEuros1")), CDec(fila("TransferenciaEuros2"))})
+        CierreZ(principal, Keys.F2)
+    End Sub
+
     ' The X of the open turn (F11), its Z question declined.
     Friend Shared Sub ArqueoX(principal As Frm_Main)
         EnUi(Sub()
