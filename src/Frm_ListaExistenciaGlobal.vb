@@ -72,6 +72,9 @@ Public Class Frm_ListaExistenciaGlobal
     Private Sub CargarListadoExistenciaAsincrono()
         'Realizamos la consulta al servicio web
         Ws_Consolidado.GetUnidadesDisponiblesPorSucursalAsync(Txt_Filtro.Text, Guid.NewGuid())
+        ' The handler is taken off before it is added, so it stays subscribed once however many
+        ' queries are pending, and each reply is handled once.
+        RemoveHandler Ws_Consolidado.GetUnidadesDisponiblesPorSucursalCompleted, AddressOf CargarListadoExistencia
         AddHandler Ws_Consolidado.GetUnidadesDisponiblesPorSucursalCompleted, AddressOf CargarListadoExistencia
     End Sub
 
@@ -138,9 +141,6 @@ Public Class Frm_ListaExistenciaGlobal
 
         'Restablecemos el foco
         Txt_Filtro.Focus()
-        ' The handler is removed after each reply so it runs once per query; otherwise
-        ' subscriptions pile up across searches and each result is handled several times.
-        RemoveHandler Ws_Consolidado.GetUnidadesDisponiblesPorSucursalCompleted, AddressOf CargarListadoExistencia
     End Sub
 
     Private Sub Txt_Filtro_KeyDown(sender As Object, e As KeyEventArgs) Handles Txt_Filtro.KeyDown

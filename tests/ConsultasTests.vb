@@ -65,6 +65,21 @@ Public Class ConsultasTests
         Assert.Equal("45;0;7", filas("A0003"))
     End Sub
 
+    ' Ctrl+E: a second search typed before the first one's answer: each answer is shown as it comes.
+    <Fact>
+    Public Sub LaExistenciaGlobalMuestraDosBusquedasSeguidas()
+        Dim vistos As New List(Of String)
+        Opcion(Of Frm_ListaExistenciaGlobal)(Keys.Control Or Keys.E, Sub(f)
+                                                                         AddHandler f.Data_Auditoria.DataSourceChanged, Sub() vistos.Add(String.Join(",", CType(f.Data_Auditoria.DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(r) r("CodArticulo"))))
+                                                                         For Each codigo In {"A0001", "A0002"}
+                                                                             f.Txt_Filtro.Text = codigo
+                                                                             f.Btn_Aceptar.PerformClick()
+                                                                         Next
+                                                                         Esperar(Function() vistos.Count >= 2)
+                                                                     End Sub)
+        Assert.Equal({"A0001", "A0002"}, vistos.OrderBy(Function(v) v))
+    End Sub
+
     ' Alt+I and Alt+J: a typed gift card or wallet shows its balance; an unknown, expired or not yet
     ' active one gets the form's own notice.
     <Fact>
