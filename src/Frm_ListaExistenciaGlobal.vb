@@ -70,6 +70,8 @@ Public Class Frm_ListaExistenciaGlobal
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub CargarListadoExistenciaAsincrono()
+        ' An empty filter, as Btn_Cancelar leaves it, sends no query, so the cleared grid stays empty.
+        If Txt_Filtro.TextLength = 0 Then Exit Sub
         'Realizamos la consulta al servicio web
         Ws_Consolidado.GetUnidadesDisponiblesPorSucursalAsync(Txt_Filtro.Text, Guid.NewGuid())
         ' The handler is taken off before it is added, so it stays subscribed once however many

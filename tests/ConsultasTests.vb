@@ -38,8 +38,8 @@ Public Class ConsultasTests
         EnUi(Sub() Invocar(p, "Frm_Main_KeyDown", p, New KeyEventArgs(Keys.F7)))
     End Sub
 
-    Private Shared Sub Esperar(hecho As Func(Of Boolean))
-        Dim limite As Date = Now.AddSeconds(20)
+    Private Shared Sub Esperar(hecho As Func(Of Boolean), Optional segundos As Integer = 20)
+        Dim limite As Date = Now.AddSeconds(segundos)
         Do Until hecho() OrElse Now > limite
             Application.DoEvents()
             Threading.Thread.Sleep(20)
@@ -63,6 +63,21 @@ Public Class ConsultasTests
         Assert.Equal("120;35;0", filas("A0001"))
         Assert.Equal("80;12.5;44", filas("A0002"))
         Assert.Equal("45;0;7", filas("A0003"))
+    End Sub
+
+    ' Ctrl+E: Cancelar after a search empties the grid for a new search, and it stays empty.
+    <Fact>
+    Public Sub LaExistenciaGlobalCanceladaQuedaVacia()
+        Dim filas As Integer = -1
+        Opcion(Of Frm_ListaExistenciaGlobal)(Keys.Control Or Keys.E, Sub(f)
+                                                                         f.Txt_Filtro.Text = "A000"
+                                                                         f.Btn_Aceptar.PerformClick()
+                                                                         Esperar(Function() f.Data_Auditoria.Rows.Count > 0)
+                                                                         f.Btn_Cancelar.PerformClick()
+                                                                         Esperar(Function() f.Data_Auditoria.Rows.Count > 0, 5)
+                                                                         filas = f.Data_Auditoria.Rows.Count
+                                                                     End Sub)
+        Assert.Equal(0, filas)
     End Sub
 
     ' Ctrl+E: a second search typed before the first one's answer: each answer is shown as it comes.
