@@ -75,15 +75,15 @@ Partial Public Class Frm_Busqueda
                     Cols_BusquedaAdicional = Globales.ConfigPOS.CamposAdicionales.Where(Function(C) C.Activo AndAlso C.VisibleFront AndAlso Grd_Busqueda.Columns.Contains(C.CodigoCampo)).[Select](Function(C) C.CodigoCampo).ToList()
                 End If
 
-                ' The words are joined with no separator, so {"cable", "usb"} is matched as
-                ' "cableusb". For code fields, leading zeros are trimmed on both sides, so "00123"
-                ' finds a code stored as "000123".
-                Filtros = Filtros.Where(Function(row) row.Field(Of String)("Nombre").ToLower().Replace("  ", " ").Contains(String.Join("", Filtrar_Por_Palabras)) OrElse
-                                                     row.Field(Of String)("CodInterno").ToLower().Replace("  ", " ").TrimStart("0"c).Contains(String.Join("", Filtrar_Por_Palabras).TrimStart("0"c)) OrElse
-                                                     row.Field(Of String)("CodigoLargo").ToLower().Replace("  ", " ").TrimStart("0"c).Contains(String.Join("", Filtrar_Por_Palabras).TrimStart("0"c)) OrElse
-                                                     row.Field(Of String)("Cod_CodigoBarras").ToLower().Replace("  ", " ").TrimStart("0"c).Contains(String.Join("", Filtrar_Por_Palabras).TrimStart("0"c)) OrElse
-                                                     row.Field(Of String)("SerialDevice").ToLower().Replace("  ", " ").Contains(String.Join("", Filtrar_Por_Palabras)) OrElse
-                                                     (Cols_BusquedaAdicional.Count > 0 AndAlso Cols_BusquedaAdicional.Any(Function(V) row.Field(Of String)(V).ToLower().Replace("  ", " ").TrimStart("0"c).Contains(String.Join("", Filtrar_Por_Palabras).TrimStart("0"c)))))
+                ' A row is kept when every word is found in one of its fields, so {"cable", "usb"}
+                ' finds "Cable USB tipo C". For code fields, leading zeros are trimmed on both
+                ' sides, so "00123" finds a code stored as "000123".
+                Filtros = Filtros.Where(Function(row) Filtrar_Por_Palabras.All(Function(Palabra) row.Field(Of String)("Nombre").ToLower().Replace("  ", " ").Contains(Palabra) OrElse
+                                                     row.Field(Of String)("CodInterno").ToLower().Replace("  ", " ").TrimStart("0"c).Contains(Palabra.TrimStart("0"c)) OrElse
+                                                     row.Field(Of String)("CodigoLargo").ToLower().Replace("  ", " ").TrimStart("0"c).Contains(Palabra.TrimStart("0"c)) OrElse
+                                                     row.Field(Of String)("Cod_CodigoBarras").ToLower().Replace("  ", " ").TrimStart("0"c).Contains(Palabra.TrimStart("0"c)) OrElse
+                                                     row.Field(Of String)("SerialDevice").ToLower().Replace("  ", " ").Contains(Palabra) OrElse
+                                                     (Cols_BusquedaAdicional.Count > 0 AndAlso Cols_BusquedaAdicional.Any(Function(V) row.Field(Of String)(V).ToLower().Replace("  ", " ").TrimStart("0"c).Contains(Palabra.TrimStart("0"c))))))
             End If
 
             ' CopyToDataTable throws on an empty sequence. The filters are lazy, so row errors

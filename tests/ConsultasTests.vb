@@ -95,6 +95,30 @@ Public Class ConsultasTests
         Assert.Equal({"A0001", "A0002"}, vistos.OrderBy(Function(v) v))
     End Sub
 
+    ' Frm_Busqueda's search on the loaded rows: two words separated by ";" find the rows that hold
+    ' both, wherever they stand.
+    <Fact>
+    Public Sub LaBusquedaPorPalabrasHallaLasFilasConTodas()
+        Dim nombres As String() = Nothing
+        EnUi(Sub()
+                 Using b As New Frm_Busqueda
+                     Dim t As New DataTable
+                     For Each c In {"Nombre", "CodInterno", "CodigoLargo", "Cod_CodigoBarras", "SerialDevice"}
+                         t.Columns.Add(c)
+                     Next
+                     t.Rows.Add("Cable USB tipo C", "A0101", "A0101", "7590000000101", "")
+                     t.Rows.Add("Cable HDMI", "A0102", "A0102", "7590000000102", "")
+                     t.Rows.Add("Cargador USB", "A0103", "A0103", "7590000000103", "")
+                     b.DatosBusqueda = New DataSet
+                     b.DatosBusqueda.Tables.Add(t)
+                     b.txt_filtro.Text = "cable;usb"
+                     Invocar(b, "BusquedaCompuesta")
+                     nombres = CType(b.Grd_Busqueda.DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Nombre"))).ToArray()
+                 End Using
+             End Sub)
+        Assert.Equal({"Cable USB tipo C"}, nombres)
+    End Sub
+
     ' Alt+I and Alt+J: a typed gift card or wallet shows its balance; an unknown, expired or not yet
     ' active one gets the form's own notice.
     <Fact>
