@@ -120,10 +120,11 @@ Public Class SerialPortManagerAclas
     Private Sub SerialPort_DataReceived(sender As Object, e As SerialDataReceivedEventArgs) Handles SerialPort.DataReceived
         Try
 
-            ' Reads only when the pending byte count is a multiple of 16 and a product code is
-            ' set. Otherwise the bytes stay buffered until a later event. Because this is And, not
-            ' AndAlso, both sides are always evaluated.
-            If SerialPort.BytesToRead Mod 16 = 0 And CodigoProdBalanza.Length > 0 Then
+            ' Reads once at least 16 bytes are pending and a product code is set. Otherwise the
+            ' bytes stay buffered until a later event; a stray byte or a chunk is read with the
+            ' next ones, so the buffer never stays misaligned. Because this is And, not AndAlso,
+            ' both sides are always evaluated.
+            If SerialPort.BytesToRead >= 16 And CodigoProdBalanza.Length > 0 Then
 
                 Dim recibido As String = SerialPort.ReadExisting()
 

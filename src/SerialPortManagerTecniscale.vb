@@ -121,11 +121,11 @@ Public Class SerialPortManagerTecniscale
     ''' </summary>
     Private Sub SerialPort_DataReceived(sender As Object, e As SerialDataReceivedEventArgs) Handles SerialPort.DataReceived
         Try
-            ' The frame is read only when the buffered count is a multiple of 16 or 7 and a
-            ' product code is pending. For example, 14 bytes are read now, while 10 bytes stay
-            ' buffered until a later event. A count of zero passes the check but is stopped by the
-            ' length test below.
-            If (SerialPort.BytesToRead Mod 16 = 0 Or SerialPort.BytesToRead Mod 7 = 0) And Not Globales.CodigoProdBalanza.Length = 0 Then
+            ' The frame is read once at least 7 bytes are buffered and a product code is pending.
+            ' For example, 14 bytes are read now, while 5 bytes stay buffered until a later event;
+            ' a stray byte or a chunk is read with the next ones, so the buffer never stays
+            ' misaligned.
+            If SerialPort.BytesToRead >= 7 And Not Globales.CodigoProdBalanza.Length = 0 Then
 
                 If Globales.ConfigBalanza.CodModeloBalanza = "6" AndAlso SerialPort.BytesToRead < 10 Then
                     Return
