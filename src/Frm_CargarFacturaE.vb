@@ -552,7 +552,9 @@ Public Class Frm_CargarFacturaE
             ' substring of each.
             strsql = String.Format("NumFactura LIKE '%{0}%' or Rif LIKE '%{1}%' or NomCliente LIKE '%{2}%'", valor, valor, valor)
             dv.RowFilter = strsql
+            ' The new DataSource regenerates the grid's columns, so formatting is applied again.
             Grd_Facturas.DataSource = dv
+            Darformato()
             Grd_Facturas.Update()
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, msg_app_error)

@@ -901,4 +901,22 @@ Public Class VentasTests
                             End Sub)
         End Try
     End Sub
+
+    ' Typing in the filter of the sales on hold (F5) keeps the list's columns as the form laid them
+    ' out: the register, opening and permanent flag stay hidden, the headers and the total's format stay.
+    <Fact>
+    Public Sub ElFiltroDeLasVentasEnEsperaConservaLasColumnas()
+        Dim antes As String = "", despues As String = ""
+        EnUi(Sub()
+                 Responder(Of Frm_CargarFacturaE)(Sub(c)
+                                                      Dim columnas = Function() String.Join("|", c.Grd_Facturas.Columns.Cast(Of DataGridViewColumn)().Select(Function(col) $"{col.Name}:{col.Visible}:{col.HeaderText}:{col.DefaultCellStyle.Format}"))
+                                                      antes = columnas()
+                                                      c.txt_filtro.Text = "J"
+                                                      despues = columnas()
+                                                      c.Close()
+                                                  End Sub)
+                 Tecla(Keys.F5)
+             End Sub)
+        Assert.Equal(antes, despues)
+    End Sub
 End Class
