@@ -212,12 +212,13 @@ Partial Public Class Frm_Pago
 
                     MontoUsd = CDec(Txt_Monto.Text) / ConfigPOS.TasaCambio.TasaUsd
                     MontoUs = CDec(Txt_Monto.Text) / ConfigPOS.TasaCambio.TasaUsd
-                    ' An overpayment caps the dollar amount at the remaining balance and turns the
-                    ' excess into change. Remaining 300.00 with 365.00 paid gives change of 65.00.
-                    If CDec(Txt_Monto.Text) > CDec(Txt_Restan.Text) Then
+                    ' An overpayment caps the dollar amount at the remaining balance and turns what
+                    ' the terminal charged over it, less what goes on to the IGTF, into change.
+                    ' Remaining 300.00 with 365.00 charged gives change of 65.00.
+                    If MontoTotalaPagarUSD - pagoIGTFCompletodiferencia > CDec(Txt_Restan.Text) Then
                         MontoUsd = CDec(Txt_Restan.Text) / ConfigPOS.TasaCambio.TasaUsd
                         MontoUs = CDec(Txt_Restan.Text) / ConfigPOS.TasaCambio.TasaUsd
-                        MontoCambio = (CDec(Txt_Restan.Text) - CDec(Txt_Monto.Text)) * -1
+                        MontoCambio = MontoTotalaPagarUSD - pagoIGTFCompletodiferencia - CDec(Txt_Restan.Text)
                     Else
                         MontoUsd = CDec(Txt_Monto.Text) / ConfigPOS.TasaCambio.TasaUsd
                         MontoUs = CDec(Txt_Monto.Text) / ConfigPOS.TasaCambio.TasaUsd

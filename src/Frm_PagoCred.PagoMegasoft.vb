@@ -238,10 +238,12 @@ Partial Public Class Frm_PagoCred
                     MontoUsd = CDec(Txt_Monto.Text) / ConfigPOS.TasaCambio.TasaUsd
                     MontoUs = CDec(Txt_Monto.Text) / ConfigPOS.TasaCambio.TasaUsd
 
-                    If CDec(Txt_Monto.Text) > CDec(Txt_Restan.Text) Then
+                    ' What the terminal charged over the remaining balance, less what goes on to the
+                    ' IGTF, is change.
+                    If montoTransaccionCobro - pagoIGTFCompletodiferencia > CDec(Txt_Restan.Text) Then
                         MontoUsd = (CDec(Txt_Restan.Text) / ConfigPOS.TasaCambio.TasaUsd)
                         MontoUs = (CDec(Txt_Restan.Text) / ConfigPOS.TasaCambio.TasaUsd)
-                        MontoCambio = (CDec(Txt_Restan.Text) - CDec(Txt_Monto.Text)) * -1
+                        MontoCambio = montoTransaccionCobro - pagoIGTFCompletodiferencia - CDec(Txt_Restan.Text)
                     Else
                         MontoUsd = (CDec(Txt_Monto.Text) / ConfigPOS.TasaCambio.TasaUsd)
                         MontoUs = (CDec(Txt_Monto.Text) / ConfigPOS.TasaCambio.TasaUsd)

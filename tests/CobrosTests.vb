@@ -268,4 +268,38 @@ Public Class CobrosTests
         Assert.Equal(antes + 20, SaldoAFavor(Carla))
         Assert.Equal("Anticipo Cliente", TablaServidor("CobrosLINE").Select("NFactura = 'FC00000103'")(0)("TipoCobro"))
     End Sub
+
+    ' Marta's new 10 USD invoice (365 Bs) is collected through the MegaSoft terminal with 10 Bs more:
+    ' the 10 Bs charged over it are the change Frm_Vueltos gives back.
+    <Fact>
+    Public Sub LoQueMegaSoftCobraDeMasEsVuelto()
+        Const Doc As String = "FC00000106"
+        Dim ofrecido As Decimal
+        IniciarPasarelas()
+        CambiarServidor(Sub(ds)
+                            Dim t As DataTable = ds.Tables("FacturasCredito"), r As DataRow = t.NewRow()
+                            r.ItemArray = t.Select("NumDoc = 'FC00000105'")(0).ItemArray
+                            r("NumDoc") = Doc : r("NumTicketFiscal") = "00000106" : r("NumRefCredito") = "CR-0106"
+                            r("Total") = 365D : r("TotalUSD") = 10D : r("MontoSinAplicarUSD") = 10D
+                            t.Rows.Add(r)
+                        End Sub)
+        Responder(Of Frm_CobroFactura)(Sub(f)
+                                           Buscar(f, Marta, Doc)
+                                           f.Btn_guardar.PerformClick()
+                                       End Sub)
+        PagosFormasTests.VueltoEnEfectivo(Sub(m) ofrecido = m)
+        Responder(Of Frm_PagoCred)(Sub(f)
+                                       f.Btn_MegaSoft.PerformClick()
+                                       f.Txt_Monto.Text = FormatNumber(CDec(f.Txt_Restan.Text) + 10, 2)
+                                       f.Btn_Agregar.PerformClick()
+                                       f.Btn_guardar.PerformClick()
+                                   End Sub)
+        EVSAZA.Globales.ms.MerchantConectado = True
+        Opciones(Principal, Keys.F5)
+        EVSAZA.Globales.ms.MerchantConectado = False
+        Assert.True(ofrecido = 10D, String.Join("|", Mensajes))
+        Assert.Equal(0D, Saldo(Doc))
+        Dim cobro As String = TablaServidor("RecibosCobroLINE").Select($"NFactura = '{Doc}'").Single()("NroCobro")
+        Assert.Equal(10D, TablaServidor("CobrosLINE").Select($"NroCobro = '{cobro}'").Sum(Function(l) CDec(l("MontoCambio"))))
+    End Sub
 End Class

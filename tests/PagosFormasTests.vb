@@ -371,6 +371,24 @@ Public Class PagosFormasTests
         Assert.Contains($"""referencia"":""{l(2)("NTransaccion")}""", File.ReadAllText(OperacionesPasarela))
     End Sub
 
+    ' A transfer through the MegaSoft terminal for 10 Bs more than is left: the line takes what was due
+    ' and the 10 Bs charged over it are the change Frm_Vueltos gives back.
+    <Fact>
+    Public Sub LoQueMegaSoftCobraDeMasEsVuelto()
+        Dim vuelto As Decimal
+        VueltoEnEfectivo(Sub(m) vuelto = m)
+        EVSAZA.Globales.ms.MerchantConectado = True
+        Dim numero As String = Vender(P, 1, "", Sub(f)
+                                                 f.Btn_MegaSoft.PerformClick()
+                                                 f.Txt_Monto.Text = FormatNumber(CDec(f.Txt_Restan.Text) + 10, 2)
+                                                 f.Btn_Agregar.PerformClick()
+                                                 Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
+                                             End Sub)
+        EVSAZA.Globales.ms.MerchantConectado = False
+        Assert.True(vuelto = 10D, String.Join("|", Mensajes))
+        Assert.Equal(10D, Math.Round(CDec(Lineas(numero).Single()("MontoCambio")), 2))
+    End Sub
+
     ' Cashea through Sitef: the order is created, its down payment validated and added as a line;
     ' removing that line with F6 cancels the order at the gateway, and the sale is left unpaid.
     <Fact>
