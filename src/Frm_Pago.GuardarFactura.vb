@@ -58,9 +58,8 @@ Partial Public Class Frm_Pago
         ' keeps rows from an earlier sale from being saved again.
         DatosAnticipo.Clear()
         If Globales.ConfigPOS.Modulos.ManejaSaldoAfavor Then
-            ' Any exception in this block ends advance processing silently. Rows already added to
-            ' DatosAnticipo stay there and are still sent with the invoice, so a failure after the
-            ' HDR and HIST rows leaves them without a LINE row.
+            ' Any exception in this block is shown and the invoice is not saved, so no HDR or HIST
+            ' row is sent without its LINE row.
             Try
                 Dim DataSaldo As New DataSet
                 DataSaldo = Globales.Ws.GetSaldoAFavorCliente(Frm_Main.DatosFactura.Tables("HDR").Rows(0).Item("CodCliente"))
@@ -224,7 +223,8 @@ Partial Public Class Frm_Pago
                     End If
                 End If
             Catch ex As Exception
-
+                FrmMensaje_SoloAceptar.Show($"Error al guardar factura.{vbCrLf}{ex.Message}", "Información del Sistema")
+                Return False
             End Try
 
         End If
