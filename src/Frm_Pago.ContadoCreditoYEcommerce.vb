@@ -321,10 +321,9 @@ Partial Public Class Frm_Pago
         Txt_Monto.Enabled = False
 
         ' These overwrite the shared ConfigPOS exchange rates, so every later conversion uses the
-        ' online-store rates. TasaPesos is filled from the TasaUSD column, not from a peso rate.
+        ' online-store rates. The order brings no peso rate, so TasaPesos stays the register's.
         ConfigPOS.TasaCambio.TasaUsd = DatosPagosEcommerce.Tables(0).Rows(0)("TasaUSD")
         ConfigPOS.TasaCambio.TasaEuro = DatosPagosEcommerce.Tables(0).Rows(0)("TasaEUR")
-        ConfigPOS.TasaCambio.TasaPesos = DatosPagosEcommerce.Tables(0).Rows(0)("TasaUSD")
 
         UsdEcommerce = CDec(Txt_Monto.Text) / ConfigPOS.TasaCambio.TasaUsd
 
@@ -392,8 +391,7 @@ Partial Public Class Frm_Pago
             dr("MontoCambio") = 0
             dr("TasaUSD") = DatosPagosEcommerce.Tables(0).Rows(0)("TasaUSD")
             dr("TasaEUR") = DatosPagosEcommerce.Tables(0).Rows(0)("TasaEUR")
-            ' TasaCOP is also filled from the TasaUSD column.
-            dr("TasaCOP") = DatosPagosEcommerce.Tables(0).Rows(0)("TasaUSD")
+            dr("TasaCOP") = ConfigPOS.TasaCambio.TasaPesos
             dr("IDpagoOM") = 0
             dr("TipoCobroIGTF") = ""
             dr("FormadePagoIGTF") = ""

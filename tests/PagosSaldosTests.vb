@@ -162,4 +162,17 @@ Public Class PagosSaldosTests
         Assert.Equal({"PM556677", "TR778899"}, l.Select(Function(x) CStr(x("NTransaccion"))))
         Assert.Equal({30D, 20.81D}, l.Select(Function(x) Math.Round(CDec(x("Monto")), 2)))
     End Sub
+
+    ' The online order brings its dollar and euro rates but no peso rate: the sale's collection and
+    ' the order's payment lines are saved with the register's own peso rate.
+    <Fact>
+    Public Sub ElPedidoEcommerceGuardaLaTasaDePesosDeLaCaja()
+        Dim pesos As Decimal = EVSAZA.Globales.ConfigPOS.TasaCambio.TasaPesos
+        EVSAZA.Globales.ConfigCaja.RecibeEcommerce = True
+        Dim numero As String = Vender(1, Sub(f) PagosFormasTests.Tecla(f, "Frm_Pago_KeyDown", Keys.F2), "EC-1001")
+        EVSAZA.Globales.ConfigCaja.RecibeEcommerce = False
+        Dim cobro As String = TablaServidor("FacturaHDR").Select($"NumFactura = '{numero}'").Single()("NCobro")
+        Assert.Equal(pesos, CDec(TablaServidor("CobrosHDR").Select($"NroCobro = '{cobro}'").Single()("TasaCOP")))
+        Assert.Equal({pesos, pesos}, PagosFormasTests.Lineas(numero).Select(Function(x) CDec(x("TasaCOP"))))
+    End Sub
 End Class
