@@ -140,7 +140,7 @@ Partial Public Class Frm_Pago
     ''' raises the paid total by its amount. It then recomputes remaining, pending tax and totals.
     ''' </summary>
     Public Sub AgregaIGTFFPNC()
-        ' Any error ends the loop silently, and lines already added stay.
+        ' Any error ends the loop and is shown, and lines already added stay.
         Try
             Dim Row_Pagos() As DataRow
 
@@ -331,7 +331,7 @@ Partial Public Class Frm_Pago
             Next
 
         Catch ex As Exception
-
+            FrmMensaje_SoloAceptar.Show(ex.Message, "Información del Sistema")
         End Try
     End Sub
 #Disable Warning IDE1006 ' Estilos de nombres

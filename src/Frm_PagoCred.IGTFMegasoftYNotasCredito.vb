@@ -335,7 +335,7 @@ Partial Public Class Frm_PagoCred
                 End With
             Next
         Catch ex As Exception
-
+            FrmMensaje_SoloAceptar.Show(ex.Message, "Información del Sistema")
         End Try
     End Sub
 
