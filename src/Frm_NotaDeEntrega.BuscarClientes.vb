@@ -354,9 +354,9 @@ Partial Public Class Frm_NotaDeEntrega
                     PorcDescFidelizacionCliente = Decimal.Zero
                     PorcDescAdicionalFidelizacion = Decimal.Zero
 
-                    ' The price-list globals change only when the note already has lines. With no
-                    ' lines they keep their current values.
-                    If DatosNotaEntrega.Tables("LINE").Rows.Count > 0 Then
+                    ' The price-list globals change only while the note has no lines. With lines,
+                    ' any change is left to the Leave handler, which reprices them.
+                    If DatosNotaEntrega.Tables("LINE").Rows.Count = 0 Then
                         If Not IsDBNull(DatosCliente.Tables(0).Rows(0).Item("ListaPrecio")) Then
                             If DatosCliente.Tables(0).Rows(0).Item("ListaPrecio") <> GCodListaPrecioActual Then
                             End If
@@ -383,8 +383,8 @@ Partial Public Class Frm_NotaDeEntrega
                         DatosNotaEntrega.Tables(0).Rows(0).Item("Telefono") = Txt_telefono.Text
                     End If
 
-                    ' Totals are recomputed after the price list and header are updated, and only
-                    ' when there are lines.
+                    ' Totals are recomputed after the header is updated, and only when there are
+                    ' lines.
                     If DatosNotaEntrega.Tables("LINE").Rows.Count > 0 Then
                         SumaNotaEntrega()
                     End If

@@ -291,6 +291,44 @@ Public Class DocumentosTests
         Assert.Empty(Mensajes)
     End Sub
 
+    ' A store switching price lists on a change of customer: a delivery order with a line on the
+    ' store's list goes to a customer of the wholesale list (2); its line is repriced on that list,
+    ' which becomes the order's.
+    <Fact>
+    Public Sub LaOrdenDeEntregaPasaALaListaDelClienteNuevoConSusLineas()
+        Dim p As Frm_Main = IniciarCaja()
+        CambiarServidor(Sub(ds)
+                            Dim c As DataRow = ds.Tables("Clientes").NewRow()
+                            c.ItemArray = ds.Tables("Clientes").Select("CodCliente = 'V-20333444'")(0).ItemArray
+                            c("CodCliente") = "V-20666777" : c("RifCliente") = "V-20666777" : c("Rif") = "V-20666777-0" : c("NomCliente") = "Mayorista Uno" : c("ListaPrecio") = "2"
+                            ds.Tables("Clientes").Rows.Add(c)
+                        End Sub)
+        Dim antes = {GCodListaPrecioActual, GListaPrecioActual}, cambiar As Boolean = ConfigPOS.ActListaPrecioEnCambioCliente
+        Dim lineas As New List(Of String)
+        Dim cliente As Action(Of Frm_NotaDeEntrega, String) = Sub(n, cedula)
+                                                                    n.Txt_cedula.Text = cedula
+                                                                    Tecla(n, "Txt_cedula_KeyDown", Keys.Enter, n.Txt_cedula)
+                                                                    Invocar(n, "Txt_cedula_Leave", n.Txt_cedula, EventArgs.Empty)
+                                                                    If n.DatosNotaEntrega.Tables("LINE").Rows.Count = 0 Then Exit Sub
+                                                                    Dim l As DataRow = n.DatosNotaEntrega.Tables("LINE").Rows(0)
+                                                                    lineas.Add($"{l("CodigoListaPrecio")}/{GCodListaPrecioActual}/{CDec(l("PrecioUSD")):0.00}")
+                                                                End Sub
+        ConfigPOS.ActListaPrecioEnCambioCliente = True
+        Try
+            Opcion(Of Frm_NotaDeEntrega)(p, Keys.Alt Or Keys.K, Sub(n)
+                                                                     Llenar(n, "20333444", "7591234500011")
+                                                                     cliente(n, "20333444")
+                                                                     cliente(n, "20666777")
+                                                                     Tecla(n, "Frm_NotaDeEntrega_KeyDown", Keys.Escape)
+                                                                 End Sub)
+        Finally
+            ConfigPOS.ActListaPrecioEnCambioCliente = cambiar
+            GCodListaPrecioActual = antes(0) : GListaPrecioActual = antes(1)
+        End Try
+        Dim tienda As String = ConfigPOS.ListaPrecio.CodListaPrecioSap
+        Assert.True(String.Join(" ", lineas) = $"{tienda}/{tienda}/1,20 2/2/1,10", String.Join(" ", lineas) & " | " & String.Join("|", Mensajes))
+    End Sub
+
     ' F7, F4 and the voucher's key (F1 IVA, F2 ISLR, F3 municipal): the invoice is chosen in the search,
     ' the voucher's number typed and accepted; revisar first accepts the empty form, then an empty and a
     ' short number and a wrong amount.
