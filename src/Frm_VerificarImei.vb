@@ -225,10 +225,10 @@ Public Class Frm_VerificarImei
                 Buscar.Text = "Buscar un Imei"
                 Buscar.Lbl_Buscar.Text = "Imei"
                 Buscar.Caso = "BUSCAR_IMEI_NC"
-                Buscar.CodArticulo = Frm_Main.grd_articulos.Rows(RowSelected).Cells("CodArticulo").Value
-                Buscar.CodigoAlmacen = Frm_Main.grd_articulos.Rows(RowSelected).Cells("CodigoAlmacen").Value
-                Buscar.ArtSerializado = Frm_Main.grd_articulos.Rows(RowSelected).Cells("ArtSerializado").Value
-                Buscar.ArtIMEI = Frm_Main.grd_articulos.Rows(RowSelected).Cells("ArtIMEI").Value
+                Buscar.CodArticulo = Frm_NotaCredito.grd_articulos.Rows(RowSelected).Cells("CodArticulo").Value
+                Buscar.CodigoAlmacen = Frm_NotaCredito.grd_articulos.Rows(RowSelected).Cells("CodigoAlmacen").Value
+                Buscar.ArtSerializado = Frm_NotaCredito.grd_articulos.Rows(RowSelected).Cells("ArtSerializado").Value
+                Buscar.ArtIMEI = Frm_NotaCredito.grd_articulos.Rows(RowSelected).Cells("ArtIMEI").Value
                 ' These values come from the first HDR row of the credit note, so that table must
                 ' already hold a row.
                 Buscar.CodigoCaja = Frm_NotaCredito.DatosNotaCredito.Tables("HDR").Rows(0)("CodCajaFactAfectada")

@@ -428,6 +428,53 @@ Public Class NotasTests
         Assert.Contains(numero, Desde(ArchivoReportes, impreso))
     End Sub
 
+    ' A total credit note on an invoice whose line of an IMEI article holds no IMEI, in a store that
+    ' tracks them: saving asks the line's IMEI, and its search looks for the note's article among
+    ' what the invoice sold.
+    <Fact>
+    Public Sub LaBusquedaDelImeiDeUnaNotaDeCreditoEsDeSuArticulo()
+        Caja()
+        AceptarCajas()
+        CambiarServidor(Sub(ds)
+            ' Invoice 914: 901's header and its line of A0001 as an IMEI article without its IMEI.
+            Dim h As DataRow = ds.Tables("FacturaHDR").NewRow(), l As DataRow = ds.Tables("FacturaLINE").NewRow()
+            h.ItemArray = ds.Tables("FacturaHDR").Select("NumFactura = 'F01-00000901'")(0).ItemArray
+            l.ItemArray = ds.Tables("FacturaLINE").Select("NumFactura = 'F01-00000901' AND NumLineas = 1")(0).ItemArray
+            h("NumFactura") = "F01-00000914" : h("NumTicketFiscal") = "00000914" : h("SaldoFinancieroDisponible") = DBNull.Value
+            l("NumFactura") = "F01-00000914" : l("CantidadPiezasDevueltas") = 0 : l("Devolucion") = False : l("ArtIMEI") = True : l("Imei") = ""
+            ds.Tables("FacturaHDR").Rows.Add(h)
+            ds.Tables("FacturaLINE").Rows.Add(l)
+        End Sub)
+        Dim buscado As String = "", caso As String = Globales.CasoVentaArticulo
+        EnCaja("PrinterX", Sub()
+            Globales.ConfigPOS.VentArticIMEI = True
+            Try
+                Luego(Of Frm_VerificarImei)(Sub(v)
+                    Luego(Of Frm_BusquedaSerial)(Sub(b)
+                        buscado = $"{b.CodArticulo} {b.NumFactura} {b.ArtIMEI}"
+                        b.Close()
+                    End Sub)
+                    Try
+                        v.Btn_SearchImei.PerformClick()
+                    Finally
+                        v.Btn_Cancelar.PerformClick()
+                    End Try
+                End Sub)
+                Abrir(Of Frm_NotaCredito)(Keys.F3, Sub(nc)
+                    nc.Cbo_TipoNotaCredito.SelectedIndex = 1
+                    ElegirFactura(nc.txt_factura, "914")
+                    Tecla(nc, Keys.F2)
+                    If nc.Visible Then nc.Close()
+                End Sub)
+            Finally
+                ' Frm_Main's parameters, reloaded meanwhile, took the IMEIs into its kind of sale.
+                Globales.ConfigPOS.VentArticIMEI = False
+                Globales.CasoVentaArticulo = caso
+            End Try
+        End Sub)
+        Assert.Equal("A0001 F01-00000914 True", buscado)
+    End Sub
+
     ' A debit note for two articles charged on an invoice (Frm_Opciones Alt+H), printed on the free
     ' form with its control number: the note with its number and lines, the stock taken out and the
     ' next number are in the stand-in, and the report is printed.

@@ -134,6 +134,16 @@ Partial Public NotInheritable Class Operaciones
         Return Conjunto(t)
     End Function
 
+    ' The serials and IMEIs an invoice sold of an article and not yet returned.
+    Public Shared Function BuscarSerialeImeiByFacturaNC(CodArticulo As String, NumFactura As String, CodCaja As String, CodApertura As String) As DataSet
+        Dim t As New DataTable("Table")
+        t.Columns.Add("CodArticulo") : t.Columns.Add("Serial") : t.Columns.Add("Imei")
+        For Each s As DataRow In Filas("FacturaSERIAL", "NumFactura", NumFactura, "CodCaja", CodCaja, "CodArticulo", CodArticulo).Where(Function(x) Not x("Devuelto").Equals(True))
+            t.Rows.Add(CodArticulo, s("Serial").ToString(), s("IMEI").ToString())
+        Next
+        Return Conjunto(t)
+    End Function
+
     ' The invoice's lines with what they sold and what was returned.
     Public Shared Function GetFacturaLineExistencia(NDocumento As String, CodApertura As String, CodCaja As String) As DataSet
         Return Conjunto(FacturaParaNota(NDocumento, CodCaja, CodApertura).Tables("LINE").DefaultView.ToTable("Table", False, "NumLineas", "CodArticulo", "Cantidad", "CantidadPiezasDevueltas"))
