@@ -5,8 +5,8 @@ Partial Public Class Frm_PrintDocTicket
 
     ''' <summary>
     ''' Draws the whole quotation onto one page. HasMorePages is never set, so anything below the
-    ''' page bottom is cut off. Any exception ends the drawing silently, keeping whatever was
-    ''' already drawn.
+    ''' page bottom is cut off. Any exception ends the drawing, cancels the page and shows the
+    ''' error.
     ''' </summary>
     Private Sub PrintCotizacion_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintCotizacion.PrintPage
         Dim LetraBold10 As Font = Nothing
@@ -337,7 +337,8 @@ Partial Public Class Frm_PrintDocTicket
             ProgressBar1.Value = 90
 
         Catch ex As Exception
-
+            e.Cancel = True
+            MessageBox.Show("Error al imprimir: " & ex.Message)
         Finally
             If LetraBold10 IsNot Nothing Then LetraBold10.Dispose()
             If LetraHeader IsNot Nothing Then LetraHeader.Dispose()

@@ -241,4 +241,30 @@ Public Class ImpresionTests
             Modelo("FormaLibre")
         End Try
     End Sub
+
+    ' A document printed on the ticket printer (Frm_PrintDocTicket, as the forms show it) from its
+    ' header and line: a row each for the data set's tables, with the columns given.
+    Private Shared Sub Ticket(caso As String, datos As DataSet, hdr As Object(), linea As Object())
+        For Each t In {({"HDR", hdr}), ({"LINE", linea})}
+            Dim fila As DataRow = datos.Tables(CStr(t(0))).NewRow(), valores As Object() = t(1)
+            For k = 0 To valores.Length - 1 Step 2
+                fila(CStr(valores(k))) = valores(k + 1)
+            Next
+            datos.Tables(CStr(t(0))).Rows.Add(fila)
+        Next
+        EnUi(Sub() Call New Frm_PrintDocTicket With {.DatosImpresion = datos, .Caso = caso}.ShowDialog())
+    End Sub
+
+    ' A quote whose USD rate is zero can't be drawn (its total in USD divides by it): the cashier
+    ' is told the ticket was not printed.
+    <Fact>
+    Public Sub LaCotizacionQueNoSePuedeDibujarLoDice()
+        IniciarCaja()
+        AceptarCajas()
+        Ticket("Cotizacion", Globales.Ws.GetCotizacionLineYHdrNumfactura("", "", ""),
+               {"NumTicketFiscal", "CT01-00000099", "FechaFactura", Today, "Total", 100D, "TotalRetenciones", 0D, "TasaUSD", 0D, "Comentario", ""},
+               {"CodArticulo", "A0001", "Cantidad", 1D, "ArtMedible", False, "CodCombo", ""})
+        Assert.Contains(Mensajes, Function(m) m.StartsWith("Error al imprimir"))
+    End Sub
+
 End Class
