@@ -4,8 +4,8 @@ Partial Public Class Frm_PrintDocTicket
 
     ''' <summary>
     ''' Draws the whole credit note or return ticket in one pass. HasMorePages is never set, so
-    ''' everything lands on a single page. Any exception jumps to the empty outer Catch, and the
-    ''' ticket keeps only what was already drawn.
+    ''' everything lands on a single page. Any exception jumps to the outer Catch, which cancels
+    ''' the page and shows the error.
     ''' </summary>
     Private Sub PrintNotaCredito_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintNotaCredito.PrintPage
 
@@ -566,7 +566,8 @@ Partial Public Class Frm_PrintDocTicket
 
 
         Catch ex As Exception
-
+            e.Cancel = True
+            MessageBox.Show("Error al imprimir: " & ex.Message)
         End Try
 
     End Sub

@@ -267,4 +267,14 @@ Public Class ImpresionTests
         Assert.Contains(Mensajes, Function(m) m.StartsWith("Error al imprimir"))
     End Sub
 
+    ' A credit note without its date can't be drawn: the cashier is told the ticket was not printed.
+    <Fact>
+    Public Sub LaNotaDeCreditoSinFechaLoDice()
+        IniciarCaja()
+        AceptarCajas()
+        Ticket("NotaCredito", Globales.Ws.GetTablasNCreditoByCodigo("", ""),
+               {"NumTicketFiscal", "DE-00000099", "TotalUsd", 10D, "TotalRetenciones", 0D, "TasaUSDFact", 36.5D, "Direccion", ""},
+               {"CodArticulo", "A0001", "Cantidad", 1D, "ArtMedible", False, "CodCombo", ""})
+        Assert.Contains(Mensajes, Function(m) m.StartsWith("Error al imprimir"))
+    End Sub
 End Class
