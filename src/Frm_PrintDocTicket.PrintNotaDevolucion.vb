@@ -7,7 +7,7 @@ Partial Public Class Frm_PrintDocTicket
     ''' <summary>
     ''' Draws the whole return slip on a single page, since HasMorePages is never set. Any
     ''' exception, such as a missing column, a DBNull address or a bad placeholder in a comment
-    ''' line, ends drawing silently and leaves the page as drawn so far.
+    ''' line, ends drawing, cancels the page and shows the error.
     ''' </summary>
     Private Sub PrintNotaDevolucion_PrintPage(sender As Object, e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintNotaDevolucion.PrintPage
 
@@ -289,7 +289,9 @@ Partial Public Class Frm_PrintDocTicket
             FuenteTextoFooter.Dispose()
             myformat.Dispose()
 
-        Catch
+        Catch ex As Exception
+            e.Cancel = True
+            MessageBox.Show("Error al imprimir: " & ex.Message)
         End Try
 
     End Sub

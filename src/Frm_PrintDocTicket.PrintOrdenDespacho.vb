@@ -4,8 +4,7 @@ Partial Public Class Frm_PrintDocTicket
 
 #Region "PrintTickect"
     Private Sub PrintOrdenDespacho_PrintPage(sender As Object, e As PrintPageEventArgs) Handles PrintOrdenDespacho.PrintPage
-        ' Any exception ends drawing where it occurs. Whatever was already drawn on the page is
-        ' still printed, because the handler returns normally.
+        ' Any exception ends drawing where it occurs, cancels the page and shows the error.
         Try
             Dim PrintFont As New Font("Lucida Console", 10, FontStyle.Bold)
             Dim PrintFontTitle As New Font("Lucida Console", Globales.ConfigTickera.PrinterHeaderSizeFont, FontStyle.Bold)
@@ -213,7 +212,8 @@ Partial Public Class Frm_PrintDocTicket
             PrintFontPayment.Dispose()
             PrintFontSmaill.Dispose()
         Catch ex As Exception
-
+            e.Cancel = True
+            MessageBox.Show("Error al imprimir: " & ex.Message)
         End Try
     End Sub
 #End Region

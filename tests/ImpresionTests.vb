@@ -267,14 +267,18 @@ Public Class ImpresionTests
         Assert.Contains(Mensajes, Function(m) m.StartsWith("Error al imprimir"))
     End Sub
 
-    ' A credit note without its date can't be drawn: the cashier is told the ticket was not printed.
+    ' A credit note (on its ticket and on the return note's) and a dispatch order without their date
+    ' can't be drawn: the cashier is told each ticket was not printed.
     <Fact>
     Public Sub LaNotaDeCreditoSinFechaLoDice()
-        IniciarCaja()
+        Dim principal = IniciarCaja()
         AceptarCajas()
-        Ticket("NotaCredito", Globales.Ws.GetTablasNCreditoByCodigo("", ""),
-               {"NumTicketFiscal", "DE-00000099", "TotalUsd", 10D, "TotalRetenciones", 0D, "TasaUSDFact", 36.5D, "Direccion", ""},
-               {"CodArticulo", "A0001", "Cantidad", 1D, "ArtMedible", False, "CodCombo", ""})
-        Assert.Contains(Mensajes, Function(m) m.StartsWith("Error al imprimir"))
+        For Each caso In {"NotaCredito", "NotaDevolucion"}
+            Ticket(caso, Globales.Ws.GetTablasNCreditoByCodigo("", ""),
+                   {"NumTicketFiscal", "DE-00000099", "TotalUsd", 10D, "TotalRetenciones", 0D, "TasaUSDFact", 36.5D, "Direccion", ""},
+                   {"CodArticulo", "A0001", "Cantidad", 1D, "ArtMedible", False, "CodCombo", ""})
+        Next
+        Ticket("Orden_De_Despacho", principal.DatosFactura.Clone(), {"NumFactura", "A01-00000099", "Direccion", ""}, {"CodArticulo", "A0001", "Cantidad", 1D})
+        Assert.Equal(3, Mensajes.Where(Function(m) m.StartsWith("Error al imprimir")).Count())
     End Sub
 End Class
