@@ -11,8 +11,7 @@ Partial Public Class Frm_PrintDocTicket
     ''' Imprimir Factura
     ''' </summary>
     Private Sub PrintFactura_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintFactura.PrintPage
-        ' Any exception ends drawing at that point, and the page prints with whatever was already
-        ' drawn.
+        ' Any exception ends drawing at that point, cancels the page and shows the error.
         Try
 
             Using c_Font_Arial_Narrow As New Font("Arial Narrow", 9, FontStyle.Regular),
@@ -508,7 +507,8 @@ Partial Public Class Frm_PrintDocTicket
 
             End Using
         Catch ex As Exception
-
+            e.Cancel = True
+            MessageBox.Show("Error al imprimir: " & ex.Message)
         End Try
 
     End Sub

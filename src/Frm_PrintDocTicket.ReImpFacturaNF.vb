@@ -15,8 +15,7 @@ Partial Public Class Frm_PrintDocTicket
     ''' </summary>
     Private Sub ReImpFacturaNF_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles ReImpFacturaNF.PrintPage
 
-        ' Any exception stops drawing where it occurs. The page then prints with whatever was
-        ' drawn up to that point.
+        ' Any exception stops drawing where it occurs, cancels the page and shows the error.
         Dim F113 As Font = Nothing, F116 As Font = Nothing, F96 As Font = Nothing
         Dim F9 As Font = Nothing, F71 As Font = Nothing, F46 As Font = Nothing
         Dim FormatoParaPalabrasEnter As StringFormat = Nothing
@@ -661,6 +660,8 @@ Image.FromFile(My.Application.Info.DirectoryPath & "\" & ConfigTickera.LogoTicke
             ProgressBar1.Value = 90
 
         Catch ex As Exception
+            e.Cancel = True
+            MessageBox.Show("Error al imprimir: " & ex.Message)
         Finally
             For Each d As IDisposable In New IDisposable() {F113, F116, F96, F9, F71, F46, FormatoParaPalabrasEnter, ObjForma}
                 If d IsNot Nothing Then d.Dispose()

@@ -255,16 +255,19 @@ Public Class ImpresionTests
         EnUi(Sub() Call New Frm_PrintDocTicket With {.DatosImpresion = datos, .Caso = caso}.ShowDialog())
     End Sub
 
-    ' A quote whose USD rate is zero can't be drawn (its total in USD divides by it): the cashier
-    ' is told the ticket was not printed.
+    ' A quote and an invoice (on its ticket and on the copy's) whose USD rate is zero can't be drawn
+    ' (their total in USD divides by it): the cashier is told each ticket was not printed.
     <Fact>
     Public Sub LaCotizacionQueNoSePuedeDibujarLoDice()
-        IniciarCaja()
+        Dim principal = IniciarCaja()
         AceptarCajas()
-        Ticket("Cotizacion", Globales.Ws.GetCotizacionLineYHdrNumfactura("", "", ""),
-               {"NumTicketFiscal", "CT01-00000099", "FechaFactura", Today, "Total", 100D, "TotalRetenciones", 0D, "TasaUSD", 0D, "Comentario", ""},
-               {"CodArticulo", "A0001", "Cantidad", 1D, "ArtMedible", False, "CodCombo", ""})
-        Assert.Contains(Mensajes, Function(m) m.StartsWith("Error al imprimir"))
+        Dim hdr As Object() = {"NumTicketFiscal", "CT01-00000099", "FechaFactura", Today, "Total", 100D, "TotalRetenciones", 0D, "TasaUSD", 0D, "Comentario", ""}
+        Dim linea As Object() = {"CodArticulo", "A0001", "Cantidad", 1D, "ArtMedible", False, "CodCombo", ""}
+        Ticket("Cotizacion", Globales.Ws.GetCotizacionLineYHdrNumfactura("", "", ""), hdr, linea)
+        For Each caso In {"Factura", "ReImp_Factura"}
+            Ticket(caso, principal.DatosFactura.Clone(), hdr, linea)
+        Next
+        Assert.Equal(3, Mensajes.Where(Function(m) m.StartsWith("Error al imprimir")).Count())
     End Sub
 
     ' A credit note (on its ticket and on the return note's) and a dispatch order without their date
