@@ -259,9 +259,10 @@ Partial Public Class Frm_PrintDocTicket
             Await Task.Delay(3000)
             EjecutarImpresion()
         Catch ex As Exception
-            ' When an exception reaches here, such as a printer name that does not exist, Close is
-            ' never reached and the form stays open behind the message.
+            ' When an exception reaches here, such as a printer name that does not exist, the
+            ' message is shown and the form closes, as it does after printing.
             MessageBox.Show("Error: " & ex.Message)
+            Me.Close()
         End Try
     End Sub
 

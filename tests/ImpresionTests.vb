@@ -284,4 +284,20 @@ Public Class ImpresionTests
         Ticket("Orden_De_Despacho", principal.DatosFactura.Clone(), {"NumFactura", "A01-00000099", "Direccion", ""}, {"CodArticulo", "A0001", "Cantidad", 1D})
         Assert.Equal(3, Mensajes.Where(Function(m) m.StartsWith("Error al imprimir")).Count())
     End Sub
+
+    ' A ticket sent to a printer the register doesn't have: the cashier is told, and the printing
+    ' window closes, so the job that printed it goes on.
+    <Fact>
+    Public Sub ElTicketSinImpresoraLoDiceYSeCierra()
+        IniciarCaja()
+        AceptarCajas()
+        Dim impresora = ConfigTickera.ImpresoraFactura
+        ConfigTickera.ImpresoraFactura = "NO-EXISTE"
+        Try
+            Ticket("Cotizacion", Globales.Ws.GetCotizacionLineYHdrNumfactura("", "", ""), {}, {})
+        Finally
+            ConfigTickera.ImpresoraFactura = impresora
+        End Try
+        Assert.Contains(Mensajes, Function(m) m.StartsWith("Error: "))
+    End Sub
 End Class
