@@ -458,7 +458,7 @@ Public Class DocumentosTests
     End Sub
 
     ' The list's columns as the cashier sees them: shown, read-only, header and format of each.
-    Private Shared Function Columnas(g As DataGridView) As String
+    Friend Shared Function Columnas(g As DataGridView) As String
         Return String.Join("|", g.Columns.Cast(Of DataGridViewColumn)().Select(Function(c) $"{c.Name}:{c.Visible}:{c.ReadOnly}:{c.HeaderText}:{c.DefaultCellStyle.Format}"))
     End Function
 

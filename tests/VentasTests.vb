@@ -909,10 +909,9 @@ Public Class VentasTests
         Dim antes As String = "", despues As String = ""
         EnUi(Sub()
                  Responder(Of Frm_CargarFacturaE)(Sub(c)
-                                                      Dim columnas = Function() String.Join("|", c.Grd_Facturas.Columns.Cast(Of DataGridViewColumn)().Select(Function(col) $"{col.Name}:{col.Visible}:{col.HeaderText}:{col.DefaultCellStyle.Format}"))
-                                                      antes = columnas()
+                                                      antes = DocumentosTests.Columnas(c.Grd_Facturas)
                                                       c.txt_filtro.Text = "J"
-                                                      despues = columnas()
+                                                      despues = DocumentosTests.Columnas(c.Grd_Facturas)
                                                       c.Close()
                                                   End Sub)
                  Tecla(Keys.F5)
