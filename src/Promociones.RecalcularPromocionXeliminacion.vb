@@ -13,8 +13,8 @@ Partial Public Class Promociones
     ''' place. On the handled paths, the ByRef PorcDescProSiCant comes back as 0.
     ''' </summary>
     Public Sub RecalcularPromocionXeliminacion(ByVal CodPromo As String, ByVal TipoPromo As String, ByRef PorcDescProSiCant As Decimal, ByRef DatosDoc As DataSet, ByVal FormEmisor As Form)
-        ' Every exception is swallowed, including an empty promotion header at Rows(0). The
-        ' document can then be left partly recalculated with no error shown.
+        ' An exception, including an empty promotion header at Rows(0), is shown as a
+        ' message. The document can then be left partly recalculated.
         Try
             Formulario = FormEmisor
             DatosDocumento = DatosDoc
@@ -295,7 +295,7 @@ Partial Public Class Promociones
             End If
 
         Catch ex As Exception
-
+            MsgBox("Error al recalcular promoción: " & ex.Message)
         End Try
 
     End Sub

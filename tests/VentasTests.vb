@@ -902,6 +902,48 @@ Public Class VentasTests
         End Try
     End Sub
 
+    ' A line of an accumulated buy-n promotion (type 04) is deleted after the promotion has left the
+    ' server: the promotion's recalculation fails, and the cashier is told so.
+    <Fact>
+    Public Sub LaLineaDeUnaPromocionQueYaNoEstaSeBorraConAviso()
+        CambiarServidor(Sub(ds)
+                            Dim pr As DataRow = ds.Tables("Promociones").NewRow(), g As DataRow = ds.Tables("GruposPromocion").NewRow(), a As DataRow = ds.Tables("GrupoPromocionArticulos").NewRow(), l As DataRow = ds.Tables("PromocionLINE").NewRow()
+                            If Not ds.Tables("Promociones").Columns.Contains("TipoCondAplicar") Then ds.Tables("Promociones").Columns.Add("TipoCondAplicar", GetType(String))
+                            If Not ds.Tables("PromocionLINE").Columns.Contains("CantidadVenta") Then ds.Tables("PromocionLINE").Columns.Add("CantidadVenta", GetType(Decimal))
+                            pr.ItemArray = ds.Tables("Promociones").Select("Codigo = 'P001'")(0).ItemArray
+                            pr("CodPromocion") = "P004" : pr("Codigo") = "P004" : pr("CodTipoPromo") = "04" : pr("CodGrupoPromo") = "G004" : pr("TipoCondAplicar") = "A"
+                            ds.Tables("Promociones").Rows.Add(pr)
+                            g.ItemArray = ds.Tables("GruposPromocion").Select("CodGrupoPromo = 'G001'")(0).ItemArray
+                            g("CodGrupoPromo") = "G004"
+                            ds.Tables("GruposPromocion").Rows.Add(g)
+                            a("CodGrupoPromo") = "G004" : a("CodArticulo") = "A0003" : a("Excluido") = False
+                            ds.Tables("GrupoPromocionArticulos").Rows.Add(a)
+                            l("CodPromocion") = "P004" : l("CodArticulo") = "A0003" : l("PorcDescuento") = 10 : l("CantidadVenta") = 2
+                            ds.Tables("PromocionLINE").Rows.Add(l)
+                        End Sub)
+        Try
+            EnUi(Sub()
+                     Cliente("12345678")
+                     Articulo("A0003")
+                 End Sub)
+            Assert.Equal({"A0003:04:P004"}, Lineas.Select(Function(l) $"{l("CodArticulo")}:{l("TienePromocion")}:{l("CodPromocion")}"))
+            CambiarServidor(Sub(ds) ds.Tables("Promociones").Select("Codigo = 'P004'")(0).Delete())
+            EnUi(Sub()
+                     AceptarCajas()
+                     Autorizar("9999")
+                     Tecla(Keys.F2)
+                 End Sub)
+            Assert.Empty(Lineas)
+            Assert.Equal({"Error al recalcular promoción"}, Mensajes.Select(Function(m) m.Split(":"c)(0)))
+        Finally
+            CambiarServidor(Sub(ds)
+                                For Each r In ds.Tables("Promociones").Select("Codigo = 'P004'").Concat(ds.Tables("PromocionLINE").Select("CodPromocion = 'P004'")).Concat(ds.Tables("GruposPromocion").Select("CodGrupoPromo = 'G004'")).Concat(ds.Tables("GrupoPromocionArticulos").Select("CodGrupoPromo = 'G004'")).ToArray()
+                                    r.Delete()
+                                Next
+                            End Sub)
+        End Try
+    End Sub
+
     ' Typing in the filter of the sales on hold (F5) keeps the list's columns as the form laid them
     ' out: the register, opening and permanent flag stay hidden, the headers and the total's format stay.
     <Fact>
