@@ -56,13 +56,13 @@ Partial Public Class Promociones
                             End If
                         Next
 
-                        ' No tier was reached, so the last tier's values are used.
-                        ' PorcDescProSiCant keeps the value the caller passed in.
+                        ' No tier was reached, so the last tier's values are used, and the
+                        ' lines are priced with no discount.
                         If EstaYa = False Then
                             Dim Ind As Integer = linesDocumento.Tables(0).Rows.Count - 1
                             Globales.GModPromocion = "1"
                             Globales.GPorcDescPro = linesDocumento.Tables(0).Rows(Ind).Item("PorcDescuento")
-                            PorcDesPromoSC = 0
+                            PorcDescProSiCant = 0
                             Globales.GCantidadLlevar = linesDocumento.Tables(0).Rows(Ind).Item("CantidadVenta")
                             Globales.GCantidadPagar = 0
                         End If

@@ -902,12 +902,10 @@ Public Class VentasTests
         End Try
     End Sub
 
-    ' A line of an accumulated buy-n promotion (type 04) is deleted after the promotion has left the
-    ' server: the promotion's recalculation fails, and the cashier is told so.
-    <Fact>
-    Public Sub LaLineaDeUnaPromocionQueYaNoEstaSeBorraConAviso()
+    ' An accumulated buy-n promotion (type 04, P004) of 10% from CantidadVenta units of the articles given.
+    Private Shared Sub Promocion04(cantidadVenta As Decimal, ParamArray articulos As String())
         CambiarServidor(Sub(ds)
-                            Dim pr As DataRow = ds.Tables("Promociones").NewRow(), g As DataRow = ds.Tables("GruposPromocion").NewRow(), a As DataRow = ds.Tables("GrupoPromocionArticulos").NewRow(), l As DataRow = ds.Tables("PromocionLINE").NewRow()
+                            Dim pr As DataRow = ds.Tables("Promociones").NewRow(), g As DataRow = ds.Tables("GruposPromocion").NewRow(), l As DataRow = ds.Tables("PromocionLINE").NewRow()
                             If Not ds.Tables("Promociones").Columns.Contains("TipoCondAplicar") Then ds.Tables("Promociones").Columns.Add("TipoCondAplicar", GetType(String))
                             If Not ds.Tables("PromocionLINE").Columns.Contains("CantidadVenta") Then ds.Tables("PromocionLINE").Columns.Add("CantidadVenta", GetType(Decimal))
                             pr.ItemArray = ds.Tables("Promociones").Select("Codigo = 'P001'")(0).ItemArray
@@ -916,11 +914,29 @@ Public Class VentasTests
                             g.ItemArray = ds.Tables("GruposPromocion").Select("CodGrupoPromo = 'G001'")(0).ItemArray
                             g("CodGrupoPromo") = "G004"
                             ds.Tables("GruposPromocion").Rows.Add(g)
-                            a("CodGrupoPromo") = "G004" : a("CodArticulo") = "A0003" : a("Excluido") = False
-                            ds.Tables("GrupoPromocionArticulos").Rows.Add(a)
-                            l("CodPromocion") = "P004" : l("CodArticulo") = "A0003" : l("PorcDescuento") = 10 : l("CantidadVenta") = 2
+                            For Each art In articulos
+                                ds.Tables("GrupoPromocionArticulos").Rows.Add(ds.Tables("GrupoPromocionArticulos").NewRow())
+                                Dim a As DataRow = ds.Tables("GrupoPromocionArticulos").Rows(ds.Tables("GrupoPromocionArticulos").Rows.Count - 1)
+                                a("CodGrupoPromo") = "G004" : a("CodArticulo") = art : a("Excluido") = False
+                            Next
+                            l("CodPromocion") = "P004" : l("CodArticulo") = articulos(0) : l("PorcDescuento") = 10 : l("CantidadVenta") = cantidadVenta
                             ds.Tables("PromocionLINE").Rows.Add(l)
                         End Sub)
+    End Sub
+
+    Private Shared Sub QuitarPromocion04()
+        CambiarServidor(Sub(ds)
+                            For Each r In ds.Tables("Promociones").Select("Codigo = 'P004'").Concat(ds.Tables("PromocionLINE").Select("CodPromocion = 'P004'")).Concat(ds.Tables("GruposPromocion").Select("CodGrupoPromo = 'G004'")).Concat(ds.Tables("GrupoPromocionArticulos").Select("CodGrupoPromo = 'G004'")).ToArray()
+                                r.Delete()
+                            Next
+                        End Sub)
+    End Sub
+
+    ' A line of an accumulated buy-n promotion (type 04) is deleted after the promotion has left the
+    ' server: the promotion's recalculation fails, and the cashier is told so.
+    <Fact>
+    Public Sub LaLineaDeUnaPromocionQueYaNoEstaSeBorraConAviso()
+        Promocion04(2, "A0003")
         Try
             EnUi(Sub()
                      Cliente("12345678")
@@ -936,11 +952,30 @@ Public Class VentasTests
             Assert.Empty(Lineas)
             Assert.Equal({"Error al recalcular promoción"}, Mensajes.Select(Function(m) m.Split(":"c)(0)))
         Finally
-            CambiarServidor(Sub(ds)
-                                For Each r In ds.Tables("Promociones").Select("Codigo = 'P004'").Concat(ds.Tables("PromocionLINE").Select("CodPromocion = 'P004'")).Concat(ds.Tables("GruposPromocion").Select("CodGrupoPromo = 'G004'")).Concat(ds.Tables("GrupoPromocionArticulos").Select("CodGrupoPromo = 'G004'")).ToArray()
-                                    r.Delete()
-                                Next
-                            End Sub)
+            QuitarPromocion04()
+        End Try
+    End Sub
+
+    ' Three units of a type 04 promotion reach its tier of 3 and all take its 10%; once the last
+    ' article's line is deleted, the two units left reach no tier and lose the discount.
+    <Fact>
+    Public Sub AlBorrarUnaLineaLaPromocionQueYaNoLlegaASuEscalaQuitaElDescuento()
+        Promocion04(3, "A0003", "A0004")
+        Try
+            EnUi(Sub()
+                     Cliente("12345678")
+                     Articulo("A0003")
+                     Articulo("A0003")
+                     Articulo("A0004")
+                 End Sub)
+            Assert.Equal({"A0003:2:10", "A0004:1:10"}, Lineas.Select(Function(l) $"{l("CodArticulo")}:{CDec(l("Cantidad")):0}:{CDec(l("PorcDescuento")):0}"))
+            EnUi(Sub()
+                     Autorizar("9999")
+                     Tecla(Keys.F2)
+                 End Sub)
+            Assert.Equal({"A0003:2:0:0"}, Lineas.Select(Function(l) $"{l("CodArticulo")}:{CDec(l("Cantidad")):0}:{CDec(l("PorcDescuento")):0}:{CDec(l("MontoDescuento")):0.##}"))
+        Finally
+            QuitarPromocion04()
         End Try
     End Sub
 
