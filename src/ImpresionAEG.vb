@@ -867,9 +867,10 @@ Public Class ImpresionAEG
             'Totaliza el documento
             Dim OjtSubT As New OjtSubTotal(TipoDoc)
             ' Fidelity and payment-method discounts are listed as a comment and then applied as
-            ' one percentage on the subtotal. A discount of 10 on a SubTotal of 200 with
-            ' MontoDescuentoLinea 0 gives 5, sent as 500. A SubTotal of 0 raises
-            ' DivideByZeroException and the document returns False.
+            ' one percentage on the subtotal left after the line discounts, which they were taken
+            ' from. A discount of 10 on a SubTotal of 220 with MontoDescuentoLinea 20 gives 5,
+            ' sent as 500. A SubTotal equal to MontoDescuentoLinea raises DivideByZeroException
+            ' and the document returns False.
             If DatosDoc.Tables("HDR").Rows(0).Item("PorcDescFormPago") > 0 Or DatosDoc.Tables("HDR").Rows(0).Item("PorcentajeDescFidel") > 0 Then
                 Dim CommentArt As New OjtComentarioArt(TipoDoc)
                 If DatosDoc.Tables("HDR").Rows(0).Item("PorcentajeDescFidel") > 0 Then
@@ -880,7 +881,7 @@ Public Class ImpresionAEG
                 End If
                 funcImp.Add(CommentArt)
                 Dim MontoDescuento As Decimal = DatosDoc.Tables("HDR").Rows(0).Item("MontoDescuentoFidel") + DatosDoc.Tables("HDR").Rows(0).Item("MontoDescuentoFormPago")
-                Dim PorcDesc As Decimal = ((MontoDescuento * 100) / DatosDoc.Tables("HDR").Rows(0).Item("SubTotal")) - DatosDoc.Tables("HDR").Rows(0).Item("MontoDescuentoLinea")
+                Dim PorcDesc As Decimal = (MontoDescuento * 100) / (DatosDoc.Tables("HDR").Rows(0).Item("SubTotal") - DatosDoc.Tables("HDR").Rows(0).Item("MontoDescuentoLinea"))
                 ' Capped so the printer never receives more than 10000 (100.00 %).
                 If PorcDesc > 100 Then PorcDesc = 100
                 OjtSubT.data = TipoOperacionSubtotal.DescuentoTotalPorcentaje
@@ -1243,7 +1244,7 @@ Public Class ImpresionAEG
                 End If
                 funcImp.Add(CommentArt)
                 Dim MontoDescuento As Decimal = DatosDoc.Tables("HDR").Rows(0).Item("MontoDescuentoFidel") + DatosDoc.Tables("HDR").Rows(0).Item("MontoDescuentoFormPago")
-                Dim PorcDesc As Decimal = ((MontoDescuento * 100) / DatosDoc.Tables("HDR").Rows(0).Item("SubTotal")) - DatosDoc.Tables("HDR").Rows(0).Item("MontoDescuentoLinea")
+                Dim PorcDesc As Decimal = (MontoDescuento * 100) / (DatosDoc.Tables("HDR").Rows(0).Item("SubTotal") - DatosDoc.Tables("HDR").Rows(0).Item("MontoDescuentoLinea"))
                 If PorcDesc > 100 Then PorcDesc = 100
                 OjtSubT.data = TipoOperacionSubtotal.DescuentoTotalPorcentaje
                 OjtSubT.valor = FormatearAEnteroFiscal(PorcDesc, 2)
@@ -1477,7 +1478,7 @@ Public Class ImpresionAEG
                 End If
                 funcImp.Add(CommentArt)
                 Dim MontoDescuento As Decimal = DatosDoc.Tables("HDR").Rows(0).Item("MontoDescuentoFidel") + DatosDoc.Tables("HDR").Rows(0).Item("MontoDescuentoFormPago")
-                Dim PorcDesc As Decimal = ((MontoDescuento * 100) / DatosDoc.Tables("HDR").Rows(0).Item("SubTotal")) - DatosDoc.Tables("HDR").Rows(0).Item("MontoDescuentoLinea")
+                Dim PorcDesc As Decimal = (MontoDescuento * 100) / (DatosDoc.Tables("HDR").Rows(0).Item("SubTotal") - DatosDoc.Tables("HDR").Rows(0).Item("MontoDescuentoLinea"))
                 If PorcDesc > 100 Then PorcDesc = 100
                 OjtSubT.data = TipoOperacionSubtotal.DescuentoTotalPorcentaje
                 OjtSubT.valor = FormatearAEnteroFiscal(PorcDesc, 2)

@@ -24,10 +24,10 @@ Public Class FacturaImpresaTests
 
     ' A sale of one article paid in cash in Bs and saved with F2, the form answered by the action after
     ' that. Hands back the invoice's number and the fiscal number Frm_Main showed.
-    Private Function Vender(Optional despues As Action(Of Frm_Pago) = Nothing, Optional barra As String = "7591234500011") As String()
+    Private Function Vender(Optional despues As Action(Of Frm_Pago) = Nothing, Optional barra As String = "7591234500011", Optional cedula As String = "12345678") As String()
         Dim numero As String() = Nothing
         EnUi(Sub()
-                 P.txt_cedula.Text = "12345678"
+                 P.txt_cedula.Text = cedula
                  Invocar(P, "Txt_cedula_KeyDown", P.txt_cedula, New KeyEventArgs(Keys.Enter))
                  P.txt_barra.Text = barra
                  Invocar(P, "Txt_barra_KeyDown", P.txt_barra, New KeyEventArgs(Keys.Enter))
@@ -87,6 +87,22 @@ Public Class FacturaImpresaTests
             Next
         Finally
             ConfigPOS.ImprimirDocAuto = auto
+            Modelo("FormaLibre")
+        End Try
+    End Sub
+
+    ' On AEG, a loyalty discount (customer V26202020's 2 %) on A0006, whose promotion takes 10 % off the
+    ' line: after the line's discount the printer gets 2 % on what is left, not 2 % less that discount in Bs.
+    <Fact>
+    Public Sub ElDescuentoDeFidelizacionEnAEGEsSuPorcentajeTrasElDescuentoDeLinea()
+        Try
+            Modelo("AEG")
+            Dim log = Largo(RegistroImpresoras)
+            Vender(barra:="A0006", cedula:="26202020")
+            Dim salida = Desde(RegistroImpresoras, log)
+            Assert.True(salida.Contains("AEG" & vbTab & "desMoF" & vbTab & "730"), String.Join("|", Mensajes) & vbLf & salida)
+            Assert.Contains("AEG" & vbTab & "subToF" & vbTab & "{""cmd"":""subToF"",""data"":3,""valor"":200}", salida)
+        Finally
             Modelo("FormaLibre")
         End Try
     End Sub

@@ -3,7 +3,7 @@
 ' (http://localhost:7037/api/impresoraBematech/, ImpresionBemaTech) and the AEG fiscal printer's
 ' network address (POST /cmdoJson on port 7038, the address the register's IpImpresoraFiscal names,
 ' ImpresionAEG). No printer is driven: every command that prints is appended to the printer log (a line:
-' time, printer, command, data as JSON) and each printer answers from the state those commands built
+' time, printer, command, data as JSON; an AEG command with a "valor", the subtotal's, whole) and each printer answers from the state those commands built
 ' (document open, counters of invoices, credit and debit notes, non-fiscal documents, X and Z reports,
 ' each document's commands, which a reprint logs again as its "copia").
 ' At start the log's earlier lines are replayed, so counters survive a restart as a printer keeps them.
@@ -102,7 +102,7 @@ Module ImpresorasLocales
                 Dim partes = ctx.Request.Url.AbsolutePath.Split({"/"c}, StringSplitOptions.RemoveEmptyEntries)
                 SyncLock Impresoras
                     If ctx.Request.Url.Port = 7038 Then
-                        texto = New JArray(JArray.Parse(cuerpo).Select(Function(c) Aeg(c("cmd").ToString(), c("data")))).ToString(Formatting.None)
+                        texto = New JArray(JArray.Parse(cuerpo).Select(Function(c) Aeg(c("cmd").ToString(), If(c("valor") Is Nothing, c("data"), c)))).ToString(Formatting.None)
                     Else
                         Dim r As New JObject From {{"Success", True}, {"mensaje", "OK"}}
                         Try
