@@ -1858,7 +1858,7 @@ Public Class ImpresionAEG
 
 #Region "Cierres"
     ''' <summary>
-    ''' X and Z cuts each send one command and check only for non-zero codes.
+    ''' X and Z cuts each send one command and fail on a non-zero code or no reply.
     ''' </summary>
     Public Shared Function CorteX_AEG() As Boolean
         Try
@@ -2493,8 +2493,8 @@ Public Class ImpresionAEG
                     Return $"ERROR: El comando '{comandoFallido}' falló con código: {codeError}, Descrip: Error no documentado."
                 End If
             End If
-            ' An empty response from a timeout or transport failure has no error entry, so it also
-            ' yields "0".
+            ' An empty response from a timeout or transport failure is an error too.
+            If jsonResponse.Count = 0 Then Return "ERROR: La impresora no respondió."
             Return "0"
         Catch ex As Exception
             Return $"ERROR de procesamiento: {ex.Message}"

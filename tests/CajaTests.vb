@@ -384,4 +384,22 @@ Public Class CajaTests
         Assert.Equal({"AbrirCajonDinero", "ReporteX", "AbrirCajonDinero"}, Comandos().Skip(antes).ToArray())
         Assert.Equal({"Corte X generado satisfactoriamente"}, Mensajes)
     End Sub
+
+    ' The drawer (F1 in Frm_Opciones) on an AEG printer that doesn't answer (nothing at its address):
+    ' no drawer opened, and the program says so.
+    <Fact>
+    Public Sub LaGavetaDeUnaImpresoraAEGQueNoRespondeAvisa()
+        Dim principal As Frm_Main = IniciarCaja()
+        Dim ip = ConfigCaja.IpImpresora
+        EnUi(Sub()
+                 ConfigCaja.ModeloImpresora = "AEG"
+                 ConfigCaja.IpImpresora = "127.0.0.1:7039"
+                 Try
+                     EnOpciones(principal, Keys.F1)
+                 Finally
+                     ConfigCaja.IpImpresora = ip
+                 End Try
+             End Sub)
+        Assert.Equal({"No se detecto ninguna gaveta conectada, por favor verifique"}, Mensajes)
+    End Sub
 End Class
