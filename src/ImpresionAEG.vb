@@ -2235,7 +2235,7 @@ Public Class ImpresionAEG
     ''' <summary>
     ''' One port is shared by the whole process. RespuestaBuffer and RecepcionTerminada are written
     ''' by RxHandler on the thread SerialPort uses for DataReceived, and EnviarAImpresoraPorUSB
-    ''' polls them.
+    ''' polls them; both sides reset, fill and read them under a lock on RespuestaBuffer.
     ''' </summary>
     Private Shared WithEvents PuertoSerial As New SerialPort
     Private Shared RespuestaBuffer As New StringBuilder
@@ -2357,8 +2357,10 @@ Public Class ImpresionAEG
         Try
             ' Reset before writing so bytes from an earlier exchange do not mix into this
             ' response.
-            RespuestaBuffer.Clear()
-            RecepcionTerminada = False
+            SyncLock RespuestaBuffer
+                RespuestaBuffer.Clear()
+                RecepcionTerminada = False
+            End SyncLock
             ' Opens the port on demand. If opening fails, the Write below throws and the result is
             ' an empty array.
             If PuertoSerial.IsOpen = False Then AbrirPuertoAEG()
@@ -2376,7 +2378,9 @@ Public Class ImpresionAEG
                 Threading.Thread.Sleep(50)
             End While
             If RecepcionTerminada Then
-                jsonResp = RespuestaBuffer.ToString()
+                SyncLock RespuestaBuffer
+                    jsonResp = RespuestaBuffer.ToString()
+                End SyncLock
             Else
                 jsonResp = "[]"
             End If
@@ -2398,18 +2402,20 @@ Public Class ImpresionAEG
         Try
             Dim dataFromPort As String = sp.ReadExisting()
             ' Acumular en buffer
-            RespuestaBuffer.Append(dataFromPort)
-            ' Solo procesar si realmente terminó el JSON (detección robusta)
-            Dim contenidoActual As String = RespuestaBuffer.ToString().Trim()
-            ' "[]" alone (2 characters) is not taken as a finished reply. Longer content counts as
-            ' finished once it parses as JSON.
-            If contenidoActual.Length > 2 Then
-                ' Partial data such as [{"code":0} fails this check, and the handler waits for
-                ' more bytes.
-                If IsValidJson(contenidoActual) Then
-                    RecepcionTerminada = True
+            SyncLock RespuestaBuffer
+                RespuestaBuffer.Append(dataFromPort)
+                ' Solo procesar si realmente terminó el JSON (detección robusta)
+                Dim contenidoActual As String = RespuestaBuffer.ToString().Trim()
+                ' "[]" alone (2 characters) is not taken as a finished reply. Longer content counts as
+                ' finished once it parses as JSON.
+                If contenidoActual.Length > 2 Then
+                    ' Partial data such as [{"code":0} fails this check, and the handler waits for
+                    ' more bytes.
+                    If IsValidJson(contenidoActual) Then
+                        RecepcionTerminada = True
+                    End If
                 End If
-            End If
+            End SyncLock
         Catch ex As Exception
             ' Errors only reach the console, and the sender then runs into its timeout.
             Console.WriteLine("Error en RxHandler: " & ex.Message)
