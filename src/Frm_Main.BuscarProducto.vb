@@ -447,15 +447,16 @@ VerificarExistencia:
 
                 End If
 
-                ' Tax is charged on the price after discount, times the weight. For example, a
-                ' price of 10.00 with a 1.00 discount, a weight of 2 and 16% tax gives (20 - 2) ×
-                ' 0.16 = 2.88 USD. The exempt amount is not reduced by the discount. The rate is
-                ' read from the row, which may have been forced to 0 for delivery notes.
+                ' Tax is charged on the price after discount, times the weight and the sale unit's
+                ' FactorUM. For example, a price of 10.00 with a 1.00 discount, a weight of 2,
+                ' factor 1 and 16% tax gives (20 - 2) × 0.16 = 2.88 USD. The exempt amount is not
+                ' reduced by the discount. The rate is read from the row, which may have been
+                ' forced to 0 for delivery notes.
                 If DatosArticulos.Tables(0).Rows(0)("PorcImpuesto") = 0 Then
-                    totalExento = PrecioUsd * FactorPeso
+                    totalExento = PrecioUsd * DatosArticulos.Tables(0).Rows(0)("FactorUM") * FactorPeso
                     Exento = FormatNumber(totalExento * ConfigPOS.TasaCambio.TasaUsd, 2)
                 Else
-                    montoIVAUsd = ((PrecioUsd * FactorPeso) - (totalDescuento * FactorPeso)) * (DatosArticulos.Tables(0).Rows(0)("PorcImpuesto") / 100)
+                    montoIVAUsd = ((PrecioUsd * FactorPeso) - (totalDescuento * FactorPeso)) * DatosArticulos.Tables(0).Rows(0)("FactorUM") * (DatosArticulos.Tables(0).Rows(0)("PorcImpuesto") / 100)
                     montoImpuesto = FormatNumber(montoIVAUsd * ConfigPOS.TasaCambio.TasaUsd, 2)
                 End If
 
@@ -501,7 +502,7 @@ SeguirConElProceso:
                     ' sale units.
                     drFacturLinea("Precio") = Precio * DatosArticulos.Tables(0).Rows(0)("FactorUM")
                     drFacturLinea("PorcDescuento") = PorcDescuento
-                    drFacturLinea("MontoDescuento") = MontoDescuento * FactorPeso
+                    drFacturLinea("MontoDescuento") = MontoDescuento * DatosArticulos.Tables(0).Rows(0)("FactorUM") * FactorPeso
                     drFacturLinea("TotalLinea") = Precio * DatosArticulos.Tables(0).Rows(0)("FactorUM") * FactorPeso
                     drFacturLinea("Exento") = Exento
                     drFacturLinea("CodigoAlmacen") = Almacen.CodigoAlmacen
@@ -533,7 +534,7 @@ SeguirConElProceso:
                     drFacturLinea("CantidadMaximaExistencia") = GCantidadMaximaExistencia
                     drFacturLinea("TotalLineaUSD") = PrecioUsd * DatosArticulos.Tables(0).Rows(0)("FactorUM") * FactorPeso
                     drFacturLinea("IvaUSD") = montoIVAUsd
-                    drFacturLinea("DescuentoUSD") = totalDescuento * FactorPeso
+                    drFacturLinea("DescuentoUSD") = totalDescuento * DatosArticulos.Tables(0).Rows(0)("FactorUM") * FactorPeso
 
                     drFacturLinea("Serial") = If(UCase(DatosArticulos.Tables(0).Rows(0)("Pesable")) = "NO", If(ConfigPOS.Interfaces.BuscarArtPorSerial, SerialSuministrado, ""), "")
                     drFacturLinea("Imei") = If(UCase(DatosArticulos.Tables(0).Rows(0)("Pesable")) = "NO", If(ConfigPOS.Interfaces.BuscarArtPorSerial, IMEISuministrado, ""), "")
