@@ -384,12 +384,13 @@ Continuar:
                     ' A zero tax rate books the whole net amount as exempt and leaves Iva and
                     ' IvaUSD at zero.
                     If DatosArticulos.Tables(0).Rows(0)("PorcImpuesto") = 0 Then
-                        ExentoUsd = PrecioUSDUndxUM * CantDec
+                        ExentoUsd = PrecioUSDUndxUM * DatosArticulos.Tables(0).Rows(0)("FactorUM") * CantDec
                         Exento = FormatNumber(ExentoUsd * Globales.ConfigPOS.TasaCambio.TasaUsd, 2)
                     Else
-                        ' Tax is charged on the net amount after discount. For example, net 10,
-                        ' discount 1, quantity 2 at 16% gives (20 - 2) × 0.16 = 2.88 dollars.
-                        IvaUSD = ((PrecioUSDUndxUM * CantDec) - (MontoDesc * CantDec)) * (DatosArticulos.Tables(0).Rows(0)("PorcImpuesto") / 100)
+                        ' Tax is charged on the net amount after discount, times FactorUM. For
+                        ' example, net 10, discount 1, quantity 2, factor 1 at 16% gives (20 - 2)
+                        ' × 0.16 = 2.88 dollars.
+                        IvaUSD = ((PrecioUSDUndxUM * CantDec) - (MontoDesc * CantDec)) * DatosArticulos.Tables(0).Rows(0)("FactorUM") * (DatosArticulos.Tables(0).Rows(0)("PorcImpuesto") / 100)
                         Iva = FormatNumber(IvaUSD * Globales.ConfigPOS.TasaCambio.TasaUsd, 2)
                     End If
 
@@ -411,7 +412,7 @@ NuevaLinea:
                         ' 12.00 per unit sold, and TotalCantidadXUndMed is 12 × quantity.
                         NewRow("Precio") = (PrecioUndxUM * DatosArticulos.Tables(0).Rows(0)("FactorUM"))
                         NewRow("PorcDescuento") = PorcDesc
-                        NewRow("MontoDescuento") = (TxtDescuentoUsd * CantDec)
+                        NewRow("MontoDescuento") = (TxtDescuentoUsd * DatosArticulos.Tables(0).Rows(0)("FactorUM") * CantDec)
                         NewRow("TotalLinea") = ((PrecioUndxUM * DatosArticulos.Tables(0).Rows(0)("FactorUM")) * CantDec)
                         NewRow("Exento") = Exento
                         NewRow("CodigoAlmacen") = Almacen.CodigoAlmacen
@@ -441,7 +442,7 @@ NuevaLinea:
                         NewRow("CantidadMaximaExistencia") = Globales.GCantidadMaximaExistencia
                         NewRow("TotalLineaUSD") = ((PrecioUSDUndxUM * DatosArticulos.Tables(0).Rows(0)("FactorUM")) * CantDec)
                         NewRow("IvaUSD") = IvaUSD
-                        NewRow("DescuentoUSD") = MontoDesc * CantDec
+                        NewRow("DescuentoUSD") = MontoDesc * DatosArticulos.Tables(0).Rows(0)("FactorUM") * CantDec
                         NewRow("Serial") = ""
                         NewRow("Imei") = ""
                         NewRow("CostoBs") = 0
