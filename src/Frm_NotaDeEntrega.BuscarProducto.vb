@@ -408,14 +408,14 @@ SkipStep:
                     If DatosArticulos.Tables(0).Rows(0).Item("PorcImpuesto") = 0 Then
                         ' An exempt article records its local net subtotal as Exento, taken before
                         ' any discount.
-                        SubTotal = PrecioSinIVA * Cantidad
+                        SubTotal = PrecioSinIVA * DatosArticulos.Tables(0).Rows(0).Item("FactorUM") * Cantidad
                         Exento = FormatNumber(SubTotal * Globales.ConfigPOS.TasaCambio.TasaUsd, 2)
                     Else
-                        IvaUSD = (((PrecioSinIVA * Cantidad)) - ((MontoDescuentoUSD * Cantidad))) * (DatosArticulos.Tables(0).Rows(0).Item("PorcImpuesto") / 100)
+                        IvaUSD = (((PrecioSinIVA * Cantidad)) - ((MontoDescuentoUSD * Cantidad))) * DatosArticulos.Tables(0).Rows(0).Item("FactorUM") * (DatosArticulos.Tables(0).Rows(0).Item("PorcImpuesto") / 100)
                         ' Despite its name, IvaFinalUsd is the USD tax converted at TasaUsd and
                         ' rounded to 2 decimals, so MontoImpuesto holds local currency. Example:
-                        ' net 10.00 USD, discount 1.00, quantity 2 and 16% give IvaUSD (20.00 -
-                        ' 2.00) * 0.16 = 2.88; at a rate of 40 that is 115.20.
+                        ' net 10.00 USD, discount 1.00, quantity 2, FactorUM 1 and 16% give IvaUSD
+                        ' (20.00 - 2.00) * 0.16 = 2.88; at a rate of 40 that is 115.20.
                         IvaFinalUsd = FormatNumber(IvaUSD * Globales.ConfigPOS.TasaCambio.TasaUsd, 2)
                     End If
 
@@ -440,7 +440,7 @@ AgregarLineaNueva:
                         ' TotalLinea 36.00 and TotalCantidadXUndMed 24.
                         Row("Precio") = PrecioFinal * DatosArticulos.Tables(0).Rows(0).Item("FactorUM")
                         Row("PorcDescuento") = PorcDesc
-                        Row("MontoDescuento") = MontoDescuento * Cantidad
+                        Row("MontoDescuento") = MontoDescuento * DatosArticulos.Tables(0).Rows(0).Item("FactorUM") * Cantidad
                         Row("TotalLinea") = PrecioFinal * DatosArticulos.Tables(0).Rows(0).Item("FactorUM") * Cantidad
                         Row("Exento") = Exento
                         Row("CodigoAlmacen") = Almacen.CodigoAlmacen
@@ -470,7 +470,7 @@ AgregarLineaNueva:
                         Row("CantidadMaximaExistencia") = GCantidadMaximaExistencia
                         Row("TotalLineaUSD") = (PrecioSinIVA * DatosArticulos.Tables(0).Rows(0).Item("FactorUM") * Cantidad)
                         Row("IvaUSD") = IvaUSD
-                        Row("DescuentoUSD") = (MontoDescuentoUSD * Cantidad)
+                        Row("DescuentoUSD") = (MontoDescuentoUSD * DatosArticulos.Tables(0).Rows(0).Item("FactorUM") * Cantidad)
                         Row("Serial") = SerialSuministrado
                         Row("Imei") = IMEISuministrado
                         Row("CostoBs") = 0
