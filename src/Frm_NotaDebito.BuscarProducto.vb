@@ -414,7 +414,7 @@ Sumar:
             Fila.Item("PrecioUnt_UM") = PrecioNeto
             Fila.Item("TotalLinea") = (PrecioConIva * DatosArticulos.Tables(0).Rows(0).Item("FactorUM")) * Cantidad
             Fila.Item("PorcDescuento") = PorcDescuento
-            Fila.Item("MontoDescuento") = (Montodescuento * Cantidad)
+            Fila.Item("MontoDescuento") = (Montodescuento * Cantidad * DatosArticulos.Tables(0).Rows(0).Item("FactorUM"))
             Fila.Item("TotalLineaDespDesc") = Fila.Item("TotalLinea") - Fila.Item("MontoDescuento")
             Fila.Item("PorcDescFidel") = 0
             Fila.Item("MontoDescuentoFidel") = 0
@@ -428,7 +428,7 @@ Sumar:
             Fila.Item("PrecioUsd_UM") = PrecioUsd
             Fila.Item("PrecioUntUSD_UM") = PrecioUnt_USD
             Fila.Item("TotalLineaUSD") = (PrecioUsd * DatosArticulos.Tables(0).Rows(0).Item("FactorUM")) * Cantidad
-            Fila.Item("MontoDescuentoUSD") = (DescuentoUsd * Cantidad)
+            Fila.Item("MontoDescuentoUSD") = (DescuentoUsd * Cantidad * DatosArticulos.Tables(0).Rows(0).Item("FactorUM"))
             Fila.Item("TotalLineaDespDescUsd") = Fila.Item("TotalLineaUSD") - Fila.Item("MontoDescuentoUSD")
             Fila.Item("MontoDescuentoFidelUsd") = 0
             Fila.Item("TotalLineaDespDescFidelUsd") = Fila.Item("TotalLineaDespDescUsd") - Fila.Item("MontoDescuentoFidelUsd")
