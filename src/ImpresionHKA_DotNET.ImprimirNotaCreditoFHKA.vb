@@ -116,8 +116,10 @@ Partial Module ImpresionHKA_DotNET
                 Dim Cantidad3 As String = Mid(Cantidad1, 10, 3)
 
                 ' The tax rate selects the command. Rate 0 sends GC+0, 16 sends GC+1, 12 sends
-                ' GC+2, 9 sends d2 and 7 sends d3. Any other rate sends no item command, yet its
-                ' amount is already in MontoAcumuladoFactura and its discount is still sent.
+                ' GC+2, 9 sends d2 and 7 sends d3; the fiscal printer's general, reduced and
+                ' additional rates (PorcImp_G, PorcImp_R, PorcImp_A) send GC+1, d2 and d3, its
+                ' tax codes 1, 2 and 3. Any other rate sends no item command, yet its amount is
+                ' already in MontoAcumuladoFactura and its discount is still sent.
                 If Datos.Tables(1).Rows(i).Item("PorcImpuesto") = 0 Then
                     If Not Len(Datos.Tables(1).Rows(i).Item("CodBarra")) = 5 Then
                         If DescripcionAmpliaHKA = True Then
@@ -251,7 +253,7 @@ Partial Module ImpresionHKA_DotNET
 
                     ' Rate 9 uses the d2 command, which has no separators and no item code prefix
                     ' and takes the full description width.
-                    If Datos.Tables(1).Rows(i).Item("PorcImpuesto") = 9 Then
+                    If Datos.Tables(1).Rows(i).Item("PorcImpuesto") = 9 Or Datos.Tables(1).Rows(i).Item("PorcImpuesto") = ConfigPOS.ImpresoraFiscal.PorcImp_R Then
                         If Not Len(Datos.Tables(1).Rows(i).Item("CodBarra")) = 5 Then
                             If DescripcionAmpliaHKA = True Then
                                 ComandoCierreC = "d2" + Precio2 + "," + Precio3 + Cantidad2 + "," + Cantidad3 + Mid(Datos.Tables(1).Rows(i).Item("Descripcion"), 1, LongitudDescripcionLinea)
@@ -314,7 +316,7 @@ Partial Module ImpresionHKA_DotNET
                                 End If
                             End If
                         End If
-                    ElseIf Datos.Tables(1).Rows(i).Item("PorcImpuesto") = 16 Then
+                    ElseIf Datos.Tables(1).Rows(i).Item("PorcImpuesto") = 16 Or Datos.Tables(1).Rows(i).Item("PorcImpuesto") = ConfigPOS.ImpresoraFiscal.PorcImp_G Then
                         ' Rate 16 uses GC+1. Its failure handling follows the same rules as rate
                         ' 0.
                         If Not Len(Datos.Tables(1).Rows(i).Item("CodBarra")) = 5 Then
@@ -483,7 +485,7 @@ Partial Module ImpresionHKA_DotNET
                                 End If
                             End If
                         End If
-                    ElseIf Datos.Tables(1).Rows(i).Item("PorcImpuesto") = 7 Then
+                    ElseIf Datos.Tables(1).Rows(i).Item("PorcImpuesto") = 7 Or Datos.Tables(1).Rows(i).Item("PorcImpuesto") = ConfigPOS.ImpresoraFiscal.PorcImp_A Then
                         ' Rate 7 uses the d3 command, in the same format as d2 for rate 9.
                         If Not Len(Datos.Tables(1).Rows(i).Item("CodBarra")) = 5 Then
                             If DescripcionAmpliaHKA = True Then

@@ -201,6 +201,34 @@ Public Class NotasTests
         Assert.Contains("VMAX", Desde(RegistroImpresoras, impreso))
     End Sub
 
+    ' A credit note printed through the Factory HKA library (ImpresionHKA_DotNET) with an item at
+    ' the fiscal printer's reduced rate (PorcImp_R, 8 in the seed): the item goes out on the reduced
+    ' rate's tax code (d2), its discount right after it.
+    <Fact>
+    Public Sub LaNotaDeCreditoEnLaHKAImprimeElArticuloConLaTasaReducida()
+        Caja()
+        Dim puerto As String = RegistroImpresoras & ".puerto", impreso As Long = Largo(RegistroImpresoras)
+        File.WriteAllText(puerto, "")
+        Dim datos As New DataSet, hdr As DataTable = datos.Tables.Add(), lin As DataTable = datos.Tables.Add()
+        For Each c In {"CodCliente", "NomCliente", "NumFactFiscalAfectada", "SerialImpresoraFiscalAfectada", "NombreVendedorPOS", "NumNota"} : hdr.Columns.Add(c) : Next
+        hdr.Columns.Add("FechaFactura", GetType(Date))
+        hdr.Rows.Add("V12345678", "Cliente", "00000901", "Z1A0000001", "Cajero", "00000099", Today)
+        For Each c In {"CodArticulo", "CodBarra", "Descripcion"} : lin.Columns.Add(c) : Next
+        For Each c In {"Cantidad", "Precio", "PorcImpuesto", "MontoDescuento"} : lin.Columns.Add(c, GetType(Decimal)) : Next
+        lin.Rows.Add("A0001", "7591234000011", "Harina", 1D, 10D, 16D, 0D)
+        lin.Rows.Add("A0009", "7591234000099", "Pan reducido", 2D, 5D, 8D, 1D)
+        EnCaja("Factory HKA", Sub()
+            EVSAZA.My.MyProject.Forms.Frm_NotaCredito.Txt_IGTF.Text = "0"
+            ImpresionHKA_DotNET.AbrirpuertoFHKA(puerto)
+            ImpresionHKA_DotNET.ImprimirNotaCreditoFHKA(datos)
+            ImpresionHKA_DotNET.CerrarpuertoFHKA()
+            EVSAZA.My.MyProject.Forms.Frm_NotaCredito = Nothing
+        End Sub)
+        Dim comandos As List(Of String) = Desde(RegistroImpresoras, impreso).Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Select(Function(l) l.Split(vbTab(0)).Last()).ToList()
+        Dim linea As Integer = comandos.FindIndex(Function(c) c.StartsWith("d2") AndAlso c.EndsWith("Pan reducido"))
+        Assert.True(linea > 0 AndAlso comandos(linea + 1).StartsWith("GM-*"), String.Join("|", comandos))
+    End Sub
+
     ' A total credit note on a sale, refunded with a 5 EUR note (Frm_ReintegroEfectivoOM) and the
     ' rest in cash: the euro line holds what the note is worth at the invoice's euro rate, not the
     ' whole refund.
