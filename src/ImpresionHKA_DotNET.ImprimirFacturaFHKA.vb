@@ -132,9 +132,10 @@ Partial Module ImpresionHKA_DotNET
                     Preciocmd = Mid(cantidad, 1, 9)
                     Cantidadcmd = Mid(cantidad, 10, 3)
 
-                    ' Only PorcImpuesto 0, 9, 16 and 7 send an item line. For any other value the
-                    ' chunk is still added to TotalFacturac and its discount is still sent, but no
-                    ' item line goes out.
+                    ' Only PorcImpuesto 0, 9, 16 and 7, and the fiscal printer's reduced, general
+                    ' and additional rates (PorcImp_R, PorcImp_G, PorcImp_A, sent as 9, 16 and 7
+                    ' are), send an item line. For any other value the chunk is still added to
+                    ' TotalFacturac and its discount is still sent, but no item line goes out.
                     If datos.Tables(1).Rows(m).Item("PorcImpuesto") = 0 Then
 
                         If Len(datos.Tables(1).Rows(m).Item("CodBarra")) <> 5 Then
@@ -259,7 +260,7 @@ Partial Module ImpresionHKA_DotNET
 
                         End If
                         'Aqui termina el filtro de tax = 0
-                    ElseIf datos.Tables(1).Rows(m).Item("PorcImpuesto") = 9 Then
+                    ElseIf datos.Tables(1).Rows(m).Item("PorcImpuesto") = 9 Or datos.Tables(1).Rows(m).Item("PorcImpuesto") = ConfigPOS.ImpresoraFiscal.PorcImp_R Then
                         If Len(datos.Tables(1).Rows(m).Item("CodBarra")) <> 5 Then
                             If DescripcionAmpliaHKA = True Then
                                 ' For PorcImpuesto 9 the line starts with the double-quote
@@ -327,7 +328,7 @@ Partial Module ImpresionHKA_DotNET
                                 End If
                             End If
                         End If
-                    ElseIf datos.Tables(1).Rows(m).Item("PorcImpuesto") = 16 Then
+                    ElseIf datos.Tables(1).Rows(m).Item("PorcImpuesto") = 16 Or datos.Tables(1).Rows(m).Item("PorcImpuesto") = ConfigPOS.ImpresoraFiscal.PorcImp_G Then
                         If Len(datos.Tables(1).Rows(m).Item("CodBarra")) <> 5 Then
                             If DescripcionAmpliaHKA = True Then
                                 ' PorcImpuesto 16 uses the GF layout with "GF+1" where rate 0 uses
@@ -440,7 +441,7 @@ Partial Module ImpresionHKA_DotNET
                             End If
 
                         End If
-                    ElseIf datos.Tables(1).Rows(m).Item("PorcImpuesto") = 7 Then
+                    ElseIf datos.Tables(1).Rows(m).Item("PorcImpuesto") = 7 Or datos.Tables(1).Rows(m).Item("PorcImpuesto") = ConfigPOS.ImpresoraFiscal.PorcImp_A Then
                         If Len(datos.Tables(1).Rows(m).Item("CodBarra")) <> 5 Then
                             If DescripcionAmpliaHKA = True Then
                                 ' PorcImpuesto 7 uses the same layout as rate 9, with "#" as the

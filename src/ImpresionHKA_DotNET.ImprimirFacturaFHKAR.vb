@@ -143,7 +143,7 @@ Partial Module ImpresionHKA_DotNET
                                 iError = StatusError.PrinterErrorCode
                             End If
                         End If
-                    ElseIf datos.Tables(1).Rows(i).Item("PorcImpuesto") = 9 Then 'IMPUESTO EXE
+                    ElseIf datos.Tables(1).Rows(i).Item("PorcImpuesto") = 9 Or datos.Tables(1).Rows(i).Item("PorcImpuesto") = ConfigPOS.ImpresoraFiscal.PorcImp_R Then 'IMPUESTO EXE
                         If Len(datos.Tables(1).Rows(i).Item("CodBarra")) <> 5 Then
                             ' This tax case sends a double-quote character followed by the
                             ' formatted price, the formatted quantity and the description, all
@@ -160,10 +160,10 @@ Partial Module ImpresionHKA_DotNET
                         iStatus = StatusError.PrinterStatusCode
                         iError = StatusError.PrinterErrorCode
 
-                    ElseIf datos.Tables(1).Rows(i).Item("PorcImpuesto") = 16 Then
+                    ElseIf datos.Tables(1).Rows(i).Item("PorcImpuesto") = 16 Or datos.Tables(1).Rows(i).Item("PorcImpuesto") = ConfigPOS.ImpresoraFiscal.PorcImp_G Then
                         If Len(datos.Tables(1).Rows(i).Item("CodBarra")) <> 5 Then
                             ' Same layout and single resend as the "GF+0" case, but with "GF+1"
-                            ' for rows whose PorcImpuesto is 16.
+                            ' for rows whose PorcImpuesto is 16 or PorcImp_G.
                             comando = "GF+1" & Precio1 & "," & Precio2 & "||" & Cantidad1 & "," & Cantidad2 & "|||" & datos.Tables(1).Rows(i).Item(2) & _
                                                 "/" & datos.Tables(1).Rows(i).Item(11) & "|" & datos.Tables(1).Rows(i).Item(3)
                             resultado = ImpresoraHKA.SendCmd(comando)
@@ -194,7 +194,7 @@ Partial Module ImpresionHKA_DotNET
                                 iError = StatusError.PrinterErrorCode
                             End If
                         End If
-                    ElseIf datos.Tables(1).Rows(i).Item("PorcImpuesto") = 7 Then 'NO SUJETO
+                    ElseIf datos.Tables(1).Rows(i).Item("PorcImpuesto") = 7 Or datos.Tables(1).Rows(i).Item("PorcImpuesto") = ConfigPOS.ImpresoraFiscal.PorcImp_A Then 'NO SUJETO
                         If Len(datos.Tables(1).Rows(i).Item("CodBarra")) <> 5 Then
                             ' The NO SUJETO case uses a "#" prefix with the same unsplit price,
                             ' quantity and description as the EXE case. It is sent once with no
@@ -346,7 +346,7 @@ Partial Module ImpresionHKA_DotNET
                                 iError = StatusError.PrinterErrorCode
                             End If
                         End If
-                    ElseIf datos.Tables(1).Rows(i).Item("PorcImpuesto") = 9 Then 'IMPUESTO EXE
+                    ElseIf datos.Tables(1).Rows(i).Item("PorcImpuesto") = 9 Or datos.Tables(1).Rows(i).Item("PorcImpuesto") = ConfigPOS.ImpresoraFiscal.PorcImp_R Then 'IMPUESTO EXE
                         If Len(datos.Tables(1).Rows(i).Item("CodBarra")) <> 5 Then
                             comando = Chr(34) & Formatoprecio(datos.Tables(1).Rows(i).Item(5)) & Formatocantidad(datos.Tables(1).Rows(i).Item(4)) & datos.Tables(1).Rows(i).Item(3)
                             resultado = ImpresoraHKA.SendCmd(comando)
@@ -358,7 +358,7 @@ Partial Module ImpresionHKA_DotNET
                         iStatus = StatusError.PrinterStatusCode
                         iError = StatusError.PrinterErrorCode
 
-                    ElseIf datos.Tables(1).Rows(i).Item("PorcImpuesto") = 16 Then
+                    ElseIf datos.Tables(1).Rows(i).Item("PorcImpuesto") = 16 Or datos.Tables(1).Rows(i).Item("PorcImpuesto") = ConfigPOS.ImpresoraFiscal.PorcImp_G Then
                         If Len(datos.Tables(1).Rows(i).Item("CodBarra")) <> 5 Then
                             comando = "GF+1" & Precio1 & "," & Precio2 & "||" & Cantidad1 & "," & Cantidad2 & "|||" & datos.Tables(1).Rows(i).Item(2) & _
                                                 "/" & datos.Tables(1).Rows(i).Item(11) & "|" & datos.Tables(1).Rows(i).Item(3)
@@ -390,7 +390,7 @@ Partial Module ImpresionHKA_DotNET
                                 iError = StatusError.PrinterErrorCode
                             End If
                         End If
-                    ElseIf datos.Tables(1).Rows(i).Item("PorcImpuesto") = 7 Then 'NO SUJETO
+                    ElseIf datos.Tables(1).Rows(i).Item("PorcImpuesto") = 7 Or datos.Tables(1).Rows(i).Item("PorcImpuesto") = ConfigPOS.ImpresoraFiscal.PorcImp_A Then 'NO SUJETO
                         If Len(datos.Tables(1).Rows(i).Item("CodBarra")) <> 5 Then
                             comando = "#" & Formatoprecio(datos.Tables(1).Rows(i).Item(5)) & Formatocantidad(datos.Tables(1).Rows(i).Item(4)) & datos.Tables(1).Rows(i).Item(3)
                             resultado = ImpresoraHKA.SendCmd(comando)

@@ -192,6 +192,32 @@ Public Class FacturaImpresaTests
         End Try
     End Sub
 
+    ' An invoice printed through the Factory HKA library (ImpresionHKA_DotNET) with an item at the
+    ' fiscal printer's reduced rate (PorcImp_R, 8 in the seed): the item goes out on the reduced
+    ' rate's tax code (a line starting with a double quote), its discount right after it.
+    <Fact>
+    Public Sub LaFacturaEnLaHKAImprimeElArticuloConLaTasaReducida()
+        Dim puerto As String = RegistroImpresoras & ".puerto", impreso As Long = Largo(RegistroImpresoras)
+        File.WriteAllText(puerto, "")
+        Dim datos As New DataSet, hdr As DataTable = datos.Tables.Add(), lin As DataTable = datos.Tables.Add()
+        For Each c In {"NomCliente", "CodCliente", "NumFactura", "Direccion", "NombreVendedorPOS", "NomCaja", "NumTicketFiscal"} : hdr.Columns.Add(c) : Next
+        hdr.Rows.Add("Cliente", "V12345678", "A01-00000099", "Caracas", "Cajero", "01", "00000099")
+        For Each c In {"CodArticulo", "CodBarra", "Descripcion"} : lin.Columns.Add(c) : Next
+        For Each c In {"Cantidad", "Precio", "PorcImpuesto", "MontoDescuento"} : lin.Columns.Add(c, GetType(Decimal)) : Next
+        lin.Rows.Add("A0001", "7591234000011", "Harina", 1D, 10D, 16D, 0D)
+        lin.Rows.Add("A0009", "7591234000099", "Pan reducido", 2D, 5D, 8D, 1D)
+        EnUi(Sub()
+                 EVSAZA.My.MyProject.Forms.Frm_Pago.Txt_IGTF.Text = "0"
+                 ImpresionHKA_DotNET.AbrirpuertoFHKA(puerto)
+                 ImpresionHKA_DotNET.ImprimirFacturaFHKA(datos)
+                 ImpresionHKA_DotNET.CerrarpuertoFHKA()
+                 EVSAZA.My.MyProject.Forms.Frm_Pago = Nothing
+             End Sub)
+        Dim comandos As List(Of String) = Desde(RegistroImpresoras, impreso).Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Select(Function(l) l.Split(vbTab(0)).Last()).ToList()
+        Dim linea As Integer = comandos.FindIndex(Function(c) c.StartsWith(Chr(34)) AndAlso c.EndsWith("Pan reducido"))
+        Assert.True(linea > 0 AndAlso comandos(linea + 1).StartsWith("GM-*"), String.Join("|", comandos))
+    End Sub
+
     ' The currency selector closed with its X after an earlier sale chose Bs: the invoice keeps the
     ' program's USD, not the earlier sale's choice.
     <Fact>
