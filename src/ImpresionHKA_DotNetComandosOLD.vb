@@ -199,9 +199,9 @@ Module ImpresionHKA_DotNetComandosOLD
                     decimalcantidad = Mid(cantidadformato, 6, 3)
 
                     ' The first character of the item command selects the rate. It is a space for
-                    ' 0%, a double quote for 9%, ! for 16% and # for 7%. A PorcImpuesto outside
-                    ' these four sends no item line, yet sumaiva has already counted the piece and
-                    ' its discount is still sent.
+                    ' 0%, a double quote for 9% or PorcImp_R, ! for 16% or PorcImp_G and # for 7%
+                    ' or PorcImp_A. A PorcImpuesto outside these sends no item line, yet sumaiva
+                    ' has already counted the piece and its discount is still sent.
                     If datos.Tables(1).Rows(i)("PorcImpuesto") = 0 Then
                         ' Both branches of this CodBarra test build the same command. A change to
                         ' the item format has to be repeated in each branch and in each retry
@@ -356,7 +356,7 @@ Module ImpresionHKA_DotNetComandosOLD
                         ' At the 9% rate the command never carries the code prefix, even with
                         ' DescripcionAmpliaHKA. The description is cut at LongitudDescripcionHKA
                         ' in every branch.
-                        If datos.Tables(1).Rows(i)("PorcImpuesto") = 9 Then
+                        If datos.Tables(1).Rows(i)("PorcImpuesto") = 9 Or datos.Tables(1).Rows(i)("PorcImpuesto") = ConfigPOS.ImpresoraFiscal.PorcImp_R Then
                             If Len(datos.Tables(1).Rows(i)("CodBarra")) <> 5 Then
                                 If DescripcionAmpliaHKA = True Then
                                     Dim longitudenvio As Integer
@@ -431,7 +431,7 @@ Module ImpresionHKA_DotNetComandosOLD
                                 End If
                             End If
                         Else
-                            If datos.Tables(1).Rows(i)("PorcImpuesto") = 16 Then
+                            If datos.Tables(1).Rows(i)("PorcImpuesto") = 16 Or datos.Tables(1).Rows(i)("PorcImpuesto") = ConfigPOS.ImpresoraFiscal.PorcImp_G Then
                                 If Len(datos.Tables(1).Rows(i)("CodBarra")) <> 5 Then 'se envian articulos de peso fijo
                                     If DescripcionAmpliaHKA = True Then
                                         Dim longitudenvio As Integer
@@ -561,7 +561,7 @@ Module ImpresionHKA_DotNetComandosOLD
                                 End If
                             Else
                                 ' At the 7% rate, commands start with # and carry no code prefix.
-                                If datos.Tables(1).Rows(i)("PorcImpuesto") = 7 Then
+                                If datos.Tables(1).Rows(i)("PorcImpuesto") = 7 Or datos.Tables(1).Rows(i)("PorcImpuesto") = ConfigPOS.ImpresoraFiscal.PorcImp_A Then
                                     If Len(datos.Tables(1).Rows(i)("CodBarra")) <> 5 Then
                                         If DescripcionAmpliaHKA = True Then
                                             Dim longitudenvio As Integer
@@ -995,8 +995,9 @@ salthka:
                     Dim decimalprecio As String = Mid(precio, 9, 2)
                     Dim enterocantidad As String = Mid(cantidad, 1, 5)
                     Dim decimalcantidad As String = Mid(cantidad, 6, 3)
-                    ' Column 12 at 0 takes the GF+0 path. Otherwise column 17 selects 9, 16 or 7.
-                    ' Any other value sends no item line, but the column 7 discount is still sent.
+                    ' Column 12 at 0 takes the GF+0 path. Otherwise column 17 selects 9 or
+                    ' PorcImp_R, 16 or PorcImp_G, 7 or PorcImp_A. Any other value sends no item
+                    ' line, but the column 7 discount is still sent.
                     If datos.Tables(1).Rows(i)(12) = 0 Then
                         If Len(datos.Tables(1).Rows(i)("CodBarra")) <> 5 Then
                             sRet = "d0" & enteroprecio & decimalprecio & enterocantidad & decimalcantidad & datos.Tables(1).Rows(i)(2) & "/" & datos.Tables(1).Rows(i)(11) & datos.Tables(1).Rows(i)(3)
@@ -1036,7 +1037,7 @@ salthka:
                     Else
                         ' The 9% and 7% lines use the whole Formatoprecio and Formatocantidad
                         ' strings and are never resent.
-                        If datos.Tables(1).Rows(i)(17) = 9 Then
+                        If datos.Tables(1).Rows(i)(17) = 9 Or datos.Tables(1).Rows(i)(17) = ConfigPOS.ImpresoraFiscal.PorcImp_R Then
                             If Len(datos.Tables(1).Rows(i)("CodBarra")) <> 5 Then
                                 sRet = """" & Formatoprecio(CDec(datos.Tables(1).Rows(i)(5))) & Formatocantidad(CDec(datos.Tables(1).Rows(i)(4))) & datos.Tables(1).Rows(i)(3)
                                 bRes = ImpresoraHKA.SendCmd(sRet)
@@ -1050,7 +1051,7 @@ salthka:
                         Else
                             ' At 16% the GF+1 layout is used, and a failed send is repeated once
                             ' in the same layout.
-                            If datos.Tables(1).Rows(i)(17) = 16 Then
+                            If datos.Tables(1).Rows(i)(17) = 16 Or datos.Tables(1).Rows(i)(17) = ConfigPOS.ImpresoraFiscal.PorcImp_G Then
                                 If Len(datos.Tables(1).Rows(i)("CodBarra")) <> 5 Then
                                     sRet = "GF+1" & enteroprecio & "," & decimalprecio & "||" & enterocantidad & "," & decimalcantidad & "|||" & datos.Tables(1).Rows(i)(2) & "/" & datos.Tables(1).Rows(i)(11) & "|" & datos.Tables(1).Rows(i)(3)
                                     bRes = ImpresoraHKA.SendCmd(sRet)
@@ -1086,7 +1087,7 @@ salthka:
                                 End If
 
                             Else
-                                If datos.Tables(1).Rows(i)(17) = 7 Then
+                                If datos.Tables(1).Rows(i)(17) = 7 Or datos.Tables(1).Rows(i)(17) = ConfigPOS.ImpresoraFiscal.PorcImp_A Then
                                     If Len(datos.Tables(1).Rows(i)("CodBarra")) <> 5 Then
                                         sRet = "#" & Formatoprecio(CDec(datos.Tables(1).Rows(i)(5))) & Formatocantidad(CDec(datos.Tables(1).Rows(i)(4))) & datos.Tables(1).Rows(i)(3)
                                         bRes = ImpresoraHKA.SendCmd(sRet)
@@ -1238,7 +1239,7 @@ salthka:
                         End If
                     Else
                         ' Same rate selection as the long-address branch above.
-                        If datos.Tables(1).Rows(i)(17) = 9 Then
+                        If datos.Tables(1).Rows(i)(17) = 9 Or datos.Tables(1).Rows(i)(17) = ConfigPOS.ImpresoraFiscal.PorcImp_R Then
                             If Len(datos.Tables(1).Rows(i)("CodBarra")) <> 5 Then
                                 sRet = """" & Formatoprecio(CDec(datos.Tables(1).Rows(i)(5))) & Formatocantidad(CDec(datos.Tables(1).Rows(i)(4))) & datos.Tables(1).Rows(i)(3)
                                 bRes = ImpresoraHKA.SendCmd(sRet)
@@ -1250,7 +1251,7 @@ salthka:
                             iStatus = StatusError.PrinterStatusCode
                             iError = StatusError.PrinterErrorCode
                         Else
-                            If datos.Tables(1).Rows(i)(17) = 16 Then
+                            If datos.Tables(1).Rows(i)(17) = 16 Or datos.Tables(1).Rows(i)(17) = ConfigPOS.ImpresoraFiscal.PorcImp_G Then
                                 If Len(datos.Tables(1).Rows(i)("CodBarra")) <> 5 Then
                                     sRet = "GF+1" & enteroprecio & "," & decimalprecio & "||" & enterocantidad & "," & decimalcantidad & "|||" & datos.Tables(1).Rows(i)(2) & "/" & datos.Tables(1).Rows(i)(11) & "|" & datos.Tables(1).Rows(i)(3)
                                     bRes = ImpresoraHKA.SendCmd(sRet)
@@ -1286,7 +1287,7 @@ salthka:
                                 End If
 
                             Else
-                                If datos.Tables(1).Rows(i)(17) = 7 Then
+                                If datos.Tables(1).Rows(i)(17) = 7 Or datos.Tables(1).Rows(i)(17) = ConfigPOS.ImpresoraFiscal.PorcImp_A Then
                                     If Len(datos.Tables(1).Rows(i)("CodBarra")) <> 5 Then
                                         sRet = "#" & Formatoprecio(CDec(datos.Tables(1).Rows(i)(5))) & Formatocantidad(CDec(datos.Tables(1).Rows(i)(4))) & datos.Tables(1).Rows(i)(3)
                                         bRes = ImpresoraHKA.SendCmd(sRet)
@@ -1620,7 +1621,7 @@ salthka:
                     End If
                 Else
                     ' d2 lines at 9% carry no code prefix, even with DescripcionAmpliaHKA.
-                    If Datos.Tables(1).Rows(i)("PorcImpuesto") = 9 Then
+                    If Datos.Tables(1).Rows(i)("PorcImpuesto") = 9 Or Datos.Tables(1).Rows(i)("PorcImpuesto") = ConfigPOS.ImpresoraFiscal.PorcImp_R Then
                         If Len(Datos.Tables(1).Rows(i)("CodBarra")) <> 5 Then
                             If DescripcionAmpliaHKA = True Then
                                 Dim longitudenvio As Integer
@@ -1695,7 +1696,7 @@ salthka:
                     Else
                         ' d1 lines at 16%. This is the only rate here where DescripcionAmpliaHKA
                         ' adds the code prefix besides 0%.
-                        If Datos.Tables(1).Rows(i)("PorcImpuesto") = 16 Then
+                        If Datos.Tables(1).Rows(i)("PorcImpuesto") = 16 Or Datos.Tables(1).Rows(i)("PorcImpuesto") = ConfigPOS.ImpresoraFiscal.PorcImp_G Then
                             If Len(Datos.Tables(1).Rows(i)("CodBarra")) <> 5 Then 'se envian articulos de peso fijo
                                 If DescripcionAmpliaHKA = True Then
                                     Dim longitudenvio As Integer
@@ -1818,7 +1819,7 @@ salthka:
                             End If
                         Else
                             ' d3 lines at 7% carry no code prefix.
-                            If Datos.Tables(1).Rows(i)("PorcImpuesto") = 7 Then
+                            If Datos.Tables(1).Rows(i)("PorcImpuesto") = 7 Or Datos.Tables(1).Rows(i)("PorcImpuesto") = ConfigPOS.ImpresoraFiscal.PorcImp_A Then
                                 If Len(Datos.Tables(1).Rows(i)("CodBarra")) <> 5 Then
                                     If DescripcionAmpliaHKA = True Then
                                         Dim longitudenvio As Integer
