@@ -552,7 +552,7 @@ Public Class ImpresionHKA_ComandosOLD
                         ElseIf MedioPago = "Tarjeta crédito" Then
                             cad = "214" & FormatoPago(Frm_Pago.Grd_Pagos.Rows(i).Cells("Monto").Value)
                         ElseIf MedioPago = "Tarjeta alimentación" Then
-                            cad = "215" & FormatoPago(Frm_Pago.Grd_Pagos.Rows(i).Cells("Monto").Value)
+                            cad = "201" & FormatoPago(Frm_Pago.Grd_Pagos.Rows(i).Cells("Monto").Value)
                         ElseIf MedioPago = "Efectivo OM" Or MedioPago.ToUpper() = "IGTF" _
                         Or (ConfigPOS.IGTF.CobrarIGTFEnTransfOM AndAlso (MedioPago = "Transferencia OM" Or (MedioPago = "Transferencia Merchant" And MonedaPago <> ""))) Then
                             Continue For
