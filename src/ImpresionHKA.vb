@@ -528,7 +528,7 @@ Public Class ImpresionHKA
                         ElseIf PagosPOSxr = "Tarjeta crédito" Then
                             cmd = "214" & FormatoPago(CDec(Frm_Pago.Grd_Pagos.Rows(i_pago).Cells.Item("Monto").Value))
                         ElseIf PagosPOSxr = "Tarjeta alimentación" Then
-                            cmd = "215" & FormatoPago(CDec(Frm_Pago.Grd_Pagos.Rows(i_pago).Cells.Item("Monto").Value))
+                            cmd = "201" & FormatoPago(CDec(Frm_Pago.Grd_Pagos.Rows(i_pago).Cells.Item("Monto").Value))
                         Else
                             ' In VB, And binds tighter than Or, so this skips "Transferencia OM",
                             ' or a USD-commented "Transferencia Merchant", only when
