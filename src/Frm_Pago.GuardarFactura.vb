@@ -321,12 +321,14 @@ Partial Public Class Frm_Pago
                 If row("FormadePago").ToString.ToUpper = "Pago Nota de crédito".ToUpper Then
                     Try
                         ' For credit note payments, the TarjetaCredito column holds the note number
-                        ' matched against Item1. A note with no match throws, and that one is
-                        ' skipped.
+                        ' matched against Item1. A note with no match throws; it, or an update
+                        ' answering other than "0", is told to the cashier (the invoice is saved).
                         Dim valuenotacredito = ListNotaCredFormaPago.Where(Function(x) x.Item1 = row("TarjetaCredito")).First()
                         cadena = Globales.Ws.UpdateNCreditoAplicado(row("TarjetaCredito"), valuenotacredito.Item4, valuenotacredito.Item3)
                     Catch ex As Exception
+                        cadena = ex.Message
                     End Try
+                    If cadena <> "0" Then FrmMensaje_SoloAceptar.Show($"La nota de crédito {row("TarjetaCredito")} no pudo marcarse como aplicada.{vbCrLf}{cadena}", "Información del Sistema")
                 End If
             Next
 

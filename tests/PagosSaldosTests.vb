@@ -86,6 +86,34 @@ Public Class PagosSaldosTests
         Assert.True(CBool(TablaServidor("NotaCreditoHDR").Select("NumNota = 'NC01-00003001'").Single()("Aplicado")))
     End Sub
 
+    ' The customer's credit note pays part of a sale but is applied elsewhere before F2: the sale is
+    ' saved and the cashier is told that the note could not be marked as applied.
+    <Fact>
+    Public Sub LaNotaDeCreditoQueNoSeMarcaAplicadaSeAvisa()
+        CambiarServidor(Sub(ds)
+                            Dim t As DataTable = ds.Tables("NotaCreditoHDR"), r As DataRow = t.NewRow()
+                            r.ItemArray = t.Select("NumNota = 'NC01-00003001'")(0).ItemArray
+                            r("NumNota") = "NC01-00003101" : r("NumTicketFiscal") = "00003101" : r("Aplicado") = False
+                            t.Rows.Add(r)
+                        End Sub)
+        EVSAZA.Globales.ConfigPOS.Modulos.ManejaSaldoAfavor = False
+        Responder(Of Frm_Busqueda)(Sub(b)
+                                       b.Grd_Busqueda.CurrentCell = b.Grd_Busqueda.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("NumNota").Value) = "NC01-00003101").Cells("NumTicketFiscal")
+                                       b.Btn_Aceptar.PerformClick()
+                                   End Sub)
+        Dim numero As String = Vender(4, Sub(f)
+                                             f.Btn_PagoNotaCredito.PerformClick()
+                                             f.Btn_Agregar.PerformClick()
+                                             f.Btn_Efectivo.PerformClick()
+                                             f.Btn_Agregar.PerformClick()
+                                             CambiarServidor(Sub(ds) ds.Tables("NotaCreditoHDR").Select("NumNota = 'NC01-00003101'")(0)("Aplicado") = True)
+                                             PagosFormasTests.Tecla(f, "Frm_Pago_KeyDown", Keys.F2)
+                                         End Sub)
+        EVSAZA.Globales.ConfigPOS.Modulos.ManejaSaldoAfavor = True
+        Assert.True(PagosFormasTests.Lineas(numero).Length = 2, String.Join("|", Mensajes))
+        Assert.Contains(Mensajes, Function(m) m.Contains("NC01-00003101"))
+    End Sub
+
     ' The tests run in no set order and move the customer's advances: one history row brings his balance
     ' back to the seed's 5 USD.
     Private Shared Sub AnticipoDeLaSemilla()

@@ -168,9 +168,10 @@ Partial Public NotInheritable Class Operaciones
         Return Conjunto(t)
     End Function
 
-    ' A credit note used as payment is marked as applied.
+    ' A credit note used as payment is marked as applied; one not found unapplied is refused.
     Public Shared Function UpdateNCreditoAplicado(NumNota As String, CodCaja As String, CodApertura As String) As String
         If Db.Tables.Contains("NotaCreditoHDR") Then
+            If Not Filas("NotaCreditoHDR", "NumNota", NumNota, "CodCaja", CodCaja).Any(Function(n) Not n("Aplicado").Equals(True)) Then Return $"No hay una nota de crédito {NumNota} sin aplicar en la caja {CodCaja}"
             For Each n As DataRow In Filas("NotaCreditoHDR", "NumNota", NumNota, "CodCaja", CodCaja)
                 If n.Table.Columns.Contains("Aplicado") Then n("Aplicado") = True
             Next
