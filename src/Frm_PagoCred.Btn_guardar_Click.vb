@@ -592,14 +592,16 @@ Partial Public Class Frm_PagoCred
                 'Actualizamos la Nota de creditos aplicados por el cobro
                 For Each fila As DataRow In Cobros.Tables("LINE").Rows
                     ' For credit-note payments, TarjetaCredito holds the note number, which is
-                    ' matched to Item1. A failure for one note is ignored, and the result is not
-                    ' checked.
+                    ' matched to Item1. A note with no match throws; it, or an update answering
+                    ' other than "0", is told to the cashier (the collection is saved).
                     If fila("FormadePago").ToString().ToUpper() = "Pago Nota de crédito".ToUpper() Then
                         Try
                             Dim nota = (From c In ListNotaCredFormaPago Where c.Item1 = CStr(fila("TarjetaCredito"))).First()
                             Devolucion = Globales.Ws.UpdateNCreditoAplicado(CStr(fila("TarjetaCredito")), nota.Item4, nota.Item3)
                         Catch ex As Exception
+                            Devolucion = ex.Message
                         End Try
+                        If Devolucion <> "0" Then FrmMensaje_SoloAceptar.Show($"La nota de crédito {fila("TarjetaCredito")} no pudo marcarse como aplicada.{vbCrLf}{Devolucion}", "Información del Sistema")
                     End If
                 Next
 

@@ -302,4 +302,35 @@ Public Class CobrosTests
         Dim cobro As String = TablaServidor("RecibosCobroLINE").Select($"NFactura = '{Doc}'").Single()("NroCobro")
         Assert.Equal(10D, TablaServidor("CobrosLINE").Select($"NroCobro = '{cobro}'").Sum(Function(l) CDec(l("MontoCambio"))))
     End Sub
+
+    ' Marta's 10 USD invoice is collected with a credit note of hers and cash; the note is
+    ' applied elsewhere before the collection is saved: the collection is saved and the cashier is
+    ' told that the note could not be marked as applied.
+    <Fact>
+    Public Sub LaNotaDeCreditoQueNoSeMarcaAplicadaEnElCobroSeAvisa()
+        CambiarServidor(Sub(ds)
+                            Dim t As DataTable = ds.Tables("NotaCreditoHDR"), r As DataRow = t.NewRow()
+                            r.ItemArray = t.Select("NumNota = 'NC01-00003001'")(0).ItemArray
+                            r("NumNota") = "NC01-00003102" : r("NumTicketFiscal") = "00003102" : r("Aplicado") = False : r("CodCliente") = Marta
+                            t.Rows.Add(r)
+                        End Sub)
+        EVSAZA.Globales.ConfigPOS.Modulos.ManejaSaldoAfavor = False
+        Responder(Of Frm_CobroFactura)(Sub(f)
+                                           Buscar(f, Marta, "FC00000105")
+                                           f.Btn_guardar.PerformClick()
+                                       End Sub)
+        Responder(Of Frm_PagoCred)(Sub(f)
+                                       Responder(Of Frm_Busqueda)(Sub(b) Elegir(b, "NumNota", "NC01-00003102"))
+                                       f.Btn_PagoNotaCredito.PerformClick()
+                                       f.Btn_Agregar.PerformClick()
+                                       f.Btn_Efectivo.PerformClick()
+                                       f.Btn_Agregar.PerformClick()
+                                       CambiarServidor(Sub(ds) ds.Tables("NotaCreditoHDR").Select("NumNota = 'NC01-00003102'")(0)("Aplicado") = True)
+                                       f.Btn_guardar.PerformClick()
+                                   End Sub)
+        Opciones(Principal, Keys.F5)
+        EVSAZA.Globales.ConfigPOS.Modulos.ManejaSaldoAfavor = True
+        Assert.Equal(0D, Saldo("FC00000105"))
+        Assert.Contains(Mensajes, Function(m) m.StartsWith("La nota de crédito"))
+    End Sub
 End Class
