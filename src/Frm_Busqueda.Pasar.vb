@@ -547,6 +547,7 @@ Partial Public Class Frm_Busqueda
             Case "BUSCARNCCREDITO"
 
                 Frm_PagoCred.Txt_NroTransaccion.Text = Grd_Busqueda.CurrentRow.Cells("NumTicketFiscal").Value
+                Frm_PagoCred.Txt_Lote.Text = Grd_Busqueda.CurrentRow.Cells("NumNota").Value
 
                 ' The Total cell is copied first and then reformatted to two decimals through the
                 ' text box.
@@ -565,6 +566,8 @@ Partial Public Class Frm_Busqueda
                     Frm_PagoCred.Txt_Monto.Text = Frm_PagoCred.Txt_Restan.Text
                 End If
 
+                Frm_PagoCred.NumNotaFormaPago = Grd_Busqueda.CurrentRow.Cells("NumNota").Value
+                Frm_PagoCred.NumTicketFiscalNCFormaPago = Grd_Busqueda.CurrentRow.Cells("NumTicketFiscal").Value
                 Frm_PagoCred.TotalNC = Grd_Busqueda.CurrentRow.Cells("Total").Value
                 Frm_PagoCred.CajaNC = Grd_Busqueda.CurrentRow.Cells("CodCaja").Value
                 Frm_PagoCred.AperturaNC = Grd_Busqueda.CurrentRow.Cells("CodApertura").Value

@@ -93,8 +93,8 @@ Partial Public Class Frm_PagoCred
 
     'Variables para NotaCredito
     Dim ListNotaCredFormaPago As New List(Of Tuple(Of String, String, String, String, Decimal))
-    Dim NumNotaFormaPago As String = ""
-    Dim NumTicketFiscalNCFormaPago As String = ""
+    Public NumNotaFormaPago As String = ""
+    Public NumTicketFiscalNCFormaPago As String = ""
     Public CajaNC As String = ""
     Public AperturaNC As String = ""
     Public TotalNC As Decimal = 0.0

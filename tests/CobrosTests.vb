@@ -303,34 +303,50 @@ Public Class CobrosTests
         Assert.Equal(10D, TablaServidor("CobrosLINE").Select($"NroCobro = '{cobro}'").Sum(Function(l) CDec(l("MontoCambio"))))
     End Sub
 
-    ' Marta's 10 USD invoice is collected with a credit note of hers and cash; the note is
-    ' applied elsewhere before the collection is saved: the collection is saved and the cashier is
-    ' told that the note could not be marked as applied.
-    <Fact>
-    Public Sub LaNotaDeCreditoQueNoSeMarcaAplicadaEnElCobroSeAvisa()
+    ' A new 10 USD invoice of Marta's (a copy of FC00000105) is collected with a new credit note of
+    ' hers and cash; the action (if any) runs before the collection is saved.
+    Private Sub CobrarConNota(doc As String, nota As String, antesDeGuardar As Action)
         CambiarServidor(Sub(ds)
                             Dim t As DataTable = ds.Tables("NotaCreditoHDR"), r As DataRow = t.NewRow()
                             r.ItemArray = t.Select("NumNota = 'NC01-00003001'")(0).ItemArray
-                            r("NumNota") = "NC01-00003102" : r("NumTicketFiscal") = "00003102" : r("Aplicado") = False : r("CodCliente") = Marta
+                            r("NumNota") = nota : r("NumTicketFiscal") = nota.Substring(5) : r("Aplicado") = False : r("CodCliente") = Marta
+                            t.Rows.Add(r)
+                            t = ds.Tables("FacturasCredito") : r = t.NewRow()
+                            r.ItemArray = t.Select("NumDoc = 'FC00000105'")(0).ItemArray
+                            r("NumDoc") = doc : r("NumTicketFiscal") = doc.Substring(2) : r("NumRefCredito") = "CR-" & doc.Substring(6) : r("MontoSinAplicarUSD") = 10D
                             t.Rows.Add(r)
                         End Sub)
         EVSAZA.Globales.ConfigPOS.Modulos.ManejaSaldoAfavor = False
         Responder(Of Frm_CobroFactura)(Sub(f)
-                                           Buscar(f, Marta, "FC00000105")
+                                           Buscar(f, Marta, doc)
                                            f.Btn_guardar.PerformClick()
                                        End Sub)
         Responder(Of Frm_PagoCred)(Sub(f)
-                                       Responder(Of Frm_Busqueda)(Sub(b) Elegir(b, "NumNota", "NC01-00003102"))
+                                       Responder(Of Frm_Busqueda)(Sub(b) Elegir(b, "NumNota", nota))
                                        f.Btn_PagoNotaCredito.PerformClick()
                                        f.Btn_Agregar.PerformClick()
                                        f.Btn_Efectivo.PerformClick()
                                        f.Btn_Agregar.PerformClick()
-                                       CambiarServidor(Sub(ds) ds.Tables("NotaCreditoHDR").Select("NumNota = 'NC01-00003102'")(0)("Aplicado") = True)
+                                       antesDeGuardar?.Invoke()
                                        f.Btn_guardar.PerformClick()
                                    End Sub)
         Opciones(Principal, Keys.F5)
         EVSAZA.Globales.ConfigPOS.Modulos.ManejaSaldoAfavor = True
-        Assert.Equal(0D, Saldo("FC00000105"))
-        Assert.Contains(Mensajes, Function(m) m.StartsWith("La nota de crédito"))
+        Assert.Equal(0D, Saldo(doc))
+    End Sub
+
+    ' The note applied elsewhere before the collection is saved: the collection is saved and the
+    ' cashier is told that the note could not be marked as applied.
+    <Fact>
+    Public Sub LaNotaDeCreditoQueNoSeMarcaAplicadaEnElCobroSeAvisa()
+        CobrarConNota("FC00000107", "NC01-00003102", Sub() CambiarServidor(Sub(ds) ds.Tables("NotaCreditoHDR").Select("NumNota = 'NC01-00003102'")(0)("Aplicado") = True))
+        Assert.Contains(Mensajes, Function(m) m.StartsWith("La nota de crédito NC01-00003102 "))
+    End Sub
+
+    ' The note that pays the collection is marked applied on the server.
+    <Fact>
+    Public Sub LaNotaDeCreditoQuePagaUnCobroQuedaAplicada()
+        CobrarConNota("FC00000108", "NC01-00003103", Nothing)
+        Assert.True(TablaServidor("NotaCreditoHDR").Select("NumNota = 'NC01-00003103'")(0)("Aplicado"), String.Join("|", Mensajes))
     End Sub
 End Class
