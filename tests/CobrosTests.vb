@@ -33,7 +33,7 @@ Public Class CobrosTests
     End Sub
 
     ' The search form's row whose column holds the value, accepted.
-    Private Shared Sub Elegir(b As Frm_Busqueda, columna As String, valor As String)
+    Friend Shared Sub Elegir(b As Frm_Busqueda, columna As String, valor As String)
         b.Grd_Busqueda.CurrentCell = b.Grd_Busqueda.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(columna).Value) = valor).Cells(columna)
         b.Btn_Aceptar.PerformClick()
     End Sub
@@ -307,11 +307,8 @@ Public Class CobrosTests
     ' hers and cash; the action (if any) runs before the collection is saved.
     Private Sub CobrarConNota(doc As String, nota As String, antesDeGuardar As Action)
         CambiarServidor(Sub(ds)
-                            Dim t As DataTable = ds.Tables("NotaCreditoHDR"), r As DataRow = t.NewRow()
-                            r.ItemArray = t.Select("NumNota = 'NC01-00003001'")(0).ItemArray
-                            r("NumNota") = nota : r("NumTicketFiscal") = nota.Substring(5) : r("Aplicado") = False : r("CodCliente") = Marta
-                            t.Rows.Add(r)
-                            t = ds.Tables("FacturasCredito") : r = t.NewRow()
+                            PagosSaldosTests.NotaNueva(ds, nota)("CodCliente") = Marta
+                            Dim t As DataTable = ds.Tables("FacturasCredito"), r As DataRow = t.NewRow()
                             r.ItemArray = t.Select("NumDoc = 'FC00000105'")(0).ItemArray
                             r("NumDoc") = doc : r("NumTicketFiscal") = doc.Substring(2) : r("NumRefCredito") = "CR-" & doc.Substring(6) : r("MontoSinAplicarUSD") = 10D
                             t.Rows.Add(r)

@@ -86,21 +86,22 @@ Public Class PagosSaldosTests
         Assert.True(CBool(TablaServidor("NotaCreditoHDR").Select("NumNota = 'NC01-00003001'").Single()("Aplicado")))
     End Sub
 
+    ' A new unapplied credit note, a copy of the seed's NC01-00003001 under another number.
+    Friend Shared Function NotaNueva(ds As DataSet, numero As String) As DataRow
+        Dim t As DataTable = ds.Tables("NotaCreditoHDR"), r As DataRow = t.NewRow()
+        r.ItemArray = t.Select("NumNota = 'NC01-00003001'")(0).ItemArray
+        r("NumNota") = numero : r("NumTicketFiscal") = numero.Substring(5) : r("Aplicado") = False
+        t.Rows.Add(r)
+        Return r
+    End Function
+
     ' The customer's credit note pays part of a sale but is applied elsewhere before F2: the sale is
     ' saved and the cashier is told that the note could not be marked as applied.
     <Fact>
     Public Sub LaNotaDeCreditoQueNoSeMarcaAplicadaSeAvisa()
-        CambiarServidor(Sub(ds)
-                            Dim t As DataTable = ds.Tables("NotaCreditoHDR"), r As DataRow = t.NewRow()
-                            r.ItemArray = t.Select("NumNota = 'NC01-00003001'")(0).ItemArray
-                            r("NumNota") = "NC01-00003101" : r("NumTicketFiscal") = "00003101" : r("Aplicado") = False
-                            t.Rows.Add(r)
-                        End Sub)
+        CambiarServidor(Sub(ds) NotaNueva(ds, "NC01-00003101"))
         EVSAZA.Globales.ConfigPOS.Modulos.ManejaSaldoAfavor = False
-        Responder(Of Frm_Busqueda)(Sub(b)
-                                       b.Grd_Busqueda.CurrentCell = b.Grd_Busqueda.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("NumNota").Value) = "NC01-00003101").Cells("NumTicketFiscal")
-                                       b.Btn_Aceptar.PerformClick()
-                                   End Sub)
+        Responder(Of Frm_Busqueda)(Sub(b) CobrosTests.Elegir(b, "NumNota", "NC01-00003101"))
         Dim numero As String = Vender(4, Sub(f)
                                              f.Btn_PagoNotaCredito.PerformClick()
                                              f.Btn_Agregar.PerformClick()
